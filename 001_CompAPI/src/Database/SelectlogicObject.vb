@@ -1,0 +1,25 @@
+Namespace Database
+    Namespace LogicObjects
+
+        Public MustInherit Class SelectlogicObject
+            Inherits LogicObject
+            Implements ISelectlogicObject
+
+        End Class
+
+        ''' <summary>
+        ''' Base for rows read as an ID plus a name. Subclasses name the name column, and
+        ''' GetFields selects the ID first, then the name.
+        ''' </summary>
+        Public MustInherit Class SelectLogicObjectWithName
+            Inherits SelectlogicObject
+
+            Protected MustOverride ReadOnly Property Namecol As String
+
+            Friend Overrides Function GetFields() As String
+                Return IDCol & " ," & Namecol & " "
+            End Function
+        End Class
+
+    End Namespace
+End Namespace

@@ -1,0 +1,33 @@
+Public Interface IPKlongObject
+    Property ID() As Long
+End Interface
+    Public Interface IPKIntObject
+    Property ID() As Integer
+End Interface
+
+Public Interface IAlertHistoryObject
+    ReadOnly Property AlertDateTime() As Date
+    ReadOnly Property AlertData() As String
+    ReadOnly Property AlertType() As String
+    ''' <summary>
+    ''' CompIncindent_ID and HasImage are the only settable members; the alert content itself is
+    ''' read-only.
+    ''' </summary>
+    Property CompIncindent_ID() As Long
+    Property HasImage() As Boolean
+End Interface
+
+''' <summary>
+''' SName and ID come through INameId, as TestLocations implements INameId.SName and
+''' IPKIntObject.ID.
+''' </summary>
+Public Interface ILocation
+    Inherits INameId
+    ReadOnly Property ErrorStatus() As String
+
+End Interface
+Public Interface IMemberMachineInfo
+    ReadOnly Property MemberId() As String
+    ReadOnly Property MachineId() As String
+    ReadOnly Property ErrorStatus() As String
+End Interface

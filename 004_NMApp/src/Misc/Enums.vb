@@ -1,0 +1,47 @@
+Namespace Misc
+    ''' <summary>
+    ''' NoCustomField is 0, so an unset value selects no custom field.
+    ''' </summary>
+    Public Enum AlertCustomNumbers
+        NoCustomField = 0
+        Custom1 = 1
+        Custom2 = 2
+        Custom3 = 3
+    End Enum
+
+    Public Enum EmailSettingType
+        ReportsEmail = 1
+        Messaging = 2
+    End Enum
+
+    Public Enum CardInOutStatus
+        Card_Out_Only = 1
+        MachineId_Not_Matched = 2
+        Card_Out_Before_Card_In = 3
+        Card_In_Only = 6
+        Complete_OK = 7
+    End Enum
+
+    Public Enum ScheduledEventType
+        Standard = 0
+        NFC_Muti_Tag = 1
+    End Enum
+
+    Public Enum ZoneType
+        Standard = 1
+        Sensor = 2
+    End Enum
+
+    ''' <summary>
+    ''' Unknown is 0, the value when no source is assigned.
+    ''' </summary>
+    Public Enum CancelSources
+        Unknown = 0
+        SelbeNorClient = 1
+        Mobileapp = 2
+        ReversingMessage = 3
+        TagConnection = 4
+        Escalation = 5
+
+    End Enum
+End Namespace

@@ -1,0 +1,29 @@
+Namespace Misc
+    ''' <summary>Indicates whether a step can or must be accompanied by a comment.</summary>
+    Public Enum WalkthroughCommentRequirement
+        NoComment
+        CommentOptional
+        CommentRequired
+    End Enum
+
+    ''' <summary>Tracks the execution lifecycle of a walk-through run.</summary>
+    Public Enum WalkthroughRunStatus
+        ''' <summary>
+        ''' InProgress is 0, the default for an unset status.
+        ''' </summary>
+        InProgress
+        Completed
+        Abandoned
+    End Enum
+
+    ''' <summary>Outcome assigned to each step of a walk-through run.</summary>
+    Public Enum WalkthroughStepOutcome
+        ''' <summary>
+        ''' Pending is value 0, so an unset outcome reads as Pending.
+        ''' </summary>
+        Pending
+        Closed
+        Missed
+        NotAttempted
+    End Enum
+End Namespace

@@ -1,0 +1,34 @@
+Public Interface IDeviceHolder
+    Sub ClearNames()
+    Sub AppendToName(ByVal str As String)
+    Property Devices() As String
+    Sub AddOtherDatatoDeviceNames()
+
+End Interface
+
+''' <summary>
+''' Adds the target type to the address and name of IDeviceData.
+''' </summary>
+Public Interface IDeviceDatawithType
+    Inherits IDeviceData
+    Property TargetType As NotificationTarget
+End Interface
+
+
+Public Interface IDeviceData
+    Property DeviceAddress() As String
+    Property Name() As String
+End Interface
+
+Namespace Notifications
+
+    ''' <summary>
+    ''' NotSet is 0, the default application type.
+    ''' </summary>
+    Public Enum ApplicationTypes
+        NotSet = 0
+        Other = 1
+        CashTrax = 2
+    End Enum
+
+End Namespace

@@ -1,0 +1,15 @@
+Imports DAL.OBJ
+
+Namespace LogicServiceFuncs
+
+
+    Public Interface IServiceFunctions
+        ''' <summary>
+        ''' All three entry points take an IMessageSourceCon alongside the message, list or row.
+        ''' </summary>
+        Sub AddMessages(ByVal lst As List(Of String), con As IMessageSourceCon)
+        Sub AddMessage(msg As String, con As IMessageSourceCon)
+        Sub AddDataRow(dr As DataRow, con As IMessageSourceCon)
+        Property Filter As IFilter
+    End Interface
+End Namespace

@@ -1,0 +1,5 @@
+Imports TCP = TComm.Comm.TCPAsync
+Imports TCom = TComm.Comm
+Imports TComSettings = TCommSettings2
+Imports CS = CodeEx
+Imports PelroLia.Protocol

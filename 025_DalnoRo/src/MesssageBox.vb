@@ -1,0 +1,7 @@
+Public Class MesssageBox
+    Public Shared Sub Show(ByVal msg As String)
+        Dim frm As New frmTempMessage(msg)
+        ' Modal: blocks the caller until OK is pressed or the timer closes it.
+        frm.ShowDialog()
+    End Sub
+End Class

@@ -1,0 +1,12 @@
+Imports DevReportSettings.CommServers
+Imports GPI.Server.Zone
+Imports NMportal
+Imports NMportalBase
+
+Namespace OBJ
+
+    Partial Public Interface IPager
+
+
+    End Interface
+End Namespace

@@ -1,0 +1,13 @@
+Namespace CallModel
+''' <summary>
+''' Values are numbered explicitly, so they stay fixed if members are reordered.
+''' </summary>
+Public Enum CallFieldType
+  Text = 0
+  DateAndTime = 1
+  Duration = 2
+  Number = 3
+  YesNo = 4
+  Outcome = 5
+End Enum
+End Namespace

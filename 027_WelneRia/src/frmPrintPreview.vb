@@ -1,0 +1,98 @@
+Partial Class frmPrintPreview
+    Inherits System.Windows.Forms.Form
+
+    Private _rMaker As DevReports.IReportmaker
+    Private _csvb As Messaging.CSVAttachmentCreator.ICSVCreator
+    Private _rir As IReportInfo
+    Private _printableObject As Object
+    Friend WithEvents DocumentViewer1 As DevExpress.XtraPrinting.Preview.DocumentViewer
+    Friend WithEvents PrintingSystem1 As DevExpress.XtraPrinting.PrintingSystem
+
+    Private Sub SaveFileDialog1_FileOk(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles SaveFileDialog1.FileOk
+
+    End Sub
+
+    ''' <summary>
+    ''' obj must implement IReport or IPrintable. Any other type makes CType throw, and Nothing
+    ''' fails at GetType.
+    ''' </summary>
+    Public Sub New(obj As Object, csvb As Messaging.CSVAttachmentCreator.ICSVCreator, rir As IReportInfo)
+        InitializeMyComponent()
+        _printableObject = obj
+        If GetType(DevExpress.XtraReports.IReport).IsAssignableFrom(obj.GetType) Then
+            DocumentViewer1.DocumentSource = obj
+        Else
+            Dim pcl As DevExpress.XtraPrinting.PrintableComponentLink = Messaging.ComponectLinkCreator.CreatePrintableComponent(CType(obj, DevExpress.XtraPrinting.IPrintable), True, Nothing)
+            PrintingSystem1.Links.Add(pcl)
+        End If
+        _csvb = csvb
+        _rir = rir
+    End Sub
+
+    Private Sub frmPrintPreview_Load(sender As Object, e As EventArgs) Handles Me.Load
+        AddEmailButtons()
+    End Sub
+
+    Private Sub barprintcsv_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barprintcsv.ItemClick
+        Dim fname As String
+        ' Without a report maker, the file name is built from the report info. An empty name skips
+        ' the save dialog.
+        If _rMaker IsNot Nothing Then
+            fname = GetDevReportcsvFileName()
+        Else
+            fname = ReportInfoRI.GetEasySortFileName(_rir) & ".csv"
+        End If
+        If fname <> "" Then
+            ' The dialog opens in the application's own folder.
+            SaveFileDialog1.InitialDirectory = My.Application.Info.DirectoryPath
+            SaveFileDialog1.FileName = fname
+            If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
+                WriteCSVFile(SaveFileDialog1.FileName)
+            End If
+        End If
+    End Sub
+
+    Private Sub bbi_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+        Dim bbi As DevExpress.XtraBars.BarButtonItem = CType(e.Item, DevExpress.XtraBars.BarButtonItem)
+        ' The Tag holds the user that AddEmailButtons attached to this button.
+        Dim usr As DAL.OBJ.NMUser = CType(bbi.Tag, DAL.OBJ.NMUser)
+        If _rMaker IsNot Nothing Then
+            SendDevreport(usr)
+        Else
+            ' Attachments are built from the same printable object and CSV creator the preview was
+            ' opened with.
+            Dim lstAttach As List(Of GPI.Email.IAttachmentCreator) = ReportBuilder.GetAttachmentCreatorList(_rir, _printableObject, _csvb)
+            Dim eb As New Messaging.EmailBase
+            eb.LstAtachmentObjects = lstAttach
+            ' The subject is the report type name with underscores turned into spaces.
+            eb.Subject = _rir.ReportType.ToString.Replace("_", " ")
+            eb.Destinations = New List(Of String)
+            eb.Destinations.Add(usr.Email)
+            Dim errmsg As String = ""
+            ' On failure, SendEmail fills errmsg, which is shown to the user as it is.
+            If EmailReportLogic.Messaging.NMEmailBuilder.Inst.SendEmail(eb, errmsg) Then
+                MsgBox("message sent")
+            Else
+                MsgBox(errmsg)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds one send button per user. Users with an empty e-mail get no button. This runs on every
+    ''' Load, so each load adds another set of buttons.
+    ''' </summary>
+    Private Sub AddEmailButtons()
+        Dim bbi As DevExpress.XtraBars.BarButtonItem
+        Dim lst As List(Of DAL.OBJ.NMUser) = DAL.OBJ.NMUser.DB.Getall
+        For Each usr As DAL.OBJ.NMUser In lst
+            If usr.Email <> "" Then
+                bbi = New DevExpress.XtraBars.BarButtonItem
+                bbi.Caption = usr.FullName
+                bbi.Tag = usr
+                BarSendEmail.AddItem(bbi)
+                AddHandler bbi.ItemClick, AddressOf bbi_ItemClick
+            End If
+        Next
+    End Sub
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Each distinct CallTimeName becomes one stacked series of CallCount per CallGrouping.
+''' </summary>
+Public Class rptCallCountItems
+
+End Class

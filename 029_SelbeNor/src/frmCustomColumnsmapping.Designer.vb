@@ -1,0 +1,327 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class frmCustomColumnsmapping
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
+        Me.Bar1 = New DevExpress.XtraBars.Bar()
+        Me.barName = New DevExpress.XtraBars.BarStaticItem()
+        Me.BarAdd = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarDelete = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarExit = New DevExpress.XtraBars.BarButtonItem()
+        Me.Bar2 = New DevExpress.XtraBars.Bar()
+        Me.barCustomMappingName = New DevExpress.XtraBars.BarStaticItem()
+        Me.BarAddCustomMapping = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarDeleteCustomMapping = New DevExpress.XtraBars.BarButtonItem()
+        Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
+        Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
+        Me.CustomColNameBindingSource = New System.Windows.Forms.BindingSource(Me.components)
+        Me.gvCustomColName = New DevExpress.XtraGrid.Views.Grid.GridView()
+        Me.colCustomNum = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.RepositoryItemLookUpEdit1 = New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit()
+        Me.colColumnName = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.CustomMappingBindingSource = New System.Windows.Forms.BindingSource(Me.components)
+        Me.GridControl2 = New DevExpress.XtraGrid.GridControl()
+        Me.gvCustomMapping = New DevExpress.XtraGrid.Views.Grid.GridView()
+        Me.colCustomIdentifier = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.colDisplayValue = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.RepositoryItemLookUpEdit2 = New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit()
+        Me.colDisplayValueDirect = New DevExpress.XtraGrid.Columns.GridColumn()
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CustomColNameBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.gvCustomColName, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.RepositoryItemLookUpEdit1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CustomMappingBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GridControl2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.gvCustomMapping, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.RepositoryItemLookUpEdit2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'BarManager1
+        '
+        Me.BarManager1.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.Bar1, Me.Bar2})
+        Me.BarManager1.DockControls.Add(Me.barDockControlTop)
+        Me.BarManager1.DockControls.Add(Me.barDockControlBottom)
+        Me.BarManager1.DockControls.Add(Me.barDockControlLeft)
+        Me.BarManager1.DockControls.Add(Me.barDockControlRight)
+        Me.BarManager1.Form = Me
+        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BarAdd, Me.BarDelete, Me.BarExit, Me.barName, Me.barCustomMappingName, Me.BarAddCustomMapping, Me.BarDeleteCustomMapping})
+        Me.BarManager1.MaxItemId = 8
+        '
+        'Bar1
+        '
+        Me.Bar1.BarName = "Tools"
+        Me.Bar1.DockCol = 0
+        Me.Bar1.DockRow = 0
+        Me.Bar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.Bar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.barName, DevExpress.XtraBars.BarItemPaintStyle.CaptionInMenu), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.BarAdd, DevExpress.XtraBars.BarItemPaintStyle.CaptionInMenu), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.BarDelete, DevExpress.XtraBars.BarItemPaintStyle.CaptionInMenu), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.BarExit, DevExpress.XtraBars.BarItemPaintStyle.CaptionInMenu)})
+        Me.Bar1.Text = "Tools"
+        '
+        'barName
+        '
+        Me.barName.Caption = "Name"
+        Me.barName.Id = 3
+        Me.barName.Name = "barName"
+        '
+        'BarAdd
+        '
+        Me.BarAdd.Caption = "Add CustomColumn"
+        Me.BarAdd.Id = 0
+        Me.BarAdd.ImageOptions.Image = Global.SelbeNor.My.Resources.Resources.Item_Add
+        Me.BarAdd.Name = "BarAdd"
+        '
+        'BarDelete
+        '
+        Me.BarDelete.Caption = "Delete"
+        Me.BarDelete.Id = 1
+        Me.BarDelete.ImageOptions.Image = Global.SelbeNor.My.Resources.Resources.Delete_Red
+        Me.BarDelete.Name = "BarDelete"
+        '
+        'BarExit
+        '
+        Me.BarExit.Caption = "Exit"
+        Me.BarExit.Id = 2
+        Me.BarExit.ImageOptions.Image = Global.SelbeNor.My.Resources.Resources._Exit
+        Me.BarExit.Name = "BarExit"
+        '
+        'Bar2
+        '
+        Me.Bar2.BarName = "tlbCustom"
+        Me.Bar2.DockCol = 1
+        Me.Bar2.DockRow = 0
+        Me.Bar2.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.Bar2.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.barCustomMappingName), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.BarAddCustomMapping, DevExpress.XtraBars.BarItemPaintStyle.CaptionInMenu), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.BarDeleteCustomMapping, DevExpress.XtraBars.BarItemPaintStyle.CaptionInMenu)})
+        Me.Bar2.Offset = 483
+        Me.Bar2.OptionsBar.AllowRename = True
+        Me.Bar2.Text = "tlbCustom"
+        '
+        'barCustomMappingName
+        '
+        Me.barCustomMappingName.Caption = "Name"
+        Me.barCustomMappingName.Id = 5
+        Me.barCustomMappingName.Name = "barCustomMappingName"
+        '
+        'BarAddCustomMapping
+        '
+        Me.BarAddCustomMapping.Caption = "Add Mapping Item"
+        Me.BarAddCustomMapping.Id = 6
+        Me.BarAddCustomMapping.ImageOptions.Image = Global.SelbeNor.My.Resources.Resources.Item_Add
+        Me.BarAddCustomMapping.Name = "BarAddCustomMapping"
+        '
+        'BarDeleteCustomMapping
+        '
+        Me.BarDeleteCustomMapping.Caption = "Delete"
+        Me.BarDeleteCustomMapping.Id = 7
+        Me.BarDeleteCustomMapping.ImageOptions.Image = Global.SelbeNor.My.Resources.Resources.Delete_Red
+        Me.BarDeleteCustomMapping.Name = "BarDeleteCustomMapping"
+        '
+        'barDockControlTop
+        '
+        Me.barDockControlTop.CausesValidation = False
+        Me.barDockControlTop.Dock = System.Windows.Forms.DockStyle.Top
+        Me.barDockControlTop.Location = New System.Drawing.Point(0, 0)
+        Me.barDockControlTop.Manager = Me.BarManager1
+        Me.barDockControlTop.Size = New System.Drawing.Size(1042, 40)
+        '
+        'barDockControlBottom
+        '
+        Me.barDockControlBottom.CausesValidation = False
+        Me.barDockControlBottom.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.barDockControlBottom.Location = New System.Drawing.Point(0, 552)
+        Me.barDockControlBottom.Manager = Me.BarManager1
+        Me.barDockControlBottom.Size = New System.Drawing.Size(1042, 0)
+        '
+        'barDockControlLeft
+        '
+        Me.barDockControlLeft.CausesValidation = False
+        Me.barDockControlLeft.Dock = System.Windows.Forms.DockStyle.Left
+        Me.barDockControlLeft.Location = New System.Drawing.Point(0, 40)
+        Me.barDockControlLeft.Manager = Me.BarManager1
+        Me.barDockControlLeft.Size = New System.Drawing.Size(0, 512)
+        '
+        'barDockControlRight
+        '
+        Me.barDockControlRight.CausesValidation = False
+        Me.barDockControlRight.Dock = System.Windows.Forms.DockStyle.Right
+        Me.barDockControlRight.Location = New System.Drawing.Point(1042, 40)
+        Me.barDockControlRight.Manager = Me.BarManager1
+        Me.barDockControlRight.Size = New System.Drawing.Size(0, 512)
+        '
+        'GridControl1
+        '
+        Me.GridControl1.DataSource = Me.CustomColNameBindingSource
+        Me.GridControl1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.GridControl1.Location = New System.Drawing.Point(0, 40)
+        Me.GridControl1.MainView = Me.gvCustomColName
+        Me.GridControl1.MenuManager = Me.BarManager1
+        Me.GridControl1.Name = "GridControl1"
+        Me.GridControl1.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemLookUpEdit1})
+        Me.GridControl1.Size = New System.Drawing.Size(483, 512)
+        Me.GridControl1.TabIndex = 4
+        Me.GridControl1.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.gvCustomColName})
+        '
+        'CustomColNameBindingSource
+        '
+        Me.CustomColNameBindingSource.DataSource = GetType(DAL.OBJ.CustomColName)
+        '
+        'gvCustomColName
+        '
+        Me.gvCustomColName.Columns.AddRange(New DevExpress.XtraGrid.Columns.GridColumn() {Me.colCustomNum, Me.colColumnName, Me.colDisplayValueDirect})
+        Me.gvCustomColName.GridControl = Me.GridControl1
+        Me.gvCustomColName.Name = "gvCustomColName"
+        '
+        'colCustomNum
+        '
+        Me.colCustomNum.Caption = "Custom Field"
+        Me.colCustomNum.ColumnEdit = Me.RepositoryItemLookUpEdit1
+        Me.colCustomNum.FieldName = "CustomNum"
+        Me.colCustomNum.Name = "colCustomNum"
+        Me.colCustomNum.Visible = True
+        Me.colCustomNum.VisibleIndex = 0
+        '
+        'RepositoryItemLookUpEdit1
+        '
+        Me.RepositoryItemLookUpEdit1.AutoHeight = False
+        Me.RepositoryItemLookUpEdit1.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.RepositoryItemLookUpEdit1.Name = "RepositoryItemLookUpEdit1"
+        '
+        'colColumnName
+        '
+        Me.colColumnName.FieldName = "ColumnName"
+        Me.colColumnName.Name = "colColumnName"
+        Me.colColumnName.Visible = True
+        Me.colColumnName.VisibleIndex = 1
+        '
+        'CustomMappingBindingSource
+        '
+        Me.CustomMappingBindingSource.DataSource = GetType(DAL.OBJ.CustomMapping)
+        '
+        'GridControl2
+        '
+        Me.GridControl2.DataSource = Me.CustomMappingBindingSource
+        Me.GridControl2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GridControl2.Location = New System.Drawing.Point(483, 40)
+        Me.GridControl2.MainView = Me.gvCustomMapping
+        Me.GridControl2.MenuManager = Me.BarManager1
+        Me.GridControl2.Name = "GridControl2"
+        Me.GridControl2.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemLookUpEdit2})
+        Me.GridControl2.Size = New System.Drawing.Size(559, 512)
+        Me.GridControl2.TabIndex = 9
+        Me.GridControl2.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.gvCustomMapping})
+        '
+        'gvCustomMapping
+        '
+        Me.gvCustomMapping.Columns.AddRange(New DevExpress.XtraGrid.Columns.GridColumn() {Me.colCustomIdentifier, Me.colDisplayValue})
+        Me.gvCustomMapping.GridControl = Me.GridControl2
+        Me.gvCustomMapping.Name = "gvCustomMapping"
+        '
+        'colCustomIdentifier
+        '
+        Me.colCustomIdentifier.Caption = "Identifier"
+        Me.colCustomIdentifier.FieldName = "CustomIdentifier"
+        Me.colCustomIdentifier.Name = "colCustomIdentifier"
+        Me.colCustomIdentifier.Visible = True
+        Me.colCustomIdentifier.VisibleIndex = 0
+        '
+        'colDisplayValue
+        '
+        Me.colDisplayValue.FieldName = "DisplayValue"
+        Me.colDisplayValue.Name = "colDisplayValue"
+        Me.colDisplayValue.Visible = True
+        Me.colDisplayValue.VisibleIndex = 1
+        '
+        'RepositoryItemLookUpEdit2
+        '
+        Me.RepositoryItemLookUpEdit2.AutoHeight = False
+        Me.RepositoryItemLookUpEdit2.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.RepositoryItemLookUpEdit2.Name = "RepositoryItemLookUpEdit2"
+        '
+        'colDisplayValueDirect
+        '
+        Me.colDisplayValueDirect.FieldName = "DisplayValueDirect"
+        Me.colDisplayValueDirect.Name = "colDisplayValueDirect"
+        Me.colDisplayValueDirect.Visible = True
+        Me.colDisplayValueDirect.VisibleIndex = 2
+        '
+        'frmCustomColumnsmapping
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackgroundImage = Global.SelbeNor.My.Resources.Resources.aaShadedBackground
+        Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ClientSize = New System.Drawing.Size(1042, 552)
+        Me.Controls.Add(Me.GridControl2)
+        Me.Controls.Add(Me.GridControl1)
+        Me.Controls.Add(Me.barDockControlLeft)
+        Me.Controls.Add(Me.barDockControlRight)
+        Me.Controls.Add(Me.barDockControlBottom)
+        Me.Controls.Add(Me.barDockControlTop)
+        Me.DoubleBuffered = True
+        Me.Name = "frmCustomColumnsmapping"
+        Me.Text = "Custom Column Names"
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CustomColNameBindingSource, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.gvCustomColName, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RepositoryItemLookUpEdit1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CustomMappingBindingSource, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GridControl2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.gvCustomMapping, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RepositoryItemLookUpEdit2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents Bar1 As DevExpress.XtraBars.Bar
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarAdd As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarDelete As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarExit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents CustomColNameBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents gvCustomColName As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents RepositoryItemSpinEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
+    Friend WithEvents barName As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents RepositoryItemLookUpEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+    Friend WithEvents colCustomNum As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colColumnName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents Bar2 As DevExpress.XtraBars.Bar
+    Friend WithEvents barCustomMappingName As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BarAddCustomMapping As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarDeleteCustomMapping As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CustomMappingBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents GridControl2 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvCustomMapping As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents RepositoryItemLookUpEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+    Friend WithEvents colCustomIdentifier As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colDisplayValue As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colDisplayValueDirect As DevExpress.XtraGrid.Columns.GridColumn
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RibbonPageCategory1 As DevExpress.XtraBars.Ribbon.RibbonPageCategory
+    Friend WithEvents rpPeopleCounting As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RibbonPageGroup19 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BarPeopleclientView As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rpgPeopleCounts As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents barReportPeoplCounting As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarCountmeEvents As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barCountmeDevice As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents DefaultLookAndFeel1 As DevExpress.LookAndFeel.DefaultLookAndFeel
+    Friend WithEvents barManualDispatch As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarUserPageOpt As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarCoasterPager As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarPmMachines As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPage3 As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RibbonPageGroup22 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents Barsensorcons As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroup23 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RibbonPageGroup24 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents barClientSettings As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageCategory2 As DevExpress.XtraBars.Ribbon.RibbonPageCategory
+    Friend WithEvents RibbonPageGroup25 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents barMachineGroups As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barWalkthroughs As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barWalkthroughReport As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barCancelRecording As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageCategory3 As DevExpress.XtraBars.Ribbon.RibbonPageCategory
+    Friend WithEvents RibbonPage4 As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RibbonPageGroup26 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents barCloseCalldata As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barRegisterAdmin As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarRegerrorString As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemMemoEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
+    Friend WithEvents TimReg As System.Windows.Forms.Timer
+    Friend WithEvents BarRegIcon As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarBehaviors As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rpCompliance As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents rpTroubleshooting As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents rpgTroubleshooting As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RibbonPageGroup27 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BarBehaviours As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barAssesmentTypes As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barIPOutPuts As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barwebOutput As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarCardMovements As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroup28 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+End Class

@@ -1,0 +1,255 @@
+Imports DevExpress.XtraBars
+Imports DevExpress.XtraEditors
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPagers
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
+        Me.Bar1 = New DevExpress.XtraBars.Bar()
+        Me.barName = New DevExpress.XtraBars.BarStaticItem()
+        Me.BarAdd = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarDelete = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarSendTest = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarDeleteMessages = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarUpdatePGDate = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarExit = New DevExpress.XtraBars.BarButtonItem()
+        Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
+        Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
+        Me.ServiceDeviceBindingSource = New System.Windows.Forms.BindingSource(Me.components)
+        Me.gvDevice = New DevExpress.XtraGrid.Views.Grid.GridView()
+        Me.colDeviceName = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.colDeviceAddress = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.colUsername = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.colTAGID = New DevExpress.XtraGrid.Columns.GridColumn()
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ServiceDeviceBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.gvDevice, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'BarManager1
+        '
+        Me.BarManager1.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.Bar1})
+        Me.BarManager1.DockControls.Add(Me.barDockControlTop)
+        Me.BarManager1.DockControls.Add(Me.barDockControlBottom)
+        Me.BarManager1.DockControls.Add(Me.barDockControlLeft)
+        Me.BarManager1.DockControls.Add(Me.barDockControlRight)
+        Me.BarManager1.Form = Me
+        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BarAdd, Me.BarDelete, Me.BarExit, Me.barName, Me.BarSendTest, Me.BarDeleteMessages, Me.BarUpdatePGDate})
+        Me.BarManager1.MaxItemId = 7
+        '
+        'Bar1
+        '
+        Me.Bar1.BarName = "Tools"
+        Me.Bar1.DockCol = 0
+        Me.Bar1.DockRow = 0
+        Me.Bar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.Bar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.Caption, Me.barName, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.Caption, Me.BarAdd, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.Caption, Me.BarDelete, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.Caption, Me.BarSendTest, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.Caption, Me.BarDeleteMessages, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.Caption, Me.BarUpdatePGDate, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.Caption, Me.BarExit, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)})
+        Me.Bar1.Text = "Tools"
+        '
+        'barName
+        '
+        Me.barName.Caption = "Name"
+        Me.barName.Id = 3
+        Me.barName.Name = "barName"
+        '
+        'BarAdd
+        '
+        Me.BarAdd.Caption = "Add Pager"
+        Me.BarAdd.Id = 0
+        Me.BarAdd.ImageOptions.Image = My.Resources.Resources.Item_Add
+        Me.BarAdd.Name = "BarAdd"
+        '
+        'BarDelete
+        '
+        Me.BarDelete.Caption = "Delete"
+        Me.BarDelete.Id = 1
+        Me.BarDelete.ImageOptions.Image = My.Resources.Resources.Delete_Red
+        Me.BarDelete.Name = "BarDelete"
+        '
+        'BarSendTest
+        '
+        Me.BarSendTest.Caption = "Send Test Message"
+        Me.BarSendTest.Id = 4
+        Me.BarSendTest.ImageOptions.Image = My.Resources.Resources.Email
+        Me.BarSendTest.Name = "BarSendTest"
+        '
+        'BarDeleteMessages
+        '
+        Me.BarDeleteMessages.Caption = "Delete Pager Messages"
+        Me.BarDeleteMessages.Id = 5
+        Me.BarDeleteMessages.ImageOptions.Image = My.Resources.Resources.Remove
+        Me.BarDeleteMessages.Name = "BarDeleteMessages"
+        '
+        'BarUpdatePGDate
+        '
+        Me.BarUpdatePGDate.Caption = "Update Pager Date"
+        Me.BarUpdatePGDate.Id = 6
+        Me.BarUpdatePGDate.ImageOptions.Image = My.Resources.Resources.Date_Time
+        Me.BarUpdatePGDate.Name = "BarUpdatePGDate"
+        '
+        'BarExit
+        '
+        Me.BarExit.Caption = "Exit"
+        Me.BarExit.Id = 2
+        Me.BarExit.ImageOptions.Image = My.Resources.Resources._Exit
+        Me.BarExit.Name = "BarExit"
+        '
+        'barDockControlTop
+        '
+        Me.barDockControlTop.CausesValidation = False
+        Me.barDockControlTop.Dock = System.Windows.Forms.DockStyle.Top
+        Me.barDockControlTop.Location = New System.Drawing.Point(0, 0)
+        Me.barDockControlTop.Manager = Me.BarManager1
+        Me.barDockControlTop.Size = New System.Drawing.Size(924, 47)
+        '
+        'barDockControlBottom
+        '
+        Me.barDockControlBottom.CausesValidation = False
+        Me.barDockControlBottom.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.barDockControlBottom.Location = New System.Drawing.Point(0, 552)
+        Me.barDockControlBottom.Manager = Me.BarManager1
+        Me.barDockControlBottom.Size = New System.Drawing.Size(924, 0)
+        '
+        'barDockControlLeft
+        '
+        Me.barDockControlLeft.CausesValidation = False
+        Me.barDockControlLeft.Dock = System.Windows.Forms.DockStyle.Left
+        Me.barDockControlLeft.Location = New System.Drawing.Point(0, 47)
+        Me.barDockControlLeft.Manager = Me.BarManager1
+        Me.barDockControlLeft.Size = New System.Drawing.Size(0, 505)
+        '
+        'barDockControlRight
+        '
+        Me.barDockControlRight.CausesValidation = False
+        Me.barDockControlRight.Dock = System.Windows.Forms.DockStyle.Right
+        Me.barDockControlRight.Location = New System.Drawing.Point(924, 47)
+        Me.barDockControlRight.Manager = Me.BarManager1
+        Me.barDockControlRight.Size = New System.Drawing.Size(0, 505)
+        '
+        'GridControl1
+        '
+        Me.GridControl1.DataSource = Me.ServiceDeviceBindingSource
+        Me.GridControl1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GridControl1.Location = New System.Drawing.Point(0, 47)
+        Me.GridControl1.MainView = Me.gvDevice
+        Me.GridControl1.MenuManager = Me.BarManager1
+        Me.GridControl1.Name = "GridControl1"
+        Me.GridControl1.Size = New System.Drawing.Size(924, 505)
+        Me.GridControl1.TabIndex = 4
+        Me.GridControl1.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.gvDevice})
+        '
+        'ServiceDeviceBindingSource
+        '
+        Me.ServiceDeviceBindingSource.DataSource = GetType(DAL.OBJ.ServiceDevice)
+        '
+        'gvDevice
+        '
+        Me.gvDevice.Columns.AddRange(New DevExpress.XtraGrid.Columns.GridColumn() {Me.colDeviceName, Me.colDeviceAddress, Me.colUsername, Me.colTAGID})
+        Me.gvDevice.GridControl = Me.GridControl1
+        Me.gvDevice.Name = "gvDevice"
+        '
+        'colDeviceName
+        '
+        Me.colDeviceName.FieldName = "DeviceName"
+        Me.colDeviceName.Name = "colDeviceName"
+        Me.colDeviceName.Visible = True
+        Me.colDeviceName.VisibleIndex = 0
+        Me.colDeviceName.Width = 116
+        '
+        'colDeviceAddress
+        '
+        Me.colDeviceAddress.Caption = "CapsCode"
+        Me.colDeviceAddress.FieldName = "DeviceAddress"
+        Me.colDeviceAddress.Name = "colDeviceAddress"
+        Me.colDeviceAddress.Visible = True
+        Me.colDeviceAddress.VisibleIndex = 1
+        Me.colDeviceAddress.Width = 289
+        '
+        'colUsername
+        '
+        Me.colUsername.Caption = "Current User"
+        Me.colUsername.FieldName = "Username"
+        Me.colUsername.Name = "colUsername"
+        Me.colUsername.Visible = True
+        Me.colUsername.VisibleIndex = 3
+        Me.colUsername.Width = 248
+        '
+        'colTAGID
+        '
+        Me.colTAGID.FieldName = "TAGID"
+        Me.colTAGID.Name = "colTAGID"
+        Me.colTAGID.Visible = True
+        Me.colTAGID.VisibleIndex = 2
+        Me.colTAGID.Width = 253
+        '
+        'frmPagers
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackgroundImage = My.Resources.Resources.aaShadedBackground
+        Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ClientSize = New System.Drawing.Size(924, 552)
+        Me.Controls.Add(Me.GridControl1)
+        Me.Controls.Add(Me.barDockControlLeft)
+        Me.Controls.Add(Me.barDockControlRight)
+        Me.Controls.Add(Me.barDockControlBottom)
+        Me.Controls.Add(Me.barDockControlTop)
+        Me.Name = "frmPagers"
+        Me.Text = "Pagers"
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ServiceDeviceBindingSource, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.gvDevice, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents BarManager1 As BarManager
+    Friend WithEvents Bar1 As Bar
+    Friend WithEvents barDockControlTop As BarDockControl
+    Friend WithEvents barDockControlBottom As BarDockControl
+    Friend WithEvents barDockControlLeft As BarDockControl
+    Friend WithEvents barDockControlRight As BarDockControl
+    Friend WithEvents BarAdd As BarButtonItem
+    Friend WithEvents BarDelete As BarButtonItem
+    Friend WithEvents BarExit As BarButtonItem
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents ServiceDeviceBindingSource As BindingSource
+    Friend WithEvents gvDevice As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents RepositoryItemSpinEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
+    Friend WithEvents barName As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents colDeviceName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colDeviceAddress As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents BarSendTest As BarButtonItem
+    Friend WithEvents colUsername As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents BarDeleteMessages As BarButtonItem
+    Friend WithEvents BarUpdatePGDate As BarButtonItem
+    Friend WithEvents colTAGID As DevExpress.XtraGrid.Columns.GridColumn
+End Class

@@ -1,0 +1,290 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmReuseCalendarEvent
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmReuseCalendarEvent))
+        Me.DataLayoutControl1 = New DevExpress.XtraDataLayout.DataLayoutControl()
+        Me.FirstEventDateEdit = New DevExpress.XtraEditors.DateEdit()
+        Me.ScheduledEventBindingSource = New System.Windows.Forms.BindingSource(Me.components)
+        Me.FirstEventTimeTimeEdit = New DevExpress.XtraEditors.TimeEdit()
+        Me.CustomMessageTextEdit = New DevExpress.XtraEditors.TextEdit()
+        Me.LayoutControlGroup1 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.LayoutControlGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.ItemForFirstEvent = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.ItemForFirstEventTime = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.ItemForCustomMessage = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
+        Me.Bar1 = New DevExpress.XtraBars.Bar()
+        Me.barSave = New DevExpress.XtraBars.BarButtonItem()
+        Me.BarExit = New DevExpress.XtraBars.BarButtonItem()
+        Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
+        Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
+        Me.BarSaveToFile = New DevExpress.XtraBars.BarButtonItem()
+        CType(Me.DataLayoutControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.DataLayoutControl1.SuspendLayout()
+        CType(Me.FirstEventDateEdit.Properties.CalendarTimeProperties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.FirstEventDateEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ScheduledEventBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.FirstEventTimeTimeEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CustomMessageTextEdit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlGroup2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ItemForFirstEvent, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ItemForFirstEventTime, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ItemForCustomMessage, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'DataLayoutControl1
+        '
+        Me.DataLayoutControl1.BackColor = System.Drawing.Color.Transparent
+        Me.DataLayoutControl1.Controls.Add(Me.FirstEventDateEdit)
+        Me.DataLayoutControl1.Controls.Add(Me.FirstEventTimeTimeEdit)
+        Me.DataLayoutControl1.Controls.Add(Me.CustomMessageTextEdit)
+        Me.DataLayoutControl1.DataSource = Me.ScheduledEventBindingSource
+        Me.DataLayoutControl1.Location = New System.Drawing.Point(12, 65)
+        Me.DataLayoutControl1.Name = "DataLayoutControl1"
+        Me.DataLayoutControl1.OptionsCustomizationForm.DesignTimeCustomizationFormPositionAndSize = New System.Drawing.Rectangle(1189, 76, 250, 350)
+        Me.DataLayoutControl1.OptionsView.UseDefaultDragAndDropRendering = False
+        Me.DataLayoutControl1.Root = Me.LayoutControlGroup1
+        Me.DataLayoutControl1.Size = New System.Drawing.Size(442, 217)
+        Me.DataLayoutControl1.TabIndex = 0
+        Me.DataLayoutControl1.Text = "DataLayoutControl1"
+        '
+        'FirstEventDateEdit
+        '
+        Me.FirstEventDateEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.ScheduledEventBindingSource, "FirstEvent", True))
+        Me.FirstEventDateEdit.EditValue = Nothing
+        Me.FirstEventDateEdit.Location = New System.Drawing.Point(114, 30)
+        Me.FirstEventDateEdit.Name = "FirstEventDateEdit"
+        Me.FirstEventDateEdit.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.FirstEventDateEdit.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.FirstEventDateEdit.Size = New System.Drawing.Size(298, 20)
+        Me.FirstEventDateEdit.StyleController = Me.DataLayoutControl1
+        Me.FirstEventDateEdit.TabIndex = 5
+        '
+        'ScheduledEventBindingSource
+        '
+        Me.ScheduledEventBindingSource.DataSource = GetType(DAL.OBJ.ScheduledEvent)
+        '
+        'FirstEventTimeTimeEdit
+        '
+        Me.FirstEventTimeTimeEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.ScheduledEventBindingSource, "FirstEventTime", True))
+        Me.FirstEventTimeTimeEdit.EditValue = New Date(2018, 1, 17, 0, 0, 0, 0)
+        Me.FirstEventTimeTimeEdit.Location = New System.Drawing.Point(114, 90)
+        Me.FirstEventTimeTimeEdit.Name = "FirstEventTimeTimeEdit"
+        Me.FirstEventTimeTimeEdit.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.FirstEventTimeTimeEdit.Size = New System.Drawing.Size(298, 20)
+        Me.FirstEventTimeTimeEdit.StyleController = Me.DataLayoutControl1
+        Me.FirstEventTimeTimeEdit.TabIndex = 6
+        '
+        'CustomMessageTextEdit
+        '
+        Me.CustomMessageTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.ScheduledEventBindingSource, "CustomMessage", True))
+        Me.CustomMessageTextEdit.Location = New System.Drawing.Point(114, 150)
+        Me.CustomMessageTextEdit.Name = "CustomMessageTextEdit"
+        Me.CustomMessageTextEdit.Size = New System.Drawing.Size(298, 20)
+        Me.CustomMessageTextEdit.StyleController = Me.DataLayoutControl1
+        Me.CustomMessageTextEdit.TabIndex = 7
+        '
+        'LayoutControlGroup1
+        '
+        Me.LayoutControlGroup1.CustomizationFormText = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup1.GroupBordersVisible = False
+        Me.LayoutControlGroup1.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlGroup2})
+        Me.LayoutControlGroup1.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlGroup1.Name = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.Size = New System.Drawing.Size(442, 217)
+        Me.LayoutControlGroup1.Text = "LayoutControlGroup1"
+        Me.LayoutControlGroup1.TextVisible = False
+        '
+        'LayoutControlGroup2
+        '
+        Me.LayoutControlGroup2.AllowDrawBackground = False
+        Me.LayoutControlGroup2.CustomizationFormText = "autoGeneratedGroup0"
+        Me.LayoutControlGroup2.GroupBordersVisible = False
+        Me.LayoutControlGroup2.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.ItemForFirstEvent, Me.ItemForFirstEventTime, Me.ItemForCustomMessage})
+        Me.LayoutControlGroup2.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlGroup2.Name = "autoGeneratedGroup0"
+        Me.LayoutControlGroup2.Size = New System.Drawing.Size(422, 197)
+        Me.LayoutControlGroup2.Text = "autoGeneratedGroup0"
+        '
+        'ItemForFirstEvent
+        '
+        Me.ItemForFirstEvent.Control = Me.FirstEventDateEdit
+        Me.ItemForFirstEvent.CustomizationFormText = "Event Date"
+        Me.ItemForFirstEvent.Location = New System.Drawing.Point(0, 0)
+        Me.ItemForFirstEvent.Name = "ItemForFirstEvent"
+        Me.ItemForFirstEvent.Padding = New DevExpress.XtraLayout.Utils.Padding(20, 20, 20, 20)
+        Me.ItemForFirstEvent.Size = New System.Drawing.Size(422, 60)
+        Me.ItemForFirstEvent.Text = "Event Date"
+        Me.ItemForFirstEvent.TextSize = New System.Drawing.Size(81, 13)
+        '
+        'ItemForFirstEventTime
+        '
+        Me.ItemForFirstEventTime.Control = Me.FirstEventTimeTimeEdit
+        Me.ItemForFirstEventTime.CustomizationFormText = "Event Time"
+        Me.ItemForFirstEventTime.Location = New System.Drawing.Point(0, 60)
+        Me.ItemForFirstEventTime.Name = "ItemForFirstEventTime"
+        Me.ItemForFirstEventTime.Padding = New DevExpress.XtraLayout.Utils.Padding(20, 20, 20, 20)
+        Me.ItemForFirstEventTime.Size = New System.Drawing.Size(422, 60)
+        Me.ItemForFirstEventTime.Text = "Event Time"
+        Me.ItemForFirstEventTime.TextSize = New System.Drawing.Size(81, 13)
+        '
+        'ItemForCustomMessage
+        '
+        Me.ItemForCustomMessage.Control = Me.CustomMessageTextEdit
+        Me.ItemForCustomMessage.CustomizationFormText = "Custom Message"
+        Me.ItemForCustomMessage.Location = New System.Drawing.Point(0, 120)
+        Me.ItemForCustomMessage.Name = "ItemForCustomMessage"
+        Me.ItemForCustomMessage.Padding = New DevExpress.XtraLayout.Utils.Padding(20, 20, 20, 20)
+        Me.ItemForCustomMessage.Size = New System.Drawing.Size(422, 77)
+        Me.ItemForCustomMessage.Text = "Custom Message"
+        Me.ItemForCustomMessage.TextSize = New System.Drawing.Size(81, 13)
+        '
+        'BarManager1
+        '
+        Me.BarManager1.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.Bar1})
+        Me.BarManager1.DockControls.Add(Me.barDockControlTop)
+        Me.BarManager1.DockControls.Add(Me.barDockControlBottom)
+        Me.BarManager1.DockControls.Add(Me.barDockControlLeft)
+        Me.BarManager1.DockControls.Add(Me.barDockControlRight)
+        Me.BarManager1.Form = Me
+        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BarExit, Me.BarSaveToFile, Me.barSave})
+        Me.BarManager1.MaxItemId = 8
+        '
+        'Bar1
+        '
+        Me.Bar1.BarName = "Tools"
+        Me.Bar1.DockCol = 0
+        Me.Bar1.DockRow = 0
+        Me.Bar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.Bar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.barSave, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.PaintStyle, Me.BarExit, DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph)})
+        Me.Bar1.Text = "Tools"
+        '
+        'barSave
+        '
+        Me.barSave.Caption = "Save"
+        Me.barSave.CausesValidation = True
+        Me.barSave.Glyph = My.Resources.Resources.Save1
+        Me.barSave.Id = 7
+        Me.barSave.Name = "barSave"
+        '
+        'BarExit
+        '
+        Me.BarExit.Caption = "Exit"
+        Me.BarExit.Glyph = My.Resources.Resources._Exit
+        Me.BarExit.Id = 2
+        Me.BarExit.Name = "BarExit"
+        '
+        'barDockControlTop
+        '
+        Me.barDockControlTop.CausesValidation = False
+        Me.barDockControlTop.Dock = System.Windows.Forms.DockStyle.Top
+        Me.barDockControlTop.Location = New System.Drawing.Point(0, 0)
+        Me.barDockControlTop.Size = New System.Drawing.Size(495, 39)
+        '
+        'barDockControlBottom
+        '
+        Me.barDockControlBottom.CausesValidation = False
+        Me.barDockControlBottom.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.barDockControlBottom.Location = New System.Drawing.Point(0, 329)
+        Me.barDockControlBottom.Size = New System.Drawing.Size(495, 0)
+        '
+        'barDockControlLeft
+        '
+        Me.barDockControlLeft.CausesValidation = False
+        Me.barDockControlLeft.Dock = System.Windows.Forms.DockStyle.Left
+        Me.barDockControlLeft.Location = New System.Drawing.Point(0, 39)
+        Me.barDockControlLeft.Size = New System.Drawing.Size(0, 290)
+        '
+        'barDockControlRight
+        '
+        Me.barDockControlRight.CausesValidation = False
+        Me.barDockControlRight.Dock = System.Windows.Forms.DockStyle.Right
+        Me.barDockControlRight.Location = New System.Drawing.Point(495, 39)
+        Me.barDockControlRight.Size = New System.Drawing.Size(0, 290)
+        '
+        'BarSaveToFile
+        '
+        Me.BarSaveToFile.Caption = "Save To File"
+        Me.BarSaveToFile.Glyph = My.Resources.Resources.File_3
+        Me.BarSaveToFile.Id = 4
+        Me.BarSaveToFile.Name = "BarSaveToFile"
+        '
+        'frmReuseCalendarEvent
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackgroundImage = My.Resources.Resources.aaShadedBackground
+        Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ClientSize = New System.Drawing.Size(495, 329)
+        Me.Controls.Add(Me.DataLayoutControl1)
+        Me.Controls.Add(Me.barDockControlLeft)
+        Me.Controls.Add(Me.barDockControlRight)
+        Me.Controls.Add(Me.barDockControlBottom)
+        Me.Controls.Add(Me.barDockControlTop)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmReuseCalendarEvent"
+        Me.Text = "Reuse Calendar Event"
+        CType(Me.DataLayoutControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.DataLayoutControl1.ResumeLayout(False)
+        CType(Me.FirstEventDateEdit.Properties.CalendarTimeProperties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.FirstEventDateEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ScheduledEventBindingSource, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.FirstEventTimeTimeEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CustomMessageTextEdit.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlGroup2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ItemForFirstEvent, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ItemForFirstEventTime, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ItemForCustomMessage, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents DataLayoutControl1 As DevExpress.XtraDataLayout.DataLayoutControl
+    Friend WithEvents FirstEventDateEdit As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents ScheduledEventBindingSource As BindingSource
+    Friend WithEvents FirstEventTimeTimeEdit As DevExpress.XtraEditors.TimeEdit
+    Friend WithEvents CustomMessageTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlGroup2 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents ItemForFirstEvent As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ItemForFirstEventTime As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ItemForCustomMessage As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents Bar1 As DevExpress.XtraBars.Bar
+    Friend WithEvents barSave As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarExit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarSaveToFile As DevExpress.XtraBars.BarButtonItem
+End Class

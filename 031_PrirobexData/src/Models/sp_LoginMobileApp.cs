@@ -1,0 +1,5 @@
+namespace Prirobex.Data.Models;
+
+public partial class sp_LoginMobileApp
+{
+}
