@@ -12,6 +12,7 @@ Module CommandExtensions
     ''' Builds a readable SQL string by replacing every occurrence of each parameter name with its
     ''' value text, in the order the parameters were added. The command itself is not changed.
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension>
     Public Function GetsqlRaw(cmd As SqlCommand) As String
         Dim sqlWithArgs As String = cmd.CommandText
         Dim i As Integer = -1

@@ -21,6 +21,20 @@ End Interface
 ''' SName and ID come through INameId, as TestLocations implements INameId.SName and
 ''' IPKIntObject.ID.
 ''' </summary>
+''' <summary>
+''' A row with an integer key and a display name (locations, behaviours, behaviour types, notify
+''' events).
+''' </summary>
+Public Interface INameId
+    Inherits IPKIntObject
+    Property SName() As String
+End Interface
+Public Interface IBehaviour
+    Inherits INameId
+End Interface
+Public Interface IBehaviourType
+    Inherits INameId
+End Interface
 Public Interface ILocation
     Inherits INameId
     ReadOnly Property ErrorStatus() As String

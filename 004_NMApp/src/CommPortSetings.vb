@@ -43,7 +43,7 @@ Public Class CommPortSetings
 
     Public Property StopBits As CPStopBits = 1 Implements ICommPortSettings.StopBits
 
-    Public Sub CopySettingstoMe(settings As ICommPortSettings) Implements ICommPortSettings.CopySettingstoMe
+    Public Sub CopySettingstoMe(settings As ICommPortSettings)
         ' Stored before the Nothing check, so passing Nothing clears the child and the next
         ' GetChild creates a new one.
         _settingsCchild = settings
@@ -62,7 +62,7 @@ Public Class CommPortSetings
     ''' constructor. Every read then pushes this object's current values into the child, and stype
     ''' is ignored once a child exists.
     ''' </summary>
-    Default Public ReadOnly Property GetChild(stype As Type) As ICommPortSettings Implements ICommPortSettings.GetChild
+    Default Public ReadOnly Property GetChild(stype As Type) As ICommPortSettings
         Get
             If _settingsCchild Is Nothing Then
                 If stype IsNot Nothing Then
@@ -79,7 +79,7 @@ Public Class CommPortSetings
     ''' <summary>
     ''' settings must not be Nothing.
     ''' </summary>
-    Public Sub CopyFromMe(settings As ICommPortSettings) Implements ICommPortSettings.CopyFromMe
+    Public Sub CopyFromMe(settings As ICommPortSettings)
         settings.CPName = CPName
         settings.BaudRate = BaudRate
         settings.DataBits = DataBits

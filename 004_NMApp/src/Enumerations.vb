@@ -11,6 +11,7 @@ Public Enum Characters
     ''' CRLF shares value 10 with LF, so the two compare equal and convert to the same number.
     ''' </summary>
     CRLF = 10
+    NA = NotSet
 End Enum
 
 Public Enum DelimiterType
@@ -44,11 +45,31 @@ Public Enum RegistrationResult
     Expired_Beyond_Grace_Period = 4
     Registration_File_Error = 5
     Date_Moved_Forward = 6
+    UNDEFINED = Not_Set
+    unknown = Not_Set
+    OK = Registered
+    Active = Registered
+    NotifyWarning = Close_To_Expiry
+    Active_Expires_Soon = Close_To_Expiry
+    NotifyFailure = Expired_In_Grace_Period
+    Active_Unconfirmed = Expired_In_Grace_Period
+    Rejection = Expired_Beyond_Grace_Period
+    Account_On_Hold = Expired_Beyond_Grace_Period
+    SiteNotRegistered = Expired_Beyond_Grace_Period
+    RegistrationFileFail = Registration_File_Error
+    No_Registration = Registration_File_Error
+    CannotInitialise = Registration_File_Error
+    backdateingRejection = Date_Moved_Forward
+    ConnectionFailure = 7
+    ServiceAccessFail = 8
+    WEBREGOK = 9
 End Enum
 
 
 Public Enum DBConnectionTypes
     Konami_Oracle = 1
+    Konami = Konami_Oracle
+    SqlServer = 2
 End Enum
 
 ''' <summary>
@@ -59,12 +80,38 @@ Public Enum AccessLevels
     Administrator = 90
     Supervisor = 70
     Standard_Read_Only = 10
+    SpecUserAdmin = SuperUser
+    System = SuperUser
+    SuperAdmin = SuperUser
+    DORMERIX = SuperUser
+    Developer = SuperUser
+    sw_dateTime = SuperUser
+    Admin = Administrator
+    Management = Administrator
+    Level90 = Administrator
+    SystemUserAdmin = Supervisor
+    ELMIL = Supervisor
+    writeReports = Supervisor
+    SignedOnWrite = Supervisor
+    Busines = Supervisor
+    GA3GroupMerge = Supervisor
+    NMClient = Supervisor
+    AddLocations = Supervisor
+    operator1 = Standard_Read_Only
+    General = Standard_Read_Only
+    OpAlevel = Standard_Read_Only
+    Member = 1
 End Enum
 
 Public Enum ActivityLogType
     Message_In = 1
     Message_Out = 2
     MappingError = 3
+    [IN] = Message_In
+    Incoming = Message_In
+    Received = Message_In
+    OUT = Message_Out
+    Sent = Message_Out
 End Enum
 
 ''' <summary>
@@ -83,7 +130,7 @@ Public Enum SupervisorAlevel
 End Enum
 
 ''' <summary>
-''' Values run 1 to 13 without gaps.
+''' Values run 1 to 30 without gaps; a name set equal to another member is another name of that type.
 ''' </summary>
 Public Enum AlertTypes
     Maximum_Time_In_Zone = 1
@@ -99,6 +146,60 @@ Public Enum AlertTypes
     Pollme_Money_Laundering = 11
     Sensor_BaseUnit_Alarm = 12
     MaxTimeAtMachines = 13
+    TimeInZone = Maximum_Time_In_Zone
+    Time_In_Zone = Maximum_Time_In_Zone
+    BirthdayAlert = Birthday
+    Customer_BirthDayNotification = Birthday
+    MinimumQueSizeAlert = Queued_Count_Warning
+    NotInSafeQueue = Queued_Count_Warning
+    Notification_Count = Queued_Count_Warning
+    PersonofInterest = Persons_of_Interest_First_Card
+    PersonsOfInterest = Persons_of_Interest_First_Card
+    Customer_FirstCard = Persons_of_Interest_First_Card
+    First_Card_Entry = Tier_First_Card
+    TierFIrstCallsNotReadCard = Tier_First_Card
+    Sensor = Sensor_Value_Alarm
+    SensorAlarm = Sensor_Value_Alarm
+    Alarm = Sensor_Value_Alarm
+    GeneralSensorAlert = Sensor_Value_Alarm
+    SensorValueStatus_NotifyEvent = Sensor_Value_Alarm
+    ANALOGUE_VALUES = Sensor_Value_Alarm
+    BatteryLowAlert = Sensor_Battery_Alarm
+    LowBattery = Sensor_Battery_Alarm
+    Sensor_Low_Battery = Sensor_Battery_Alarm
+    SensorFail = Sensor_Fail_Alarm
+    SensorFailedAlert = Sensor_Fail_Alarm
+    Sensor_Fault = Sensor_Fail_Alarm
+    Offline_Notification = Sensor_Fail_Alarm
+    AverageCallTime = Average_Call_Times
+    CountMe = CountMe_FlowAlarm
+    COUNTME_ZONE_FLOW = CountMe_FlowAlarm
+    Flow_Count = CountMe_FlowAlarm
+    PollMe = Pollme_Money_Laundering
+    BaseUnitAlarm = Sensor_BaseUnit_Alarm
+    BaseUnitAlert = Sensor_BaseUnit_Alarm
+    Unit_Alert = Sensor_BaseUnit_Alarm
+    BaseUnitAssignment_NotifyEvent = Sensor_BaseUnit_Alarm
+    TimeatMachine = MaxTimeAtMachines
+    AnalogSensorHi = 14
+    Sensor_High_Alarm = AnalogSensorHi
+    AnalogSensorLo = 15
+    Sensor_Low_Alarm = AnalogSensorLo
+    AssetAlarm = 16
+    AreaAlarm = 17
+    Reset_Notification = 18
+    Sensor_No_Data = 19
+    SmokeSensorStatus_NotifyEvent = 20
+    PIRSensor_NotifyEvent = 21
+    CardInOut = 22
+    GroupCount = 23
+    Member_Alert = 24
+    Custom_Alert = 25
+    External_Alert = 26
+    kAlert_Prompt = 27
+    notificationfailure = 28
+    ZeroCreditsplayed = 29
+    systemStarted = 30
 End Enum
 
 ''' <summary>
@@ -111,6 +212,26 @@ Public Enum BreakStatus
     Break_Start_Acknowledged = 2
     Start_Break_Reallocate_Call = 3
     Break_Cancel_Pending = 4
+    NotSet = Not_On_Break
+    None = Not_On_Break
+    NoBreak = Not_On_Break
+    no_Break = Not_On_Break
+    Pending = Break_Pending
+    breakpending = Break_Pending
+    SendBreakStart = Break_Pending
+    AckBreakStart = Break_Start_Acknowledged
+    Acknowledged = Break_Start_Acknowledged
+    breakstart = Break_Start_Acknowledged
+    OnBreak = Break_Start_Acknowledged
+    AppliedReallocate = Start_Break_Reallocate_Call
+    ReallocationPending = Start_Break_Reallocate_Call
+    reallocatepending = Start_Break_Reallocate_Call
+    BreakCancelled = Break_Cancel_Pending
+    Returning_from_Break = Break_Cancel_Pending
+    DENY_BREAK = 5
+    Auto = 6
+    NotReturnedFromBreak = 7
+    ShouldNotBeOnBreak = NotReturnedFromBreak
 End Enum
 
 ''' <summary>
@@ -131,6 +252,67 @@ Public Enum ConnectionTargets
     Sensor = 35
     IPOutput = 39
     WebOutput = 40
+    None = Not_Set
+    NotInitialized = Not_Set
+    ccPager = Pager
+    PagerAll = Pager
+    Server = Notification_Source
+    Source = Notification_Source
+    Computers = Notification_Source
+    MsgSession = Notification_Source
+    MapItem = Notification_Source
+    ConnectionFromServer = Notification_Source
+    PassThrough = Pass_Through_Target
+    PassthroughTarget = Pass_Through_Target
+    SMS = SMS_Output
+    SMSConnectionTarget = SMS_Output
+    SmsGateway = SMS_Output
+    ProdPrinter = Printer
+    PRODUCTION_REQUEST = Printer
+    SMTP_EMAIL = Email
+    EMAIL_SERVER = Email
+    Mobile = MobileApp
+    MobileDevices = MobileApp
+    MobileWebclient = MobileApp
+    WebServices_MobileApps = MobileApp
+    ClientApp = MobileApp
+    MobileGateway = MobileApp
+    Sensors = Sensor
+    Analog = Sensor
+    SensorBaseUnit = Sensor
+    Custom = IPOutput
+    OutbutConn = IPOutput
+    NmWeb = WebOutput
+    Pop3 = 14
+    POP3Server = Pop3
+    EmailFil = Pop3
+    ToVendo = Pop3
+    Database = 15
+    Configuration = 16
+    [Interface] = 17
+    IServInterface = 18
+    PuronMobileDevice = IServInterface
+    CoasterNET = 19
+    CountMe = 20
+    CME = CountMe
+    FakeDevice = 21
+    PollmeUDP = 22
+    Socket = 23
+    ECS = 24
+    OutPutProtocol = 25
+    both = 26
+    ComboDevice = 27
+    CommUpdate = 28
+    Display = 29
+    MacIODoorDevice = 30
+    NotifyDevice = 31
+    SQL_WebPage = 41
+    FileGeneration = 42
+    File_Records_ = 43
+    File_ProcessChange60 = 44
+    Podcasts_Cmm = 45
+    SSRS = 46
+    CDYNE_TTS = 47
 End Enum
 
 ''' <summary>
@@ -152,6 +334,35 @@ Public Enum ConnectionType
     PollMe = 37
     CashTrax = 38
     WebOutput = 40
+    none = Not_Set
+    Client = IP_Connection_Client
+    Socket_TcpClient = IP_Connection_Client
+    TCP = IP_Connection_Client
+    Listen = IP_Connection_Server
+    Server = IP_Connection_Server
+    CommPort = Comm_Port
+    Serial = Comm_Port
+    DBSource = Database
+    DBSENDER = Database
+    InfoSource = Database
+    ServiceDeviceDBConn = Database
+    winprinter = Printer
+    EMAIL_SERVER = Email
+    POP3 = Pop3Client
+    EmailIn = Pop3Client
+    Net2 = Net2Interface
+    Sen = Sensor
+    TagInterface = TagReader
+    Tag_Reader = TagReader
+    LMIPInterface = PollMe
+    PollMeConnection = PollMe
+    CashTraxInterface = CashTrax
+    Device = Connect_To_Each_Device
+    Paging = Connect_To_Each_Device
+    File = 6
+    Mobile = 13
+    ISERV = 15
+    CountMe = 16
 End Enum
 
 ''' <summary>
@@ -179,6 +390,25 @@ Public Enum DeviceTypes
     MobileApp = 13
     IPOutput = 39
     WebOutput = 40
+    PagerRadio = Pager
+    Phone = Dect
+    DectPhone = Dect
+    Handset = Dect
+    IM = IM_Device
+    Mobile = MobileApp
+    MobileDevices = MobileApp
+    iPhone = MobileApp
+    IPNOTIFY = IPOutput
+    WEBNOTIFY = WebOutput
+    WEB_API = WebOutput
+    ServiceDevice = 20
+    ServiceMagDevice = 21
+    ServiceTagDevice = 22
+    ServiceCardDevice = 23
+    Controller = 24
+    Modules = 25
+    Display = 26
+    Mic = 27
 End Enum
 
 Public Enum EscalationMessageType
@@ -192,6 +422,23 @@ Public Enum EscalationStartTime
     On_Dispatch = 3
     On_Arrived = 4
     On_Acknowledge = 5
+    On_received = On_Receipt
+    OnReceived = On_Receipt
+    TimeReceived = On_Receipt
+    First = On_Receipt
+    Immediate = On_Receipt
+    OnNotified = On_Notification
+    TimeNotified = On_Notification
+    On_notify_complete = On_Notification
+    OnDispatch = On_Dispatch
+    On_notified = On_Dispatch
+    TimeDispatched = On_Dispatch
+    On_arrival = On_Arrived
+    OnArrive_Site = On_Arrived
+    TimeArrived = On_Arrived
+    On_Acknowledged = On_Acknowledge
+    OnAcknowlege = On_Acknowledge
+    TimeAcknowleged = On_Acknowledge
 End Enum
 
 ''' <summary>
@@ -201,6 +448,8 @@ Public Enum EscalationStopTime
     On_Dispatch = 1
     On_Completion = 2
     On_Acknowledge = 3
+    ON_Acknowledged = On_Acknowledge
+    to_frontend = On_Dispatch
 End Enum
 
 ''' <summary>
@@ -212,6 +461,27 @@ Public Enum EscalationType
     Any_Zone = 3
     Same_Venue = 4
     Cancel_Call = 9
+    Repeat_Call = Repeated_Call
+    Standard = Same_Zone
+    Notification = Same_Zone
+    NotifyAttendant = Same_Zone
+    Notify_NextLevel = Any_Zone
+    Venue = Same_Venue
+    Cancel = Cancel_Call
+    Cancelled = Cancel_Call
+    Cancel_notify_call = Cancel_Call
+    AutoCancel = Cancel_Call
+    Cancel_Alert = Cancel_Call
+    BlankEscalation = 5
+    TimedOut = 6
+    CallMe = 7
+    Print = 8
+    SMS = 10
+    prioritycallout = 11
+    Management = 12
+    Monitoring = 13
+    Single_Alert = 14
+    NotifyOperator = 15
 End Enum
 
 Public Interface IImagObject
@@ -236,11 +506,27 @@ Public Enum OutMessageType
     Input = 9
     QuedMessage = 10
     ServiceDevice = 11
+    ScheduledEvent = SheduledEvent
+    Alerts = Alert
+    AVERAGE_CALL_TIMES = Alert
+    CountmeAlert = Alert
+    SensorAlert = Alert
+    NeedsAlert = Alert
+    BreakMessage = Break
+    Custom = CustomMessage
+    Que = QuedMessage
+    Receive = Input
+    MessageBase = Input
+    InZone = 12
+    CCTV = 13
+    CMError = 14
+    SDOptions = 15
 End Enum
 
 Public Enum Persons
     Member = 1
     Non_Member = 2
+    Customer = Member
 End Enum
 
 ''' <summary>
@@ -261,6 +547,13 @@ Public Enum ShouldReserve
     Do_Not_Reserve = 0
     Reserve_User = 1
     Reserve_With_Que = 2
+    NoReserve = Do_Not_Reserve
+    Reserve = Reserve_User
+    reserve_operator = Reserve_User
+    [True] = Reserve_User
+    yes = Reserve_User
+    ask_operator = 3
+    AutoSelect = 4
 End Enum
 
 Public Enum Splitters
@@ -268,4 +561,13 @@ Public Enum Splitters
     No_Repeat_End_Char_Check = 2
     Generic_Start_End_Splitter = 3
     End_Char_Splitter = 4
+    StartCharsplt = Simple_ONE_Char_Splitter
+    StartEndChars = Simple_ONE_Char_Splitter
+    startendchar = Simple_ONE_Char_Splitter
+    NoRepeat = No_Repeat_End_Char_Check
+    norepeatspace = No_Repeat_End_Char_Check
+    NorepeatSplit = No_Repeat_End_Char_Check
+    GenericStartEnd = Generic_Start_End_Splitter
+    EndChar = End_Char_Splitter
+    NMCaretChar = 5
 End Enum

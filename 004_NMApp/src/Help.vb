@@ -57,7 +57,30 @@ Public Class MessageParts
         Card_Removed = 28
         Other = 0
         Not_Set = -1
-
+        ANotification = 31
+        Accpt = ANotification
+        ANotification_Failed = 32
+        ARAccptRetFirE = ANotification_Failed
+        VNotification = 33
+        Void = VNotification
+        VNotification_Failed = 34
+        ARVoidRetFirE = VNotification_Failed
+        ENotification = 35
+        Enter = ENotification
+        ENotification_Failed = 36
+        EnterRetFirE = ENotification_Failed
+        ONotification = 37
+        Offline = ONotification
+        ONotification_Failed = 38
+        ARofflineRetFirE = ONotification_Failed
+        RNotification = 39
+        Recovery = RNotification
+        RNotification_Failed = 40
+        RecoveryRetFirE = RNotification_Failed
+        LNotification = 41
+        Low_Battery = LNotification
+        LNotification_Failed = 42
+        LowbattRetFirE = LNotification_Failed
     End Enum
 
     Public Enum MessageItemParts
@@ -80,6 +103,7 @@ Public Class MessageParts
 
         CancelMachineId = 20
         NotificationIdentifier = 21
+        Customer_Name = Member_Name
     End Enum
     ''' <summary>
     ''' Each value is a character code, so ChrW(Pipe) gives "|". NotDelimited is -1 and is not a
@@ -102,6 +126,15 @@ Public Class MessageParts
         ''' Complete takes the value 2 implicitly.
         ''' </summary>
         Complete
+        [On] = Dispatch
+        _ON = Dispatch
+        SERVICE_ON = Dispatch
+        emOn = Dispatch
+        Off = Complete
+        _OFF = Complete
+        ReturnFromAlarmOff = Complete
+        NotApplicable = 0
+        DispatchCancel = 3
     End Enum
 
 
@@ -141,6 +174,14 @@ Public Class MessageParts
         EditLimited_NoDelete = 2
         CanDeleteNoEdit = 3
         CanEditNoDelete = 4
+        All = AllowEditandDelete
+        Always = AllowEditandDelete
+        None = AllowEditandDelete
+        Fixed = NoEditingNoDelete
+        Locked = NoEditingNoDelete
+        [Readonly] = NoEditingNoDelete
+        Maptorecieve = EditLimited_NoDelete
+        MaptorecieveExtended = CanEditNoDelete
     End Enum
     ''' <summary>
     ''' Contains all the message parts used in requests and responses
@@ -170,17 +211,38 @@ Public Class MessageParts
         DirectMessage = 18
 
         PersonOfInterestID = 19
+        None = Not_Mapped
+        MachineNumber = MachineId
+        memId = Memberid
+        Tradiesmemid = Memberid
+        MemName = MemberName
+        Tradiesmemname = MemberName
+        Tier = MemberTierid
+        Tiername = MemberTierid
+        Custom1_String = 20
+        Custom2_String = 21
+        Custom3_String = 22
+        Functioncodedispatch = 23
+        _NULL = 24
+        MessagesGroup = 25
     End Enum
 
     Public Enum CustomNumbers
         Custom1 = 1
         Custom2 = 2
         Custom3 = 3
+        one = Custom1
+        two = Custom2
+        three = Custom3
     End Enum
 
     Public Enum Orientation As Int32
         FromStart = 0
         FromEnd = 1
+        LeftToRight = FromStart
+        RightToLeft = FromEnd
+        Right = FromEnd
+        bottom = FromEnd
     End Enum
 
     Public Class MessageBase
@@ -227,6 +289,11 @@ Public Class MessageParts
         NotSet = 0
         FixedLen = 1
         Delimited = 2
+        Fixed = FixedLen
+        Flat = FixedLen
+        CommaDelimited = Delimited
+        Tokenized = Delimited
+        DelimitedPart = 3
     End Enum
 
     ''' <summary>
@@ -238,6 +305,14 @@ Public Class MessageParts
         Space = 32
         NewLine = 10
         CarriageReturn = 13
+        trimspace = Space
+        trimzero = Zero
+    End Enum
+    ''' <summary>
+    ''' A map item length (or start) of -1 runs to the end of the message.
+    ''' </summary>
+    Public Enum MapDisplayLengths As Int32
+        length = -1
     End Enum
     Public Enum FunctionNames As Int32
         NotSet = 0
@@ -311,6 +386,11 @@ Namespace Pollme
             Orange = 2
             Red = 3
             ILGA = 4
+            Info = 5
+            Alert = 6
+            Caution = 7
+            Warning = 8
+            Risk = 9
         End Enum
         Public Enum SeverityNotificationNumber As Integer
             Normal = 1003

@@ -3,6 +3,8 @@ Public Interface IDeviceHolder
     Sub AppendToName(ByVal str As String)
     Property Devices() As String
     Sub AddOtherDatatoDeviceNames()
+    Sub SetDevicestring(str As String)
+    Function GetDevicepk(devtype As DeviceTypes) As Integer
 
 End Interface
 
@@ -29,6 +31,11 @@ Namespace Notifications
         NotSet = 0
         Other = 1
         CashTrax = 2
+        NA = NotSet
+        None = NotSet
+        NETDPlayerApp = Other
+        CashTraxWeb = CashTrax
+        ClientApp = 3
     End Enum
 
 End Namespace

@@ -2,6 +2,8 @@ Public Enum LoginType
     FromStartup = 1
     FromClient = 2
     FromServer = 3
+    Server = FromServer
+    GUIONLY = 4
 End Enum
 
 ''' <summary>
@@ -14,6 +16,20 @@ Public Enum UserTargetType
     All_In_Group = 1
     Repeat_Same_Attendant = 4
     No_User = 5
+    UserGroup = All_In_Group
+    Target_Anyone = All_In_Group
+    NextAvailable = First_Available
+    Is_User_Available = First_Available
+    GroupType = First_Found_In_Group
+    Attendant = First_Found_In_Group
+    Next_Call_After = First_Found_In_Group
+    Machine = Repeat_Same_Attendant
+    Target_Reserved_User = Repeat_Same_Attendant
+    call_operator = Repeat_Same_Attendant
+    call_cancelnotifytarget = No_User
+    Nominated_Attendants = 6
+    AllAvailableOtherAttendants = 7
+    Customer_Card = 8
 End Enum
 
 
@@ -32,6 +48,9 @@ Public Enum NotificationTarget
 
     IPOutput = 39
     WebOutput = 40
+    SMS = SMS_Output
+    mobilephone = SMS_Output
+    Targeted_user = 0
 End Enum
 
 
@@ -98,8 +117,7 @@ Namespace service
 
         Meet_Customer = 0
         Do_Not_Disturb = 1
-
-
+        Bill_Only = 2
     End Enum
 
     Public Enum EventCycle
@@ -108,12 +126,27 @@ Namespace service
         Monthly = 3
         Yearly = 4
         Calendar = 5
+        Days = Daily
+        Weeks = Weekly
+        Months = Monthly
+        Years = Yearly
+        Annually = Yearly
+        Calender = Calendar
+        OneOff = Calendar
+        [Specific] = Calendar
+        FreeSchedule = 6
+        Hourly = 7
     End Enum
 
     Public Enum CardEventTypes
         No_Movement = 1
         Card_In = 2
         Card_Out = 3
+        CardIn = Card_In
+        CardOut = Card_Out
+        MovedCard = 4
+        Real = 5
+        CardMovementandMsg = 6
     End Enum
 
     Public Enum EscalationDelay
@@ -121,6 +154,10 @@ Namespace service
         Not_Delayed = 0
         User_Required_On_Dipatch = 1
         Dipatch_No_User = 2
+        Delayed = User_Required_On_Dipatch
+        ManualActivate = 3
+        ManualReassign = 4
+        parked = 5
     End Enum
 
     Public Enum ScheduledPeriods
@@ -137,7 +174,7 @@ Namespace service
         CashTrax = 1
         Not_A_Player_Alert = 2
         Other_Player_Alert = 3
-
+        BothSoundandText = 4
     End Enum
 
     Public Enum EventTypes
@@ -146,6 +183,12 @@ Namespace service
         All = 3
         Alert = 4
         CountMe = 5
+        [Call] = Notify
+        Server = Notify
+        LoadEscalate = Scheduled
+        Alarm = Alert
+        CMEEvent = CountMe
+        Email = 6
     End Enum
 
 

@@ -46,7 +46,20 @@ Public Class Registry
             _PasswordV8 = value
         End Set
     End Property
+    ''' <summary>
+    ''' The registry name of Password: stored encrypted under "PasswordV8", as EncryptedProperties
+    ''' lists. Both properties hold the same value.
+    ''' </summary>
+    Public Property PasswordV8 As String
+        Get
+            Return _PasswordV8
+        End Get
+        Set(value As String)
+            _PasswordV8 = value
+        End Set
+    End Property
     Public Property ServerName As String = "" Implements ALTEVIA.Connections.IDBConSQLSVName.ServerName
+    Public Property DSN As String = ""
     Public Property User_Id As String = "" Implements ALTEVIA.Connections.IDBConSQLSVName.User_Id
 
     Public Property SoftwareRegistrationEmail As String = "licensing@vendor.example"
@@ -141,12 +154,13 @@ Public Class Registry
 
     ''' <summary>
     ''' Maps a property name to its registry value name: User_Id is kept as "UserId", and
-    ''' AllServerNamesList gets an empty name because its data is kept through AllServerNames.
+    ''' AllServerNamesList and Password get an empty name because their data is kept through
+    ''' AllServerNames and PasswordV8.
     ''' </summary>
     Protected Overrides Function GetRegkey(sprop As String) As String
         If sprop = "User_Id" Then
             Return "UserId"
-        ElseIf sprop = "AllServerNamesList" Then
+        ElseIf sprop = "AllServerNamesList" OrElse sprop = "Password" Then
             Return ""
         Else
             Return sprop
@@ -186,6 +200,10 @@ Public Class Registry
     Public Property MobileReminderNotifyMs As Integer = 5000
     Public Property MobileReminderVibrateMs As Integer = 1000
     Public Property MobileHiddenTiles As String = ""
+    Public Property MobileLogoutPin As String = ""
+    Public Property MobileMotdText As String = ""
+    Public Property MobileMotdRevision As Integer = 0
+    Public Property MobileLockedAlertScreen As Boolean
     Public Property RegFilePathV8 As String = ""
     ''' <summary>
     ''' Creates the folder on every read; CreateDirectory does nothing if the folder already exists.
@@ -416,7 +434,7 @@ Public Class Net2Registry
     Implements DebugSettings.ILoggingInfo
 
     Protected Overrides ReadOnly Property RegPath As String = "SOFTWARE\\" & "SelbeNorNet2Importer" & "\\"
-    Public Property BasePath As String = ""
+    Public Property BasePath As String = "" Implements DebugSettings.ILoggingInfo.BasePath
     Public ReadOnly Property BaseFile As String = "Net2Log" Implements DebugSettings.ILoggingInfo.BaseFile 'filename in log folder
     Public ReadOnly Property Extension As String = ".txt" Implements DebugSettings.ILoggingInfo.Extension
     Protected Overrides ReadOnly Property EncryptedProperties As String()

@@ -101,7 +101,7 @@ Public Class DeviceHelper
     ''' An unmatched target returns DeviceTypes value 0, and the caller gets no found flag to tell
     ''' this apart.
     ''' </summary>
-    Public Shared Function GetDeviceType(nt As NotificationTarget) As Devices.DeviceTypes
+    Public Shared Function GetDeviceType(nt As NotificationTarget) As DeviceTypes
         Select Case nt
             Case NotificationTarget.Dect
                 Return DeviceTypes.Dect
@@ -120,7 +120,7 @@ Public Class DeviceHelper
     ''' Unlike GetConnectionTarget, Table_Pager is not listed here and returns ConnectionTargets
     ''' value 0.
     ''' </summary>
-    Public Shared Function GetConnectionTargets(ByVal devtype As NMApp.Devices.DeviceTypes) As ConnectionTargets
+    Public Shared Function GetConnectionTargets(ByVal devtype As NMApp.DeviceTypes) As ConnectionTargets
         GetConnectionTargets = Nothing
         Select Case devtype
             Case DeviceTypes.Dect
@@ -151,7 +151,8 @@ Public Class DeviceHelper
         Dim devids() As String = _devices.Split(",")
         Dim i As Integer
         GetDevicePKs = New List(Of Integer)
-        For Each device As Devices.DeviceTypes In [Enum].GetValues(GetType(Devices.DeviceTypes))
+        ' Distinct: the other names of a device type share its value, and GetValues lists each name.
+        For Each device As DeviceTypes In [Enum].GetValues(GetType(DeviceTypes)).Cast(Of DeviceTypes).Distinct()
             i = GetStringPos(device)
             If devids.Count > i Then
                 If IsNumeric(devids(i)) Then
@@ -192,7 +193,7 @@ Public Class NotifyMSGInfo
     ''' <summary>
     ''' Keyed by NotificationTarget, so each target holds at most one device.
     ''' </summary>
-    Public UserDevices As Dictionary(Of NotificationTarget, Devices.IDeviceDatawithType)      'assume PK is unique
+    Public UserDevices As Dictionary(Of NotificationTarget, IDeviceDatawithType)      'assume PK is unique
     Public ZonePKIntList As New List(Of Integer)
     Public ConnectionPK As Integer
     Public Message As String

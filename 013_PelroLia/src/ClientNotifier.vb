@@ -1,5 +1,4 @@
 Imports TCP = TComm.Comm.TCPAsync
 Imports TCom = TComm.Comm
-Imports TComSettings = TCommSettings2
 Imports CS = CodeEx
 Imports PelroLia.Protocol

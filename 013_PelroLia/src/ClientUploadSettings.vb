@@ -1,7 +1,6 @@
-Imports CR = CodeRepository.Serialisation
+Imports CR.Serialisation
 Imports TCP = TComm.Comm.TCPAsync
 Imports TCom = TComm.Comm
-Imports TComSettings = TCommSettings2
 Imports System.IO
 Imports CS = CodeEx
 Public Class ClientUploadsettings
@@ -11,7 +10,7 @@ Public Class ClientUploadsettings
     ''' <summary>
     ''' The one shared serializer has its Path set just before each use.
     ''' </summary>
-    Private Shared _ser As New CR.XMLSerialise()
+    Private Shared _ser As New XMLSerialise()
 
     ''' <summary>
     ''' 3600 seconds, one hour.

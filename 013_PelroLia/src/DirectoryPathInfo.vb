@@ -1,5 +1,5 @@
 Imports DORMERIX.Objects
-Imports GPI = DORMERIX.Objects.Interfaces
+Imports GPI
 Imports GEF = DORMERIX.Objects.Events
 Imports System.ComponentModel
 Imports System.IO
@@ -22,7 +22,7 @@ Public Class DirectoryPathInfo
         ''' <summary>
         ''' The setter discards any value, so DisplayName always follows Path.
         ''' </summary>
-        Public Property DisplayName As String
+        Public Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
             Get
                 Return New FileInfo(Path).Name
             End Get
@@ -42,6 +42,10 @@ Public Class DirectoryPathInfo
                 Return "Other File Paths"
             End Get
         End Property
+
+        Public Sub SetParent(obj As IPK) Implements GPI.IDisplayFieldObject.SetParent
+
+        End Sub
     End Class
 
     Public Sub New()
@@ -860,7 +864,7 @@ Public Class DirectoryPathInfo
         ''' DisplayName is the key for every lookup in DirectoryPathInfo and for Equals. An explicit
         ''' name takes priority; otherwise it is derived from the version file name.
         ''' </summary>
-        Public Overridable Property DisplayName As String
+        Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
             Get
                 If _ApplicationName <> "" Then Return _ApplicationName
                 If _FileWithVersionName <> "" Then
@@ -887,6 +891,10 @@ Public Class DirectoryPathInfo
                 Return "Application Directory"
             End Get
         End Property
+
+        Public Sub SetParent(obj As IPK) Implements GPI.IDisplayFieldObject.SetParent
+
+        End Sub
 
         ''' <summary>
         ''' Two entries with the same DisplayName count as equal, so List.Contains and Remove treat

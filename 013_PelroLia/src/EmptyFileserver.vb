@@ -1,4 +1,3 @@
-Imports DebugSettings = DebugTools.Debugger
 ''' <summary>
 ''' An IFileServer that transfers nothing and only tracks connection state. Init ignores all its
 ''' arguments.

@@ -375,7 +375,7 @@ Public Class FileClient
             _firstFilepd = Nothing
         End Sub
         Friend Function WaitforCopyingthreadFinishandClose()
-
+            If USESYNCQUE Then _CopyingSyncQue.WaitforthreadFinishandClose()
         End Function
 
         Public Function ReceiveFile(sb As SockBuff, pd As protocoldata) As ByteAppender
@@ -676,6 +676,13 @@ Public Class FileClient
         ReadOnly Property ServiceName As String
         Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long)
         Sub AfterFinalShutdown()
+    End Interface
+    ''' <summary>
+    ''' A program whose file client asks only while it runs (a Windows service).
+    ''' </summary>
+    Public Interface IParent
+        Inherits IGrandParent
+        ReadOnly Property IsRunningorStarting As Boolean
     End Interface
     Sub New()
         Me.AsyncReceive = False

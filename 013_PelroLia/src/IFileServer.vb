@@ -1,4 +1,3 @@
-Imports DebugSettings = DebugTools.Debugger
 ''' <summary>
 ''' Init supplies paths, logging and optional upload settings. ConnectandStart and CloseandShutdown
 ''' control IsConnected.

@@ -1,5 +1,4 @@
-Imports CR = CodeRepository.Serialisation
-Imports TComSettings = TCommSettings2
+Imports CR.Serialisation
 Imports System.IO
 Public Class ServerUploadSettings
     Inherits Settingsbase
@@ -7,11 +6,11 @@ Public Class ServerUploadSettings
     Public Sub Serialise()
         ' Server settings live in their own file beside the client settings file, so one machine
         ' can hold both.
-        Dim ser As New CR.XMLSerialise(Path.Combine(DirectoryPathInfo.UpgraderSettingsPath, "UpgraderServerSettings.xml"))
+        Dim ser As New XMLSerialise(Path.Combine(DirectoryPathInfo.UpgraderSettingsPath, "UpgraderServerSettings.xml"))
         ser.Serialise(Me)
     End Sub
     Public Shared Function Deserialise() As ServerUploadSettings
-        Dim ser As New CR.XMLSerialise(Path.Combine(DirectoryPathInfo.UpgraderSettingsPath, "UpgraderServerSettings.xml"))
+        Dim ser As New XMLSerialise(Path.Combine(DirectoryPathInfo.UpgraderSettingsPath, "UpgraderServerSettings.xml"))
         Dim sets As ServerUploadSettings = ser.Deserialise(Of ServerUploadSettings)
         ' When Deserialise returns Nothing, defaults are used, with RunServiceAsServer True.
         If sets Is Nothing Then

@@ -1,6 +1,5 @@
 Imports TCP = TComm.Comm.TCPAsync
 Imports TCom = TComm.Comm
-Imports TComSettings = TCommSettings2
 Imports CS = CodeEx
 ''' <summary>
 ''' Connection settings shared by client and server. Port 2349 and the 2000-byte receive buffer
@@ -14,5 +13,6 @@ Public Class Settingsbase
     Public Property Name As String Implements TComSettings.SycroSocket.ISettings.Name
 
     Private Function GetUpgraderFileName(di As DirectoryPathInfo, filename As String) As String
+        Return di.GetPath(True, filename, di.Upgrader.DisplayName)
     End Function
 End Class

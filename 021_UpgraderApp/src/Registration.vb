@@ -17,6 +17,11 @@ Public Class Registration
     Function GetSiteName() As String
     ReadOnly Property ApplicationGroup As ApplicationGroups
     Sub SetRegistrationStatus(ByVal regstatus As RegStatus, ByVal bas As ByteAppender)
+    ''' <summary>
+    ''' False turns the periodic check off for this program.
+    ''' </summary>
+    ReadOnly Property ShouldCheckReg As Boolean
+    Property IsStarting As Boolean
   End Interface
 
   Public Enum ApplicationGroups
@@ -42,6 +47,16 @@ Public Class Registration
     'license exists in the database but has not yet been activated
     OffLineTooLog = 7
     Expired = 8
+    ' The names the registration client (PelroLia.RegService) and the back office use.
+    None = NeverRegistered
+    NotFound = NeverRegistered
+    GracePeriod = InGracePeriod
+    UnknownDate = OffLineTooLog
+    TooLate = OffLineTooLog
+    Unknown = NotSet
+    Failed = 9
+    Revoked = 10
+    Invalid = 11
   End Enum
 
   ''' <summary>
@@ -55,6 +70,13 @@ Public Class Registration
     SiteNameChangedAtClient = 6
     NoSite = 7
     NoFirstSiteNameUploaded = 8
+    ' The names the registration client (PelroLia.RegService) uses.
+    Success = NoError
+    OK = NoError
+    NoAppGroup = NoApplicationGroup
+    SiteNameChanged = SiteNameChangedAtClient
+    NoSiteRecord = NoSite
+    SiteNameNotStored = NoFirstSiteNameUploaded
   End Enum
 
   Public Class RegistrationException

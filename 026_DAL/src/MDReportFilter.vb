@@ -29,7 +29,7 @@ Public Class MDReportFilter
         Me.se = se
     End Sub
 
-    Public ReadOnly Property TableDataBuilder As ITableDataBuilder Implements NMApp.Reports.IDataRestriction.TableDataBuilder
+    Public ReadOnly Property TableDataBuilder As ITableDataBuilder
         Get
             ' This filter never supplies a table data builder.
             Return Nothing

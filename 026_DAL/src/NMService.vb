@@ -10,7 +10,7 @@ Imports System.ComponentModel.DataAnnotations
 ''' overrides GetDBInfo.
 ''' </summary>
 Public Class NMService(Of t As {New, SqlObject})
-    Inherits Serv.SQLService(Of t)
+    Inherits SQLLib.Serv.SQLService(Of t)
     Implements CR.Serv.IGetAllerbyNamewithParent
 
     Sub New()
@@ -40,6 +40,12 @@ Public Class NMService(Of t As {New, SqlObject})
         Return MyBase.GetHashTableFromQuery(pr.GetMe)
     End Function
 
+    ''' <summary>
+    ''' The ordered listing that IGetAllerbyNamewithParent inherits, as SQLService gives it.
+    ''' </summary>
+    Public Overloads Function GetAllByOrderFromObj(obj As GPI.IDisplayFieldObject) As IList Implements CR.Serv.IGetAllerbyNamewithParent.GetAllByOrderFromObj
+        Return MyBase.GetAllByOrderFromObj(obj)
+    End Function
     Function GetAllandParentOrderFromObj(ByVal obj As CR.IDisplayFieldObjwithParent) As IList Implements CR.Serv.IGetAllerbyNamewithParent.GetAllandParentOrderFromObj
         ' obj must also be a SqlObject, or this cast throws InvalidCastException.
         Dim jn = CType(obj, SqlObject).SqlData

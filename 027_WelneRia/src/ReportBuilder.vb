@@ -1,4 +1,4 @@
-Imports ALTEVIA.Email
+Imports GPI.Email
 Imports NMApp.Reports
 Imports WelneRia.Logging
 

@@ -1,7 +1,7 @@
 Imports NMLogic.DataBaseSaver
 Imports SQLLib.Serv
 Imports SQLLib.Utils
-Imports ALTEVIA.Dates
+Imports GPI.Dates
 Imports System.ServiceProcess
 Imports DAL.OBJ
 Imports DAL.Interfaces

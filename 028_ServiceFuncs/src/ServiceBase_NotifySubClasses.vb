@@ -1,5 +1,5 @@
 Imports DAL.OBJ
-Imports ALTEVIA.Dates
+Imports GPI.Dates
 Imports MsgDecoding.MessageDecoding
 Imports NMApp.MessageParts
 Imports NMLogic.LogicServiceFuncs

@@ -1,5 +1,5 @@
 Imports DORMERIX.Utilities
-Imports ALTEVIA.Utilities
+Imports GPI.Utilities
 Imports System.ComponentModel
 Imports NMLogic
 Imports CalviLio

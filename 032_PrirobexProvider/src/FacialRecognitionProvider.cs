@@ -2,7 +2,7 @@ using Prirobex.Core.Interface;
 using Prirobex.Core.ViewModels;
 
 using Prirobex.Provider.UnitOfWork;
-using CompAPI.NMFunctions;
+using static CompAPI.NMFunctions;
 
 namespace Prirobex.Provider
 {

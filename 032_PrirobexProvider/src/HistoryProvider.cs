@@ -8,7 +8,6 @@ using Prirobex.Core.ViewModels;
 using Prirobex.Data;
 using Prirobex.Data.Models;
 using Prirobex.Provider.Mapper;
-using Prirobex.Provider.Repository.Account;
 using Prirobex.Provider.UnitOfWork;
 
 namespace Prirobex.Provider

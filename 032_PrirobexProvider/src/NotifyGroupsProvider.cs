@@ -5,7 +5,6 @@ using Prirobex.Core.Exceptions;
 using Prirobex.Core.Interface;
 using Prirobex.Core.ViewModels;
 using Prirobex.Provider.UnitOfWork;
-using Prirobex.Provider.Utilities;
 using System.Data;
 
 namespace Prirobex.Provider

@@ -52,14 +52,14 @@ namespace Prirobex.Provider
         {
             // SingleOrDefaultAsync throws if more than one device has this id, so ServiceDeviceId
             // is expected to be unique.
-            var device = await this._unitOfWork.GetRepository<ServiceDevice>().GetAll()?.Where(x => x.ServiceDeviceId == id).SingleOrDefaultAsync().ConfigureAwait(false);
+            var device = await this._unitOfWork.GetRepository<ServiceDevice>().GetAll().Where(x => x.ServiceDeviceId == id).SingleOrDefaultAsync().ConfigureAwait(false);
             if (device!=null)
             {
                 // A null NmuserId means nobody is signed in on the device. That case throws "Not
                 // logged in" rather than returning an empty model.
                 if (device.NmuserId!=null)
                 {
-                    var user = await this._unitOfWork.GetRepository<UserAvailUpdate>().GetAll()?.Where(x => x.NmuserId == device.NmuserId).SingleOrDefaultAsync().ConfigureAwait(false);
+                    var user = await this._unitOfWork.GetRepository<UserAvailUpdate>().GetAll().Where(x => x.NmuserId == device.NmuserId).SingleOrDefaultAsync().ConfigureAwait(false);
                     if (user != null)
                     {
                         UserDataViewModel result = new UserDataViewModel();
@@ -67,7 +67,7 @@ namespace Prirobex.Provider
                         // is no break id or the break row is missing.
                         if(user.BreakId != null)
                         {                                                        
-                            var breakrec = await this._unitOfWork.GetRepository<Break>().GetAll()?.Where(x => x.BreakId == user.BreakId).SingleOrDefaultAsync().ConfigureAwait(false); ;
+                            var breakrec = await this._unitOfWork.GetRepository<Break>().GetAll().Where(x => x.BreakId == user.BreakId).SingleOrDefaultAsync().ConfigureAwait(false); ;
                             if(breakrec != null)
                             {
                                 result.BreakName = breakrec.BreakName;
@@ -118,7 +118,7 @@ namespace Prirobex.Provider
         {
             try
             {
-                var user = await this._unitOfWork.GetRepository<UserAvailUpdate>().GetAll()?.Where(x => x.UsersAvaillUpdateId == userDataViewModel.User_ID).SingleOrDefaultAsync().ConfigureAwait(false);
+                var user = await this._unitOfWork.GetRepository<UserAvailUpdate>().GetAll().Where(x => x.UsersAvaillUpdateId == userDataViewModel.User_ID).SingleOrDefaultAsync().ConfigureAwait(false);
                 if(user!=null)
                 {
                     // NotifyEvents is rebuilt from the groups. It holds every event id whose group
@@ -150,7 +150,7 @@ namespace Prirobex.Provider
                     this._unitOfWork.SaveChanges();
                     if (userDataViewModel.DevicePk > 0)
                     {
-                        var device = await this._unitOfWork.GetRepository<ServiceDevice>().GetAll()?.Where(x => x.ServiceDeviceId == userDataViewModel.DevicePk).SingleOrDefaultAsync().ConfigureAwait(false);
+                        var device = await this._unitOfWork.GetRepository<ServiceDevice>().GetAll().Where(x => x.ServiceDeviceId == userDataViewModel.DevicePk).SingleOrDefaultAsync().ConfigureAwait(false);
                         if (device != null)
                         {
                             // LoginStatus 1 assigns the device to the user and 2 clears it. Any

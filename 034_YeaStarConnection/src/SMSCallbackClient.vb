@@ -113,7 +113,9 @@ Public Class SMSCallbackClient
         ' The banner receive is armed only when the base connect succeeded.
         If (MyBase.Connect) Then
             ReceiveAt(New AsyncCallback(AddressOf connectReply), Nothing, True, True)
+            Return True
         End If
+        Return False
     End Function
 
     ''' <summary>

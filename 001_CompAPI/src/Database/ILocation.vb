@@ -34,7 +34,7 @@ Namespace Database
             End Property
         End Class
         ''' <summary>
-        ''' Location read from NotifyMachineGroups, with CancelLocation supplying the name.
+        ''' Location read from NotifyMachineGroups, with the Location column supplying the name.
         ''' ErrorStatus is always empty, which is what marks a found location.
         ''' </summary>
         Public Class LocationL
@@ -79,7 +79,8 @@ Namespace Database
             End Property
             Protected Overrides ReadOnly Property Namecol As String
                 Get
-                    Return "CancelLocation"
+                    ' The column is Location (DAL's NotifyMachineGroup.CancelLocation maps to it).
+                    Return "Location"
                 End Get
             End Property
         End Class

@@ -5,6 +5,8 @@ Namespace Database
             Inherits LogicObject
             Implements ISelectlogicObject
 
+            Friend MustOverride Function GetFields() As String Implements ISelectlogicObject.GetFields
+            Friend MustOverride Sub SetObjectVals(reader As SqlClient.SqlDataReader) Implements ISelectlogicObject.SetObjectVals
         End Class
 
         ''' <summary>

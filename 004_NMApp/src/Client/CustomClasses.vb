@@ -7,6 +7,11 @@ Public Class CustomInfo
     Public Enum CustType
         UserViewOnly = 1
         Both = 2
+        CustUser = UserViewOnly
+        SSS = UserViewOnly
+        NMadle = UserViewOnly
+        Menu_Group = Both
+        GUIBase = Both
     End Enum
 
     Public Shared ReadOnly Property MsgLayoutFile As String

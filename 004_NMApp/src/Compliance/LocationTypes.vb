@@ -6,5 +6,6 @@ Namespace Compliance
         ''' Numerically 3 is 1 Or 2, though the enum has no Flags attribute.
         ''' </summary>
         MachineGroup_and_Compliance = 3
+        Location = Compliance
     End Enum
 End Namespace

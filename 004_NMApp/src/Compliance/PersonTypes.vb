@@ -5,5 +5,7 @@ Namespace Compliance
     Public Enum PersonTypes
         Person_Of_Interest = 1
         Reporting_Person = 2
+        NONMember = Person_Of_Interest
+        ReportingPerson = Reporting_Person
     End Enum
 End Namespace

@@ -3,6 +3,11 @@ Namespace Devices
         Kirk = 1
         Ascom = 2
         IServer = 3
+        KirkDect4080 = Kirk
+        AscomAorell = Ascom
+        IServ = IServer
+        GSPACTOsCV2Protocol = 4
+        TCP = 5
     End Enum
 
     Public Enum ActionResult
@@ -15,5 +20,7 @@ Namespace Devices
         Exception = 4
         Fail_No_Reason = 8
         Fail = 9
+        Success = Ok
+        NoConnection = 10
     End Enum
 End Namespace

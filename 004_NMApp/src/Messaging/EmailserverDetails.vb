@@ -9,24 +9,26 @@ Namespace Messaging
         DefaultSMPT = 1
         With_Id_And_SSL = 2
         Default_With_Id = 3
+        WithID_SSL = With_Id_And_SSL
     End Enum
 
     Public Interface ISMPTDetails
         Property SMTPServer() As String
         Property SMTPUserName() As String
 
-        Property Password() As String
+        Property DecryptedPassword() As String
 
         Property SMPTPort As Integer
-        Property SmptType() As SMPTType
+        Property SMPType() As SMPTType
     End Interface
 
     ''' <summary>
-    ''' Adds only the sender address to the SMTP settings.
+    ''' Adds the sender address and the SSL switch to the SMTP settings.
     ''' </summary>
     Public Interface IEmailserverDetails
         Inherits ISMPTDetails
         Property AddressFrom() As String
+        Property WithIdAnd_SSL As Boolean
 
     End Interface
 End Namespace

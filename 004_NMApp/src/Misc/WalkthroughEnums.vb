@@ -14,6 +14,8 @@ Namespace Misc
         InProgress
         Completed
         Abandoned
+        ManuallyAbandoned = Abandoned
+        AbandonedOut = 3
     End Enum
 
     ''' <summary>Outcome assigned to each step of a walk-through run.</summary>
@@ -25,5 +27,13 @@ Namespace Misc
         Closed
         Missed
         NotAttempted
+        Blank = Pending
+        InProgress = Pending
+        NotFinished = Pending
+        ClosedWithTag = Closed
+        MissedNoReply = Missed
+        NotReached = NotAttempted
+        Skipped = 4
+        SkippedAttendant = Skipped
     End Enum
 End Namespace

@@ -32,6 +32,20 @@ Namespace MobileApp
         CloseCallNoFutherAction = 512
         NFCMultiScan = 1024
         FacialRecognition = 2048
+        None = NoAction
+        OrgMessage = NoAction
+        ConfirmationRecieved = Confirmation
+        ConfirmationSent = Confirmation
+        Reject = RejectCall
+        RejectTimeout = TimeOut
+        Expired = TimeOut
+        ParkedOnly = Parked
+        NFCAcknowleged = NFCAcknowledged
+        EscalationAck = Escalated
+        ClosecallwithComment = ClosedWithComment
+        ClosecallwithCommentnoM = CloseCallNoFutherAction
+        Closed = CloseCall
+        AcceptedByAnother = 4096
     End Enum
 
     ''' <summary>
@@ -50,6 +64,8 @@ Namespace MobileApp
 
         Confirmation_and_NFCAcknowledge = 65
         Confirmation_and_Arrival_and_NFCAcknowledge = 67
+        NotAssigned = NoAction
+        UpdateMachineInfo = 8192
     End Enum
 
 
@@ -57,6 +73,7 @@ Namespace MobileApp
         Visual_Assessment = 1
         Quick_Verbal_Contact = 2
         Focused_Verbal_AssessMent = 3
+        NotApplicable = 0
     End Enum
 
 End Namespace

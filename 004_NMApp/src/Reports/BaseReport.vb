@@ -3,10 +3,22 @@ Imports NMApp.Reports
 Namespace Reports
     Public Interface IREportInfoBase
         Property ReportType() As ReportTypes
+        Property ReservedBool As Boolean
+        Property Filter As String
+        Property SummaryPeriod As CmeReportperiods
+        Property ReservedInt As Integer
+        Property ShowParts As ReportParts
+        Property ShowDetails As Boolean
+        Property UserGroups As String
+        Property Month As Integer
+        Property ReportInterval As DateInterval
+        Property IncludeOnlyMembers As Boolean
+        Property ShowOnlyMachineGroupCancellations As Boolean
     End Interface
 
     ''' <summary>
-    ''' Values run 1 to 14 without gaps; Average_Call_Times is 1 here but 9 in AlertTypes.
+    ''' Values run 0 to 39 without gaps; Average_Call_Times is 1 here but 9 in AlertTypes. A name set equal
+    ''' to another member is another name of that report.
     ''' </summary>
     Public Enum ReportTypes
         Average_Call_Times = 1
@@ -23,8 +35,86 @@ Namespace Reports
         Call_Details = 12
         Attendant_Response_Times = 13
         MemberVisits = 14
-
-
+        Ignored = 0
+        CallTimes = Average_Call_Times
+        AverageCallChart = Average_Call_Times
+        AverageTimes = Average_Call_Times
+        Average_Call_Handling_Time = Average_Call_Times
+        CallCounts = Call_Counts
+        CallCount = Call_Counts
+        CallVolume = Call_Counts
+        Escalations = Escalation_Counts
+        EscalatedCallCount = Escalation_Counts
+        Escalation_Report = Escalation_Counts
+        EscalationGrphics = Escalation_Counts
+        EscalationStats = Escalation_Counts
+        CallPercentages = Call_Percentages
+        CallPercentageChart = Call_Percentages
+        CallPercent = Call_Percentages
+        Percentage_of_Calls = Call_Percentages
+        Cancels = Closed_Calls
+        CancelledCalls = Closed_Calls
+        CallCancel = Closed_Calls
+        Cancelled_Calls = Closed_Calls
+        CancelReport = Closed_Calls
+        ReportAppEvent = Attendant_Events
+        AttendantEvents = Attendant_Events
+        ApplicationEvent = Attendant_Events
+        Attendant_Event_Report = Attendant_Events
+        ActivityTimeline = Attendant_Events
+        ProductReport = Products
+        MyProductReport = Products
+        CallProduct = Products
+        Product_Sold = Products
+        SensorTimeline = Sensor
+        SensorReport = Sensor
+        SensorReportNew = Sensor
+        CmeSitesinZones = CountMeZone
+        CounterReport = CountMeZone
+        CountmeReportsingle = CountMeZone
+        CountMeReportNew = CountMeZone
+        CountMeReport = CountMeZone
+        CMeData = CountMeZone
+        CountmeData = CountMeZone
+        countMeDevice = CountMe_Device
+        DeviceReport = CountMe_Device
+        CmeDeviceReport = CountMe_Device
+        CMDReportNew = CountMe_Device
+        eventlevelstyle = Close_Call_Data
+        CallDetailsReport = Call_Details
+        MsgDetailsReport = Call_Details
+        CalibReportDetail = Call_Details
+        AttendantReports = Attendant_Response_Times
+        AttendantResponseTime = Attendant_Response_Times
+        NmAttendantperformance = Attendant_Response_Times
+        ActivityReports = MemberVisits
+        RIvsitors = MemberVisits
+        MemberActivity = MemberVisits
+        Walkthroughs = 15
+        CModuleReport = 16
+        CellReport = 17
+        CModuleNetReport = 18
+        SensorNetReport = 19
+        CountMeNetReport = 20
+        GroupEscalations = 21
+        Escalation_Summary = 22
+        PanicReport = 23
+        CorrectiveMaintenance = 24
+        MainLog = 25
+        AudioRecording = 26
+        STAT_PLANT = 27
+        LOAD_DISTRIBUTION = 28
+        EXPORTED_ENERGY_FIELD = 29
+        RateReport = 30
+        CallPercentageWeek = 31
+        NotesTab = 32
+        RepeatAlarms = 33
+        ActiveAlertsReportMessageItem = 34
+        NotificationMessageList = 35
+        NOTIFICATION_SUMMARY = 36
+        ManualRemove = 37
+        Unfinalised = 38
+        TierReport = 39
     End Enum
 
     Public Enum ReportParts
@@ -32,6 +122,10 @@ Namespace Reports
         Chart_and_Details = 2
         Chart_and_Summary = 3
         Chart_Only = 4
+        boths = All
+        details = Chart_and_Details
+        summary = Chart_and_Summary
+        none = Chart_Only
     End Enum
 
 
@@ -52,6 +146,7 @@ Namespace Reports
     Public Interface IDataRestriction
         ReadOnly Property OnlyFinalisedandNotifiedCalls() As Boolean
         ReadOnly Property OnlyManualRemove() As Boolean
+        ReadOnly Property ReportType As ReportTypes
     End Interface
 
 

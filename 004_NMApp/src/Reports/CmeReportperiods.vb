@@ -8,7 +8,13 @@ Namespace Reports
         Daily = 4
         Weekly = 5
         Monthly = 2
-
+        Days = Daily
+        Weeks = Weekly
+        Months = Monthly
+        MinMaxAvg = 9
+        weekends = 10
+        ContinuouslyAdding = 11
+        OneDayeach = 12
     End Enum
 
 End Namespace

@@ -1,6 +1,6 @@
 Namespace Reports
     ''' <summary>
-    ''' Values run 1 to 16 without gaps.
+    ''' Values run 1 to 26 without gaps; a name set equal to another member is another name of that event.
     ''' </summary>
     Public Enum AppEvents
         Login_Attendant = 1
@@ -23,7 +23,30 @@ Namespace Reports
         UnAcknowledge_Battery_Alarm = 14
         Acknowledge_Camera_Zone_Alarm = 15
         UnAcknowledge_Camera_Zone_Alarm = 16
-
+        NotificationsFromLogin = Login_Attendant
+        LogoutUser = LogOut_Attendant
+        UserLogout = LogOut_Attendant
+        AutoLogout = Logout_Attendant_At_End_Of_Call
+        ChangeselbeNor = Change_Notifications
+        ChangeZones = Change_Zones
+        User_Break_Start = Send_To_Break
+        CancelBreakUser = Break_Cancelled
+        Acknowledge = Acknowledge_Sensor_Alarm
+        UnAcknowledge = UnAcknowledge_Sensor_Alarm
+        BATTERYACKNOWLEGE = Acknowledge_Battery_Alarm
+        BATTERYUNACKNOWLEGE = UnAcknowledge_Battery_Alarm
+        Acknowledge_Alarm = Acknowledge_Camera_Zone_Alarm
+        Unacknowledge_Alarm = UnAcknowledge_Camera_Zone_Alarm
+        AppStarted = 17
+        User_Break_End = 18
+        User_Not_ReturnedFromBreak = 19
+        NotifyGp_Edit = 20
+        UserGroup_Edit = 21
+        Zone_Edit = 22
+        Sensor_Add = 23
+        Sensor_Del = 24
+        Sensor_Edit = 25
+        Sensor_View = 26
     End Enum
 
     ''' <summary>

@@ -3,7 +3,7 @@
 Imports System.Xml.Serialization
 Imports DevReportSettings
 Imports GPI.Dates.Standard
-Imports Formatting
+Imports NMApp.Formatting
 
 
 
@@ -177,7 +177,7 @@ Namespace Reports
         OnValueChanged("EndTime")
     End Sub
 
-    Function GetDateString() As String
+    Function GetDateString() As String Implements IStartEndTimes.GetDateString
         Return "From " & DateFMT.DateandTime(ReportStart) & " to " & DateFMT.DateandTime(ReportEnd)
     End Function
     Function GetLongDateString() As String

@@ -7,7 +7,7 @@ Namespace Sensors
 
         IP_Connection_Client = 2
         IP_Connection_Server = 3
-
+        Base = 1
     End Enum
 
     Public Enum SensorConnectionStatus
@@ -22,7 +22,10 @@ Namespace Sensors
         Their_Client_Connect_TimeOut = 4
 
         Their_Client_Connection_Fail = 5
-
+        NONE = Closed
+        NOT_CONNECTED = Our_Client_Connection_Fail
+        NOT_RECEIVING_DATA = Data_TimeOut
+        UNKNOWN = 6
     End Enum
 
     ''' <summary>
@@ -38,14 +41,23 @@ Namespace Sensors
         Not_Connected = 7
         Scan_Fail = 8
         No_SensorData = 99
-
+        No_Error = OK
+        None = OK
+        NoService = No_Service
+        notinservice = No_Service
+        ShortCircuit = 9
     End Enum
     Public Enum SensorState
 
         Fail = 3
         OK = 1
         NoData = 99
-
+        Not_set = 0
+        SensorGood = OK
+        SensorFailed = Fail
+        Smoke_Fail = 4
+        Not_Inuse = 5
+        Spare = Not_Inuse
     End Enum
 
     ''' <summary>
@@ -58,6 +70,15 @@ Namespace Sensors
         LowAlarmInDeadBand = 4
         LowAlarm = 5
         Unknown = 6
+        Not_set = 0
+        UHighZone = HighAlarm
+        HighDead = HighAlarmInDeadBand
+        NormalZone = Normal
+        LowDead = LowAlarmInDeadBand
+        LowerZone = LowAlarm
+        [error] = Unknown
+        ErrHigh = 7
+        ErrLow = 8
     End Enum
 
 
@@ -71,6 +92,22 @@ Namespace Sensors
         NoRead = 4
         HighHigh = 5
         Unknown = 6
+        Notset = 0
+        LowAlarm = Low
+        HighAlarm = High
+        OrangeAlarm = High
+        Warning = High
+        NoAlarm = Normal
+        NoData = NoRead
+        Critical = HighHigh
+        RedAlarm = HighHigh
+        Alarm = HighHigh
+        ErrLVlUnset = Unknown
+        FailCunt = 7
+        Not_Inuse = 8
+        Unacknowledged = 9
+        Alarm1 = 10
+        Alarm2 = 11
     End Enum
 
     ''' <summary>
@@ -81,12 +118,23 @@ Namespace Sensors
         OK = 3
         Low = 1
         Offline = 2
-
+        NoRead = Offline
+        Critical = 4
     End Enum
 
     Public Enum AcknowlegedState
         Not_Acknowledged = 1
         Acknowledged = 2
+        Notset = 0
+        Unack = Not_Acknowledged
+        NOT_ACK = Not_Acknowledged
+        No = Not_Acknowledged
+        Unacknowledgedx = Not_Acknowledged
+        UnAkknowledged = Not_Acknowledged
+        Ack = Acknowledged
+        ACKNOWLEGED = Acknowledged
+        ACK_RECEIVED = Acknowledged
+        Yes = Acknowledged
     End Enum
 End Namespace
 
@@ -99,6 +147,7 @@ Namespace Sensors.CountMe
         Property LowAlarm As Integer
 
         Property AcknowledgedState() As AcknowlegedState
+        ReadOnly Property ZoneId As Integer
 
 
     End Interface
@@ -106,7 +155,9 @@ Namespace Sensors.CountMe
         Critical = 1
         Warning = 2
         Low = 3
-
+        GoningHigh = Critical
+        GoningLow = Low
+        NoLongerAlarm = 4
     End Enum
     Public Enum ZoneCountChangeType
         From_Counts = 1
@@ -128,6 +179,12 @@ Namespace Sensors.CountMe
         Critical_Difference = 3
         Critical_level = 4
         Warning_Level = 5
+        Count_Value = Current_Count
+        Count_Above_or_Below_Critical = Critical_Difference
+        Count_Remaining = Critical_Difference
+        High_High_Alarm = Critical_level
+        High_Alarm = Warning_Level
+        LEEWayLevel = Warning_Level
     End Enum
 
     ''' <summary>
@@ -139,6 +196,13 @@ Namespace Sensors.CountMe
         High = 3
         Normal = 2
         Low = 1
+        None = No_Change
+        CriticalAlarm = HighHigh
+        WarningAlarm = High
+        GoingHigh = High
+        GoingLow = Low
+        NoLongerAlarm = Normal
+        ReturnToNormal = Normal
     End Enum
 
     Public Interface IFlowResultString

@@ -9,5 +9,6 @@ Namespace Users
         Devices_Required = 4
         No_Escalation_for_User_Groups = 5
         Not_Set = 6
+        FullDevice = Devices_Required
     End Enum
 End Namespace

@@ -3,7 +3,7 @@ Imports NMApp
 Imports System.IO
 Imports TecCreate
 Imports TecCreate.TimeHandler
-Imports ALTEVIA.Dates.Standard
+Imports GPI.Dates.Standard
 
 Namespace WelleRex
 Public Class RegkeyResult

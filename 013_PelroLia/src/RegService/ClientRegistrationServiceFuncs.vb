@@ -292,10 +292,10 @@ Public Class ClientRegistrationServiceFuncs
             Friend Sub InitLastReset()
                 If Not ISTESTING Then
                     _LastReset = ResetTimefinder.GetRandomResetTime(ResetPeriodminutes)
-                    _parent._parent.loginDebug("first  reset time to be " & (_LastReset.AddMinutes(ResetPeriodminutes)).GetAusLongDate)
+                    _parent._parent.loginDebug("first  reset time to be " & Standard.GetAusLongDate(_LastReset.AddMinutes(ResetPeriodminutes)))
                 Else
                     Dim n = ResetTimefinder.GetRandomResetTime(ResetPeriodminutes)
-                    _parent._parent.loginDebug("first reset time to be not really but notionally cause we are in test mode " & (n.AddMinutes(ResetPeriodminutes)).GetAusLongDate)
+                    _parent._parent.loginDebug("first reset time to be not really but notionally cause we are in test mode " & Standard.GetAusLongDate(n.AddMinutes(ResetPeriodminutes)))
                     _LastReset = Getdate()
 
                 End If
@@ -520,11 +520,13 @@ Public Class ClientRegistrationServiceFuncs
         Private Sub HandleRegException(stat As RegStatus, ba As ByteAppender, Regserr As RegErrors)
             With _parent
                 Dim regexception As RegistrationException = RegistrationException.Buidexception("Checkreg", stat, Regserr)
+                ' Buidexception has no subclass for some pairs (e.g. an unset error); the check still fails.
+                If regexception Is Nothing Then regexception = New RegistrationException("Checkreg", stat, Regserr)
                 .logexception("HandleRegException", regexception)
                 ' Opens its own connection and closes it again, without waiting for a reply.
                 _parent._con.SendServiceExceptionOpenClose(_DateHandler.RegCurrentDate, stat, Regserr)
 
-                ._parent.SetRegistrationStatus(Regserr, ba)
+                ._parent.SetRegistrationStatus(stat, ba)
                 If regexception IsNot Nothing Then
                     Throw regexception
                 End If
@@ -659,10 +661,27 @@ Public Class ClientStatusRequest : Inherits BawithSoc
         MyBase.Append("|")
         MyBase.Append(ApplicationGroup)
         MyBase.Append("|")
-        MyBase.Append(Format(dtreg, AusLongDate)) ' sending client date is unreliable
+        MyBase.Append(Format(dtreg, Standard.AusLongDate)) ' sending client date is unreliable
         MyBase.Append(ETX)
     End Sub
 
+End Class
+
+''' <summary>
+''' Tells the server why the check failed: the ClientStatusRequest layout with type ServiceException,
+''' and the status and error names after the running date.
+''' </summary>
+Public Class ClientServiceException : Inherits ClientStatusRequest
+    Protected Overrides Function GetRequestType() As RequestTypes
+        Return RequestTypes.ServiceException
+    End Function
+
+    Public Sub New(siteName As String, ApplicationGroup As String, dtreg As Date, stat As RegStatus, regserr As RegErrors)
+        MyBase.New(siteName, ApplicationGroup, dtreg)
+        Cut(Length - 1)
+        Append("|" & stat.ToString & "|" & regserr.ToString)
+        Append(ETX)
+    End Sub
 End Class
 
 Public Class DecodedClientRequest
@@ -701,7 +720,7 @@ Public Class DecodedClientRequest
     Public ReadOnly Property ClientDateOnRequest As Date
         Get
             Dim ret As Date = EMPTYDATE
-            Date.TryParseExact(_ClientDateOnRequest, AusLongDate, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, ret)
+            Date.TryParseExact(_ClientDateOnRequest, Standard.AusLongDate, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, ret)
             Return ret
         End Get
     End Property

@@ -1,5 +1,4 @@
-Imports GPI = DORMERIX.GeneralPurposeInts
-Imports CR = CodeRepository
+Imports GPI
 Imports UA = UpgraderApp
 Imports CE = CodeEx
 Namespace RegService

@@ -1,6 +1,5 @@
-Imports GPI = DORMERIX.GeneralPurposeInts
-Imports DORMERIX.GeneralPurposeInts.Dates
-Imports CR = CodeRepository
+Imports GPI
+Imports GPI.Dates
 Imports UA = UpgraderApp
 Imports CE = CodeEx
 Namespace RegService
@@ -385,6 +384,7 @@ Public Class ServerReply
             '1 byte for error
         End Sub
         Public Sub Append(ba As CR.Bytes.ByteAppender, siteName As String)
+            _ba.Append(ba)
             setdata(siteName)
         End Sub
 

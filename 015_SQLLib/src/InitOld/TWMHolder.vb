@@ -12,6 +12,7 @@ Public Class TWMHolder
     Private lstInit As List(Of String) = New List(Of String)
 
     Const XPROP As String = "XProp"
+    Const LPROP As String = "lProp"
 
     ''' <summary>
     ''' Property Inst (     ) As TWMHolder
@@ -72,6 +73,8 @@ Public Class TWMHolder
     ''' </summary>
     Public Shared Function IsDbClass(assembly As Assembly, stype As Type) As Boolean
         Dim sttt As Type = TWMHolder.getSubType(assembly, stype, XPROP)
+        ' SqlObject classes that describe their columns in a nested lProp are registered too.
+        If sttt Is Nothing AndAlso GetType(SqlObject).IsAssignableFrom(stype) Then sttt = TWMHolder.getSubType(assembly, stype, LPROP)
 
         Return sttt IsNot Nothing
     End Function
@@ -79,7 +82,7 @@ Public Class TWMHolder
         ' buildprop takes effect only on first registration. Later calls for the same type do not
         ' rebuild the wrapper.
         If _dict.ContainsKey(stype) = False Then
-            Dim twm As TypewithMembers = New TypewithMembers(stype, XPROP, buildprop)
+            Dim twm As TypewithMembers = New TypewithMembers(stype, If(getSubType(stype.Assembly, stype, XPROP) Is Nothing, LPROP, XPROP), buildprop)
 
             _dict.Add(stype, twm)
         End If

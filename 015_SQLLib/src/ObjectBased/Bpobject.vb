@@ -348,7 +348,7 @@ Public MustInherit Class Bpobject
         ''' </summary>
         Public Function GetListBP(lst As IEnumerable(Of String)) As List(Of BuilderProp)
             Dim lstbp As New List(Of BuilderProp)
-            For Each str In lst
+            For Each str As String In lst
                 If _dict.ContainsKey(str) Then
                     lstbp.Add(_dict(str))
                 End If

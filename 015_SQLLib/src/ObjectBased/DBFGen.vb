@@ -326,7 +326,7 @@ Public Class DBFGen(Of t As {Bpobject, New})
         Dim lst As List(Of c) = CType(qu, Bpobject.BPQuery).GetListFromQuery(Of c)(srv)
         Return lst
     End Function
-    Public Overridable Function GetAll() As List(Of t)
+    Public Overridable Function GetAll() As List(Of t) Implements CR.Serv.IService(Of t).GetAll
         Dim qu As Bpobject.SelectQuery = GetNewSelectquery()
         AddToGetAll(qu.GetMe)
 
@@ -412,7 +412,7 @@ Public Class DBFGen(Of t As {Bpobject, New})
     ''' <summary>
     ''' By default deletion is always allowed; subclasses override this to veto it.
     ''' </summary>
-    Public Overridable Function AllowDelete(obj As t) As AllowDBDelete
+    Public Overridable Function AllowDelete(obj As t) As AllowDBDelete Implements CR.Serv.IService(Of t).AllowDelete
         Return New AllowDBDelete
     End Function
     Public Overridable Overloads Function GetOneByPk(pk As Integer) As t Implements CR.Serv.IService(Of t).GetOneByPk
@@ -450,6 +450,28 @@ Public Class DBFGen(Of t As {Bpobject, New})
     End Function
     Public Overridable Overloads Function SaveObject(obj As t) As Boolean Implements CR.Serv.IService(Of t).SaveObject
         Return SaveObject(CType(obj, Bpobject))
+    End Function
+    ''' <summary>
+    ''' The IService saves by property name; names not in the holder are skipped, as in
+    ''' SaveObjectWithStrings.
+    ''' </summary>
+    Public Function SaveObjectOneProperty(obj As t, sprop As String) As Boolean Implements CR.Serv.IService(Of t).SaveObjectOneProperty
+        Return SaveObjectWithStrings(obj, {sprop})
+    End Function
+    Public Function SaveObjectTwoProperties(obj As t, sprop1 As String, sprop2 As String) As Boolean Implements CR.Serv.IService(Of t).SaveObjectTwoProperties
+        Return SaveObjectWithStrings(obj, {sprop1, sprop2})
+    End Function
+    Public Function SaveObjectThreeProperties(obj As GPI.IPK, sprop1 As String, sprop2 As String, sprop3 As String) As Boolean Implements CR.Serv.IService(Of t).SaveObjectThreeProperties
+        Return SaveObjectWithStrings(CType(obj, Bpobject), {sprop1, sprop2, sprop3})
+    End Function
+    Public Function SaveObjectFourProperties(obj As GPI.IPK, sprop1 As String, sprop2 As String, sprop3 As String, sprop4 As String) As Boolean Implements CR.Serv.IService(Of t).SaveObjectFourProperties
+        Return SaveObjectWithStrings(CType(obj, Bpobject), {sprop1, sprop2, sprop3, sprop4})
+    End Function
+    Public Overloads Function SaveObjectExcludingOneProperty(obj As t, exsprop As String) As Boolean Implements CR.Serv.IService(Of t).SaveObjectExcludingOneProperty
+        Return SaveObjectWithStrings(obj, obj.PropHolder.Getdict().Keys.Where(Function(k) k <> exsprop).ToList())
+    End Function
+    Public Function SaveObjectWithPropertyList(obj As t, lstprop As IEnumerable(Of String)) As Boolean Implements CR.Serv.IService(Of t).SaveObjectWithPropertyList
+        Return SaveObjectWithStrings(obj, lstprop)
     End Function
 
 End Class

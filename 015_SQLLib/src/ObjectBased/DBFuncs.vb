@@ -40,6 +40,19 @@ Public Class DBFuncs
     End Function
 
 
+    Public ReadOnly Property SQLServiceName As String Implements ISerWithdbconnect.SQLServiceName
+        Get
+            Return CType(srv, Serv.BPSqlService).SQLServiceName
+        End Get
+    End Property
+    Public Function GetConString() As String Implements ISerWithdbconnect.GetConString
+        Dim cs As New SQLLib.Serv.SQLConnectStringHolder
+        cs.Init(dbdetails)
+        Return cs.ConnectionString
+    End Function
+    Public Function GetDBInfo() As IDBConnect Implements ISerWithdbconnect.GetDBInfo
+        Return srv.FindCondata()
+    End Function
     Public ReadOnly Property dbdetails() As IDBConnect Implements ISerWithdbconnect.dbdetails
         Get
             Return Me.srv.dbdetails
@@ -49,7 +62,7 @@ Public Class DBFuncs
     ''' <summary>
     ''' CType throws if the service's error handler is of another type.
     ''' </summary>
-    Public ReadOnly Property eh As GarlaNoErrorHandler
+    Public ReadOnly Property eh As GarlaNoErrorHandler Implements ISerWithdbconnect.eh
         Get
             Return CType(srv.IEH, GarlaNoErrorHandler)
         End Get
@@ -149,7 +162,7 @@ Public Class DBFuncs
         Dim dt As DataTable = srv.GetDataTable(qu.GetComand, con)
         Return qu.GetHashtable(Of t)(dt)
     End Function
-    Public Function GetAllByOrderFromObj(obj As IDisplayFieldObject) As IList
+    Public Function GetAllByOrderFromObj(obj As IDisplayFieldObject) As IList Implements IGetAllerbyNamewithParent.GetAllByOrderFromObj
         Dim bp As Bpobject = TryCast(obj, Bpobject)
         If bp Is Nothing = False Then
             With bp

@@ -559,7 +559,7 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
 
     End Function
 
-    Public Overridable Function AllowDelete(obj As t) As DORMERIX.Utilities.AllowDBDelete
+    Public Overridable Function AllowDelete(obj As t) As DORMERIX.Utilities.AllowDBDelete Implements IService(Of t).AllowDelete
         Return New DORMERIX.Utilities.AllowDBDelete()
 
     End Function
@@ -588,7 +588,7 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
 
     End Function
 
-    Public Function GetOneByPk(pk As Integer) As t
+    Public Function GetOneByPk(pk As Integer) As t Implements IService(Of t).GetOneByPk
         Dim o As New t
         Dim sqldata As SqlObject.JoinInfo = o.SqlData
         ' Filters by the property name "PrimaryKey" and takes the first match, or Nothing if there
@@ -606,7 +606,7 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
 
     End Function
 
-    Public Function GetAllByOrderFromObj(obj As IDisplayFieldObject) As System.Collections.IList
+    Public Function GetAllByOrderFromObj(obj As IDisplayFieldObject) As System.Collections.IList Implements IService(Of t).GetAllByOrderFromObj
         ' obj must be a SqlObject. Any other IDisplayFieldObject fails this cast.
         Dim sqldata As SqlObject.JoinInfo = CType(obj, SqlObject).SqlData()
         sqldata.OrderAscending(obj.DisplayField)

@@ -4,9 +4,8 @@ Namespace Common
     ''' implementer.
     ''' </summary>
     Public Interface ICommonSettings
-        Property TimeoutMS As Integer
+        Inherits Sock.ITimeoutMS, Sock.IReceiveBufflen
         Property Name As String
-        Property ReceiveBuffLen As Integer
 
     End Interface
 End Namespace

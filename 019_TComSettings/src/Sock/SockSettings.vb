@@ -10,20 +10,19 @@ End Interface
 Public Interface IServerSettings
     Inherits ISockSettings
     Property ListeningPort As Integer
+    Property SocketType As SocketType
 End Interface
 
 Public Interface IClientSettings
-    Inherits ISockSettings
+    Inherits ISockSetting
     Property RemotePort As Integer
-    Property LocalPort As Integer
     Property RetryConnectwaitSecs As Integer
 End Interface
 
 
 Public Interface IClientRegularConnectSettings
-    Inherits IClientSettings
+    Inherits IClientSettings, IRegularWaitSecs
     ' Not Use RetryConnectWaitSecs as a client work as server and times out the connection get a client connection and start receiving from it
-    Property RegularWaitSecs As Integer
 End Interface
 
 ''' <summary>
@@ -31,6 +30,7 @@ End Interface
 ''' </summary>
 Public Interface ISMSSetting
     Inherits IClientRegularConnectSettings
+    Inherits TComSettings.ICommSetting
 
     Property SMSPortNo As Integer
     Property SMSCentreNo As String

@@ -8,6 +8,7 @@ Public Enum Authentications
     None = 1
     Basic = 2
     Bearer = 3
+    BuiltInServer = 4
 End Enum
 
 Public Interface IConnectionSettings

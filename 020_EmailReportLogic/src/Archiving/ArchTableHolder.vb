@@ -1,7 +1,7 @@
 Imports DAL.ArchOld.ArchivedData.Base
 Imports DAL
 Imports NMApp
-Imports ALTEVIA.Dates.Standard
+Imports GPI.Dates.Standard
 
 Namespace Archiving
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.Net.Mail
 Imports DORMERIX.Email
 Imports ALTEVIA.DORMERIXExceptionMgr
-Imports ALTEVIA.Email
+Imports GPI.Email
 
 Namespace Messaging
     ''' <summary>

@@ -1,6 +1,6 @@
 Imports DORMERIX.Email
 Imports NMApp
-Imports ALTEVIA.Email
+Imports GPI.Email
 
 Namespace Messaging
     ''' <summary>

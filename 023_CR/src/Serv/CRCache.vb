@@ -16,6 +16,16 @@ Namespace Serv
         Function SaveObject(ByVal obj As t) As Boolean
         Function Delete(ByVal obj As t) As Boolean
         Function GetAll() As List(Of t)
+        Function GetOneByPk(ByVal pk As Integer) As t
+        ''' <summary>
+        ''' The SaveObject...Propert* members save only the named properties of obj.
+        ''' </summary>
+        Function SaveObjectOneProperty(ByVal obj As t, ByVal sprop As String) As Boolean
+        Function SaveObjectTwoProperties(ByVal obj As t, ByVal sprop1 As String, ByVal sprop2 As String) As Boolean
+        Function SaveObjectThreeProperties(ByVal obj As GPI.IPK, ByVal sprop1 As String, ByVal sprop2 As String, ByVal sprop3 As String) As Boolean
+        Function SaveObjectFourProperties(ByVal obj As GPI.IPK, ByVal sprop1 As String, ByVal sprop2 As String, ByVal sprop3 As String, ByVal sprop4 As String) As Boolean
+        Function SaveObjectExcludingOneProperty(ByVal obj As t, ByVal exsprop As String) As Boolean
+        Function SaveObjectWithPropertyList(ByVal obj As t, ByVal lstprop As IEnumerable(Of String)) As Boolean
     End Interface
 End Namespace
 Namespace Reports

@@ -2,7 +2,7 @@ using System;
 using System.ComponentModel.DataAnnotations;
 using System.Linq;
 using Microsoft.VisualBasic;
-using ALTEVIA.ReportDates;
+using GPI.ReportDates;
 
 namespace DORMERIX.Dates
 {

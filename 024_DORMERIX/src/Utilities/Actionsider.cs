@@ -1,4 +1,4 @@
-using ALTEVIA.Utilities;
+using GPI.Utilities;
 using System;
 using System.Windows.Forms;
 using System.Xml.Serialization;

@@ -6,7 +6,7 @@ namespace DORMERIX.Utilities
     /// <summary>
     /// Result of a delete check: Allow with no message, or a refusal carrying Serror.
     /// </summary>
-    public class AllowDBDelete
+    public class AllowDBDelete : ADBResult
     {
         public AllowDBDelete()
         {

@@ -1,4 +1,4 @@
-using ALTEVIA.PropertyCollection;
+using GPI;
 using System.Collections.Generic;
 using System.Linq;
 
@@ -74,6 +74,10 @@ namespace DORMERIX.Utilities
                 // throwing on text it cannot parse.
                 _intval = Microsoft.VisualBasic.CompilerServices.Conversions.ToInteger(value);
             }
+        }
+        /// <summary>An int has no parent, so this does nothing.</summary>
+        public void SetParent(GPI.IPK obj)
+        {
         }
         public int Intval
         {

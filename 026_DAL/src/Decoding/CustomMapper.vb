@@ -3,7 +3,7 @@ Imports CR.KV
 Namespace Decoding
 
 Public Class CustomMapper
-    Inherits NMApp.MessageParts.ICustomMap
+    Implements NMApp.MessageParts.ICustomMap
     ''' <summary>
     ''' Created on first access to Inst and loaded from the database at that point.
     ''' </summary>
@@ -183,7 +183,7 @@ Public Class CustomMapper
     ''' Only the three custom string parts get display names; every other part returns its enum
     ''' name.
     ''' </summary>
-    Public Function MapEnumToString(mp As NMApp.MessageParts.MessagePartNames) As String
+    Public Function MapEnumToString(mp As NMApp.MessageParts.MessagePartNames) As String Implements NMApp.MessageParts.ICustomMap.MapEnumToString
         Select Case mp
             Case NMApp.MessageParts.MessagePartNames.Custom1_String
                 Return _CustomParts.GetColname(NMApp.MessageParts.CustomNumbers.one)
@@ -194,7 +194,7 @@ Public Class CustomMapper
         End Select
         Return mp.ToString()
     End Function
-    Public Function MapStringToPartName(mpstring As String) As NMApp.MessageParts.MessagePartNames
+    Public Function MapStringToPartName(mpstring As String) As NMApp.MessageParts.MessagePartNames Implements NMApp.MessageParts.ICustomMap.MapStringToPartName
         Dim mp As NMApp.MessageParts.MessagePartNames
         ' The display name is turned into a CustomNumbers name and then parsed as a
         ' MessagePartNames name. If parsing fails, mp keeps its default value of 0.

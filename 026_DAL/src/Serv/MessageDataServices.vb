@@ -1,6 +1,6 @@
 Imports SQLLib
-Imports ALTEVIA.ReportDates
-Imports ALTEVIA.Dates
+Imports GPI.ReportDates
+Imports GPI.Dates
 
 Namespace Serv
 

@@ -5,6 +5,7 @@ Namespace Serv
 ''' </summary>
 Public Class ServiceDeviceSv
     Inherits NMService(Of OBJ.ServiceDevice)
+    Implements OBJ.UserAvailable.IServiceDeviceFinder
     Private Shared _inst As ServiceDeviceSv
     Public Shared ReadOnly Property Inst() As ServiceDeviceSv
         Get
@@ -363,6 +364,13 @@ Public Class ServiceDeviceSv
         End With
     End Function
 
+
+    ''' <summary>
+    ''' The device is found by its key; the position in the user's device string is not needed.
+    ''' </summary>
+    Public Function GetServiceDevice(devicestringpos As Integer, pk As Integer) As OBJ.ServiceDevice Implements OBJ.UserAvailable.IServiceDeviceFinder.GetServiceDevice
+        Return GetOneByPk(pk)
+    End Function
 
     Public Overrides Function SaveObjectWithPropertyList(obj As OBJ.ServiceDevice, lstprop As IEnumerable(Of String)) As Boolean
         Return SaveObjectprops(obj, lstprop, "")

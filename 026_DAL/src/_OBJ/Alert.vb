@@ -117,7 +117,7 @@ Public Class Alert
     ''' <summary>
     ''' Comma-separated Zone keys, parsed by ContainsZonepk and getZonePkList.
     ''' </summary>
-    <Attributes.CheckComboPropertyAttribute(GetType(Zone))> _
+    <Attributes.CheckComboProperty(GetType(Zone))> _
       Public Overridable Property ZonePKs() As String
         Get
             Return _ZonePKs
@@ -221,7 +221,7 @@ Public Class Alert
             End Get
         End Property
 
-        Public Sub SetParent(ByVal obj As GPI.IPK)
+        Public Sub SetParent(ByVal obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
         End Sub
 
 

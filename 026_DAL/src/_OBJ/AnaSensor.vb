@@ -165,7 +165,7 @@ Public Class AnaSensor
         End Set
     End Property
 
-    Public Overridable Property DisplayName() As String
+    Public Overridable Property DisplayName() As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _SensorName
         End Get
@@ -174,6 +174,15 @@ Public Class AnaSensor
             ' The change is reported under the name SensorName, matching Prop.SensorName, not
             ' DisplayName.
             OnValueChanged("SensorName")
+        End Set
+    End Property
+    ''' <summary>Column SensorName of the table; the same value as DisplayName.</summary>
+    Public Property SensorName As String
+        Get
+            Return _SensorName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
 
@@ -427,7 +436,7 @@ Public Class AnaSensor
 #Region " new interface implementations "
 
 
-    Public Sub SetParent(obj As GPI.IPK)
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
     End Sub
     Public ReadOnly Property IPaddress() As String
         Get

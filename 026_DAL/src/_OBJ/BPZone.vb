@@ -70,7 +70,7 @@ Public Class BPZone
     ''' <summary>
     ''' There is no DisplayName column. This property reads and writes ZoneName.
     ''' </summary>
-    Public Overridable Property DisplayName() As String
+    Public Overridable Property DisplayName() As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return GetPropertyvalue(Nothing, "ZoneName")
         End Get
@@ -218,5 +218,7 @@ Public Class BPZone
         DB.SaveObject(Me)
     End Sub
 
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 End Namespace

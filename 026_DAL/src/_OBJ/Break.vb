@@ -57,6 +57,15 @@ Public Class Break
             _BreakName = value
         End Set
     End Property
+    ''' <summary>Column BreakName of the table; the same value as DisplayName.</summary>
+    Public Property BreakName As String
+        Get
+            Return _BreakName
+        End Get
+        Set(value As String)
+            DisplayName = value
+        End Set
+    End Property
 
     Protected _BreakTimeSeconds As Integer
 

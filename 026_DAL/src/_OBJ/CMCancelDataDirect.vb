@@ -248,7 +248,7 @@ Public Class CMCancelDataDirect
     ''' Nine headers in the same order as the values in GetCSV. Reordering or adding a column means
     ''' changing both lists. No comma follows the last header.
     ''' </summary>
-    Public ReadOnly Property CSVColumns As String Implements DevReportSettings.ICSVObject.CSVColumns
+    Public ReadOnly Property CSVColumns As String Implements DevReportSettings.ICSVObject.Columns
         Get
             Dim s As String = ""
             s += "CancelDate,"
@@ -293,7 +293,7 @@ Public Class CMCancelDataDirect
     ''' DefinitionResult shifts every later column. Because &amp; and += treat Nothing as empty, an
     ''' unset parent gives an empty cell.
     ''' </summary>
-    Public ReadOnly Property GetCSV As String Implements DevReportSettings.ICSVObject.GetCSV
+    Public ReadOnly Property GetCSV As String Implements DevReportSettings.ICSVObject.CSV
         Get
             Dim s As String = ""
             s += Dates.Standard.GetAusLongDate(CancelDate) & ","

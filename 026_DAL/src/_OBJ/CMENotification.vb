@@ -1,7 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.ComponentModel.DataAnnotations
-Imports GPI = Dormerix.Standard
-Imports CR = CodeRepository
+Imports GPI
 Namespace OBJ
 ''' <summary>
 ''' A notification rule tied to a NotifyEvent and limited to a daily time window and to the zones

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.ComponentModel.DataAnnotations
-Imports GPI = DORMERIX.Standard
+Imports GPI
 
 Namespace OBJ
 ''' <summary>

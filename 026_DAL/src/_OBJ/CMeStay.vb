@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports GPI = DORMERIX.Standard
+Imports GPI
 
 Namespace OBJ
 ''' <summary>

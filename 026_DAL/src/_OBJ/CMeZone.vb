@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports GPI = DORMERIX.Standard
+Imports GPI
 Imports CNT = NMApp.Sensors.CountMe
 
 Namespace OBJ
@@ -246,7 +246,7 @@ Public Class CMeZone
     End Property
 
     ''' <summary>Returns Displayname of Parent</summary>
-    Public Property DisplayName() As String
+    Public Property DisplayName() As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             ' The setter ignores its value; the name always comes from the parent Zone.
             Return ZoneName
@@ -308,6 +308,8 @@ Public Class CMeZone
     End Property
 
 
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 
 

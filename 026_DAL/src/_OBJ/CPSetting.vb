@@ -197,7 +197,7 @@ Implements TComSettings.CommPort.ICommPortSettingswithRW
     ''' This delegates to the parent's TimeoutMS. Without a parent the getter returns 2000 and the
     ''' setter discards the value.
     ''' </summary>
-    Public Property REadWriteTimeoutMS As Integer Implements TComSettings.CommPort.ICommPortSettings.RWTimeOutMS
+    Public Property REadWriteTimeoutMS As Integer Implements TComSettings.CommPort.ICommPortSettingswithRW.REadWriteTimeoutMS
         Get
             If _NMConnection_Parent IsNot Nothing Then
                 Return _NMConnection_Parent.TimeoutMS

@@ -46,12 +46,21 @@ Public Class CoasterPager
     ''' <summary>
     ''' Holds the PagerName column value, so DisplayName and PagerName are the same data.
     ''' </summary>
-    Public Overridable Property DisplayName As String
+    Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _PagerName
         End Get
         Set(value As String)
             _PagerName = value
+        End Set
+    End Property
+    ''' <summary>Column PagerName of the table; the same value as DisplayName.</summary>
+    Public Property PagerName As String
+        Get
+            Return _PagerName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
     Public Overridable Property PagerAddress As String
@@ -102,5 +111,7 @@ Public Class CoasterPager
             Return Serv.CoasterPagerSv.Inst
         End Get
     End Property
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 End Namespace

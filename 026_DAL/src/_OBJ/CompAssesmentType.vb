@@ -24,12 +24,21 @@ Public Class CompAssesmentType
 
     Protected _SName As String
 
-    Public Overridable Property DisplayName As String
+    Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _SName
         End Get
         Set(value As String)
             _SName = value
+        End Set
+    End Property
+    ''' <summary>Column SName of the table; the same value as DisplayName.</summary>
+    Public Property SName As String
+        Get
+            Return _SName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
     ''' <summary>
@@ -80,5 +89,7 @@ Public Class CompAssesmentType
         Srv.SaveObjectOneProperty(Me, sprop)
     End Sub
 
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 End Namespace

@@ -24,12 +24,21 @@ Public Class CompBehaviour
 
     Protected _SName As String
 
-    Public Overridable Property DisplayName As String
+    Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _SName
         End Get
         Set(value As String)
             _SName = value
+        End Set
+    End Property
+    ''' <summary>Column SName of the table; the same value as DisplayName.</summary>
+    Public Property SName As String
+        Get
+            Return _SName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
     Public Overridable Property CompBehaviourType_Parent As CompBehaviourType
@@ -108,5 +117,7 @@ Public Class CompBehaviour
             End If
         End Get
     End Property
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 End Namespace

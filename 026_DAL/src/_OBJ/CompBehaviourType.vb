@@ -28,12 +28,21 @@ Public Class CompBehaviourType
     ''' <summary>
     ''' Stored in the TypeName column, as listed in Prop.
     ''' </summary>
-    Public Overridable Property DisplayName As String
+    Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _TypeName
         End Get
         Set(value As String)
             _TypeName = value
+        End Set
+    End Property
+    ''' <summary>Column TypeName of the table; the same value as DisplayName.</summary>
+    Public Property TypeName As String
+        Get
+            Return _TypeName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
 
@@ -85,6 +94,8 @@ Public Class CompBehaviourType
     ''' </summary>
     Public Sub SaveOneProperty(ByVal sprop As String)
         Srv.SaveObjectOneProperty(Me, sprop)
+    End Sub
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
     End Sub
 End Class
 End Namespace

@@ -9,7 +9,7 @@ Imports NMApp
 Imports NMApp.Users
 Imports DAL.Interfaces
 Imports NMApp.service
-Imports ALTEVIA.Dates.Standard
+Imports GPI.Dates.Standard
 
 Namespace OBJ
     Public Class CurrentMessage

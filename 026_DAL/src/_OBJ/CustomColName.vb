@@ -83,12 +83,21 @@ Public Class CustomColName
     ''' <summary>
     ''' DisplayName is stored in the ColumnName column.
     ''' </summary>
-    Public Overridable Property DisplayName() As String
+    Public Overridable Property DisplayName() As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _ColumnName
         End Get
         Set(ByVal Value As String)
             _ColumnName = Value
+        End Set
+    End Property
+    ''' <summary>Column ColumnName of the table; the same value as DisplayName.</summary>
+    Public Property ColumnName As String
+        Get
+            Return _ColumnName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
 

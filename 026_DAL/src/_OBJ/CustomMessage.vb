@@ -71,7 +71,7 @@ Public Class CustomMessage
     ''' Declared Shadows, so this hides any base member with the same name. Code that holds the
     ''' object through a base type reaches the base member instead.
     ''' </summary>
-    Public Shadows Property DeviceAddress() As String
+    Public Shadows Property DeviceAddress() As String Implements NMApp.IDeviceData.DeviceAddress
         Get
             Return _DeviceAddress
         End Get
@@ -91,6 +91,15 @@ Public Class CustomMessage
         End Get
         Set(ByVal Value As String)
             _DeviceName = Value
+        End Set
+    End Property
+    ''' <summary>Column DeviceName of the table; the same value as Name.</summary>
+    Public Property DeviceName As String
+        Get
+            Return _DeviceName
+        End Get
+        Set(value As String)
+            Name = value
         End Set
     End Property
 

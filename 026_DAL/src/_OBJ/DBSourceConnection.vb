@@ -95,6 +95,15 @@ Public Class DBSourceConnection
             _Username = Value
         End Set
     End Property
+    ''' <summary>Column Username of the table; the same value as User_Id.</summary>
+    Public Property Username As String
+        Get
+            Return _Username
+        End Get
+        Set(value As String)
+            User_Id = value
+        End Set
+    End Property
 
     Protected _Password As String
     Public Overridable Property Password() As String Implements IDBConforODBC.Password
@@ -145,6 +154,15 @@ Public Class DBSourceConnection
         End Get
         Set(ByVal Value As String)
             _DBName = Value
+        End Set
+    End Property
+    ''' <summary>Column DBName of the table; the same value as Database.</summary>
+    Public Property DBName As String
+        Get
+            Return _DBName
+        End Get
+        Set(value As String)
+            Database = value
         End Set
     End Property
 

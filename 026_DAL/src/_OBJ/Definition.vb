@@ -64,6 +64,15 @@ Public Class Definition
             _DefName = value
         End Set
     End Property
+    ''' <summary>Column DefName of the table; the same value as DisplayName.</summary>
+    Public Property DefName As String
+        Get
+            Return _DefName
+        End Get
+        Set(value As String)
+            DisplayName = value
+        End Set
+    End Property
     Public ReadOnly Property Description As String Implements GPI.IDisplayFieldObject.Description
         Get
             Return "Definition"

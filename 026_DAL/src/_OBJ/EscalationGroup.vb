@@ -364,6 +364,8 @@ Public Class EscalationGroup
         End Function
     End Class
 #End Region
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 
 

@@ -110,6 +110,8 @@ Public Class ManualActivate
 
     Private Shared _Prop As XProp
 #End Region
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 
 End Namespace

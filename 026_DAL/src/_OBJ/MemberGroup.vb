@@ -47,12 +47,21 @@ Public Class MemberGroup
     ''' The group name is exposed as DisplayName. No property is called GroupName, though XProp and
     ''' DisplayField use that name.
     ''' </summary>
-    Public Overridable Property DisplayName As String
+    Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _GroupName
         End Get
         Set(value As String)
             _GroupName = value
+        End Set
+    End Property
+    ''' <summary>Column GroupName of the table; the same value as DisplayName.</summary>
+    Public Property GroupName As String
+        Get
+            Return _GroupName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
     Protected _GroupIdentifier As String

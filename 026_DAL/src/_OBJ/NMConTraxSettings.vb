@@ -1,4 +1,4 @@
-Imports GPI = DORMERIX.ProtoInterface
+Imports GPI
 Imports SQLLib
 Namespace OBJ
 Partial Public Class NMConTraxSettings

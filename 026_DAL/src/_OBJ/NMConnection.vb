@@ -1,4 +1,4 @@
-Imports GPI = DORMERIX.ProtoInterface
+Imports GPI
 Imports SQLLib
 Imports SQLLib.Attributes
 Imports DAL.OBJ
@@ -102,7 +102,7 @@ Partial Public Class NMConnection
         Public LocalPort As String = "LocalPort"
         Public ConnectionType As String = "ConnectionType"
         Public WebAddess As String = "WebAddess"
-        Public TimeOutMS As String = "TimeOutMS"
+        Public TimeoutMS As String = "TimeoutMS"
         Public Target As String = "Target"
         Public CommPort As String = "CommPort"
         Public CPSetting_Parent As String = "CPSetting_Parent"
@@ -200,7 +200,7 @@ Partial Public Class NMConnection
 #End Region
 
 #Region "COMMONPROTOCOLDScalar"
-    Public Property SendAsyncAwait As Boolean = False
+    Public Property SendAsyncAwait As Boolean = False Implements TComSettings.Web.IConnectionSettings.SendAsyncAwait
 
     Public Property EncryptedPassword As Byte()
     Public Property URL As String Implements TComSettings.Web.IConnectionSettings.URL
@@ -220,7 +220,7 @@ Partial Public Class NMConnection
 
 #Region "Client-Connect-Settings"
     Public Overridable Property Password As String = ""
-    Public Property Username As String = ""
+    Public Property Username As String = "" Implements TComSettings.Web.IConnectionSettings.Username
 #End Region
 #Region "HostConentory"
 
@@ -228,12 +228,21 @@ Partial Public Class NMConnection
     ''' Defaults to 600 seconds, which reads as 10 through RegularConnectMinutes.
     ''' </summary>
     Private _RegularConnectSeconds As Integer = 600
-    Public Property RegularWaitSecs As Integer
+    Public Property RegularWaitSecs As Integer Implements TComSettings.Sock.IRegularWaitSecs.RegularWaitSecs
         Get
             Return _RegularConnectSeconds
         End Get
         Set(value As Integer)
             _RegularConnectSeconds = value
+        End Set
+    End Property
+    ''' <summary>Column RegularConnectSeconds of the table; the same value as RegularWaitSecs.</summary>
+    Public Property RegularConnectSeconds As Integer
+        Get
+            Return _RegularConnectSeconds
+        End Get
+        Set(value As Integer)
+            RegularWaitSecs = value
         End Set
     End Property
 
@@ -251,7 +260,7 @@ Partial Public Class NMConnection
     ''' Defaults to 30. AppHeartbeatTimeOutSeconds reads and writes this same field.
     ''' </summary>
     Private _ReConnectSeconds As Integer = 30
-    Public Property RetryConnectwaitSecs As Integer
+    Public Property RetryConnectwaitSecs As Integer Implements TComSettings.Sock.IClientSettings.RetryConnectwaitSecs
         Get
             Return _ReConnectSeconds
         End Get
@@ -259,11 +268,20 @@ Partial Public Class NMConnection
             _ReConnectSeconds = value
         End Set
     End Property
+    ''' <summary>Column ReConnectSeconds of the table; the same value as RetryConnectwaitSecs.</summary>
+    Public Property ReConnectSeconds As Integer
+        Get
+            Return _ReConnectSeconds
+        End Get
+        Set(value As Integer)
+            RetryConnectwaitSecs = value
+        End Set
+    End Property
 
     Public Property DectProtocolType As NMApp.Devices.DectProtocolTypes = NMApp.Devices.DectProtocolTypes.TCP
     Public Property WaitforReadONConnect As Boolean = True
 
-    Public Property ReceiveBuffLen As Integer = 2000
+    Public Property ReceiveBuffLen As Integer = 2000 Implements TComSettings.Sock.IReceiveBufflen.ReceiveBuffLen
 
 #End Region
     End Class
@@ -302,7 +320,7 @@ Partial Public Class NMConnection
     End Property
 
     Protected _DeviceName As String
-    Public Overridable Property DeviceName() As String
+    Public Overridable Property DeviceName() As String Implements GPI.IDisplayFieldObject.DisplayName, TComSettings.Common.ICommonSettings.Name
         Get
             Return _DeviceName
         End Get
@@ -312,7 +330,7 @@ Partial Public Class NMConnection
     End Property
 
     Protected _IPAddress As String
-    Public Overridable Property IPAddress() As String
+    Public Overridable Property IPAddress() As String Implements TComSettings.Sock.ISockSettings.IPAddress
         Get
             Return _IPAddress
         End Get
@@ -322,7 +340,7 @@ Partial Public Class NMConnection
     End Property
 
     Protected _RemotePort As Integer
-    Public Overridable Property RemotePort() As Integer
+    Public Overridable Property RemotePort() As Integer Implements TComSettings.Sock.IClientSettings.RemotePort
         Get
             Return _RemotePort
         End Get
@@ -332,7 +350,7 @@ Partial Public Class NMConnection
     End Property
 
     Protected _LocalPort As Integer
-    Public Overridable Property LocalPort() As Integer
+    Public Overridable Property LocalPort() As Integer Implements TComSettings.Sock.ILocalPort.LocalPort
         Get
             Return _LocalPort
         End Get
@@ -365,7 +383,7 @@ Partial Public Class NMConnection
     End Property
 
     Protected _TimeOutMS As Integer = 10000
-    Public Overridable Property TimeoutMS() As Integer
+    Public Overridable Property TimeoutMS() As Integer Implements TComSettings.Sock.ITimeoutMS.TimeoutMS
         Get
             Return _TimeOutMS
         End Get
@@ -417,7 +435,7 @@ Partial Public Class NMConnection
         End Set
     End Property
 
-    Public Property ListeningPort As Integer
+    Public Property ListeningPort As Integer Implements TComSettings.Sock.IServerSettings.ListeningPort
 
     Public Property MapItem_List() As List(Of MapItem)
 
@@ -466,7 +484,7 @@ Partial Public Class NMConnection
     ''' The getter must use the same second argument as the setter, or stored passwords stop
     ''' decrypting. This value is kept apart from the plain Password property.
     ''' </summary>
-    Property DecryptedPassword As String
+    Property DecryptedPassword As String Implements TComSettings.Web.IConnectionSettings.DecryptedPassword
         Set(value As String)
             Dim keybytes = CodeEx.Encryption.FancyCrypt.EncryptStringToBytes(value, "Password")
             EncryptedPassword = keybytes
@@ -623,7 +641,7 @@ Partial Public Class NMConnection
         Return -1
     End Function
 
-    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IPK.SetParent
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
 
     End Sub
 
@@ -737,8 +755,8 @@ Partial Public Class NMConnection
         End Get
     End Property
 
-    Public Property SocketType As NMApp.SocketType Implements TComSettings.Sock.IServerSettings.SocketType
-        Set(value As NMApp.SocketType)
+    Public Property SocketType As TComSettings.Sock.SocketType Implements TComSettings.Sock.IServerSettings.SocketType
+        Set(value As TComSettings.Sock.SocketType)
             ' Goes through the overridable ConnectionType property, so any override applies here
             ' as well.
             ConnectionType = value

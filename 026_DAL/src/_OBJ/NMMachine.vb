@@ -40,6 +40,15 @@ Public Class NMMachine
             _MachineName = value
         End Set
     End Property
+    ''' <summary>Column MachineName of the table; the same value as DisplayName.</summary>
+    Public Property MachineName As String
+        Get
+            Return _MachineName
+        End Get
+        Set(value As String)
+            DisplayName = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Defaults to "" rather than Nothing.
@@ -66,7 +75,7 @@ Public Class NMMachine
     ''' <summary>
     ''' Ignores its argument. The zone is only set through Zone_Parent.
     ''' </summary>
-    Public Sub SetParent(ByVal obj As GPI.IPK)
+    Public Sub SetParent(ByVal obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
         'DEFAULT BEHAVIOR IS TO DO NOTHING.
     End Sub
 

@@ -1,8 +1,7 @@
 Imports System.ComponentModel.DataAnnotations
 Imports DAL.Serv
 Imports DAL.Interfaces
-Imports GPI = DORMERIX.Interfaces
-Imports CR = CodeRepository
+Imports GPI
 Namespace OBJ
 Public Class NMUser
     Inherits SQLLib.SqlObject
@@ -113,7 +112,7 @@ Public Class NMUser
     ''' Never returns Nothing. It adds the mobile phone entry only when the user is online, btrysms
     ''' is set and the phone is not empty; otherwise the dictionary is empty.
     ''' </summary>
-    Function GetDeviceDataDict(usa As UserAvailable, btrysms As Boolean) As Dictionary(Of NMApp.NotificationTarget, NMApp.IDeviceDatawithType) Implements NMApp.IDeviceData.GetDeviceDataDict
+    Function GetDeviceDataDict(usa As UserAvailable, btrysms As Boolean) As Dictionary(Of NMApp.NotificationTarget, NMApp.IDeviceDatawithType)
         Dim ddict As New Dictionary(Of NMApp.NotificationTarget, NMApp.IDeviceDatawithType)
         If usa.IsOnline Then
             If btrysms Then
@@ -139,14 +138,14 @@ Public Class NMUser
 
         Public Property Name As String Implements NMApp.IDeviceData.Name
 
-        Public Property TargetType As NMApp.NotificationTarget Implements NMApp.IDeviceData.TargetType
+        Public Property TargetType As NMApp.NotificationTarget Implements NMApp.IDeviceDatawithType.TargetType
 
     End Class
     ''' <summary>
     ''' For an online user the phone entry is added only when mobilephone is asked for. For an
     ''' offline user it is added whatever nttype is. The key is mobilephone in every case.
     ''' </summary>
-    Function GetDeviceDataDict(nttype As NMApp.NotificationTarget, usa As UserAvailable) As Dictionary(Of NMApp.NotificationTarget, NMApp.IDeviceDatawithType) Implements NMApp.IDeviceData.GetDeviceDataDict
+    Function GetDeviceDataDict(nttype As NMApp.NotificationTarget, usa As UserAvailable) As Dictionary(Of NMApp.NotificationTarget, NMApp.IDeviceDatawithType)
         Dim ddict As New Dictionary(Of NMApp.NotificationTarget, NMApp.IDeviceDatawithType)
         If usa.IsOnline Then
             ' The only target handled here. Other types give an empty dictionary.
@@ -222,12 +221,21 @@ Public Class NMUser
 
     <System.ComponentModel.DataAnnotations.MaxLength(50, ErrorMessage:="The length of the name is beyond the maximum of 50")>
     <System.ComponentModel.DataAnnotations.Required(ErrorMessage:="Please enter a user name")>
-    Public Overridable Property Name() As String
+    Public Overridable Property Name() As String Implements NMApp.IDeviceData.Name
         Get
             Return _NMUserName
         End Get
         Set(ByVal value As String)
             _NMUserName = value
+        End Set
+    End Property
+    ''' <summary>Column NMUserName of the table; the same value as Name.</summary>
+    Public Property NMUserName As String
+        Get
+            Return _NMUserName
+        End Get
+        Set(value As String)
+            Name = value
         End Set
     End Property
 
@@ -274,7 +282,7 @@ Public Class NMUser
         End Set
     End Property
     Protected _Email As String = ""
-    Public Overridable Property EmailAddress() As String
+    Public Overridable Property EmailAddress() As String Implements GPI.Email.IEmailUser.EmailAddress
         Get
             Return _Email
         End Get
@@ -282,16 +290,34 @@ Public Class NMUser
             _Email = value
         End Set
     End Property
+    ''' <summary>Column Email of the table; the same value as EmailAddress.</summary>
+    Public Property Email As String
+        Get
+            Return _Email
+        End Get
+        Set(value As String)
+            EmailAddress = value
+        End Set
+    End Property
     Protected _MobilePhone As String = ""
     ''' <summary>
     ''' Backs the mobile phone number; its column name in XProp is MobilePhone.
     ''' </summary>
-    Public Overridable Property DeviceAddress() As String
+    Public Overridable Property DeviceAddress() As String Implements NMApp.IDeviceData.DeviceAddress
         Get
             Return _MobilePhone
         End Get
         Set(ByVal value As String)
             _MobilePhone = value
+        End Set
+    End Property
+    ''' <summary>Column MobilePhone of the table; the same value as DeviceAddress.</summary>
+    Public Property MobilePhone As String
+        Get
+            Return _MobilePhone
+        End Get
+        Set(value As String)
+            DeviceAddress = value
         End Set
     End Property
     Protected _FingerPrint As Integer
@@ -695,7 +721,7 @@ Public Class NMUser
     ''' AccessLevel, SupervisorALevel and AdminALevel all read and write the same field, converting
     ''' between the enums by numeric value.
     ''' </summary>
-    Public Overridable Property SupervisorALevel As NMApp.SupervisorAlevel Implements GPI.Email.IEmailUser.SupervisorALevel
+    Public Overridable Property SupervisorALevel As NMApp.SupervisorAlevel
         Get
             Return _AccessLevel
         End Get
@@ -704,7 +730,7 @@ Public Class NMUser
         End Set
     End Property
 
-    Public Overridable Property AdminALevel As NMApp.AdminAlevel Implements GPI.Email.IEmailUser.AdminALevel
+    Public Overridable Property AdminALevel As NMApp.AdminAlevel
         Get
             Return _AccessLevel
         End Get

@@ -153,12 +153,21 @@ Public Class NotifyEvent
     End Property
 
     <Required(ErrorMessage:="Please enter a name")>
-    Public Overridable Property DisplayName() As String
+    Public Overridable Property DisplayName() As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _NotName
         End Get
         Set(ByVal value As String)
             _NotName = value
+        End Set
+    End Property
+    ''' <summary>Column NotName of the table; the same value as DisplayName.</summary>
+    Public Property NotName As String
+        Get
+            Return _NotName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
 

@@ -48,12 +48,21 @@ Public Class NotifyGroup
    End Property
 
    Protected _GroupName As String
-   Public Overridable Property DisplayName() As String
+   Public Overridable Property DisplayName() As String Implements GPI.IDisplayFieldObject.DisplayName
       Get
          Return _GroupName
       End Get
       Set(ByVal value As String)
          _GroupName = value
+      End Set
+   End Property
+   ''' <summary>Column GroupName of the table; the same value as DisplayName.</summary>
+   Public Property GroupName As String
+      Get
+         Return _GroupName
+      End Get
+      Set(value As String)
+         DisplayName = value
       End Set
    End Property
    Protected _ColourValue As Integer
@@ -73,6 +82,15 @@ Public Class NotifyGroup
       End Get
       Set(ByVal value As String)
          _IconName = value
+      End Set
+   End Property
+   ''' <summary>Column IconName of the table; the same value as ImageName.</summary>
+   Public Property IconName As String
+      Get
+         Return _IconName
+      End Get
+      Set(value As String)
+         ImageName = value
       End Set
    End Property
    Private _NotifyEvent_List As List(Of NotifyEvent)

@@ -91,12 +91,21 @@ Namespace OBJ
         End Property
 
         Protected _GroupName As String
-        Public Overridable Property DisplayName As String
+        Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
             Get
                 Return _GroupName
             End Get
             Set(ByVal Value As String)
                 _GroupName = Value
+            End Set
+        End Property
+        ''' <summary>Column GroupName of the table; the same value as DisplayName.</summary>
+        Public Property GroupName As String
+            Get
+                Return _GroupName
+            End Get
+            Set(value As String)
+                DisplayName = value
             End Set
         End Property
 
@@ -180,6 +189,8 @@ Namespace OBJ
         Public Sub New()
         End Sub
 
+        Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+        End Sub
     End Class
 
 

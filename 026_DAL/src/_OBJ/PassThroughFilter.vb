@@ -37,7 +37,7 @@ Public Class PassThroughFilter
         Public HasFilter As String = "HasFilter"
         Public DelayMs As String = "DelayMs"
         Public NMConnection_Parent As String = "NMConnection_Parent"
-        Public ShouldPassThrough As String = "ShouldPassThrough"
+        Public ShouldPassthrough As String = "ShouldPassthrough"
         Public IsSelbeNorFilter As String = "IsSelbeNorFilter"
     End Class
 #End Region

@@ -75,7 +75,7 @@ Public Class ProdPrinter
 
     Protected _PrinterName As String
     <Required(ErrorMessage:="Please enter a printer name"), MaxLength(100, ErrorMessage:="The length of the name is beyond the maximum of 100")>
-    Public Overridable Property DisplayName() As String
+    Public Overridable Property DisplayName() As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _PrinterName
         End Get
@@ -83,6 +83,15 @@ Public Class ProdPrinter
             _PrinterName = value
             ' Setting Nothing clears the stored name but leaves the previous name in NamePort.
             If value IsNot Nothing Then _NamePort.Printername = value
+        End Set
+    End Property
+    ''' <summary>Column PrinterName of the table; the same value as DisplayName.</summary>
+    Public Property PrinterName As String
+        Get
+            Return _PrinterName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
 

@@ -45,12 +45,21 @@ Public Class Protocol
     End Get
   End Property
   Protected _ProtocolName As String
-    Public Overridable Property DisplayName() As String
+    Public Overridable Property DisplayName() As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _ProtocolName
         End Get
         Set(ByVal value As String)
             _ProtocolName = value
+        End Set
+    End Property
+    ''' <summary>Column ProtocolName of the table; the same value as DisplayName.</summary>
+    Public Property ProtocolName As String
+        Get
+            Return _ProtocolName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
     Protected _Delimiter As DelimiterType

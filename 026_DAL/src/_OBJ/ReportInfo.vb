@@ -251,7 +251,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property MonthOfYear As DevReportSettings.Month = DevReportSettings.Month.January
+        Public Property MonthOfYear As CR.Reports.Month = CR.Reports.Month.January
 
         ''' <summary>
         ''' DB and Srv return the same service instance.
@@ -525,7 +525,7 @@ Namespace OBJ
                 Return CInt(MonthOfYear)
             End Get
             Set(value As Integer)
-                MonthOfYear = CType(value, DevReportSettings.Month)
+                MonthOfYear = CType(value, CR.Reports.Month)
             End Set
         End Property
 

@@ -111,6 +111,15 @@ Public Class SensorBaseUnit
             _UnitName = value
         End Set
     End Property
+    ''' <summary>Column UnitName of the table; the same value as DisplayName.</summary>
+    Public Property UnitName As String
+        Get
+            Return _UnitName
+        End Get
+        Set(value As String)
+            DisplayName = value
+        End Set
+    End Property
 
     Public ReadOnly Property DisplayField As String Implements GPI.IDisplayFieldObject.DisplayField
         Get

@@ -68,6 +68,15 @@ Public Class SensorCategory
             _CategoryName = value
         End Set
     End Property
+    ''' <summary>Column CategoryName of the table; the same value as DisplayName.</summary>
+    Public Property CategoryName As String
+        Get
+            Return _CategoryName
+        End Get
+        Set(value As String)
+            DisplayName = value
+        End Set
+    End Property
     ''' <summary>
     ''' Returns the column name, not the value; the value itself comes from DisplayName.
     ''' </summary>
@@ -78,13 +87,13 @@ Public Class SensorCategory
     End Property
 
 
-    ReadOnly Property Description() As String
+    ReadOnly Property Description() As String Implements GPI.IDisplayFieldObject.Description
         Get
             Return "Category"
         End Get
 
     End Property
-    Public Sub SetParent(ByVal obj As GPI.IPK)
+    Public Sub SetParent(ByVal obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
     End Sub
 
     ''' <summary>

@@ -56,6 +56,15 @@ Public Class Splitter
         End Set
 
     End Property
+    ''' <summary>Column SplitterName of the table; the same value as DisplayName.</summary>
+    Public Property SplitterName As String
+        Get
+            Return _SplitterName
+        End Get
+        Set(value As String)
+            DisplayName = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' While SingleStartChar is set this reads as empty, but the field keeps its value, so clearing

@@ -24,7 +24,7 @@ Public Class TagReader
         Public ZoneSequence_Parent As String = "ZoneSequence_Parent"
         Public Zone_Parent As String = "Zone_Parent"
         Public Name As String = "Name"
-        Public IpAddress As String = "IpAddress"
+        Public IPAddress As String = "IPAddress"
         Public RemotePort As String = "RemotePort"
         Public ByteOrder As String = "ByteOrder"
         Public TagStart As String = "TagStart"
@@ -51,8 +51,8 @@ Public Class TagReader
     ''' validation until an address is set.
     ''' </summary>
     <Required(ErrorMessage:="Please enter an IP Address")> _
-    Public Property IPAddress As String = ""
-    Public Property RemotePort As Int32
+    Public Property IPAddress As String = "" Implements TComSettings.Sock.ISockSettings.IPAddress
+    Public Property RemotePort As Int32 Implements TComSettings.Sock.IClientSettings.RemotePort
     Protected _SocketType As TagSocketType = TagSocketType.ClientConnectSocket
     Protected _TranslateByteType As TranslateType = TranslateType.ASCII
     Private _Zone_Parent As Zone
@@ -94,7 +94,7 @@ Public Class TagReader
             _ZoneSequence_Parent = value
         End Set
     End Property
-    Public Overridable Property Name As String
+    Public Overridable Property Name As String Implements TComSettings.Common.ICommonSettings.Name
         Get
             Return _Name
         End Get

@@ -122,15 +122,18 @@ Public Class UserAvailUpdate
 
     End Function
 
-    Public Sub AppendToName(str As String)
+    Public Sub AppendToName(str As String) Implements NMApp.IDeviceHolder.AppendToName
         _ServiceDevices &= str
 
     End Sub
-    Public Sub ClearNames()
+    Public Sub SetDevicestring(str As String) Implements NMApp.IDeviceHolder.SetDevicestring
+        _Devices = str
+    End Sub
+    Public Sub ClearNames() Implements NMApp.IDeviceHolder.ClearNames
         _ServiceDevices = ""
     End Sub
 
-    Public Sub AddOtherDatatoDeviceNames()
+    Public Sub AddOtherDatatoDeviceNames() Implements NMApp.IDeviceHolder.AddOtherDatatoDeviceNames
         If _ServiceDevices = "" Then
             ' Only the four Working statuses qualify. The text is set only when no device names
             ' were appended and the user has a device address.

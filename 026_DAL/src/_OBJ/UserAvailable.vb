@@ -1,4 +1,4 @@
-Imports GPI = DORMERIX.Utils.Interop
+Imports GPI
 Imports ADebug
 Imports DebugSettings
 Imports SQLLib
@@ -1123,7 +1123,7 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
         Return pk
 
     End Function
-    Public Function GetDevicepk(devtype As DeviceTypes) As Integer
+    Public Function GetDevicepk(devtype As DeviceTypes) As Integer Implements NMApp.IDeviceHolder.GetDevicepk
         Dim posi As Integer
         Dim dev = _Devices.Split(",")
         posi = DeviceHelper.GetStringPos(devtype)
@@ -1140,7 +1140,7 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
     ''' Call after the AppendToName calls. The label is added only when no device names were
     ''' collected and the user has a device address.
     ''' </summary>
-    Public Sub AddOtherDatatoDeviceNames()
+    Public Sub AddOtherDatatoDeviceNames() Implements NMApp.IDeviceHolder.AddOtherDatatoDeviceNames
         If _ServiceDevices = "" Then
             If Nothing IsNot _NMUser_Parent Then
                 If _NMUser_Parent.DeviceAddress <> "" Then _ServiceDevices = "SMS Only"
@@ -1151,12 +1151,12 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
     End Sub
 #End Region
 
-    Public Sub AppendToName(str As String)
+    Public Sub AppendToName(str As String) Implements NMApp.IDeviceHolder.AppendToName
         _ServiceDevices &= str
 
 
     End Sub
-    Public Sub ClearNames()
+    Public Sub ClearNames() Implements NMApp.IDeviceHolder.ClearNames
         _ServiceDevices = ""
 
 

@@ -66,6 +66,15 @@ Public Class UserGroup
             _IconName = value
         End Set
     End Property
+    ''' <summary>Column IconName of the table; the same value as ImageName.</summary>
+    Public Property IconName As String
+        Get
+            Return _IconName
+        End Get
+        Set(value As String)
+            ImageName = value
+        End Set
+    End Property
 
     Property IsAttendantGroup As Boolean
     Protected _GroupName As String
@@ -78,6 +87,15 @@ Public Class UserGroup
         End Get
         Set(ByVal value As String)
             _GroupName = value
+        End Set
+    End Property
+    ''' <summary>Column GroupName of the table; the same value as DisplayName.</summary>
+    Public Property GroupName As String
+        Get
+            Return _GroupName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
     Protected _GroupType As Short
@@ -126,6 +144,6 @@ Public Class UserGroup
     ''' <summary>
     ''' Selection state starts unselected for each new instance.
     ''' </summary>
-    Property IsSelected As Boolean = False Implements IDisplayFieldObject.IsSelected
+    Property IsSelected As Boolean = False
 End Class
 End Namespace

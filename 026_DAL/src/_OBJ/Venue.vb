@@ -45,7 +45,7 @@ Namespace OBJ
 
     <Required(ErrorMessage:="Please enter a name"),
     MaxLength(100, ErrorMessage:="The length of the name is beyond the maximum of 100")>
-    Public Overridable Property DisplayName As String
+    Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
       Get
         Return _VenueName
       End Get
@@ -54,6 +54,15 @@ Namespace OBJ
         ' The change is raised under "VenueName", the stored field name in Prop, not under
         ' "DisplayName".
         OnValueChanged("VenueName")
+      End Set
+    End Property
+    ''' <summary>Column VenueName of the table; the same value as DisplayName.</summary>
+    Public Property VenueName As String
+      Get
+        Return _VenueName
+      End Get
+      Set(value As String)
+        DisplayName = value
       End Set
     End Property
 
@@ -81,7 +90,7 @@ Namespace OBJ
       End Get
     End Property
     Public Overridable Property Zone_List As List(Of Zone)
-    Public ReadOnly Property Description As String
+    Public ReadOnly Property Description As String Implements GPI.IDisplayFieldObject.Description
       Get
         Return NMApp.Settings.Venue
       End Get

@@ -1,4 +1,4 @@
-Imports ALTEVIA.Dates
+Imports GPI.Dates
 Imports ALTEVIA.TypeExt
 Imports System.ComponentModel.DataAnnotations
 Imports SQLLib
@@ -120,12 +120,21 @@ Public Class Walkthrough
 #Region "Public properties from DB"
     <Required(ErrorMessage:="Please give the walkthrough a name")> _
     <MaxLength(100, ErrorMessage:="Name cannot be longer than 100 characters")> _
-    Public Overridable Property DisplayName As String
+    Public Overridable Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
         Get
             Return _WalkName
         End Get
         Set(value As String)
             _WalkName = value
+        End Set
+    End Property
+    ''' <summary>Column WalkName of the table; the same value as DisplayName.</summary>
+    Public Property WalkName As String
+        Get
+            Return _WalkName
+        End Get
+        Set(value As String)
+            DisplayName = value
         End Set
     End Property
 
@@ -311,5 +320,7 @@ Public Class Walkthrough
         Return "Walkthrough " + dtnow.ToString("HH:mm")
     End Function
 
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 End Namespace

@@ -1,4 +1,4 @@
-Imports ALTEVIA.Dates
+Imports GPI.Dates
 Imports SQLLib
 Imports NMApp.Misc
 Imports System.ComponentModel.DataAnnotations

@@ -120,6 +120,15 @@ Namespace OBJ
         OnValueChanged("ZoneName")
       End Set
     End Property
+    ''' <summary>Column ZoneName of the table; the same value as DisplayName.</summary>
+    Public Property ZoneName As String
+      Get
+        Return _ZoneName
+      End Get
+      Set(value As String)
+        DisplayName = value
+      End Set
+    End Property
     Public ReadOnly Property Venue As String Implements Interfaces.IZoneParentOBJ.Venue
       Get
         If _Venue_Parent IsNot Nothing Then
@@ -189,7 +198,7 @@ Namespace OBJ
       End Get
     End Property
 
-    Public ReadOnly Property Description As String
+    Public ReadOnly Property Description As String Implements GPI.IDisplayFieldObject.Description
       Get
         Return NMApp.Settings.Zone
       End Get

@@ -67,12 +67,21 @@ Namespace OBJ
       End Set
     End Property
     Private _SequenceName As String
-    Public Property DisplayName As String
+    Public Property DisplayName As String Implements GPI.IDisplayFieldObject.DisplayName
       Get
         Return _SequenceName
       End Get
       Set(value As String)
         _SequenceName = value
+      End Set
+    End Property
+    ''' <summary>Column SequenceName of the table; the same value as DisplayName.</summary>
+    Public Property SequenceName As String
+      Get
+        Return _SequenceName
+      End Get
+      Set(value As String)
+        DisplayName = value
       End Set
     End Property
     Protected _Zone_Parent As Zone
@@ -136,7 +145,7 @@ Namespace OBJ
       End If
       Return False
     End Function
-    Public ReadOnly Property Description As String
+    Public ReadOnly Property Description As String Implements GPI.IDisplayFieldObject.Description
       Get
 
       End Get

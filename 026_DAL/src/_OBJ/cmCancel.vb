@@ -54,6 +54,15 @@ Public Class CMCancel
             _SName = value
         End Set
     End Property
+    ''' <summary>Column SName of the table; the same value as DisplayName.</summary>
+    Public Property SName As String
+        Get
+            Return _SName
+        End Get
+        Set(value As String)
+            DisplayName = value
+        End Set
+    End Property
 
     Private _CloseCallType As NMApp.Machines.CloseCallTypes = NMApp.Machines.CloseCallTypes.Cancellation
     Public Property CloseCallType As NMApp.Machines.CloseCallTypes
@@ -277,5 +286,7 @@ Public Class CMCancel
         MachineGroup = 3
     End Enum
 
+    Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent
+    End Sub
 End Class
 End Namespace

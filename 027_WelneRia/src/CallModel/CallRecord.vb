@@ -1,6 +1,6 @@
 Imports DAL.ArchOld.Objects.SqlDirect
 Imports SQLLib
-Imports ALTEVIA.Dates.Standard
+Imports GPI.Dates.Standard
 
 Namespace CallModel
 ''' <summary>

@@ -9,7 +9,7 @@ Imports SQLLib.Serv
 Imports DAL.OBJ
 Imports DAL.ArchOld.Objects.SqlDirect
 
-Imports ALTEVIA.Dates.Standard
+Imports GPI.Dates.Standard
 
 Namespace DevReportStuff
 

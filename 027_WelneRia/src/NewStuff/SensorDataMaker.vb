@@ -3,7 +3,7 @@ Imports DAL.ArchOld.Objects.SqlDirect
 Imports DevExpress.XtraCharts
 Imports DevExpress.XtraReports.UI
 Imports DevReportSettings
-Imports ALTEVIA.ReportDates
+Imports GPI.ReportDates
 Imports NMApp.Formatting
 
 Namespace NewStuff

@@ -6,5 +6,6 @@ Public Enum ResultType
     OK = 1
     Timeout = 2
     ZeroReadWrite = 3
+    TimedOut = Timeout
 End Enum
 End Namespace

@@ -114,6 +114,9 @@ Public MustInherit Class SimpleCommport
     Public Function OpenPort() As Boolean
 
         Try
+            _SerialPort.PortName = _settings.CPName
+            _SerialPort.BaudRate = _settings.BaudRate
+            _SerialPort.DataBits = _settings.DataBits
             _SerialPort.Parity = _settings.Parity
             _SerialPort.Handshake = _settings.Handshake
             _SerialPort.StopBits = _settings.StopBits

@@ -88,6 +88,12 @@ Namespace Database.DeserialObjects
 		Public group_id As Long?
 		Public category As String
 	End Class
+	''' <summary>
+	''' The camera that saw the visitor; camera_id is matched against FRCameras.Identifier.
+	''' </summary>
+	Public Class Camera
+		Property camera_id As Integer?
+	End Class
 	Public Class person
 		Property person_id As Long?
 		Property name As String

@@ -18,7 +18,7 @@ Friend MustInherit Class ListBuilder(Of t As {ISelectlogicObject, New})
         Return ""
     End Function
     Public Function GetObjects(ByRef serr As String, Optional whereobj As Object = Nothing) As List(Of t)
-        Dim cn = GetNewsqlconOpen()
+        Dim cn = ConnnectionService.GetNewsqlconOpen()
         Dim myComand As New SqlCommand()
 
         Dim sql = "SELECT " & Myobject.GetFields & " FROM [SelbeNor].[dbo].[" & Myobject.Tablename & "] "

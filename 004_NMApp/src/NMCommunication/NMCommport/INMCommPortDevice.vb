@@ -22,5 +22,6 @@ Namespace NMCommunication.NMCommport
     Public Enum MessageStatus
         Complete = 1
         NotComplete = 2
+        NotQuick = NotComplete
     End Enum
 End Namespace

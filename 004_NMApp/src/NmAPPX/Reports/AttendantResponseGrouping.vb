@@ -5,5 +5,7 @@ Namespace NmAPPX.Reports
     Public Enum AttendantResponseGrouping
         None = 0
         NotificationGroup = 1
+        NotGrouped = None
+        NotificationsIn1Group = NotificationGroup
     End Enum
 End Namespace

@@ -15,6 +15,7 @@ Namespace Product.Printing
         Member_ID = 8
         Member = 9
         Attendant = 10
+        None = 0
     End Enum
 
     Public Enum CmProperty
@@ -35,7 +36,8 @@ Namespace Product.Printing
 
         Printer = 0
         External_Socket = 1
-
+        None = Printer
+        FileOut = 2
     End Enum
 
     ''' <summary>
@@ -52,11 +54,24 @@ Namespace Product.Printing
         Unrecoverable_error = 17
         Draw_Open = 18
         Paper_Feeding = 19
+        OFFLINE = Printer_Off_Line
+        PAPEREND = Paper_End
+        PAPERNEAREND = Printer_Paper_Near_End
+        COVEROPEN = Printer_Cover_Open
+        AUTOCUTTERERROR = Auto_cutter_error
+        UNRECOVERABLEERROR = Unrecoverable_error
     End Enum
 
     Public Enum PrintTiming
         Immediate = 1
         On_Attendant_Found = 2
+        PrintImmediately = Immediate
+        Start = Immediate
+        AtOriginal = Immediate
+        Always = Immediate
+        Assignment = On_Attendant_Found
+        Alarm = 3
+        OnPayment = 4
     End Enum
 
 End Namespace

@@ -1,6 +1,6 @@
 Imports System.Diagnostics.Debug
 Imports System.Runtime.CompilerServices
-Imports ALTEVIA.Connections
+Imports GPI.Connections
 Imports Meldevel
 Imports SQLLib.ObjectBased.Serv
 Imports SQLLib.Serv
@@ -610,7 +610,7 @@ Namespace ObjectBased
 		Public Overrides Sub SetPropertyValue(bp As BuilderProp, obj As Object)
 			If _dr Is Nothing Then _dr = New DataRowEX
 
-			_dr(bp.Indx) = obj
+			_dr(bp.DrColumnName) = obj
 		End Sub
 
 		Public Overrides Function GetvalueFromProperty(ByVal prop As BuilderProp) As Object

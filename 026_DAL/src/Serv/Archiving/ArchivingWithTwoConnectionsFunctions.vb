@@ -244,19 +244,19 @@ Public Class ArchivingWithTwoConnectionsFunctions
         Return stemp
     End Function
     ''' <summary>
-    ''' Has no Provider key, unlike the OLE DB strings. It reads Registry.Inst rather than BS, and
+    ''' Has no Provider key, unlike the OLE DB strings. It reads a new ArchiveConnection rather than BS, and
     ''' adds User ID and Password only when they are not empty.
     ''' </summary>
     Public Function GetArchivingConStr() As String
-        Dim con As ArchiveConnection = Registry.Inst
+        Dim con As New ArchiveConnection
         Dim ret As String = ""
         ret = "Data Source=" & con.ServerName & ";Initial Catalog=" & con.Database
         ret = ret & ";Integrated Security=False"
         If con.User_Id.Length > 0 Then
             ret = ret & ";User ID=" & con.User_Id
         End If
-        If con.PasswordV8.Length > 0 Then
-            ret = ret & ";Password=" & con.PasswordV8
+        If con.Password.Length > 0 Then
+            ret = ret & ";Password=" & con.Password
         End If
         Return ret
     End Function

@@ -1,5 +1,5 @@
 Imports System.IO.Pipes
-Imports TComm.CR.Bytes
+Imports CR.Bytes
 Imports System.Threading
 Imports System.Security.Principal
 Imports TComSettings.Common

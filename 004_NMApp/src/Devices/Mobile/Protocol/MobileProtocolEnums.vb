@@ -36,11 +36,14 @@ Namespace Devices.Mobile.Protocol
         HeartBeatWithDevicePk = 2
         ClaimCM = 3
         MessageReply = 4
+        EscValue = 5
     End Enum
 
     Public Enum ClientAcceptReject
         Accept = 1
         Reject = 2
+        Yes = Accept
+        Message = 3
     End Enum
 
     Public Enum ClientCanReject

@@ -287,15 +287,14 @@ Namespace ArchOld.ArchivedData.Base
         End Function
 
         Public Function GetArchivingConStr() As String
-            ' NMApp.Registry.Inst must hold an ArchiveConnection, or the conversion throws.
-            Dim cReg As ArchiveConnection = NMApp.Registry.Inst
+            Dim cReg As New ArchiveConnection
             Dim sCon As String = ""
             sCon = "Data Source=" & cReg.ServerName & ";Initial Catalog=" & cReg.Database
             sCon &= ";Integrated Security=False"
 
             ' User ID and Password are added only when they are non-empty.
             If cReg.User_Id.Length > 0 Then sCon &= ";User ID=" & cReg.User_Id
-            If cReg.PasswordV8.Length > 0 Then sCon &= ";Password=" & cReg.PasswordV8
+            If cReg.Password.Length > 0 Then sCon &= ";Password=" & cReg.Password
 
             Return sCon
         End Function
