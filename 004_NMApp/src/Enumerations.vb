@@ -462,6 +462,8 @@ Public Enum EscalationType
     Same_Venue = 4
     Cancel_Call = 9
     Repeat_Call = Repeated_Call
+    repeatcall = Repeated_Call
+    zones = Same_Zone
     Standard = Same_Zone
     Notification = Same_Zone
     NotifyAttendant = Same_Zone

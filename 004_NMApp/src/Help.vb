@@ -130,6 +130,7 @@ Public Class MessageParts
         _ON = Dispatch
         SERVICE_ON = Dispatch
         emOn = Dispatch
+        Active = Dispatch
         Off = Complete
         _OFF = Complete
         ReturnFromAlarmOff = Complete

@@ -36,6 +36,7 @@ Namespace Notifications
         NETDPlayerApp = Other
         CashTraxWeb = CashTrax
         ClientApp = 3
+        NotificationMobile = 4
     End Enum
 
 End Namespace

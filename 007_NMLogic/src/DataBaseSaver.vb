@@ -316,7 +316,7 @@ Public Class DataBaseSaver
             End If
             DeleteCMR(cm)
         End Sub
-        Public Sub SaveEscalation(cm As CurrentMessage) Implements IUserSaver.SaveEscalation
+        Public Sub SaveEscalation(cm As CurrentMessage) Implements Interfaces.IMessageSaver.SaveEscalation
             CurrentMessage.DB.SaveObjectOneProperty(cm, cmprop.Escalation_Parent)
         End Sub
         Public Sub SaveBreakOverList(lstuaBreakEnd As List(Of UserAvailable)) Implements IUserSaver.SaveBreakOverList

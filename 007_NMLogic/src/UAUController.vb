@@ -3,7 +3,6 @@ Imports NMLogic.TimerManagment
 Imports NMApp
 Imports NMApp.Users
 Imports NMApp.BreakStatus
-Imports NMApp.DeviceTypes
 
 Public Class UAUController
     Private Shared _inst As UAUController
@@ -120,7 +119,7 @@ Public Class UAUController
         If uau IsNot Nothing Then
 
             uau.NMUser_Parent = nmu
-            uau.SetBreakStatusSave(BreakCancel)
+            uau.SetBreakStatusSave(BreakCancelled)
         Else
             serror = "Cannot find user update status"
         End If
@@ -169,7 +168,7 @@ Public Class UAUController
             If uau.ServiceDevice2_ID <> 0 AndAlso Not dictsd.ContainsKey(uau.ServiceDevice2_ID) Then
                 dictsd.Add(uau.ServiceDevice2_ID, uau)
             End If
-            Dim dectpk As Integer = uau.GetDevicepk(Dect)
+            Dim dectpk As Integer = uau.GetDevicepk(DeviceTypes.Dect)
             If dectpk <> 0 AndAlso Not dictsd.ContainsKey(dectpk) Then
                 dictsd.Add(dectpk, uau)
             End If

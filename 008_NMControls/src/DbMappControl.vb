@@ -88,9 +88,9 @@ Public Class DbMappControl
     End Class
 
     Private Class Decoder : Inherits DecoderBase
-        Private _tvb As MappingTVBuilder
+        Private _tvb As CalviLio.MappingFromDB.MappingTVBuilder
 
-        Public Sub New(ByVal tvb As MappingTVBuilder)
+        Public Sub New(ByVal tvb As CalviLio.MappingFromDB.MappingTVBuilder)
             MyBase.New(False)
             _tvb = tvb
 
@@ -123,7 +123,7 @@ Public Class DbMappControl
         Private WithEvents _cm As ContextMenuStrip
         Private WithEvents tvMapp As TreeView
         Private pt As Point
-        Private _tvBuilder As MappingTVBuilder
+        Private _tvBuilder As CalviLio.MappingFromDB.MappingTVBuilder
         Private CopyNode As TreeNode
         Private _parent As DbMappControl
 
@@ -134,7 +134,7 @@ Public Class DbMappControl
             ' item.
             Return _cm.Items(cma)
         End Function
-        Public Sub New(ByVal tv As TreeView, ByVal cm As ContextMenuStrip, ByVal tvBuilder As MappingTVBuilder, ByVal parent As DbMappControl)
+        Public Sub New(ByVal tv As TreeView, ByVal cm As ContextMenuStrip, ByVal tvBuilder As CalviLio.MappingFromDB.MappingTVBuilder, ByVal parent As DbMappControl)
             tvMapp = tv
             _cm = cm
             _tvBuilder = tvBuilder
@@ -268,7 +268,7 @@ Public Class DbMappControl
     End Class
 
     Private Shared CheckForSave As Boolean
-    Dim TvBuilder As MappingTVBuilder
+    Dim TvBuilder As CalviLio.MappingFromDB.MappingTVBuilder
     Private _decoder As Decoder
 
 
@@ -299,7 +299,7 @@ Public Class DbMappControl
         _isFilesource = False
         ' This flag is Shared, so it is reset and set across every instance of the control.
         CheckForSave = False
-        TvBuilder = New MappingTVBuilder(tvMapp, Me)
+        TvBuilder = New CalviLio.MappingFromDB.MappingTVBuilder(tvMapp, Me)
         _CmHandler = New CmHandler(tvMapp, ContextMenuStrip1, TvBuilder, Me)
         Dim eb As New editbuilder
         eb.SetService(OBJ.NMConnection.DB)

@@ -143,12 +143,12 @@ Public Class RepositoryItemLiveAverageCtl
         End Set
     End Property
 
-    Private _MainTitleFont As New Drawing.Font("Tahoma", 14.25, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-    Public Property MainTitleFont() As Drawing.Font Implements LiveAverageFuncs.IParent.MainTitleFont
+    Private _MainTitleFont As New System.Drawing.Font("Tahoma", 14.25, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+    Public Property MainTitleFont() As System.Drawing.Font Implements LiveAverageFuncs.IParent.MainTitleFont
         Get
             Return _MainTitleFont
         End Get
-        Set(ByVal value As Drawing.Font)
+        Set(ByVal value As System.Drawing.Font)
             _MainTitleFont = value
         End Set
     End Property
@@ -163,12 +163,12 @@ Public Class RepositoryItemLiveAverageCtl
         End Set
     End Property
 
-    Private _SubTextColor As Drawing.Color = Drawing.Color.FromArgb(255, 105, 155, 207)
-    Public Property SubTextColor() As Drawing.Color Implements LiveAverageFuncs.IParent.SubTextColor
+    Private _SubTextColor As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 105, 155, 207)
+    Public Property SubTextColor() As System.Drawing.Color Implements LiveAverageFuncs.IParent.SubTextColor
         Get
             Return _SubTextColor
         End Get
-        Set(ByVal value As Drawing.Color)
+        Set(ByVal value As System.Drawing.Color)
             _SubTextColor = value
         End Set
     End Property

@@ -293,6 +293,18 @@ Public Class TestReportFilter
         Friend WithEvents clb As CheckedListBoxControl
         Protected _dict As Dictionary(Of Integer, t)
 
+        ''' <summary>
+        ''' clb is already bound (by the designer) to the binding source holding lst; _dict keys
+        ''' each item by its PrimaryKey.
+        ''' </summary>
+        Public Sub New(ByVal clb As CheckedListBoxControl, ByVal lst As List(Of t))
+            Me.clb = clb
+            _dict = New Dictionary(Of Integer, t)
+            For Each item As t In lst
+                _dict.Add(CInt(item.PrimaryKey), item)
+            Next
+        End Sub
+
         Protected Overridable Sub clb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles clb.Click
             Dim ne As NotifyEvent = TryCast(clb.SelectedItem, NotifyEvent)
             If ne IsNot Nothing Then ne.afterclick = True

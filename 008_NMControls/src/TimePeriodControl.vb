@@ -19,7 +19,7 @@ Partial Public Class TimePeriodControl
             End Set
         End Property
 
-        Property Index() As Integer
+        Property Index() As Integer Implements Irect.Index
     End Class
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)

@@ -12,11 +12,11 @@ Public Class ConnectionStatus
     Public Shared Sub SetconStatus(ByVal barConStatus As BarStaticItem, ByVal RibbonStatusBar1 As RibbonStatusBar, ByVal _32_Flag_Red As Image, _32_Flag_Yellow As Image, _32_Flag_Green As Image)
 
         Select Case GarlaNoErrorHandler.Inst.ConStatus
-            Case Errors.ConnectionStatus.RED
+            Case Errors.ConnectionStatus.SQL_Service_Not_Running
                 barConStatus.Glyph = _32_Flag_Red
-            Case Errors.ConnectionStatus.YELLOW
+            Case Errors.ConnectionStatus.Connected_WithErrors
                 barConStatus.Glyph = _32_Flag_Yellow
-            Case Errors.ConnectionStatus.GREEN
+            Case Errors.ConnectionStatus.Connection_Ok
                 barConStatus.Glyph = _32_Flag_Green
             ' Any state other than the three known ones shows the green flag.
             Case Else
@@ -28,7 +28,7 @@ Public Class ConnectionStatus
 
         ' Only the yellow state appends the last error message. A caption longer than 210
         ' characters is cut to its first 209.
-        If (GarlaNoErrorHandler.Inst.ConStatus = Errors.ConnectionStatus.YELLOW) Then
+        If (GarlaNoErrorHandler.Inst.ConStatus = Errors.ConnectionStatus.Connected_WithErrors) Then
             s = s & " " & GarlaNoErrorHandler.Inst.LastErrorMessage
             If (s.Length > 210) Then
                 s = s.Substring(0, 209)

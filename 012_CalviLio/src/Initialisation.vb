@@ -1,6 +1,6 @@
 ''' <summary>
-''' Has no members, so it only adds an instantiable type to CalviLio.
+''' Has no members. Friend, so callers that import both CalviLio and NMLogic reach NMLogic.Initialisation.
 ''' </summary>
-Public Class Initialisation
+Friend Class Initialisation
 
 End Class

@@ -40,7 +40,7 @@ Public Class frmLogin
         End Get
     End Property
 
-    Public ReadOnly Property Form() As System.Windows.Forms.Form Implements UserStatControllerBase.ILoginForm.Form
+    Public ReadOnly Property Form() As System.Windows.Forms.Form Implements UserStatControllerBase.ILoginForm.Form, CodeEx.DelFuncs.IFormWithEXHandler.Form
         Get
             Return Me
         End Get

@@ -24,7 +24,7 @@ Public Class EditorBuilder
         ''' </summary>
         Friend Shared Function GetPropertyDatasourceType(ph As CodeEx.STypes.TDWrapper, col As DevExpress.XtraGrid.Columns.GridColumn) As Type
 
-            If ph.get_PD(col.FieldName).PropertyType Is GetType(String) Then
+            If ph.PD(col.FieldName).PropertyType Is GetType(String) Then
                 Dim cbp = CType(ph.GetAttribute(col.FieldName, "CheckComboProperty"), CheckComboProperty)
                 If Not cbp Is Nothing Then
                     Return cbp.sType
@@ -136,6 +136,24 @@ Public Class EditorBuilder
     Private _service As IGetAllerByName
     Private _gb As New RadioGroupBuilder
     Private _DictLB As New Dictionary(Of String, IListDataBuilder)
+
+    ''' <summary>
+    ''' A shared builder that new builders can start from.
+    ''' </summary>
+    Public Shared ReadOnly Property TheInstance As New EditorBuilder
+
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' Starts with the service and the lookup builders registered on template.
+    ''' </summary>
+    Public Sub New(template As EditorBuilder)
+        _service = template._service
+        For Each pair In template._DictLB
+            _DictLB(pair.Key) = pair.Value
+        Next
+    End Sub
     Private _lcgParent As DevExpress.XtraLayout.LayoutControlGroup
     Dim _ph As CodeEx.STypes.TDWrapper
     Public Sub SetService(service As IGetAllerByName)
@@ -230,7 +248,7 @@ Public Class EditorBuilder
         Dim ld As ListData
         For Each descol As DevExpress.XtraGrid.Columns.GridColumn In cv.Columns
             If Not descol.ColumnEdit Is Nothing Then
-                Dim pt = ph.get_PD(descol.FieldName).PropertyType
+                Dim pt = ph.PD(descol.FieldName).PropertyType
                 Dim rle = TryCast(descol.ColumnEdit, DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit)
                 If Not rle Is Nothing Then
                     If pt.IsEnum Then
@@ -317,7 +335,7 @@ Public Class EditorBuilder
                 Dim rle = TryCast(descol.ColumnEdit, DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit)
                 If Not rle Is Nothing Then
 
-                    Dim pt = ph.get_PD(descol.FieldName).PropertyType
+                    Dim pt = ph.PD(descol.FieldName).PropertyType
                     Dim ld = GetListData(descol.FieldName)
                     If ld Is Nothing Then
                         If pt.IsEnum Then
@@ -473,7 +491,7 @@ Public Class EditorBuilder
     Private Sub UpdateLE(Of t)(ph As CodeEx.STypes.TDWrapper, le As DevExpress.XtraEditors.LookUpEdit, boundfield As String)
         ' Bound fields that are not properties of t are skipped silently.
         If ph.Containsproperty(boundfield) Then
-            Dim pt = ph.get_PD(boundfield).PropertyType
+            Dim pt = ph.PD(boundfield).PropertyType
             Dim ld As ListData
             If pt.IsEnum Then
 
@@ -553,7 +571,7 @@ Public Class EditorBuilder
     ''' a message box is shown and Nothing is returned.
     ''' </summary>
     Protected Overridable Function GetLookUpEditList(Of t)(sproperty As String, ph As CodeEx.STypes.TDWrapper) As ListData
-        Dim pt As Type = ph.get_PD(sproperty).PropertyType
+        Dim pt As Type = ph.PD(sproperty).PropertyType
         Dim obj = Activator.CreateInstance(pt)
         Dim displayobj = TryCast(obj, IDisplayFieldObject)
         If Not displayobj Is Nothing Then
@@ -623,7 +641,7 @@ Public Class EditorBuilder
         Dim lD As ListData = Nothing
         If Not eb Is Nothing Then lD = eb.GetLookUpListNew(Of t)(col.FieldName, ph)
         If lD Is Nothing Then
-            Dim stype = ph.get_PD(col.FieldName).PropertyType
+            Dim stype = ph.PD(col.FieldName).PropertyType
             If GetType(IDisplayFieldObject).IsAssignableFrom(stype) Then
                 lD = New ListData
                 Dim displayobj = DirectCast(Activator.CreateInstance(stype), IDisplayFieldObject)

@@ -44,7 +44,7 @@ Public Class RadioGroupBuilder
     ''' </summary>
     Private Shared Sub BuildItems(Of t)(ByVal lst As List(Of CR.KV.KeyValueEnum(Of t)), ByVal rg As DevExpress.XtraEditors.RadioGroup)
         rg.Properties.Items.Clear()
-        For Each kv In lst
+        For Each kv As CR.KV.KeyValueEnum(Of t) In lst
             rg.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(kv.Key, kv.Value))
         Next
     End Sub

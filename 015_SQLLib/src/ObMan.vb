@@ -100,6 +100,13 @@ Public MustInherit Class SQlDirectObject
     End Function
 
     ''' <summary>
+    ''' The read that pairs with SetValue; the same as GetPropertyValue.
+    ''' </summary>
+    Protected Function GetValue(Optional defaultval As Object = Nothing, <System.Runtime.CompilerServices.CallerMemberName> Optional sprop As String = Nothing) As Object
+        Return GetPropertyValue(defaultval, sprop)
+    End Function
+
+    ''' <summary>
     ''' In dictionary mode a new name is added and an existing one overwritten.
     ''' </summary>
     Public Sub SetValue(value As Object, <System.Runtime.CompilerServices.CallerMemberName> Optional sprop As String = Nothing)

@@ -35,7 +35,7 @@ Public Class DevStartEndDates
     ''' <summary>
     ''' Sets the most recent scheduled start at or before dtcurrent, and an end one interval later.
     ''' </summary>
-    Public Sub Initfrom(rdns As IReportDataNoStartDate, dtcurrent As Date)
+    Public Sub Initfrom(rdns As IReportDataNoStartDate, dtcurrent As Date) Implements IStartEndTimes.Initfrom
         Dim dt3 = rdns
 
         With New RSECurrent(rdns, dtcurrent)
@@ -93,9 +93,33 @@ Public Class DevStartEndDates
         ReportEnd = dt.Date + ReportEnd.TimeOfDay
     End Sub
 
-    Public ReadOnly Property TimePeriod As TimeSpan
+    Public ReadOnly Property TimePeriod As TimeSpan Implements IStartEndTimes.TimePeriod
         Get
             Return ReportEnd - ReportStart
+        End Get
+    End Property
+
+    ' The base class holds these three, and VB needs its own members to name the interface.
+    Private Sub AdvanceDatesByPeriodI(interval As DateInterval) Implements IStartEndTimes.AdvanceDatesByPeriod
+        AdvanceDatesByPeriod(interval)
+    End Sub
+
+    Private ReadOnly Property GetEasySortFileNameI As String Implements IStartEndTimes.GetEasySortFileName
+        Get
+            Return GetEasySortFileName
+        End Get
+    End Property
+
+    Private Function GetDateStringI() As String Implements IStartEndTimes.GetDateString
+        Return GetDateString()
+    End Function
+
+    ''' <summary>
+    ''' One more period past the end.
+    ''' </summary>
+    Public ReadOnly Property NextTime As Date Implements IStartEndTimes.NextTime
+        Get
+            Return ReportEnd + TimePeriod
         End Get
     End Property
 

@@ -353,6 +353,11 @@ Public MustInherit Class ReportMaker(Of t As XtraReport)
 
 
     Public MustOverride Sub Init()
+
+    ''' <summary>
+    ''' The report's name: header, mail subject and attachment file names.
+    ''' </summary>
+    Protected MustOverride Function GetReportname() As String
     Protected MustOverride Function GetNewRptInfo() As IReportInfo(Of t)
 
     ''' <summary>

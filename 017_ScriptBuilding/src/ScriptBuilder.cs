@@ -54,10 +54,9 @@ namespace ScriptBuilding
 		protected override void AddAssemblies()
 		{
 			base.AddAssemblies();
-			// An empty root namespace imports the assembly name itself; NMServiceFuncs is imported
-			// as ServiceFuncs.
+			// An empty root namespace imports the assembly name itself.
 			AddAssembly("NMApp", "");
-			AddAssembly("NMServiceFuncs", "ServiceFuncs");
+			AddAssembly("ServiceFuncs", "");
 			AddAssembly("MsgDecoding", "");
 		}
 

@@ -167,7 +167,6 @@ namespace ScriptBuilding
         {
 
 
-            Microsoft.VisualBasic.VBCodeProvider oVBProvider = new Microsoft.VisualBasic.VBCodeProvider();
             CompilerParameters oParams = new CompilerParameters();
             oParams.CompilerOptions = "/t:library";
             oParams.GenerateInMemory = true;
@@ -198,7 +197,7 @@ namespace ScriptBuilding
             {
                 // Compile the code and return the results
 
-                oCompiled = oVBProvider.CompileAssemblyFromSource(oParams, sb.ToString());
+                oCompiled = CompileAssemblyFromSource(oParams, sb.ToString());
 
                 // On compile errors the results are still returned with serr set, so callers must
                 // check Errors, not just null.
@@ -225,6 +224,37 @@ namespace ScriptBuilding
 
 
 
+
+        /// <summary>
+        /// VBCodeProvider.CompileAssemblyFromSource through Roslyn (Mono has no VB compiler behind VBCodeProvider):
+        /// a reference missing under the application path is taken from the framework folder, as vbc's own
+        /// defaults are, and left out when neither holds it (its Imports line then only warns).
+        /// </summary>
+        private static CompilerResults CompileAssemblyFromSource(CompilerParameters oParams, string source)
+        {
+            string fwdir = System.Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory();
+            var refs = new List<Microsoft.CodeAnalysis.MetadataReference>();
+            foreach (string r in oParams.ReferencedAssemblies.Cast<string>().Prepend("mscorlib.dll"))
+            {
+                string fn = File.Exists(r) ? r : Directory.EnumerateFiles(fwdir).FirstOrDefault(f => string.Equals(Path.GetFileName(f), Path.GetFileName(r), StringComparison.OrdinalIgnoreCase));
+                if (fn != null) refs.Add(Microsoft.CodeAnalysis.MetadataReference.CreateFromFile(fn));
+            }
+            var comp = Microsoft.CodeAnalysis.VisualBasic.VisualBasicCompilation.Create("SWScript" + Guid.NewGuid().ToString("N"),
+                new[] { Microsoft.CodeAnalysis.VisualBasic.VisualBasicSyntaxTree.ParseText(source) }, refs,
+                new Microsoft.CodeAnalysis.VisualBasic.VisualBasicCompilationOptions(Microsoft.CodeAnalysis.OutputKind.DynamicallyLinkedLibrary));
+            CompilerResults results = new CompilerResults(oParams.TempFiles);
+            using (MemoryStream ms = new MemoryStream())
+            {
+                var emit = comp.Emit(ms);
+                foreach (var d in emit.Diagnostics.Where(d => d.Severity == Microsoft.CodeAnalysis.DiagnosticSeverity.Error))
+                {
+                    var pos = d.Location.GetLineSpan().StartLinePosition;
+                    results.Errors.Add(new CompilerError("", pos.Line + 1, pos.Character + 1, d.Id, d.GetMessage()));
+                }
+                if (emit.Success) results.CompiledAssembly = System.Reflection.Assembly.Load(ms.ToArray());
+            }
+            return results;
+        }
 
         /// <summary>
         /// Recompiles the script on every call; nothing is cached between runs.
@@ -303,7 +333,7 @@ namespace ScriptBuilding
             _ShouldMap = false;
             // ShouldMap becomes true only when at least one script row exists; the code is the
             // rows joined with "\r\n".
-            _lstMsg = DAL.OBJ.MsgScript.DB.Getall();
+            _lstMsg = DAL.OBJ.MsgScript.DB.GetAll();
             int i = 0;
             foreach(DAL.OBJ.MsgScript m in _lstMsg)
             {

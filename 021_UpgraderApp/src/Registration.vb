@@ -47,7 +47,7 @@ Public Class Registration
     'license exists in the database but has not yet been activated
     OffLineTooLog = 7
     Expired = 8
-    ' The names the registration client (PelroLia.RegService) and the back office use.
+    ' The names the registration client (PelroLia.RegService) uses.
     None = NeverRegistered
     NotFound = NeverRegistered
     GracePeriod = InGracePeriod
@@ -57,6 +57,14 @@ Public Class Registration
     Failed = 9
     Revoked = 10
     Invalid = 11
+    ' The names the back office's status icon (SelbeNor frmMain) uses.
+    OK = Registered
+    WILLEXPIRE = InGracePeriod
+    NOAPPPROVED = NeverRegistered
+    CLIENTADVISOR = DecryptionError
+    DEADLINEHAVEPASSED = OffLineTooLog
+    CANTREACHSERVER = Failed
+    NOCONNECTION = NotSet
   End Enum
 
   ''' <summary>

@@ -24,6 +24,7 @@ Module StringExtension
         Return lst
     End Function
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Function ContainsShort(ByVal mystr As String, ByVal ival As Short) As Boolean
         Dim parts As String() = mystr.Split(","c)
         Dim lst As New List(Of Short)

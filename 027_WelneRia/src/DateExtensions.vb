@@ -1,4 +1,5 @@
 Module DateExtensions
+    <System.Runtime.CompilerServices.Extension()>
     Function StartOfWeek(ByVal aDate As Date, ByVal StartW As DayOfWeek) As Date
         Dim aWeekday As Integer = CInt(aDate.DayOfWeek) - CInt(StartW)
         ' Wraps days before StartW into the same week: Sunday with a Monday start gives 0 - 1 =
@@ -6,6 +7,7 @@ Module DateExtensions
         If (aWeekday < 0) Then aWeekday += 7
         Return aDate.AddDays(-1 * aWeekday).Date()
     End Function
+    <System.Runtime.CompilerServices.Extension()>
     Function EndOfWeek(ByVal aDate As Date, ByVal StartW As DayOfWeek) As Date
         Dim aWeekday As Integer = CInt(aDate.DayOfWeek) - CInt(StartW)
         If (aWeekday < 0) Then aWeekday += 7

@@ -18,6 +18,11 @@ Public Class ReportBuilder
 			End Get
 		End Property
 
+		Public ReadOnly Property ReportType As ReportTypes Implements IDataRestriction.ReportType
+			Get
+				Return ReportTypes.Ignored
+			End Get
+		End Property
 		Public ReadOnly Property OnlyManualRemove() As Boolean Implements IDataRestriction.OnlyManualRemove
 			Get
 				Return False

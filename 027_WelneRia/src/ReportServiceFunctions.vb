@@ -69,12 +69,12 @@ Public Class ReportServiceFunctions
             DAL.OBJ.ReportInfo.DB.SaveObjectOneProperty(ri.RI, DAL.OBJ.ReportInfo.Prop.LastReportDate)
         Next
     End Sub
-    Public Sub InitFunctions()
+    Public Sub InitFunctions() Implements SQLLib.Serv.Init.IWinServFunctions.InitFunctions
 
         Logging.ReportLog.Info("Loading scheduled reports",
             "Reloading the scheduled-report list from the database (happens at startup and every " _
             & RefreshMinutes.ToString() & " minutes).",
-            "Email", "Scheduled")
+            {"Email", "Scheduled"})
 
         ' The list is rebuilt from the database on each load. Period state held in the previous
         ' IReportInfo objects is discarded and set up again by GetRIRInit.
@@ -116,10 +116,10 @@ Public Class ReportServiceFunctions
             & If(notHandledCount > 0, " (" & notHandledCount.ToString() & " not handled)", ""),
             "Active schedules:" & vbCrLf & listLog.ToString() _
             & If(notHandledCount > 0, vbCrLf & "NOT HANDLED (no builder for this report type - these will never send):" & vbCrLf & listNotHandled.ToString(), ""),
-            "Email", "Scheduled")
+            {"Email", "Scheduled"})
         If notHandledCount > 0 Then
             Logging.ReportLog.Warn(notHandledCount.ToString() & " scheduled report(s) have no handler and will never send",
-                listNotHandled.ToString(), "Email", "Scheduled")
+                listNotHandled.ToString(), {"Email", "Scheduled"})
         End If
 
 
@@ -135,7 +135,7 @@ Public Class ReportServiceFunctions
         Return True
     End Function
 
-    Public Sub StartupComplete() Implements SQLLib.Serv.Init.IWinServFunctions.StartpComplete
+    Public Sub StartupComplete() Implements SQLLib.Serv.Init.IWinServFunctions.StartupComplete
 
     End Sub
     Protected Overrides Sub OnStop()
@@ -320,7 +320,7 @@ Public Class ReportServiceFunctions
 
     End Function
 
-    Public Overrides Sub StopMe()
+    Public Overrides Sub StopMe() Implements SQLLib.Serv.Init.IWinServFunctions.StopMe
         MyBase.StopMe()
 
     End Sub
@@ -383,7 +383,7 @@ Public Class ReportServiceFunctions
                     rimaker.ReportMakerBase.SetCurrentWeeklyScheduledDates(lastrepdt, ri.DayOfWeek, ri.TimeofDay.TimeOfDay)
                 End If
 
-                If dtnow > rimaker.ReportMaker.ReportPeriods.ReportEnd Then
+                If dtnow > rimaker.ReportMakerBase.ReportPeriods.ReportEnd Then
 
                     Dim serr As String = ""
                     rimaker.ReportMaker.BuildEmailSend(rimaker.Rir.GetEmailusrs, EmailReportLogic.Messaging.NMEmailBuilder.Inst, serr)
@@ -711,7 +711,7 @@ Public Class ReportServiceFunctions
             If _parent.BSENDEMAIL Then
                 _parent.Writer?.DebugWrite(" sending email " & rir.RI.ReportName & " " & rir.SE.GetDateString)
                 WelneRia.Logging.ReportLog.Verbose("Handing report to the SMTP sender: " & WelneRia.Logging.ReportLog.Describe(rir.RI),
-                    "Attachments prepared: " & If(attachments Is Nothing, 0, attachments.Count).ToString(), "Email", "Scheduled")
+                    "Attachments prepared: " & If(attachments Is Nothing, 0, attachments.Count).ToString(), {"Email", "Scheduled"})
                 sent2 = DirectCast(EmailReportLogic.Messaging.NMEmailBuilder.Inst, DORMERIX.Email.EmailCreator).SendEmail(mess, serr)
                 If sent2 Then _parent.Writer?.DebugWrite("Message sent")
                 LogScheduledEmail(rir, sent2, serr)

@@ -29,6 +29,48 @@ Partial Class frmPrintPreview
         _rir = rir
     End Sub
 
+    ''' <summary>
+    ''' Shows the report of a report maker, building it first. Save CSV and e-mail then go through
+    ''' the maker.
+    ''' </summary>
+    Public Sub New(rMaker As DevReports.IReportmaker)
+        InitializeMyComponent()
+        _rMaker = rMaker
+        rMaker.BuildReport()
+        _printableObject = rMaker.RPT
+        DocumentViewer1.DocumentSource = rMaker.RPT
+    End Sub
+
+    ''' <summary>
+    ''' The maker's CSV attachment name, or "" when it makes no CSV.
+    ''' </summary>
+    Private Function GetDevReportcsvFileName() As String
+        Dim crea As GPI.Email.IAttachmentCreator = CType(_rMaker, Object).GetCSVAttachmentCreator()
+        If crea Is Nothing Then Return ""
+        Return crea.Name
+    End Function
+
+    Private Sub WriteCSVFile(fname As String)
+        If _rMaker IsNot Nothing Then
+            Dim crea As GPI.Email.IAttachmentCreator = CType(_rMaker, Object).GetCSVAttachmentCreator()
+            Using att = crea.CreateAttachment(), fs = IO.File.Create(fname)
+                att.ContentStream.CopyTo(fs)
+            End Using
+        Else
+            IO.File.WriteAllText(fname, _csvb.GetCSVString())
+        End If
+    End Sub
+
+    Private Sub SendDevreport(usr As DAL.OBJ.NMUser)
+        Dim serr As String = ""
+        _rMaker.BuildEmailSend(usr, EmailReportLogic.Messaging.NMEmailBuilder.Inst, serr)
+        If serr = "" Then
+            MsgBox("message sent")
+        Else
+            MsgBox(serr)
+        End If
+    End Sub
+
     Private Sub frmPrintPreview_Load(sender As Object, e As EventArgs) Handles Me.Load
         AddEmailButtons()
     End Sub

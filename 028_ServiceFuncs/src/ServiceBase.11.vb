@@ -696,37 +696,7 @@ Partial Public Class ServiceBase
       DF.DebugWrite("Walkthrough '" & rs.Definition.WalkName & "' completed all " & rs.Steps.Count.ToString() & " steps")
     End Sub
 
-    ''' <summary> The state of a live run. </summary>
-    Private Class RunState
-      ''' <summary> The definition being run. </summary>
-      Public Definition As Walkthrough
-      ''' <summary> The steps of the definition in order. </summary>
-      Public Steps As List(Of WalkthroughStep)
-      ''' <summary> The record the outcome of the run is recorded in. </summary>
-      Public Run As WalkthroughRun
-      ''' <summary>
-      ''' This is the zero-based index of the step currently raised or last closed.
-      ''' </summary>
-      Public Index As Integer
-      ''' <summary>
-      ''' This is Nothing between a step's close and the raise of the next step.
-      ''' </summary>
-      Public LiveCm As CurrentMessage
-      Public LiveRunStep As WalkthroughRunStep
-      Public RaisedAt As Date
-      Public OwnerUa As UserAvailable
-      Public OwnerConfirmed As Boolean
-      ''' <summary>
-      ''' When set, the close of the live call is recorded as missed, with ForcedReason as the
-      ''' abandon reason.
-      ''' </summary>
-      Public ForcedMiss As Boolean
-      Public ForcedReason As String
-      ''' <summary>
-      ''' ObserveClose sets this and AdvanceWaitingRuns clears it before raising Index + 1.
-      ''' </summary>
-      Public NeedsNextStep As Boolean
-    End Class
+    ' RunState: ServiceBase.12.vb.
 
   End Class
 #End Region 'Class WalkthroughHandler

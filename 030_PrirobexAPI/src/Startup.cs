@@ -52,9 +52,7 @@ namespace Prirobex.API
             services.AddScoped<IEvent, EventProvider>();
             services.AddScoped<ICall, CallProvider>();
             services.AddScoped<IComplianceMember, ComplianceMemberProvider>();
-#if COMPAPI
             services.AddScoped<IFacialRecognition, FacialRecognitionProvider>();
-#endif
 
             services.AddSwaggerGen();
 

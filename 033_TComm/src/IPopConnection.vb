@@ -10,5 +10,6 @@ Public Interface IPopConnection
     Property Name As String
     Property TimeoutMS As Integer
     Property IgnoreInvalidCertificate As Boolean
+    ReadOnly Property IsValid As Boolean
 
 End Interface

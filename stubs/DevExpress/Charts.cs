@@ -95,7 +95,7 @@ namespace DevExpress.XtraCharts
         public int MinorCount { get; set; } = 2;
         public DefaultBoolean Visibility { get; set; }
         public bool Visible { get; set; } = true;
-        public string[] VisibleInPanesSerializable { get; set; }
+        public string VisibleInPanesSerializable { get; set; }
         public GridLines GridLines { get; } = new GridLines();
     }
     public class GridLines { public bool Visible { get; set; } public bool MinorVisible { get; set; } }

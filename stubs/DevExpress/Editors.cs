@@ -73,6 +73,7 @@ namespace DevExpress.XtraEditors
             c.Click += (s, e) => OnClick(e);
             c.DoubleClick += (s, e) => OnDoubleClick(e);
             c.MouseDown += (s, e) => OnMouseDown(e);
+            c.MouseUp += (s, e) => OnMouseUp(e);
             c.Validated += (s, e) => { foreach (Binding b in DataBindings) if (b.PropertyName == "EditValue" && b.DataSourceUpdateMode == DataSourceUpdateMode.OnValidation) b.WriteValue(); };
         }
 
@@ -93,7 +94,16 @@ namespace DevExpress.XtraEditors
             }
         }
 
-        internal void RaisePropertiesChanged() => OnPropertiesChanged();
+        /// <summary>Edits with the given settings (an in-place editor of a bar item or grid column).</summary>
+        internal void UseProperties(RepositoryItem item)
+        {
+            if (!CreateProperties().GetType().IsInstanceOfType(item)) { Properties.Assign(item); return; }
+            properties = item;
+            EventHandler h = (s, e) => OnPropertiesChanged();
+            item.PropertiesChanged += h;
+            Disposed += (s, e) => item.PropertiesChanged -= h;
+            OnPropertiesChanged();
+        }
         protected virtual void OnPropertiesChanged()
         {
             if (inner is TextBoxBase tb) tb.ReadOnly = Properties.ReadOnly;
@@ -166,6 +176,8 @@ namespace DevExpress.XtraEditors
         protected virtual void OnClosePopup() { }
         public string ErrorText { get; set; }
         protected override void OnEnabledChanged(EventArgs e) { base.OnEnabledChanged(e); }
+        protected override void OnMouseUp(MouseEventArgs e) { base.OnMouseUp(e); Properties.RaiseMouseUp(this, e); }
+        public event InvalidValueExceptionEventHandler InvalidValue;
         protected override void OnPaint(PaintEventArgs e)
         {
             base.OnPaint(e);
@@ -663,8 +675,10 @@ namespace DevExpress.XtraEditors
         public ListBox.ObjectCollection Items => list.Items;
         public int SelectedIndex { get => list.SelectedIndex; set => list.SelectedIndex = value; }
         public object SelectedItem { get => list.SelectedItem; set => list.SelectedItem = value; }
-        public SelectionMode SelectionMode { get => list.SelectionMode; set => list.SelectionMode = value; }
-        public bool MultiColumn { get => list.MultiColumn; set => list.MultiColumn = value; }
+        SelectionMode selectionMode = SelectionMode.One; bool multiColumn;
+        /// <summary>Kept; a checked list shows single selection and one column (WinForms CheckedListBox limits).</summary>
+        public SelectionMode SelectionMode { get => selectionMode; set { selectionMode = value; if (!(list is CheckedListBox) || value == SelectionMode.One || value == SelectionMode.None) list.SelectionMode = value; } }
+        public bool MultiColumn { get => multiColumn; set { multiColumn = value; if (!(list is CheckedListBox)) list.MultiColumn = value; } }
         public int ItemCount => list.Items.Count;
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public event EventHandler SelectedIndexChanged;

@@ -40,7 +40,7 @@ namespace DevExpress.XtraGauges.Core.Drawing
         }
         public override Color Color => color;
     }
-    public class StyleShader { public StyleShader() { } public string StyleColor1 { get; set; } public string StyleColor2 { get; set; } }
+    public class StyleShader : BaseShader { public StyleShader() { } public StyleShader(string colorsSpec) { ColorsSpec = colorsSpec; } public string ColorsSpec { get; } }
     public class BaseShader { }
     public class TextSpec { public Font Font { get; set; } public BrushObject TextBrush { get; set; } }
 }

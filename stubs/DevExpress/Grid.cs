@@ -468,7 +468,7 @@ namespace DevExpress.XtraGrid.Views.Base
             Dgv.MultiSelect = OptionsSelection.MultiSelect;
             Dgv.AutoSizeColumnsMode = OptionsView.ColumnAutoWidth ? DataGridViewAutoSizeColumnsMode.Fill : DataGridViewAutoSizeColumnsMode.None;
             Dgv.AllowUserToOrderColumns = OptionsCustomization.AllowColumnMoving;
-            Dgv.RowTemplate.Height = RowHeight > 0 ? RowHeight : Dgv.RowTemplate.Height;
+            Dgv.RowTemplate.Height = RowHeight > 2 ? RowHeight : Dgv.RowTemplate.Height;
         }
         int rowHeight = -1;
         public int RowHeight { get => rowHeight; set { rowHeight = value; ApplyOptions(); } }
@@ -553,9 +553,7 @@ namespace DevExpress.XtraGrid.Views.Base
             var value = GetRowCellValue(rowHandle, c);
             if (c.ColumnEdit != null)
             {
-                var ed = c.ColumnEdit.CreateEditor();
-                ed.EditValue = value;
-                c.ColumnEdit.RaiseEditValueChanged(ed, EventArgs.Empty);
+                using (var ed = c.ColumnEdit.CreateEditor()) ed.EditValue = value;
             }
             var e = new CellValueChangedEventArgs(rowHandle, c, value);
             CellValueChanging?.Invoke(this, e);

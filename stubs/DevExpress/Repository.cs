@@ -80,6 +80,7 @@ namespace DevExpress.XtraEditors.Controls
         public LookUpColumnInfo(string fieldName, string caption) { FieldName = fieldName; Caption = caption; }
         public LookUpColumnInfo(string fieldName, int width) { FieldName = fieldName; Caption = fieldName; Width = width; }
         public LookUpColumnInfo(string fieldName, string caption, int width) : this(fieldName, caption) { Width = width; }
+        public LookUpColumnInfo(string fieldName, int width, string caption) : this(fieldName, caption) { Width = width; }
         public LookUpColumnInfo(string fieldName, string caption, int width, FormatType formatType, string formatString, bool visible, HorzAlignment alignment)
             : this(fieldName, caption, width) { FormatType = formatType; FormatString = formatString; Visible = visible; Alignment = alignment; }
         public LookUpColumnInfo(string fieldName, string caption, int width, FormatType formatType, string formatString, bool visible, HorzAlignment alignment, Data.ColumnSortOrder sortOrder)
@@ -117,7 +118,9 @@ namespace DevExpress.XtraEditors.Controls
 
     public class ImageComboBoxItemCollection : List<ImageComboBoxItem>
     {
-        public void AddRange(ImageComboBoxItem[] items) => base.AddRange(items);
+        internal Action changed;
+        public void AddRange(ImageComboBoxItem[] items) { base.AddRange(items); changed?.Invoke(); }
+        public new void Add(ImageComboBoxItem item) { base.Add(item); changed?.Invoke(); }
         public ImageComboBoxItem GetItem(object value) => this.FirstOrDefault(i => ListHelper.SameValue(i.Value, value));
     }
 
@@ -326,8 +329,9 @@ namespace DevExpress.XtraEditors.Repository
         public virtual BaseEdit CreateEditor()
         {
             var info = EditorRegistrationInfo.Default.Editors[EditorTypeName];
-            var ed = info?.EditorType != null ? (BaseEdit)Activator.CreateInstance(info.EditorType) : new TextEdit();
-            ed.Properties.Assign(this);
+            var type = info?.EditorType ?? typeof(BaseEdit).Assembly.GetType("DevExpress.XtraEditors." + EditorTypeName) ?? typeof(TextEdit);
+            var ed = (BaseEdit)Activator.CreateInstance(type);
+            ed.UseProperties(this);
             return ed;
         }
 
@@ -336,6 +340,8 @@ namespace DevExpress.XtraEditors.Repository
         public event CustomDisplayTextEventHandler CustomDisplayText;
         public event InvalidValueExceptionEventHandler InvalidValue;
         public event EventHandler Validating;
+        public event MouseEventHandler MouseUp;
+        internal void RaiseMouseUp(object sender, MouseEventArgs e) => MouseUp?.Invoke(sender, e);
         public event KeyEventHandler KeyDown;
         public event EventHandler Click;
         public event EventHandler Enter;
@@ -494,6 +500,7 @@ namespace DevExpress.XtraEditors.Repository
 
     public class RepositoryItemImageComboBox : RepositoryItemComboBox
     {
+        public RepositoryItemImageComboBox() { Items.changed = Changed; }
         public new ImageComboBoxItemCollection Items { get; } = new ImageComboBoxItemCollection();
         public object SmallImages { get; set; }
         public object LargeImages { get; set; }

@@ -172,6 +172,7 @@ namespace DevExpress.XtraBars.Ribbon
                         if (l.BeginGroup) panel.Items.Add(new ToolStripSeparator());
                         var t = l.Item.CreateToolStripItem(l, false);
                         if (Object.Equals(g.Tag, "AlignRight")) t.Alignment = ToolStripItemAlignment.Right;
+                        if (ToolTipController != null) t.ToolTipText = ToolTipController.Allow(t.ToolTipText);
                         panel.Items.Add(t);
                     }
                 }

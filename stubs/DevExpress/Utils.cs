@@ -88,14 +88,23 @@ namespace DevExpress.Utils
         readonly List<string> keys = new List<string>();
         public int Count => list.Count;
         public Image this[int index] => index >= 0 && index < list.Count ? list[index] : null;
-        public Image this[string key] { get { int i = keys.IndexOf(key); return i < 0 ? null : list[i]; } }
+        public Image this[string key] { get { int i = keys.IndexOf(key); return i < 0 || i >= list.Count ? null : list[i]; } }
         public List<string> Keys => keys;
-        public List<Image> InnerImages => list;
+        /// <summary>One entry per image: the image and its key name, which a caller may set.</summary>
+        public List<ImageInfo> InnerImages { get { var r = new List<ImageInfo>(); for (int i = 0; i < list.Count; i++) r.Add(new ImageInfo(this, i)); return r; } }
         public int Add(Image image) { list.Add(image); keys.Add(""); return list.Count - 1; }
         public int Add(Image image, string key) { list.Add(image); keys.Add(key ?? ""); return list.Count - 1; }
         public void SetKeyName(int index, string name) { while (keys.Count <= index) keys.Add(""); keys[index] = name; }
         public void Clear() { list.Clear(); keys.Clear(); }
         public IEnumerator GetEnumerator() => list.GetEnumerator();
+    }
+
+    public class ImageInfo
+    {
+        readonly Images owner; readonly int index;
+        internal ImageInfo(Images owner, int index) { this.owner = owner; this.index = index; }
+        public Image Image => owner[index];
+        public string Name { get => owner.Keys[index]; set => owner.SetKeyName(index, value); }
     }
 
     /// <summary>A list of images with keys.</summary>
@@ -123,7 +132,17 @@ namespace DevExpress.Utils
         readonly ToolTip tip = new ToolTip();
         public ToolTipController() { }
         public ToolTipController(IContainer container) { container?.Add(this); }
+        public event ToolTipControllerBeforeShowEventHandler BeforeShow;
+        /// <summary>Asks BeforeShow whether a tool tip may show; returns the text to show, or null.</summary>
+        internal string Allow(string text)
+        {
+            var e = new ToolTipControllerShowEventArgs { ToolTip = text };
+            BeforeShow?.Invoke(this, e);
+            return e.Show ? e.ToolTip : null;
+        }
     }
+
+    public delegate void ToolTipControllerBeforeShowEventHandler(object sender, ToolTipControllerShowEventArgs e);
 
     public struct PointFloat
     {

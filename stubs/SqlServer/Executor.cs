@@ -21,20 +21,21 @@ sealed class Executor : IDisposable
     SqliteConnection _conn;
     Catalog _cat;
     public string Database;
-    public Action<string, string> DatabaseChanged;
     TdsWriter W;
     int _procDepth, _tranCount;
     long _tranId, _rowcount;
-    bool _nocount;
+    bool _nocount, _fmtonly;
     string _lastError; int _lastErrorNumber;
     readonly HashSet<string> _attached = new(StringComparer.OrdinalIgnoreCase);
     bool _wroteDone;
+    readonly string _loginDb;
 
     public Executor(Settings set, string db)
     {
         _set = set;
         _rw = new Rewriter(this);
         Open(db);
+        _loginDb = Database;
     }
 
     public void Dispose() { _conn?.Dispose(); _conn = null; }
@@ -198,7 +199,8 @@ sealed class Executor : IDisposable
     public void ResetConnection()
     {
         RollbackTran();
-        _nocount = false;
+        _nocount = _fmtonly = false;
+        if (Database != _loginDb) Open(_loginDb);  // a pooled connection starts again in its login database
     }
 
     // ---------------- statements ----------------
@@ -255,6 +257,7 @@ sealed class Executor : IDisposable
                 break;
             case SetOptionStmt so:
                 if (so.Toks.Count >= 3 && so.Toks[1].Is("NOCOUNT")) _nocount = so.Toks[2].Is("ON");
+                if (so.Toks.Count >= 3 && so.Toks[1].Is("FMTONLY")) _fmtonly = so.Toks[2].Is("ON");
                 break;
             case ReturnStmt r:
                 sc.ReturnValue = r.Expr == null ? 0L : Eval(r.Expr, sc);
@@ -448,12 +451,16 @@ sealed class Executor : IDisposable
 
     void Send(List<Tok> toks, Scope sc, Tok first, Dictionary<int, string> hints)
     {
+        if (_fmtonly && !first.Is("SELECT")) return;  // SET FMTONLY ON: metadata only, nothing changes
         var rows = Query(toks, sc, out var cols, out long affected, hints);
+        if (_fmtonly) rows.Clear();
         int curCmd = first.Is("SELECT") || first.Is("WITH") ? 0xC1 : first.Is("INSERT") ? 0xC3 : first.Is("UPDATE") ? 0xC5 : first.Is("DELETE") ? 0xC4 : 0;
         if (cols != null)
         {
-            W.ColMetadata(cols);
-            foreach (var r in rows) W.Row(cols, r);
+            var rs = new TdsWriter();  // whole result first, so a value that fails to convert leaves no half row
+            rs.ColMetadata(cols);
+            foreach (var r in rows) rs.Row(cols, r);
+            W.Append(rs);
             _rowcount = curCmd == 0xC1 ? rows.Count : affected;
             Done(_nocount ? 0 : 0x10, curCmd == 0 ? 0xC1 : curCmd, _rowcount);
         }

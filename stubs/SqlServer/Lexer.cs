@@ -17,7 +17,8 @@ sealed class Tok
     public static Tok Word(string w) => new(T.Ident, w);
     public static Tok Sym(string s) => new(s switch { "(" => T.LParen, ")" => T.RParen, "," => T.Comma, ";" => T.Semi, "." => T.Dot, _ => T.Op }, s);
     public static Tok String(string v) => new(T.Str, "'" + v.Replace("'", "''") + "'", v);
-    public static Tok Name(string v) => new(T.Quoted, "\"" + v.Replace("\"", "\"\"") + "\"", v);
+    // brackets: SQLite never reads them as a string, unlike an unknown "name"
+    public static Tok Name(string v) => new(T.Quoted, v.Contains(']') ? "`" + v.Replace("`", "``") + "`" : "[" + v + "]", v);
 }
 
 static class Lexer

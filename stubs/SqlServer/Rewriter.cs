@@ -125,8 +125,8 @@ sealed class Rewriter
                 i--; continue;
             }
             if (!t[i].IsName) continue;
-            // a.b.c or a..c (database.schema.table)
-            if (i + 3 < t.Count && t[i + 1].Kind == T.Dot && ((t[i + 2].IsName && t[i + 3].Kind == T.Dot && i + 4 < t.Count && t[i + 4].IsName)
+            // a.b.c or a..c (database.schema.table); dbo.t.col is a column
+            if (!t[i].Value.Equals("dbo", StringComparison.OrdinalIgnoreCase) && i + 3 < t.Count && t[i + 1].Kind == T.Dot && ((t[i + 2].IsName && t[i + 3].Kind == T.Dot && i + 4 < t.Count && t[i + 4].IsName)
                 || (t[i + 2].Kind == T.Dot && t[i + 3].IsName)))
             {
                 string db = t[i].Value;
@@ -139,7 +139,7 @@ sealed class Rewriter
                     t.Insert(i, Tok.Name(schema)); t.Insert(i + 1, new Tok(T.Dot, "."));
                     i += 2;
                 }
-                SchemaName(t, i, name);
+                t[i] = name;
                 continue;
             }
             // schema.table
@@ -159,12 +159,6 @@ sealed class Rewriter
             // #temp tables
             if (t[i].Kind == T.Ident && t[i].Value.StartsWith('#')) t[i] = Tok.Name(t[i].Value);
         }
-    }
-
-    static void SchemaName(List<Tok> t, int i, Tok name)
-    {
-        if (name.Value.StartsWith("INFORMATION_SCHEMA", StringComparison.OrdinalIgnoreCase)) t[i] = name;
-        t[i] = name;
     }
 
     // ---- functions ----
@@ -280,6 +274,18 @@ sealed class Rewriter
             {
                 bool outer = t[i].Is("OUTER");
                 t[i] = Tok.Word(outer ? "LEFT" : "CROSS"); t[i + 1] = Tok.Word("JOIN");
+                // APPLY (SELECT value FROM f(..)) a -> JOIN f(..) a: SQLite has no lateral subquery, but its table functions see earlier tables
+                if (i + 6 < t.Count && t[i + 2].Kind == T.LParen && t[i + 3].Is("SELECT") && (t[i + 4].Is("value") || t[i + 4].Text == "*")
+                    && t[i + 5].Is("FROM") && t[i + 6].Kind == T.Ident && i + 7 < t.Count && t[i + 7].Kind == T.LParen)
+                {
+                    int close = Close(t, i + 2), fclose = Close(t, i + 7);
+                    if (fclose == close - 1)
+                    {
+                        var call = t.GetRange(i + 6, fclose - i - 5);
+                        t.RemoveRange(i + 2, close - i - 1);
+                        t.InsertRange(i + 2, call);
+                    }
+                }
                 if (outer)
                 {
                     // LEFT JOIN f(...) alias ON 1
@@ -331,6 +337,7 @@ sealed class Rewriter
                 bool simple = src.Count <= 3 && src.Count >= 1 && !src.Any(x => x.Kind == T.Comma || x.Is("JOIN"));
                 if (simple)
                 {
+                    if (src.Count == 2) src.Insert(1, Tok.Word("AS"));
                     t.RemoveRange(from, end - from);
                     t.RemoveAt(1);
                     t.InsertRange(1, src);
@@ -353,6 +360,8 @@ sealed class Rewriter
             if (from == first + 1)
             {
                 t.RemoveRange(1, from - 1);
+                // DELETE FROM T a -> DELETE FROM T AS a
+                if (t.Count > 3 && t[2].IsName && t[3].IsName && !IsWord(t[3], "WHERE", "AS", "RETURNING")) t.Insert(3, Tok.Word("AS"));
             }
             else if (first == 1 && t.Count > 1 && t[1].IsName) t.Insert(1, Tok.Word("FROM"));
         }

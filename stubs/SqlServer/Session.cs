@@ -118,7 +118,6 @@ sealed class Session
             Send(w);
             return false;
         }
-        _exec.DatabaseChanged = (n, o) => { };
         w.EnvChange(1, _exec.Database, "master");
         w.EnvChangeBin(7, TdsWriter.Collation, Array.Empty<byte>());
         w.EnvChange(2, "us_english", "");

@@ -105,6 +105,13 @@ sealed class TdsWriter
     public void UsVarChar(string s) { s ??= ""; UShort(s.Length); Bytes(Encoding.Unicode.GetBytes(s)); }
     public int Length => (int)_m.Length;
 
+    public void Append(TdsWriter o)
+    {
+        int at = Length;
+        _m.Write(o._m.ToArray());
+        if (o._lastDone >= 0) _lastDone = at + o._lastDone;
+    }
+
     public byte[] ToArray()
     {
         var a = _m.ToArray();

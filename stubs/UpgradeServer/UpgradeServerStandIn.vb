@@ -35,15 +35,15 @@ Public Class UpgradeServerStandIn
                                                    Using c
                                                        Try
                                                            Serve(c.GetStream())
-                                                       Catch ex As IO.IOException
+                                                       Catch ex As Exception
                                                        End Try
                                                    End Using
                                                End Sub)
                 th.IsBackground = True
                 th.Start()
             Loop
-        Catch ex As SocketException
-        Catch ex As ObjectDisposedException
+        Catch ex As Exception
+            ' Stopped by Dispose.
         End Try
     End Sub
 

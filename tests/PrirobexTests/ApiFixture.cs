@@ -32,15 +32,12 @@ namespace PrirobexTests
             var start = new ProcessStartInfo("dotnet") { UseShellExecute = false, RedirectStandardOutput = true, RedirectStandardError = true };
             foreach (var a in new[] { standIn, "--port", port.ToString(), "--data", _dataDir, "--schema", Path.Combine(root, "026_DAL", "db") })
                 start.ArgumentList.Add(a);
-            if (File.Exists(standIn))
-            {
-                _sqlServer = Process.Start(start);
-                _sqlServer.OutputDataReceived += (s, e) => { };
-                _sqlServer.ErrorDataReceived += (s, e) => { };
-                _sqlServer.BeginOutputReadLine();
-                _sqlServer.BeginErrorReadLine();
-                WaitForPort(port);
-            }
+            _sqlServer = Process.Start(start);
+            _sqlServer.OutputDataReceived += (s, e) => { };
+            _sqlServer.ErrorDataReceived += (s, e) => { };
+            _sqlServer.BeginOutputReadLine();
+            _sqlServer.BeginErrorReadLine();
+            WaitForPort(port);
 
             ConnectionString = $"Server=127.0.0.1,{port};Database=SelbeNor;User Id=sa;Password=sa;Encrypt=False;TrustServerCertificate=True";
             Factory = new WebApplicationFactory<Startup>().WithWebHostBuilder(b =>
@@ -63,6 +60,12 @@ namespace PrirobexTests
             using var command = new SqlCommand(sql, connection);
             foreach (var (name, value) in args) command.Parameters.AddWithValue(name, value ?? DBNull.Value);
             return command.ExecuteScalar();
+        }
+
+        /// <summary>Inserts a row and answers its identity key.</summary>
+        public int Insert(string sql, params (string Name, object Value)[] args)
+        {
+            return Convert.ToInt32(Scalar(sql + "; SELECT CAST(SCOPE_IDENTITY() AS int);", args));
         }
 
         private static int FreePort()
@@ -97,8 +100,8 @@ namespace PrirobexTests
         {
             Client.Dispose();
             Factory.Dispose();
-            if (_sqlServer != null && !_sqlServer.HasExited) _sqlServer.Kill(true);
-            _sqlServer?.Dispose();
+            if (!_sqlServer.HasExited) _sqlServer.Kill(true);
+            _sqlServer.Dispose();
             try { Directory.Delete(_dataDir, true); } catch (IOException) { }
         }
     }

@@ -19,6 +19,8 @@ namespace PrirobexTests
             Assert.Contains("/api/PushNotification/SendNotification", json);
             Assert.Contains("/api/PushNotification/PushMobileStatus", json);
             Assert.Contains("/api/Call/NFCEscalate", json);
+            var ui = await _api.Client.GetAsync("/swagger/index.html");
+            Assert.Equal(System.Net.HttpStatusCode.OK, ui.StatusCode);
         }
     }
 }

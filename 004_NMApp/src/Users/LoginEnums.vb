@@ -38,6 +38,7 @@ Namespace Users
         LoggedoutByUser = Logged_Out
         LogOutacknowledged = Logged_Out
         LoggedIn = Logged_In
+        SignedIn = Logged_In
         Idle = Logged_In
         LoggedinViaControl = Logged_In
         AddedtoListOK = Logged_In

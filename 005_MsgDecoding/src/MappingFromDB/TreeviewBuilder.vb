@@ -173,7 +173,7 @@ Public Class TreeviewBuilder
     ''' The dummy parent is never given a TAG here, so its children end up at top level. An index of
     ''' -1 appends.
     ''' </summary>
-    Public Function AddNodeFromMI(mi As MapItem, Optional index As Integer = -1)
+    Public Function AddNodeFromMI(mi As MapItem, Optional index As Integer = -1) Implements DAL.OBJ.MapItem.INodeAdder.AddNodeFromMI
         Dim parentNodeMi As TreeNode = Nothing
         If mi.MapItem_Parent IsNot Nothing Then
             parentNodeMi = mi.MapItem_Parent.TAG

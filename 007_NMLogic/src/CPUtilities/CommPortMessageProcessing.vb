@@ -20,7 +20,7 @@ Public Class MSGAdderBase : Implements NMCommport.IMessageAdder
     End Property
 
 
-    Sub AddMessage(ByVal msg As String)
+    Sub AddMessage(ByVal msg As String) Implements NMCommport.IMessageAdder.AddMessage
         msgsplit.AddString(msg)
         Dim msgs As List(Of String) = msgsplit.RemoveMessages()
         For Each str As String In msgs
@@ -86,7 +86,7 @@ Public Class SimplCommPortSplitter : Implements NMApp.NMCommunication.IMessageSp
         End Get
     End Property
 
-    Public Sub AddString(ByVal str As String)
+    Public Sub AddString(ByVal str As String) Implements NMApp.NMCommunication.IMessageSplitter.AddString
         If CurrentMessage <> "" Then
             ADebug.DebugBase.Current?.DebugWrite("appending " & CurrentMessage & " with " & str)
         End If

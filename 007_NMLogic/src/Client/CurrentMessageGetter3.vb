@@ -241,7 +241,7 @@ Namespace Client
             ''' <summary>
             ''' EMPTYDATE makes the first call always load.
             ''' </summary>
-            Private _lastRefreh As Date = EMPTYDATE
+            Private _lastRefreh As Date = GPI.Dates.Standard.EMPTYDATE
 
             Public Sub InitRefreshifTime()
                 If Now > (_lastRefreh + New TimeSpan(0, 0, 20)) Then

@@ -19,7 +19,7 @@ Namespace LogicServiceFuncs
 	''' each one on to the service functions and the action handler.
 	''' </summary>
 	Public Class DualPipeTCPIPCon
-		Implements IOldMessageHandler, IMessageSourceCon
+		Implements IOldMessageHandler, IMessageSourceCon, IDeviceCom
 
 
 		Private _SF As IServiceFunctions
@@ -109,7 +109,7 @@ Namespace LogicServiceFuncs
 			End Set
 		End Property
 
-		Public ReadOnly Property AutoAddMessages As Boolean Implements IOldMessageHandler.AutoAddMessages
+		Public ReadOnly Property AutoAddMessages As Boolean Implements IOldMessageHandler.AutoAddMessages, IMessageSourceCon.AutoAddMessages
 			Get
 				Return True
 			End Get
@@ -125,7 +125,7 @@ Namespace LogicServiceFuncs
 		End Function
 
 
-		Public ReadOnly Property ConnectEachTime As Boolean Implements IDeviceCom.ConnectEachTime
+		Public ReadOnly Property ConnectEachTime As Boolean Implements IDeviceCom.ConnectEachTime, IMessageSourceCon.ConnectEachTime
 			Get
 				Return False
 			End Get
@@ -135,13 +135,13 @@ Namespace LogicServiceFuncs
 
 		End Sub
 
-		Public ReadOnly Property IsConnected As Boolean Implements IDeviceCom.IsConnected
+		Public ReadOnly Property IsConnected As Boolean Implements IDeviceCom.IsConnected, IMessageSourceCon.IsConnected
 			Get
 				Return _GamingCon.IsConnectedandRunning
 			End Get
 		End Property
 
-		Public Property Debugger As IDebugBase Implements IDeviceCom.Debugger
+		Public Property Debugger As IDebugBase Implements IDeviceCom.Debugger, IMessageSourceCon.Debugger
 			Get
 				Return _GamingCon.Debugger
 
@@ -198,7 +198,7 @@ Namespace LogicServiceFuncs
 
 		End Function
 
-		Property NM_Connection_Parent As DAL.OBJ.NMConnection Implements IOldMessageHandler.NM_Connection_Parent
+		Property NM_Connection_Parent As DAL.OBJ.NMConnection Implements IOldMessageHandler.NM_Connection_Parent, IMessageSourceCon.NM_Connection_Parent
 			Get
 				Return _nmcon
 			End Get

@@ -11,5 +11,8 @@ Namespace LogicServiceFuncs
         Sub AddMessage(msg As String, con As IMessageSourceCon)
         Sub AddDataRow(dr As DataRow, con As IMessageSourceCon)
         Property Filter As IFilter
+        Sub OnListChange()
+        Sub StartupComplete()
+        Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long)
     End Interface
 End Namespace

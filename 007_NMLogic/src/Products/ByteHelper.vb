@@ -23,6 +23,13 @@ Public Class ByteHelper
         Me.Bytes = Combine(Of Byte)(Me.Bytes, _bytes)
     End Sub
 
+    ''' <summary>
+    ''' One byte given as a number or an enum value, e.g. a mode byte or a status code.
+    ''' </summary>
+    Public Sub Append(ByVal bt As Integer)
+        Append(CByte(bt))
+    End Sub
+
     Public Sub Append(ByVal szString As String)
         Dim _bytes() As Byte
 

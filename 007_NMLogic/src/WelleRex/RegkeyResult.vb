@@ -1,8 +1,8 @@
 Imports NMDAL2
 Imports NMApp
 Imports System.IO
-Imports TecCreate
-Imports TecCreate.TimeHandler
+Imports NMLogic.WelleRex.TecCreate
+Imports NMLogic.WelleRex.TecCreate.TimeHandler
 Imports GPI.Dates.Standard
 
 Namespace WelleRex

@@ -7,7 +7,6 @@ Imports CR.Bytes
 Imports System.IO
 Imports CR.Numbers
 Imports CR.Dates
-Imports GPI.Dates
 Imports GPI.Dates.Standard
 Imports NMApp
 Imports CR.General
@@ -20,6 +19,13 @@ Public Class TecCreate
         Client = 2
         Service = 3
         MainAppClient = 4
+        ' The names the service, the main program, its registration form and DalnoRo ask by.
+        FullService = Service
+        REGIST = DisplayNonClient
+        NewRegistrationkey = DisplayNonClient
+        WEBREGIST = MainAppClient
+        ClientRegistrationkey = MainAppClient
+        ClientProgram = Client
     End Enum
     Public Class ResultandBuff
         Public Property Sitename As String
@@ -40,7 +46,7 @@ Public Class TecCreate
                 If ResultValues.IsForever = True Then
                     Return "Never Expires"
                 Else
-                    Return ResultValues.Item(tsnew)
+                    Return ResultValues.DaystoExpiry(tsnew)
                 End If
             End Get
         End Property
@@ -49,7 +55,7 @@ Public Class TecCreate
                 If ResultValues.IsForever = True Then
                     Return "Never Expires"
                 Else
-                    Return ResultValues.Item(tsnew) & " days to exipry"
+                    Return ResultValues.DaystoExpiry(tsnew) & " days to exipry"
                 End If
             End Get
         End Property

@@ -19,7 +19,7 @@ Public Class CellDrawer
     Public Sub RowCellStyle(gv As GridView, e As RowCellStyleEventArgs)
 
         ' Only Boolean columns take the message colour as their background.
-        If ph.get_PD(e.Column.FieldName).PropertyType Is GetType(Boolean) Then
+        If ph.PD(e.Column.FieldName).PropertyType Is GetType(Boolean) Then
             cm = CType(gv.GetRow(e.RowHandle), CurrentMessage)
             If Not cm Is Nothing Then
                 e.Appearance.BackColor = cm.Colour
@@ -55,7 +55,7 @@ Public Class CellDrawer
         cm = CType(gv.GetRow(e.RowHandle), CurrentMessage)
 
         ' Boolean columns other than IsAcknowledged are left for the grid to draw.
-        If ph.get_PD(e.Column.FieldName).PropertyType Is GetType(Boolean) Then
+        If ph.PD(e.Column.FieldName).PropertyType Is GetType(Boolean) Then
             If cm IsNot Nothing Then
                 TryDrawTick(e, cm)
             End If

@@ -6,22 +6,45 @@ Namespace EditEnabling
         OnAdd = 2
         OnEdit = 3
         OnAcknowledge = 3
+        CheckOnEdit = OnEdit
+        Show = 4
+        NeedsCurrent = 5
     End Enum
 End Namespace
 
 #Region "FrmCommon"
 #Region "Normal List"
-Public Interface IListFormBase(Of t As {SQLLib.Common.IDbCloneable, GPI.IPK, GPI.IIsValid, New})
+Public Interface IForm
     ReadOnly Property form() As System.Windows.Forms.Form
-   
+End Interface
+''' <summary>The list form's own form: IForm under the name the list forms implement.</summary>
+Public Interface IFormControl
+    Inherits IForm
+End Interface
+Public Interface IBindingSource(Of t)
     ReadOnly Property BS() As System.Windows.Forms.BindingSource
-    Sub UpdateButtons(ByVal editobject As t, ByVal benable As Boolean)
+End Interface
+Public Interface IGetDataSource
     Function GetDatasource() As System.Collections.IList
+End Interface
+Public Interface IGridView(Of t)
     ReadOnly Property GV() As DevExpress.XtraGrid.Views.Grid.GridView
+End Interface
+Public Interface IGridUIEvents(Of t)
+    Sub UpdateButtons(ByVal editobject As t, ByVal benable As Boolean)
+End Interface
+Public Interface IListFormOptions(Of t)
+    ReadOnly Property EditOnCellChange() As Boolean
+End Interface
+''' <summary>What ListFormFuncBase reads from a list form, the Add and Delete buttons aside.</summary>
+Public Interface IListFormFunction(Of t As {SQLLib.Common.IDbCloneable, GPI.IPK, GPI.IIsValid, New})
+    Inherits IFormControl, IBindingSource(Of t), IGetDataSource, IGridView(Of t), IGridUIEvents(Of t), IListFormOptions(Of t)
+    ReadOnly Property ISERV() As CR.Serv.IService(Of t)
+End Interface
+Public Interface IListFormBase(Of t As {SQLLib.Common.IDbCloneable, GPI.IPK, GPI.IIsValid, New})
+    Inherits IListFormFunction(Of t)
     ReadOnly Property BarDelete() As DevExpress.XtraBars.BarButtonItem
     ReadOnly Property BarAdd() As DevExpress.XtraBars.BarButtonItem
-    ReadOnly Property ISERV() As CR.Serv.IService(Of t)
-    ReadOnly Property EditOnCellChange() As Boolean
 
 End Interface
 
@@ -31,8 +54,8 @@ End Interface
 
 
 Public Interface IEditForm(Of t As {SQLLib.Common.IDbCloneable, GPI.IPK, GPI.IIsValid, New})
+    Inherits IForm
 
-    ReadOnly Property form() As System.Windows.Forms.Form
     Function GetObject() As t
 
     Sub SetObject(ByVal obj As t)
@@ -45,3 +68,7 @@ Public Interface IListForm(Of t As {SQLLib.Common.IDbCloneable, GPI.IPK, GPI.IIs
 End Interface
 #End Region
 #End Region
+''' <summary>A form that says whether its Load has finished (the report forms' check-list handlers read it).</summary>
+Public Interface IFormWithLoad
+    Property IsLoaded() As Boolean
+End Interface

@@ -23,7 +23,6 @@ Public Class UserImageController : Inherits UsergroupImageController
 
         Dim im = MyBase.InitFromdb()
         Dim lstg = NotifyGroup.DB.Getall
-        Dim _userAvailable = DAL.OBJ.UserAvailable.Getone(New UserAvailable.WhereClauseUser(Secure.loggedInUser))
 
 
         im.AddToImagelist(Of NotifyGroup)(lstg)

@@ -34,11 +34,11 @@ Public Class ASControl
     Public Event SelectOrAcknowledge(ByVal sender As ASControl, ByVal isSelected As Boolean)
     Private _Blinkon As Boolean = True
 
-    Public Property Contextparent As IContextParent
+    Public Property Contextparent As IContextParent Implements IControl(Of AnaSensor).Contextparent
 
     Private _ans As AnaSensor
 
-    Public Property Ans() As AnaSensor
+    Public Property Ans() As AnaSensor Implements IControl(Of AnaSensor).Ans
         Get
             Return _ans
         End Get
@@ -453,7 +453,7 @@ Public Class ASControl
         RaiseEvent SelectOrAcknowledge(Me, True)
     End Sub
 
-    Public Sub SetLocation(ByVal pt As Point)
+    Public Sub SetLocation(ByVal pt As Point) Implements IControl(Of AnaSensor).SetLocation
         ' The border is erased at the old position before _Location changes. Otherwise a stale
         ' frame would remain there.
         DrawBorder(False)

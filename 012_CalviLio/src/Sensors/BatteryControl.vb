@@ -41,7 +41,7 @@ Public Class BatteryControl
 	End Property
 	Dim _Blinkon As Boolean = True
 	Private _ans As DAL.OBJ.AnaSensor
-	Public Property Ans As DAL.OBJ.AnaSensor
+	Public Property Ans As DAL.OBJ.AnaSensor Implements IControl(Of DAL.OBJ.AnaSensor).Ans
 		Get
 			Return _ans
 		End Get

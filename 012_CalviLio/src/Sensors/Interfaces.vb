@@ -13,6 +13,8 @@ Namespace Sensors
         Sub EndInit()
         Sub Redraw(ByVal ans As t, Optional ByVal ballways As Boolean = False)
         Sub InitAns(ByVal ans As t)
+        Property Contextparent As IContextParent
+        Property Ans As t
 
     End Interface
 End Namespace

@@ -46,7 +46,7 @@ Namespace UserView
                 SetDeviceNames(dictsd, ua)
             Next
         End Sub
-        Public Sub Refresh()
+        Public Sub Refresh() Implements DAL.Interfaces.IDeviceHelper.Refresh
             dictsd = DAL.OBJ.ServiceDevice.DB.GetAllDictPK(Of Integer)("", "")
         End Sub
         Public Function GetDeviceTypeList(ua As DAL.OBJ.UserAvailable) As List(Of NMApp.DeviceTypes)
@@ -63,7 +63,7 @@ Namespace UserView
             Next
             Return ret
         End Function
-        Public Sub SetOnedevice(sd As DAL.OBJ.ServiceDevice, dh As NMApp.IDeviceHolder) Implements DAL.Interfaces.IDeviceHelper.SetOnedevice
+        Public Sub SetOnedevice(sd As DAL.OBJ.ServiceDevice, dh As NMApp.IDeviceHolder)
             ' Devices holds one comma-separated primary key per device-type position, with empty
             ' entries for unused positions.
             Dim tmp = dh.Devices.Split(","c)
@@ -109,7 +109,7 @@ Namespace UserView
             Dim cnt = 0
             ' Names are joined in enum order, not in string order. Empty, non-numeric or unknown
             ' keys and positions outside the list add nothing.
-            For Each value As Integer In [Enum].GetValues(GetType(NMApp.DeviceTypes))
+            For Each value As Integer In [Enum].GetValues(GetType(NMApp.DeviceTypes)).Cast(Of NMApp.DeviceTypes).Distinct()
                 pos = NMApp.DeviceHelper.GetStringPos(CType(value, NMApp.DeviceTypes))
                 If lst.Count > pos And pos > -1 Then
                     If lst(pos) <> "" AndAlso IsNumeric(lst(pos)) Then

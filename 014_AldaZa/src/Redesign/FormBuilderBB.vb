@@ -83,7 +83,7 @@ Public Class FormBuilderBB
     End Sub
 
 
-    Private Shared Sub SetCCBindingSource(ByVal ld As ListData, ByVal rel As CheckedComboBoxEdit)
+    Friend Shared Sub SetCCBindingSource(ByVal ld As ListData, ByVal rel As CheckedComboBoxEdit)
         Dim bs As New BindingSource
         bs.DataSource = ld.Lst
         rel.Properties.DataSource = bs

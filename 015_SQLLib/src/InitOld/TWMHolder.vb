@@ -69,12 +69,15 @@ Public Class TWMHolder
     End Function
 
     ''' <summary>
-    ''' A type counts as a database class when its assembly yields a nested type named XProp.
+    ''' A type counts as a database class when it is a SqlObject and its assembly yields a nested type
+    ''' named XProp or lProp.
     ''' </summary>
     Public Shared Function IsDbClass(assembly As Assembly, stype As Type) As Boolean
+        ' Only SqlObject classes: the Bpobject classes keep their columns in their own BPHolder.
+        If Not GetType(SqlObject).IsAssignableFrom(stype) Then Return False
         Dim sttt As Type = TWMHolder.getSubType(assembly, stype, XPROP)
-        ' SqlObject classes that describe their columns in a nested lProp are registered too.
-        If sttt Is Nothing AndAlso GetType(SqlObject).IsAssignableFrom(stype) Then sttt = TWMHolder.getSubType(assembly, stype, LPROP)
+        ' Classes that describe their columns in a nested lProp are registered too.
+        If sttt Is Nothing Then sttt = TWMHolder.getSubType(assembly, stype, LPROP)
 
         Return sttt IsNot Nothing
     End Function

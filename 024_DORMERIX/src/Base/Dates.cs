@@ -48,6 +48,12 @@ namespace GPI
                 return dt.ToString(AusShortDate, CultureInfo.InvariantCulture);
             }
 
+            /// <summary>The time of day alone, e.g. 22:45:35.</summary>
+            public static string GetShortTime(DateTime dt)
+            {
+                return dt.ToString("HH:mm:ss", CultureInfo.InvariantCulture);
+            }
+
             public static string GetFiledateTimeFull(DateTime dt)
             {
                 return dt.ToString(FiledateTimeFull, CultureInfo.InvariantCulture);

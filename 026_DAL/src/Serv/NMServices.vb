@@ -82,12 +82,12 @@ Public Class ActivityLogSv
     Public Sub DeleteOldFrom(dt As Date)
         Dim sobj = New ActivityLog()
         Dim sqldata = sobj.SqlData()
-        sqldata.QueryType = SqlObject.JoinInfo.queryTypes.deleteType
+        sqldata.QueryType = SqlObject.JoinInfo.queryTypes.Delete
         sqldata.WhereLessorEqual(prop.Date_Time, dt)
         ' Clearing the local reference does not drop the conditions, because the query is fetched
         ' again from sobj.
         sqldata = Nothing
-        PerformActionQuery(sobj.SqlData(), SqlObject.JoinInfo.queryTypes.deleteType)
+        PerformActionQuery(sobj.SqlData(), SqlObject.JoinInfo.queryTypes.Delete)
 
     End Sub
 

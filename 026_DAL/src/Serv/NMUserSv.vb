@@ -168,12 +168,12 @@ Namespace Serv
             Return list
         End Function
         Public Overrides Function AllowDelete(ByVal obj As OBJ.NMUser) As DORMERIX.Utilities.AllowDBDelete
-            Dim uau As OBJ.UserAvailUpdate = OBJ.UserAvailUpdate.DB.GetUserAvailUpdate(obj)
+            Dim uau As DAL.OBJ.UserAvailUpdate = DAL.OBJ.UserAvailUpdate.DB.GetUserAvailUpdate(obj)
             If uau IsNot Nothing Then
                 If uau.ServiceDevice_Parent IsNot Nothing Then
                     Return New DORMERIX.Utilities.AllowDBDelete("Cannot delete User currently using a device")
                 Else
-                    If OBJ.UserAvailable.DB.UserAvailableIsBusy(obj) Then
+                    If DAL.OBJ.UserAvailable.DB.UserAvailableIsBusy(obj) Then
                         Return New DORMERIX.Utilities.AllowDBDelete("User is currently on a call and cannot be deleted")
                     End If
 
@@ -202,12 +202,12 @@ Namespace Serv
         End Function
 
         Public Overrides Function Delete(obj As OBJ.NMUser) As Boolean
-            Dim rifs As List(Of OBJ.ReportInfoUser) = OBJ.ReportInfoUser.DB.GetReportInfosFromUser(obj)
+            Dim rifs As List(Of DAL.OBJ.ReportInfoUser) = DAL.OBJ.ReportInfoUser.DB.GetReportInfosFromUser(obj)
             Dim ris As New Dictionary(Of Integer, OBJ.ReportInfo)
             'delete UserAvailupdate
-            Dim uau As OBJ.UserAvailUpdate = OBJ.UserAvailUpdate.DB.GetUserAvailUpdateSimple(obj)
+            Dim uau As DAL.OBJ.UserAvailUpdate = DAL.OBJ.UserAvailUpdate.DB.GetUserAvailUpdateSimple(obj)
             If uau IsNot Nothing Then
-                OBJ.UserAvailUpdate.DB.Delete(uau)
+                DAL.OBJ.UserAvailUpdate.DB.Delete(uau)
             End If
             Dim ri As OBJ.ReportInfo
             For Each rifu As OBJ.ReportInfoUser In rifs
@@ -217,10 +217,10 @@ Namespace Serv
                 End If
             Next
             For Each ri In ris.Values
-                ri = OBJ.ReportInfo.DB.GetRIandChildrenbyPK(ri.PrimaryKey)
+                ri = DAL.OBJ.ReportInfo.DB.GetRIandChildrenbyPK(ri.PrimaryKey)
                 If ri IsNot Nothing Then
                     If ri.ReportInfoUser_list.Count = 1 Then
-                        OBJ.ReportInfo.DB.Delete(ri)
+                        DAL.OBJ.ReportInfo.DB.Delete(ri)
                     End If
                 End If
             Next

@@ -567,7 +567,7 @@ Public Class NotifyEventSv
     ''' </summary>
     Public Function HasHistory(ByVal obj As NotifyEvent) As AllowDBDelete
         Dim ne As New NotifyEvent
-        With OBJ.MessageData.DB
+        With DAL.OBJ.MessageData.DB
             If .HasMessageData(.prop.NotifyEvent_ID, CInt(obj.PrimaryKey)) = True Then
                 Return New AllowDBDelete("Cannot Delete " & NMApp.ObjectNames.GetName(Of OBJ.NotifyEvent)() & " it has saved history data")
             End If
@@ -607,7 +607,7 @@ Public Class NotifyEventSv
     ''' The event's message data is deleted before the event row itself.
     ''' </summary>
     Public Overrides Function Delete(ByVal obj As NotifyEvent) As Boolean
-        OBJ.MessageData.DB.DeletebyNotEvent(obj)
+        DAL.OBJ.MessageData.DB.DeletebyNotEvent(obj)
         Return MyBase.Delete(obj)
     End Function
     ''' <summary>
@@ -627,7 +627,7 @@ Public Class NotifyEventSv
     ''' </summary>
     Public Overrides Function SaveObject(ByVal obj As NotifyEvent) As Boolean
         If obj.NEImage_Child IsNot Nothing Then
-            OBJ.NEImage.DB.SaveObject(obj.NEImage_Child)
+            DAL.OBJ.NEImage.DB.SaveObject(obj.NEImage_Child)
         End If
         Return MyBase.SaveObject(obj)
     End Function

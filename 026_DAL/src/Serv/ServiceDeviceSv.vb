@@ -306,7 +306,7 @@ Public Class ServiceDeviceSv
     ''' Otherwise the base rules decide.
     ''' </summary>
     Public Overrides Function AllowDelete(obj As OBJ.ServiceDevice) As DORMERIX.Utilities.AllowDBDelete
-        Dim lst = OBJ.UserAvailUpdate.DB.GetUserAvailableUpdates(obj)
+        Dim lst = DAL.OBJ.UserAvailUpdate.DB.GetUserAvailableUpdates(obj)
         If lst.Count > 0 Then Return New DORMERIX.Utilities.AllowDBDelete("Cannot delete Device as it is currently in use")
         If obj.NMUser_Parent IsNot Nothing Then Return New DORMERIX.Utilities.AllowDBDelete("Cannot delete Device as it is currently in use")
         Return MyBase.AllowDelete(obj)

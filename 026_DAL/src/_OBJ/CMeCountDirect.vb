@@ -135,7 +135,7 @@ Public Class CmeCountDirect
         Get
             Dim st = ZoneName
             st += "," & DeviceName
-            st += "," & Format(curtime, AusLongDate)
+            st += "," & Format(curtime, GPI.Dates.Standard.AusLongDate)
             st += "," & Entries
             st += "," & Exits
             Return st

@@ -144,5 +144,11 @@ Public Class CMeDayTime
     End Function
 #End Region
 End Class
+''' <summary>
+''' Day values of CMeDayTimes beyond the weekdays (0 to 6 are System.DayOfWeek).
+''' </summary>
+Public Enum DayEnum
+    Public_Holidays = 7
+End Enum
 
 End Namespace

@@ -2645,6 +2645,23 @@ Namespace OBJ
         ''' was paged at that escalation; "attempted" means the escalation was evaluated. Both lists
         ''' start as Nothing and are created on first use, and Nothing is treated as empty.
         ''' </summary>
+        ''' <summary>
+        ''' The ordinal word of n for reminder texts: 2 gives "second". Past the tenth, the number with
+        ''' its suffix (11th, 22nd).
+        ''' </summary>
+        Private Shared Function GettNTHWord(n As Integer) As String
+            Dim words() As String = {"first", "second", "third", "fourth", "fifth", "sixth", "seventh", "eighth", "ninth", "tenth"}
+            If n >= 1 AndAlso n <= words.Length Then Return words(n - 1)
+            Dim suffix As String = "th"
+            If n Mod 100 < 11 OrElse n Mod 100 > 13 Then
+                Select Case n Mod 10
+                    Case 1 : suffix = "st"
+                    Case 2 : suffix = "nd"
+                    Case 3 : suffix = "rd"
+                End Select
+            End If
+            Return n & suffix
+        End Function
         Public Class EscalationHelpers
             Private _lstEscalationPK As List(Of Integer)
             Private _lstEscAttemptedPK As List(Of Integer)
@@ -2836,7 +2853,7 @@ Namespace OBJ
             ''' returns EMPTYDATE.
             ''' </summary>
             Private Function GetEarliestSetTime(ParamArray times As Date()) As Date
-                For Each t In times
+                For Each t As Date In times
                     If t <> EMPTYDATE Then Return t
                 Next
                 Return EMPTYDATE

@@ -145,8 +145,16 @@ Namespace OBJ
             End Set
         End Property
 
+        ''' <summary>
+        ''' The same setting as SmptType, as the base library's e-mail sender reads it (the values are equal).
+        ''' </summary>
+        Private ReadOnly Property ServerSMPType As GPI.Email.SMPTType Implements GPI.Email.IEmailserverSettings.SMPType
+            Get
+                Return CInt(_SmptType)
+            End Get
+        End Property
         Protected _SmptType As SMPTType
-        Public Overridable Property SmptType() As SMPTType Implements IEmailserverDetails.SMPType, GPI.Email.IEmailserverSettings.SMPType
+        Public Overridable Property SmptType() As SMPTType Implements IEmailserverDetails.SMPType
             Get
                 Return Me._SmptType
             End Get

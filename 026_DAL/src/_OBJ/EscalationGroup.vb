@@ -50,6 +50,15 @@ Public Class EscalationGroup
             _GroupName = value
         End Set
     End Property
+    ''' <summary>Column GroupName of the table; the same value as DisplayName.</summary>
+    Public Property GroupName As String
+        Get
+            Return _GroupName
+        End Get
+        Set(value As String)
+            DisplayName = value
+        End Set
+    End Property
     Public Overridable ReadOnly Property StartTimeType() As EscalationStartTime
         Get
             Return _StartTimeType

@@ -853,7 +853,7 @@ Public Class MapItem
         End Sub
 
         Public Function Compare(mi As MapItem, ByRef serror As String) As Boolean
-            Dim lst As Boolean = TWMHolder.Inst.CompareDBPlainProperties(Me, mi, serror)
+            Dim lst As Boolean = InitOld.TWMHolder.Inst.CompareDBPlainProperties(Me, mi, serror)
 
             If Not lst Then
                 Return False

@@ -800,7 +800,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property Time_ReceivedName As String
+        Public ReadOnly Property Time_ReceivedName As String Implements ITableNameObject.Time_ReceivedName
             Get
                 Return Prop.Time_Received
             End Get

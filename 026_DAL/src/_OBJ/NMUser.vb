@@ -68,7 +68,7 @@ Public Class NMUser
     Public ReadOnly Property ServiceDevice As String
         Get
             If Me._UserAvailUpdate_Child IsNot Nothing Then
-                Return _UserAvailUpdate_Child.Item(Me)
+                Return _UserAvailUpdate_Child(Me)
             Else
 
             End If

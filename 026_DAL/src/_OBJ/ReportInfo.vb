@@ -127,7 +127,7 @@ Namespace OBJ
         ''' <summary>
         ''' Reads and writes _NextReportDate, the only field behind it.
         ''' </summary>
-        Public Property LastReportDate As DateTime
+        Public Property LastReportDate As DateTime Implements DevReportSettings.IReportDataNoStartDate.LastReportDate
             Set(value As DateTime)
                 _NextReportDate = value
             End Set
@@ -140,7 +140,7 @@ Namespace OBJ
 
 
         Protected _ReportType As ReportTypes
-        Public Overridable Property ReportType As ReportTypes
+        Public Overridable Property ReportType As ReportTypes Implements IREportInfoBase.ReportType
             Get
                 Return Me._ReportType
             End Get
@@ -205,7 +205,7 @@ Namespace OBJ
 
 
         Protected _TimeofDay As DateTime = Dates.Standard.EMPTYDATE
-        Public Property TimeofDay As DateTime
+        Public Property TimeofDay As DateTime Implements DevReportSettings.IReportDataNoStartDate.TimeofDay
             Get
                 Return Me._TimeofDay
 
@@ -219,7 +219,7 @@ Namespace OBJ
         End Property
 
         Protected _DayofMonth As Short = 1
-        Public Overridable Property DayofMonth As Short
+        Public Overridable Property DayofMonth As Short Implements DevReportSettings.IReportDataNoStartDate.DayofMonth
             Get
                 Return Me._DayofMonth
             End Get
@@ -230,7 +230,7 @@ Namespace OBJ
             End Set
         End Property
         Protected _DayOfWeek As DayOfWeek = DayOfWeek.Monday
-        Public Overridable Property DayOfWeek As System.DayOfWeek
+        Public Overridable Property DayOfWeek As System.DayOfWeek Implements DevReportSettings.IReportDataNoStartDate.DayOfWeek
             Get
                 Return Me._DayOfWeek
             End Get
@@ -520,7 +520,7 @@ Namespace OBJ
         ''' <summary>
         ''' Converts to and from MonthOfYear by its numeric value, with no range check.
         ''' </summary>
-        Public Property Month As Integer Implements IREportInfoBase.Month
+        Public Property Month As Integer Implements IREportInfoBase.Month, DevReportSettings.IReportDataNoStartDate.Month
             Get
                 Return CInt(MonthOfYear)
             End Get
@@ -533,7 +533,7 @@ Namespace OBJ
         ''' Shares _ReportPeriod with ReportPeriod, so a DateInterval and a ReportPeriods value
         ''' match only by their numbers.
         ''' </summary>
-        Public Property ReportInterval As DateInterval Implements IREportInfoBase.ReportInterval
+        Public Property ReportInterval As DateInterval Implements IREportInfoBase.ReportInterval, DevReportSettings.IReportDataNoStartDate.ReportInterval
             Get
                 Return _ReportPeriod
             End Get

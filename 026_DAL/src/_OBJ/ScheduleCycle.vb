@@ -625,7 +625,7 @@ Public Class ScheduleCycle
                     If dtnow < ts + New TimeSpan(0, 10, 0) Then
                         Return True
                     Else
-                        ADebug.DebugBase.Current?.DebugWrite("failed 10 minute test " & Parent.sev(dtnow))
+                        ADebug.DebugBase.Current?.DebugWrite("failed 10 minute test " & CStr(dtnow))
 
                     End If
 

@@ -901,7 +901,7 @@ Namespace OBJ
         ''' </summary>
         Public Sub Settaglist(taglist As List(Of NFCTag))
             Dim idx As Integer
-            For Each t In taglist
+            For Each t As NFCTag In taglist
                 If idx = 0 Then
                     NFCTags = t.TagNumber
                 Else

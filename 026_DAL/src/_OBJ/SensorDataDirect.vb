@@ -89,7 +89,7 @@ Public Class SensorDataDirect
             Return AnaSensor.GetSensorState(KState)
         End Get
     End Property
-    Public Function newTableName() As String Implements Serv.DataDirect.ITableNameObject.newTableName
+    Public Function newTableName() As String
         ' The table name has minute resolution, so readings received in the same minute map to the
         ' same table name.
         Return "SensorDatas_" & Format(Time_Received, "yyyyMMddHHmm")
@@ -112,10 +112,10 @@ Public Class SensorDataDirect
 
     Private _tableName As String = "SensorDatas"
 
-    Public Sub settablename(tablename As String)
+    Public Sub settablename(tablename As String) Implements Serv.DataDirect.ITableNameObject.settablename
         _tableName = tablename
     End Sub
-    Public Sub SetTodefault()
+    Public Sub SetTodefault() Implements Serv.DataDirect.ITableNameObject.SetTodefault
         _tableName = "SensorDatas"
     End Sub
 
@@ -140,7 +140,7 @@ Public Class SensorDataDirect
             Return "SensorData_ID"
         End Get
     End Property
-    Public ReadOnly Property Time_ReceivedName As String
+    Public ReadOnly Property Time_ReceivedName As String Implements Serv.DataDirect.ITableNameObject.Time_ReceivedName
         Get
             Return Prop.Time_Received
         End Get

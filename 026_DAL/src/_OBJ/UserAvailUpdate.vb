@@ -368,7 +368,7 @@ Public Class UserAvailUpdate
 
     End Sub
     Public Function CloneMezones() As UserAvailUpdate
-        Dim rv = DirectCast(TWMHolder.Inst.DBCloneobject(Me), UserAvailUpdate)
+        Dim rv = DirectCast(InitOld.TWMHolder.Inst.DBCloneobject(Me), UserAvailUpdate)
 
         ' The clone gets its own list holding the same Zone objects, so adding to or removing from
         ' the clone's list leaves this record's list unchanged.
@@ -448,7 +448,7 @@ Public Class UserAvailUpdate
     End Sub
 
     Public Function CloneMeEvents() As UserAvailUpdate
-        Dim rv = DirectCast(TWMHolder.Inst.DBCloneobject(Me), UserAvailUpdate)
+        Dim rv = DirectCast(InitOld.TWMHolder.Inst.DBCloneobject(Me), UserAvailUpdate)
 
         ' The clone gets its own event list with the same NotifyEvent objects, so edits to either
         ' list stay separate.

@@ -88,7 +88,7 @@ Namespace CallModel
             list.Add(New CallField("WasNotified", "Assigned", CallFieldType.EscLevelMissed, Function(r) DirectCast(r.WasNotified, Object), True, True, False, Nothing))
             ' A CancelSource of None_ is exported as an empty cell rather than the text "None_".
             list.Add(New CallField("CancelSource", "Cancel Source", CallFieldType.[String],
-                Function(r) DirectCast(If(r.CancelSource = NMApp.Misc.CancelSources.None_, "", r.CancelSource.ToString()), Object),
+                Function(r) DirectCast(CancelSourceName(r.CancelSource), Object),
                 True, True, False, Nothing))
 
             ' ── Hidden / special key fields ───────────────────────────────
@@ -99,6 +99,13 @@ Namespace CallModel
             list.Add(New CallField("DayOfWeekNumber", "Day of Week Number", CallFieldType.Int32, Function(r) DirectCast(r.DayOfWeekNumber, Object), True, False, True, Nothing))
 
             Return list
+        End Function
+
+        ''' <summary>
+        ''' The text of a cancel source: "" for None_, else its name.
+        ''' </summary>
+        Public Shared Function CancelSourceName(cs As NMApp.Misc.CancelSources) As String
+            Return If(cs = NMApp.Misc.CancelSources.None_, "", cs.ToString())
         End Function
 
         ''' <summary>

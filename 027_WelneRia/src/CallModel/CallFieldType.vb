@@ -9,5 +9,11 @@ Public Enum CallFieldType
   Number = 3
   YesNo = 4
   Outcome = 5
+  ' The names CallFieldRegistry uses for the same kinds.
+  [String] = Text
+  DateTime = DateAndTime
+  [Decimal] = Duration
+  Int32 = Number
+  EscLevelMissed = YesNo
 End Enum
 End Namespace

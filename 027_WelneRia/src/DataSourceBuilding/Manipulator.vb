@@ -36,7 +36,7 @@ Namespace DataSourceBuilding
     End Property
 
     Private Sub New()
-      ph = Discover.GetWrapper(Of MessageDataDirect)()
+      ph = Discover.GetWrapper(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)()
     End Sub
 
 #End Region
@@ -119,7 +119,7 @@ Namespace DataSourceBuilding
     End Function
 
 
-    Private Function BuildReportCallCounts(lstmsg As List(Of MessageDataDirect), ri As ReportInfoRI) As List(Of CallCountItems)
+    Private Function BuildReportCallCounts(lstmsg As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect), ri As ReportInfoRI) As List(Of CallCountItems)
 
       Dim d As New Dictionary(Of String, List(Of CallCountItems))
       Dim newitem As CallCountItems, min, counter As Integer
@@ -183,18 +183,9 @@ Namespace DataSourceBuilding
     ''' </summary>
     Friend Shared Sub SortList(Of t As {IComparable(Of t), ITimeDiffVal})(newlist As List(Of t), ri As ReportInfoRI)
       Select Case ri.Grouping
-        Case MessageData.PropertyGrouping.AttachedEvs, _
-                                MessageData.PropertyGrouping.CallIDs, _
-                                MessageData.PropertyGrouping.GroupContact, _
-                                MessageData.PropertyGrouping.PersonContacted, _
+        Case MessageData.PropertyGrouping.Weekly, _
                                 MessageData.PropertyGrouping.Zone
           newlist.Sort(New Diffvalsort(Of t))
-
-        Case MessageData.PropertyGrouping.PIN
-
-          newlist.Sort(New Diffvalsort(Of t))
-        Case MessageData.PropertyGrouping.escalation_level
-          newlist.Sort(New IntGroupingSorter)
       End Select
     End Sub
 
@@ -221,20 +212,16 @@ Namespace DataSourceBuilding
           cai.AddNew(item)
         End If
       Next
-      If ri.Grouping = MessageData.PropertyGrouping.escalation_level Then
-        lst.Sort(New IntGroupingSorter)
-      Else
-        SortList(lst, ri)
-      End If
+      SortList(lst, ri)
 
       Return lst
 
     End Function
 
     Private Sub UpdateStartDates(ri As ReportInfoRI)
-      ' Only the CallIDs grouping stamps each message with the filter's report start; this runs
-      ' before the rows are built.
-      If ri.Grouping = MessageData.PropertyGrouping.CallIDs Then
+      ' Only the Weekly grouping stamps each message with the filter's report start, which
+      ' WeeklyString counts weeks from; this runs before the rows are built.
+      If ri.Grouping = MessageData.PropertyGrouping.Weekly Then
         For Each mitem In ri.lstMessage
           mitem.ReportStartDate = ri.MDFilter.se.ReportStart
         Next
@@ -289,7 +276,7 @@ Namespace DataSourceBuilding
 
     End Function
 
-    Public Function BuildCallCancels(rir As ReportInfoRI, lstmd As List(Of MessageDataDirect)) As List(Of CancelledCall)
+    Public Function BuildCallCancels(rir As ReportInfoRI, lstmd As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)) As List(Of CancelledCall)
 
       Dim d = Definition.DB.Getall
       Dim lstvals As New List(Of String)
@@ -351,7 +338,7 @@ Namespace DataSourceBuilding
 
 #Region " Common Filters "
 
-    Friend Function FilterByZones(ByVal ri As ReportInfoRI) As List(Of MessageDataDirect)
+    Friend Function FilterByZones(ByVal ri As ReportInfoRI) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
       If ri.ZoneInts Is Nothing Then Return ri.lstMessage
       If ri.ZoneInts.Length = 0 Then Return ri.lstMessage
 
@@ -360,7 +347,7 @@ Namespace DataSourceBuilding
       ' Selecting as many zones as are known counts as selecting all, so no filtering is done;
       ' only the counts are compared, not the ids.
       If Not ilist.Count = dict.Count Then
-        Dim fin As New List(Of MessageDataDirect)
+        Dim fin As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         For Each md In ri.lstMessage
           If ilist.Contains(md.ZoneId) Then fin.Add(md)
         Next
@@ -370,7 +357,7 @@ Namespace DataSourceBuilding
       End If
     End Function
 
-    Friend Function FilterByNotifyGroups2(ByVal ri As ReportInfoRI) As List(Of MessageDataDirect)
+    Friend Function FilterByNotifyGroups2(ByVal ri As ReportInfoRI) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
       If ri.NotGroupInts Is Nothing Then Return ri.lstMessage
       If ri.NotGroupInts.Length = 0 Then Return ri.lstMessage
 
@@ -379,7 +366,7 @@ Namespace DataSourceBuilding
       ' Same shortcut as for zones: a selection the size of the full group list leaves the
       ' messages unfiltered.
       If Not ilist.Count = dict.Count Then
-        Dim fin As New List(Of MessageDataDirect)
+        Dim fin As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         For Each md In ri.lstMessage
           If ilist.Contains(md.NotifyGroupId) Then fin.Add(md)
         Next
@@ -390,11 +377,11 @@ Namespace DataSourceBuilding
 
     End Function
 
-    Private Function FilterbyEvents(ByVal ri As ReportInfoRI) As List(Of MessageDataDirect)
+    Private Function FilterbyEvents(ByVal ri As ReportInfoRI) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
 
       If ri.NotifyInts = "" Then Return ri.lstMessage
 
-      Dim newli As New List(Of MessageDataDirect)
+      Dim newli As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
       Dim intevents As List(Of Integer) = CR.PropertyConverter.GetIntlistFromString(ri.NotifyInts)
       For Each item In ri.lstMessage
         If intevents.Contains(item.NotifyEvent_ID) Then
@@ -404,9 +391,9 @@ Namespace DataSourceBuilding
       Return newli
     End Function
 
-    Private Function FilterByDaysOfweek(ByVal ri As ReportInfoRI) As List(Of MessageDataDirect)
+    Private Function FilterByDaysOfweek(ByVal ri As ReportInfoRI) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
       If ri.DayOfWeekEnumVals = "" Then Return ri.lstMessage
-      Dim newli As New List(Of MessageDataDirect)
+      Dim newli As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
       Dim intdays As List(Of Integer) = CR.PropertyConverter.GetIntlistFromString(ri.DayOfWeekEnumVals)
       ' Values follow .NET DayOfWeek, 0 for Sunday to 6 for Saturday; seven or more selected days
       ' means every day, so nothing is filtered.
@@ -434,11 +421,11 @@ Namespace DataSourceBuilding
       End If
     End Function
 
-    Private Function FilterByTier(ByVal ri As ReportInfoRI) As List(Of MessageDataDirect)
+    Private Function FilterByTier(ByVal ri As ReportInfoRI) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
       ' Tiers are matched against MemberGroup_ID, and there is no shortcut for selecting every
       ' tier.
       If Not ri.TierInts = "" Then
-        Dim newli As New List(Of MessageDataDirect)
+        Dim newli As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         Dim inttiers As List(Of Integer) = CR.PropertyConverter.GetIntlistFromString(ri.TierInts)
         For Each item In ri.lstMessage
           If inttiers.Contains(item.MemberGroup_ID) Then

@@ -155,7 +155,7 @@ Namespace DataSourceObjects
         Friend Function getdiff() As Integer
             ' Any other grouping falls through and returns 0.
             Select Case Me._grouping
-                Case MessageData.PropertyGrouping.Day
+                Case MessageData.PropertyGrouping.DayOfMonth
                     ' Wraps by 31 whatever the month's length. With a start on day 28 and receipt
                     ' on day 3, the result is 31 + (3 - 28) = 6.
                     If Me.Timereceived.Day >= Me._startdate.Day Then
@@ -170,7 +170,7 @@ Namespace DataSourceObjects
                     Return (Me.Timereceived - Me._startdate).TotalDays
 
 
-                Case MessageData.PropertyGrouping.Hour
+                Case MessageData.PropertyGrouping.HourofDay
                     If Me.Timereceived.Hour >= Me._startdate.Hour Then
                         Return Me.Timereceived.Hour - Me._startdate.Hour
                     Else
@@ -178,7 +178,7 @@ Namespace DataSourceObjects
                         ' 22) = 3.
                         Return 24 + (Me.Timereceived.Hour - Me._startdate.Hour)
                     End If
-                Case MessageData.PropertyGrouping.Weekday
+                Case MessageData.PropertyGrouping.DayofWeek
                     If Me.Timereceived.DayOfWeek >= Me._startdate.DayOfWeek Then
                         ' DayOfWeek runs Sunday = 0 to Saturday = 6. Starting Friday (5) and
                         ' receiving Tuesday (2) gives 7 + (2 - 5) = 4.
@@ -186,11 +186,11 @@ Namespace DataSourceObjects
                     Else
                         Return 7 + (Me.Timereceived.DayOfWeek - Me._startdate.DayOfWeek)
                     End If
-                Case MessageData.PropertyGrouping.Week
+                Case MessageData.PropertyGrouping.Weekly
                     ' The arguments give start minus received, so a call received after the start
                     ' yields zero or a negative count.
                     Return DateDiff(DateInterval.Day, Me.Timereceived, Me._startdate)
-                Case MessageData.PropertyGrouping.Month
+                Case MessageData.PropertyGrouping.Monthly
                     If Me.Timereceived.Month >= Me._startdate.Month Then
                         Return Me.Timereceived.Month - Me._startdate.Month
                     Else

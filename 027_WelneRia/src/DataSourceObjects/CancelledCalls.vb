@@ -191,7 +191,7 @@ Public Class EscalationCount
     ''' <summary>
     ''' A missing count is written as 0, so CSV rows never have an empty value.
     ''' </summary>
-    Public ReadOnly Property CSValue(ByVal sprop As String, ByVal index As Integer) As String
+    Public ReadOnly Property CSValue(ByVal sprop As String, ByVal index As Integer) As String Implements ICSVString.CSValue
         Get
             If value Is Nothing Then
                 Return 0

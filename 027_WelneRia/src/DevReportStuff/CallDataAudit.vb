@@ -286,6 +286,11 @@ Public Class CallDataAudit
             End Get
         End Property
 
+        Public ReadOnly Property ReportType As NMApp.Reports.ReportTypes Implements IDataRestriction.ReportType
+            Get
+                Return NMApp.Reports.ReportTypes.Ignored
+            End Get
+        End Property
         Public ReadOnly Property OnlyManualRemove As Boolean Implements IDataRestriction.OnlyManualRemove
             Get
                 Return False

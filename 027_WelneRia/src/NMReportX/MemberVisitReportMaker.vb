@@ -110,14 +110,14 @@ Public Class MemberVisitReportMaker : Inherits RMakerBase(Of rptMemberVisits)
             End Get
         End Property
 
-        Public ReadOnly Property CSVColumns As String Implements ICSVObject.CSVColumns
+        Public ReadOnly Property CSVColumns As String Implements ICSVObject.Columns
             Get
                 Return "Memberid,Member Name,Tier,Visit Count "
             End Get
 
         End Property
 
-        Public ReadOnly Property GetCSV As String Implements ICSVObject.GetCSV
+        Public ReadOnly Property GetCSV As String Implements ICSVObject.CSV
             Get
 
             End Get
@@ -202,7 +202,7 @@ Public Class MemberVisitReportMaker : Inherits RMakerBase(Of rptMemberVisits)
             End Get
         End Property
 
-        Public ReadOnly Property CSVColumns As String Implements ICSVObject.CSVColumns
+        Public ReadOnly Property CSVColumns As String Implements ICSVObject.Columns
             Get
                 Return "Memberid,Member Name,Tier,Visit Count"
             End Get
@@ -212,7 +212,7 @@ Public Class MemberVisitReportMaker : Inherits RMakerBase(Of rptMemberVisits)
         ''' The fields follow the order of CSVColumns. They are joined with commas exactly as they
         ''' are, with no quoting.
         ''' </summary>
-        Public ReadOnly Property GetCSV As String Implements ICSVObject.GetCSV
+        Public ReadOnly Property GetCSV As String Implements ICSVObject.CSV
             Get
                 Dim s As String = Memberid & ","
                 s &= MemberName & ","

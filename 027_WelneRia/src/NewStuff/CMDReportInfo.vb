@@ -104,7 +104,7 @@ Public Class CMDReportInfo
         End Set
     End Property
 
-    Public Sub Serialise(ByRef serr As String)
+    Public Sub Serialise(ByRef serr As String) Implements IReportInfo.Serialise
         _ser.Serialise(Me)
         ' serr receives the serialiser's error text from this save.
         serr = _ser.serr

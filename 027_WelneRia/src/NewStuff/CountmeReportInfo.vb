@@ -42,9 +42,9 @@ Public Class CountmeReportInfo
 
     End Sub
     Public Property TimeGrouping As Integer
-    Property BFailCount As Integer
+    Property BFailCount As Integer Implements IReportInfo.BFailCount
 
-    Public ReadOnly Property RI As ReportInfo
+    Public ReadOnly Property RI As ReportInfo Implements IReportInfo.RI
         Get
             Return _ri
         End Get
@@ -61,7 +61,7 @@ Public Class CountmeReportInfo
 
     Public Property ZonePKs As String = ""
 
-    Public Sub Serialise(ByRef serr As String)
+    Public Sub Serialise(ByRef serr As String) Implements IReportInfo.Serialise
         _ser.Serialise(Me)
         serr = _ser.serr
     End Sub

@@ -80,7 +80,7 @@ Public Class CountmeReportInfo2
     Public Shared Function deserialise(ByRef serr As String) As CountmeReportInfo2
         Return Serialdata.deserialise(serr)
     End Function
-    Public Sub serialise(ByRef serr As String)
+    Public Sub serialise(ByRef serr As String) Implements IReportInfo.Serialise
         Serialdata.Serialise(Me, serr)
 
     End Sub

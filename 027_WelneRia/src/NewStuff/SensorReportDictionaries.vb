@@ -79,8 +79,8 @@ Public Class SensorReportDictionaries
     ''' Keeps readings whose sensor is both selected and known. Each kept reading gets its sensor
     ''' object attached.
     ''' </summary>
-    Public Function UpdateSensorNamesFilter(lst As List(Of SensorDataDirect), listint As List(Of Integer)) As List(Of SensorDataDirect)
-        Dim flst As New List(Of SensorDataDirect)
+    Public Function UpdateSensorNamesFilter(lst As List(Of DAL.ArchOld.Objects.SqlDirect.SensorDataDirect), listint As List(Of Integer)) As List(Of DAL.ArchOld.Objects.SqlDirect.SensorDataDirect)
+        Dim flst As New List(Of DAL.ArchOld.Objects.SqlDirect.SensorDataDirect)
         For Each sd In lst
             If listint.Contains(sd.AnaSensor_ID) Then
                 If _dictAna.ContainsKey(sd.AnaSensor_ID) Then

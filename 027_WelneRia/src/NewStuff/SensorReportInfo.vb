@@ -7,7 +7,7 @@ Namespace NewStuff
 Public Class SensorReportInfo
     Implements IReportInfo
     Private _ri As ReportInfo
-    Property BFailCount As Integer
+    Property BFailCount As Integer Implements IReportInfo.BFailCount
     Public Sub New()
 
     End Sub
@@ -24,7 +24,7 @@ Public Class SensorReportInfo
 
         ShowDetails = ri.ShowDetails
     End Sub
-    Public ReadOnly Property RI As ReportInfo
+    Public ReadOnly Property RI As ReportInfo Implements IReportInfo.RI
 
         Get
             Return _ri

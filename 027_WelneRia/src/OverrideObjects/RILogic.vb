@@ -87,7 +87,7 @@ Public Class RILogic
     ''' event groups are ignored. Then weekdays. The tier filter runs when members only is set, or
     ''' for a tier report.
     ''' </summary>
-    Function FilterMessages(lstMessage As List(Of MessageDataDirect)) As List(Of MessageDataDirect)
+    Function FilterMessages(lstMessage As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
 
         lstMessage = FilterByZones(lstMessage)
         If Me.NotifyInts <> "" Then
@@ -113,7 +113,7 @@ Public Class RILogic
     ''' <summary>
     ''' An empty ZoneInts means all zones.
     ''' </summary>
-    Friend Function FilterByZones(lstMessage As List(Of MessageDataDirect)) As List(Of MessageDataDirect)
+    Friend Function FilterByZones(lstMessage As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         If Me.ZoneInts Is Nothing OrElse Me.ZoneInts.Length = 0 Then
             Return lstMessage
         End If
@@ -125,8 +125,8 @@ Public Class RILogic
         ' Choosing as many zones as are known counts as all zones. With 5 of 5 known the list is
         ' returned unchanged. With 4 of 5, only messages whose ZoneId is one of the 4 are kept.
         If lstz.Count <> dictZ.Count Then
-            Dim reslist As New List(Of MessageDataDirect)
-            For Each md As MessageDataDirect In lstMessage
+            Dim reslist As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
+            For Each md As DAL.ArchOld.Objects.SqlDirect.MessageDataDirect In lstMessage
                 If lstz.Contains(md.ZoneId) Then
                     reslist.Add(md)
                 End If
@@ -139,7 +139,7 @@ Public Class RILogic
     ''' <summary>
     ''' Same rule as the zones. Empty means all, and choosing every known group skips filtering.
     ''' </summary>
-    Friend Function FilterByNotifyGroups(lstMessage As List(Of MessageDataDirect)) As List(Of MessageDataDirect)
+    Friend Function FilterByNotifyGroups(lstMessage As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         If Me.NotGroupInts Is Nothing OrElse Me.NotGroupInts.Length = 0 Then
             Return lstMessage
         End If
@@ -150,8 +150,8 @@ Public Class RILogic
         Dim dictZ = DataSourceBuilding.MessageDataDirectFiller.Inst.NotifyGroupDict
         Dim lstz = PropertyConverter.GetIntlistFromString(Me.NotGroupInts)
         If lstz.Count <> dictZ.Count Then
-            Dim reslist As New List(Of MessageDataDirect)
-            For Each md As MessageDataDirect In lstMessage
+            Dim reslist As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
+            For Each md As DAL.ArchOld.Objects.SqlDirect.MessageDataDirect In lstMessage
                 If lstz.Contains(md.NotifyGroupId) Then
                     reslist.Add(md)
                 End If
@@ -165,14 +165,14 @@ Public Class RILogic
     ''' An empty NotifyInts returns the input list itself. Otherwise a new list holds only the
     ''' matching events.
     ''' </summary>
-    Friend Function FilterbyEvents(lstMessage As List(Of MessageDataDirect)) As List(Of MessageDataDirect)
-        Dim lstR As New List(Of MessageDataDirect)
+    Friend Function FilterbyEvents(lstMessage As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
+        Dim lstR As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         If Me.NotifyInts = "" Then
             Return lstMessage
         End If
 
         Dim lstzone = PropertyConverter.GetIntlistFromString(Me.NotifyInts)
-        For Each md As MessageDataDirect In lstMessage
+        For Each md As DAL.ArchOld.Objects.SqlDirect.MessageDataDirect In lstMessage
             If lstzone.Contains(md.NotifyEvent_ID) Then
                 lstR.Add(md)
             End If
@@ -180,8 +180,8 @@ Public Class RILogic
         Next
         Return lstR
     End Function
-    Friend Function FilterByDaysOfweek(lstMessage As List(Of MessageDataDirect)) As List(Of MessageDataDirect)
-        Dim lstR As New List(Of MessageDataDirect)
+    Friend Function FilterByDaysOfweek(lstMessage As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
+        Dim lstR As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         If Me.DayOfWeekEnumVals = "" Then
             Return lstMessage
         End If
@@ -191,7 +191,7 @@ Public Class RILogic
         If lstday.Count >= 7 Then
             Return lstMessage
         End If
-        For Each md As MessageDataDirect In lstMessage
+        For Each md As DAL.ArchOld.Objects.SqlDirect.MessageDataDirect In lstMessage
 
             ' Stored numbers are compared with System.DayOfWeek values, where Sunday is 0 and
             ' Saturday is 6.
@@ -205,11 +205,11 @@ Public Class RILogic
     ''' <summary>
     ''' Keeps only messages whose MemberGroup_ID is in TierInts. An empty TierInts keeps everything.
     ''' </summary>
-    Friend Function FilterByTier(lstMessage As List(Of MessageDataDirect)) As List(Of MessageDataDirect)
+    Friend Function FilterByTier(lstMessage As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         If Me.TierInts <> "" Then
-            Dim lstR As New List(Of MessageDataDirect)
+            Dim lstR As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
             Dim lstTier = PropertyConverter.GetIntlistFromString(Me.TierInts)
-            For Each md As MessageDataDirect In lstMessage
+            For Each md As DAL.ArchOld.Objects.SqlDirect.MessageDataDirect In lstMessage
                 If lstTier.Contains(md.MemberGroup_ID) Then
                     lstR.Add(md)
                 Else
@@ -228,12 +228,12 @@ Public Class RILogic
 
 
     End Function
-    Friend Function FilterByMemberid(lstMessage As List(Of MessageDataDirect)) As List(Of MessageDataDirect)
+    Friend Function FilterByMemberid(lstMessage As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
         If Me.IncludeOnlyMembers = False Then
             Return lstMessage
         End If
-        Dim reslist As New List(Of MessageDataDirect)
-        For Each md As MessageDataDirect In lstMessage
+        Dim reslist As New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
+        For Each md As DAL.ArchOld.Objects.SqlDirect.MessageDataDirect In lstMessage
             ' An empty or "0" MemberId counts as no member. In VB, Nothing compares equal to "",
             ' so Nothing is excluded too.
             If md.MemberId <> "" And md.MemberId <> "0" Then

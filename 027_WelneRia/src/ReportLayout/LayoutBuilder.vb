@@ -188,12 +188,12 @@ Public Class LayoutBuilder
     ''' </summary>
     Shared ReadOnly Property GridFont As Font
         Get
-            Return New Drawing.Font("Tahoma", 8.15F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+            Return New Font("Tahoma", 8.15F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         End Get
     End Property
     Shared ReadOnly Property GridFontBold As Font
         Get
-            Return New Drawing.Font("Tahoma", 8.15F, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
+            Return New Font("Tahoma", 8.15F, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
         End Get
     End Property
 

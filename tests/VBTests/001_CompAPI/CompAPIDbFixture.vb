@@ -31,8 +31,13 @@ Namespace CompAPITests
             Dim dll = Path.Combine(root, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServerStandIn.dll")
             Dim psi As New ProcessStartInfo("dotnet", """" & dll & """ --port " & Port & " --data """ & Path.Combine(Folder, "sql") & """")
             psi.UseShellExecute = False
+            psi.RedirectStandardOutput = True
+            psi.RedirectStandardError = True
             psi.WorkingDirectory = root
             _proc = Process.Start(psi)
+            _proc.BeginOutputReadLine()
+            _proc.BeginErrorReadLine()
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Dispose()
             Dim until = Now.AddSeconds(30)
             Do
                 Try
@@ -58,6 +63,8 @@ Namespace CompAPITests
             t.FacialRecHTTPImagePath = "http://localhost/FRImages"
             t.Save()
             reg.ComplianceLogPath = Folder
+            ' The connection string is built from these values once, now, for the whole run.
+            ConnnectionService.GetConstring()
 
             ' Duplicate window of 10 minutes, read once by FacialRecognition.
             Exec("INSERT INTO SiteDatas (CameraDuplicateIgnoreMins, ResendIfDifferentCamera, SaveUnknowns) VALUES (@p0, @p1, @p2)", 10, False, False)
@@ -118,7 +125,7 @@ Namespace CompAPITests
         End Sub
     End Class
 
-    <CollectionDefinition("CompAPI database")>
+    <CollectionDefinition("CompAPI database", DisableParallelization:=True)>
     Public Class CompAPIDbCollection
         Implements ICollectionFixture(Of CompAPIDbFixture)
     End Class

@@ -27,11 +27,11 @@ Namespace CompAPITests
             End Using
         End Function
 
-        Private Shared Function EventJson(personId As Long, visit As Date, Optional camera As Integer = 7) As String
+        Private Shared Function EventJson(personId As Long, visit As Date, Optional camera As Integer = 7, Optional groups As String = "{""group_id"":1,""category"":""POI Detected""},{""group_id"":2,""category"":""VIP""}") As String
             Return "{""ticket"":""t1"",""event"":{""type"":""visitor.appear"",""data"":{""visitId"":5," &
                 """person"":{""person_id"":" & personId & ",""name"":""Ann Lee""}," &
                 """visitor"":{""iso_time"":""" & visit.ToString("yyyy-MM-ddTHH:mm:ss") & """,""imageBase64"":""data:image/png;base64," & PngBase64() & """}," &
-                """groups"":[{""group_id"":1,""category"":""POI Detected""},{""group_id"":2,""category"":""VIP""}]," &
+                """groups"":[" & groups & "]," &
                 """camera"":{""camera_id"":" & camera & "}}}}"
         End Function
 
@@ -93,6 +93,14 @@ Namespace CompAPITests
             NMFunctions.FacialRecognition.EntranceEvent(EventJson(502, t0.AddMinutes(15)), serr)
             Assert.Equal(3, Events(502).Rows.Count)
             Assert.Equal(2, Notifications(502).Rows.Count)
+        End Sub
+
+        <Fact>
+        Public Sub EntranceEvent_StrangerIsKeptButNotNotifiedWhenSaveUnknownsIsOff()
+            Dim serr = ""
+            NMFunctions.FacialRecognition.EntranceEvent(EventJson(505, Now, groups:="{""group_id"":9,""category"":""Stranger Detected""}"), serr)
+            Assert.Equal(1, Events(505).Rows.Count)
+            Assert.Equal(0, Notifications(505).Rows.Count)
         End Sub
 
         <Fact>

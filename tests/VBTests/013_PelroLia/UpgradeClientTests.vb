@@ -46,7 +46,7 @@ Namespace PelroLiaTests
         End Sub
     End Class
 
-    <CollectionDefinition("Upgrade servers")>
+    <CollectionDefinition("Upgrade servers", DisableParallelization:=True)>
     Public Class UpgradeServersCollection
         Implements ICollectionFixture(Of UpgradeServersFixture)
     End Class
@@ -194,6 +194,21 @@ Namespace PelroLiaTests
             Assert.ThrowsAny(Of Registration.RegistrationException)(Sub() reg.Checkreg())
             Assert.True(prog.Statuses.Count > count)
             Assert.Equal(Registration.RegStatus.NeverRegistered, prog.Statuses.Last)
+        End Sub
+
+        <Fact>
+        Public Sub ReplyData_SplitOverTwoReads_CompletesWhenTheRestArrives()
+            Dim full As New CR.Bytes.ByteAppender
+            full.Append(CByte(ServerReply.ReplyTypes.RegistrationStatus))
+            full.Append(ServerReply.NON_VARIABLE_LEN + 8)
+            full.Append(CByte(Registration.RegErrors.NoSite))
+            full.Append(8)
+            full.Append("SelbeNor")
+            Dim rd As New ServerReply.ReplyData(New CR.Bytes.ByteAppender(full.GetBuffAt(0, 7)), "Venue One")
+            Assert.False(rd.IsComplete)
+            rd.Append(New CR.Bytes.ByteAppender(full.GetBuffendAt(7)), "Venue One")
+            Assert.True(rd.IsComplete)
+            Assert.Equal(Registration.RegErrors.NoSite, rd.Regserr)
         End Sub
 
         <Fact>

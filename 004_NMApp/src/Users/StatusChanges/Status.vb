@@ -18,5 +18,6 @@ Namespace Users.StatusChanges
         Break_Pending = 14
         Start_Break_Reallocate_Call = 16
         Break_Cancel_Pending = 17
+        logoutok = Logout_Pending
     End Enum
 End Namespace

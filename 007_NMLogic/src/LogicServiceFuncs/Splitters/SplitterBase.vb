@@ -1,4 +1,7 @@
 Namespace LogicServiceFuncs.Splitters
+	Public Interface IServiceSplitter
+		Property SplitterInfo As DAL.OBJ.Splitter
+	End Interface
 	''' <summary>
 	''' Base for text splitters. AddString buffers input and RemoveMessages returns complete
 	''' messages. _si supplies the markers and must be set first.

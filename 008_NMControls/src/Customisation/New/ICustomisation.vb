@@ -14,6 +14,7 @@ Public Enum CustInfoType
     Joined  = 3
     Base  = 4
     BaseBase  = 5
+    UserView  = 6
 End Enum
 ''' <summary>
 ''' Lets customisation code reach a screen's grid, panels, ribbon and splitter without knowing its
@@ -32,6 +33,9 @@ Public Interface IClientForm
     Property infotype As CustInfoType
     Property CustomName() As string 
     Sub SetCustomisationItems(cinfo As ICustInfo, disablecust As Boolean)
+    Sub Customise()
+    ReadOnly Property Myaction As System.Action(Of Object)
+    Sub RunSub(obj As Object)
 End Interface
 Public Interface ICustInfo
     Inherits ICustomData

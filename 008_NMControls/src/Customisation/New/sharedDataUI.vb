@@ -28,7 +28,7 @@ Namespace Customisation.New
             sd.copybasedata(me)
         End Sub
         Protected _parent As ICustInfo
-        Public Overrides Property ZoneList() As System.Collections.Generic.List(Of Integer)
+        Public Overrides Property ZoneList() As System.Collections.Generic.List(Of Integer) Implements CurrentMessageGetter3.IFilter.Zonelist
             Get
                 Return MyBase.ZoneList
             End Get
@@ -81,7 +81,7 @@ Namespace Customisation.New
             ZoneList = cu.ZoneList
         End Sub
 
-        Public ReadOnly Property Site() As DAL.OBJ.SiteInfo Implements CurrentMessageGetter.IFilter.Site, UserView.UserAvailableListGetter2.IUserFilter.Site
+        Public ReadOnly Property Site() As DAL.OBJ.SiteInfo
             Get
                 ' Loaded on first use and kept for the life of this object, so a later change to
                 ' the site is not seen here.
@@ -212,7 +212,7 @@ Namespace Customisation.New
         ''' <param name="lst"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Function FilterByevent(ByVal lst As List(Of MessageData)) As List(Of MessageData) Implements UserView.UserAvailableListGetter2.IUserFilter.FilterByevent
+        Public Function FilterByevent(ByVal lst As List(Of MessageData)) As List(Of MessageData) Implements CurrentMessageGetter3.IFilter.FilterByevent
 
             ' Only event exclusions apply here, and zones are ignored.
             Dim bfilter As List(Of MessageData) = New List(Of MessageData)
@@ -230,7 +230,7 @@ Namespace Customisation.New
         ''' zone and an event that is not excluded. FilterMessages applies the same rule, and the
         ''' two must stay alike.
         ''' </summary>
-        Function FilterMsgs(ByVal lst As List(Of CurrentMessage)) As List(Of CurrentMessage) Implements CurrentMessageGetter.IFilter.FilterMsgs
+        Function FilterMsgs(ByVal lst As List(Of CurrentMessage)) As List(Of CurrentMessage) Implements CurrentMessageGetter3.IFilter.FilterMsgs
             'create a new list 
             Dim ret As New List(Of CurrentMessage)
 
@@ -253,9 +253,9 @@ Namespace Customisation.New
 
      
         ''' <summary>
-        ''' Same rule as FilterMsgs, for the CurrentMessageGetter3 contract.
+        ''' Same rule as FilterMsgs.
         ''' </summary>
-        Public Function FilterMessages(lst As List(Of CurrentMessage)) As List(Of CurrentMessage) Implements CurrentMessageGetter3.IFilter.FilterMessages
+        Public Function FilterMessages(lst As List(Of CurrentMessage)) As List(Of CurrentMessage)
              Dim ret As New List(Of CurrentMessage)
 
             'loop through 

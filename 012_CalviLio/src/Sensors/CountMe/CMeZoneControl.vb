@@ -365,7 +365,7 @@ Public Class CMeZoneControl
     Public Overrides Sub SetLocation(pt As Point)
     End Sub
 
-    Public Property Ans As DAL.OBJ.CMeZone
+    Public Property Ans As DAL.OBJ.CMeZone Implements IControl(Of DAL.OBJ.CMeZone).Ans
         Get
             Return _cme
         End Get
@@ -374,7 +374,7 @@ Public Class CMeZoneControl
         End Set
     End Property
 
-    Public Property Contextparent As IContextParent
+    Public Property Contextparent As IContextParent Implements IControl(Of DAL.OBJ.CMeZone).Contextparent
 
     Public Sub ToggleAcknowledgeState()
 

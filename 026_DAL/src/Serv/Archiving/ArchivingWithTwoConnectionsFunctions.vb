@@ -255,8 +255,8 @@ Public Class ArchivingWithTwoConnectionsFunctions
         If con.User_Id.Length > 0 Then
             ret = ret & ";User ID=" & con.User_Id
         End If
-        If con.Password.Length > 0 Then
-            ret = ret & ";Password=" & con.Password
+        If con.PasswordV8.Length > 0 Then
+            ret = ret & ";Password=" & con.PasswordV8
         End If
         Return ret
     End Function

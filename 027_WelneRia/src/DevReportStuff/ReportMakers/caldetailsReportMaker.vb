@@ -383,6 +383,11 @@ Public Class CalDetailsReportMaker
                 Return False
             End Get
         End Property
+        Public ReadOnly Property ReportType As NMApp.Reports.ReportTypes Implements NMApp.Reports.IDataRestriction.ReportType
+            Get
+                Return NMApp.Reports.ReportTypes.Ignored
+            End Get
+        End Property
         Public ReadOnly Property OnlyManualRemove() As Boolean Implements NMApp.Reports.IDataRestriction.OnlyManualRemove
             Get
                 Return False

@@ -294,7 +294,7 @@ Namespace ArchOld.ArchivedData.Base
 
             ' User ID and Password are added only when they are non-empty.
             If cReg.User_Id.Length > 0 Then sCon &= ";User ID=" & cReg.User_Id
-            If cReg.Password.Length > 0 Then sCon &= ";Password=" & cReg.Password
+            If cReg.PasswordV8.Length > 0 Then sCon &= ";Password=" & cReg.PasswordV8
 
             Return sCon
         End Function
