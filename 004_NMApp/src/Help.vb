@@ -212,14 +212,6 @@ Public Class MessageParts
         DirectMessage = 18
 
         PersonOfInterestID = 19
-        None = Not_Mapped
-        MachineNumber = MachineId
-        memId = Memberid
-        Tradiesmemid = Memberid
-        MemName = MemberName
-        Tradiesmemname = MemberName
-        Tier = MemberTierid
-        Tiername = MemberTierid
         Custom1_String = 20
         Custom2_String = 21
         Custom3_String = 22

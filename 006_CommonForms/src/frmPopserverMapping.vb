@@ -81,7 +81,7 @@ Public Class frmPopserverMapping
         End Set
     End Property
     
-    Public Sub SetDatasource(cm As DAL.OBJ.CurrentMessage)
+    Public Sub SetDatasource(cm As DAL.OBJ.CurrentMessage) Implements NMControls.DbMappControl.ILoggerandMessage.SetDatasource
         Dim currentmessages As New List(Of DAL.OBJ.CurrentMessage)
         ' A null message leaves an empty list, which clears the bound editors.
         If cm IsNot Nothing Then

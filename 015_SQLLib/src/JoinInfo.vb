@@ -668,7 +668,7 @@ Public MustInherit Class SqlObject
             Public Sub New(ByVal parent As JoinInfo)
                 _JoinParent = parent
                 Dim sd As SQlDirectObject = TryCast(_JoinParent.SQLObject, SQlDirectObject)
-                IsSqlDirect = sd?.T
+                IsSqlDirect = If(sd?.T, False)
             End Sub
 
             Private Sub LocalInit()

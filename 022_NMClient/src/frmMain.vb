@@ -88,7 +88,7 @@ Public Class frmMain
     ''' Returns the open form of type t if there is one, otherwise creates, maximizes and shows a
     ''' new one.
     ''' </summary>
-    Public Function Openchild(Of t As {New, Form})(Optional frm As t = Nothing, Optional hideribbon As Boolean = False) As t 'Form
+    Public Function Openchild(Of t As {New, Form})(Optional frm As t = Nothing, Optional hideribbon As Boolean = False) As t Implements DalnoRo.IShowFromMDI.Openchild 'Form
 
 
          ' The ribbon is hidden even when an existing form is reused, but the count only rises for

@@ -24,23 +24,23 @@ Public Class UserViewHandler
             NMUser.UserAvailUpdate_Child = DAL.OBJ.UserAvailUpdate.DB.GetuauandBreakFrom(NMUser)
         End If
         Select Case e.EV
-            Case NMControls.UserAvailableView.EventType.USERSEND
+            Case NMControls.UserAvailableView.EventType.SendMessage_to
                 ' This action works from the clicked availability entry, not from the user.
                 Dim fu As New frmChooseUserSend(e.UA)
                 fu.StartPosition = FormStartPosition.CenterParent
                 fu.ShowDialog(_parent)
-            Case NMControls.UserAvailableView.EventType.USERLOGIN
+            Case NMControls.UserAvailableView.EventType.Log_In_User
                 ShowUserLogin()
-            Case NMControls.UserAvailableView.EventType.USERLOGOUT
+            Case NMControls.UserAvailableView.EventType.Log_Out
                 Dim caneditthis As Boolean
                 frmManageUsers.LogOut(NMUser, caneditthis, _parent)
-            Case NMControls.UserAvailableView.EventType.USERNEW
+            Case NMControls.UserAvailableView.EventType.Add_User
                 Dim caneditthis As Boolean
                 frmManageUsers.AddUser(caneditthis, _parent)
-            Case NMControls.UserAvailableView.EventType.USERCANCELBREAK
+            Case NMControls.UserAvailableView.EventType.Cancel_Break
                 Dim caneditthis As Boolean
                 frmManageUsers.CancelBreak(NMUser, caneditthis, _parent)
-            Case NMControls.UserAvailableView.EventType.USERCHANGEGROUPS
+            Case NMControls.UserAvailableView.EventType.Change_User_Groups
                 Dim needtoreinit As Boolean
                 frmManageUsers.ChangeUserGroups(NMUser, needtoreinit, _parent)
                 ' The shared user list is rebuilt only when the group change reports that it is
@@ -48,10 +48,10 @@ Public Class UserViewHandler
                 If needtoreinit Then
                     CalviLio.UserView.UserAvailableListGetter2.Inst.Initusers()
                 End If
-            Case NMControls.UserAvailableView.EventType.USERCHANGEZONES
+            Case NMControls.UserAvailableView.EventType.Change_Zones
                 Dim caneditthis As Boolean
                 frmManageUsers.ChangeZones(NMUser, caneditthis, _parent)
-            Case NMControls.UserAvailableView.EventType.USERCHANGEWHERE
+            Case NMControls.UserAvailableView.EventType.Edit_User
                 Dim caneditthis As Boolean
                 frmManageUsers.EditUser(NMUser, caneditthis, _parent)
                 ' The grid is redrawn only after an edit the call reports as allowed.
@@ -59,19 +59,17 @@ Public Class UserViewHandler
 
                     UserView1.RefreshGrid()
                 End If
-            Case NMControls.UserAvailableView.EventType.USERSENDTOBREAK
+            Case NMControls.UserAvailableView.EventType.Send_to_Break
                 Dim caneditthis As Boolean
                 frmManageUsers.SendtoBreak(NMUser, caneditthis, _parent)
-            Case NMControls.UserAvailableView.EventType.USERCHANGENOTS
+            Case NMControls.UserAvailableView.EventType.Change_Notifications
                 Dim caneditthis As Boolean
                 frmManageUsers.ChangeNotifications(NMUser, caneditthis, _parent)
-            Case NMControls.UserAvailableView.EventType.USERCREATECALL
+            Case NMControls.UserAvailableView.EventType.Create_Call_to
                 Dim caneditthis As Boolean
                 frmManageUsers.CreateCall(NMUser, e.UA, caneditthis, _parent)
 
 
-            Case NMControls.UserAvailableView.EventType.USERCHANGEEMAIL
-                'nothing to do here
 
         End Select
     End Sub

@@ -1,4 +1,4 @@
-Imports CountMeView
+Imports DalnoRo.CountMeView
 Imports DevExpress.XtraBars
 Imports AldaZa
 

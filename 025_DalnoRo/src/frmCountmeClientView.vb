@@ -76,6 +76,6 @@ Public Class frmCountmeClientView
     End Sub
 
     Private Sub barReset_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barReset.ItemClick
-        _cv.ShowResetDialog(Of frmCountResetClient)()
+        _cv.ShowResetDialog(Of frmCountReset)()
     End Sub
 End Class

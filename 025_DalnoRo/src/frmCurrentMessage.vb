@@ -861,45 +861,43 @@ Partial Public Class frmCurrentMessage
         Dim f As UserAvailableView = CType(sender, UserAvailableView)
         Select Case e.EV
 
-            Case UserAvailableView.EventType.SendMessage
+            Case UserAvailableView.EventType.SendMessage_to
                 Dim fr As New frmChooseUserSend(e.UA) With {.StartPosition = FormStartPosition.CenterParent}
                 fr.ShowDialog(frmparent)
 
-            Case UserAvailableView.EventType.UserLogin
+            Case UserAvailableView.EventType.Log_In_User
                 ShowUserLogin(frmparent)
-            Case UserAvailableView.EventType.LogoutUser
+            Case UserAvailableView.EventType.Log_Out
                 frmManageUsers.LogOut(usertochange, cancel, frmparent)
 
-            Case UserAvailableView.EventType.Add
+            Case UserAvailableView.EventType.Add_User
                 frmManageUsers.AddUser(cancel, frmparent)
 
-            Case UserAvailableView.EventType.ReturnFromBreak
+            Case UserAvailableView.EventType.Cancel_Break
                 frmManageUsers.CancelBreak(usertochange, cancel, frmparent)
-            Case UserAvailableView.EventType.ChangeUserGroups
+            Case UserAvailableView.EventType.Change_User_Groups
                 frmManageUsers.ChangeUserGroups(usertochange, cancel, frmparent)
                 ' A True cancel flag re-initialises the user list.
                 If cancel = True Then CalviLio.UserView.UserAvailableListGetter2.Inst.Initusers()
 
-            Case UserAvailableView.EventType.Changezones
+            Case UserAvailableView.EventType.Change_Zones
                 frmManageUsers.ChangeZones(usertochange, cancel, frmparent)
 
-            Case UserAvailableView.EventType.EditUser
+            Case UserAvailableView.EventType.Edit_User
                 frmManageUsers.EditUser(usertochange, cancel, frmparent)
                 ' A True cancel flag refreshes the grid.
                 If cancel = True Then f.RefreshGrid()
 
 
-            Case UserAvailableView.EventType.SendToBreak
+            Case UserAvailableView.EventType.Send_to_Break
                 frmManageUsers.SendtoBreak(usertochange, cancel, frmparent)
 
-            Case UserAvailableView.EventType.ChangeNotifications
+            Case UserAvailableView.EventType.Change_Notifications
                 frmManageUsers.ChangeNotifications(usertochange, cancel, frmparent)
 
-            Case UserAvailableView.EventType.CreateCall
+            Case UserAvailableView.EventType.Create_Call_to
                 frmManageUsers.CreateCall(usertochange, e.UA, cancel, frmparent)
-            Case UserAvailableView.EventType.TransferCall
 
-            Case UserAvailableView.EventType.NoEvent
 
         End Select
 

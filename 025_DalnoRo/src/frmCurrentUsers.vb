@@ -7,6 +7,7 @@ Partial Public Class frmCurrentUsers
     Implements LiveAv.IFormWithLiveAverage
     Implements frmManageUsers.IFormWithUserView
     Implements IClientForm
+    Implements frmCurrentMessage.PopUpMenuHandler.IUserPopForm
 
 
     Public Property _LiveAverageFuncs As LiveAv.LiveAverageFuncs Implements LiveAv.IFormWithLiveAverage._LiveAverageFuncs
@@ -176,13 +177,13 @@ Partial Public Class frmCurrentUsers
         End Get
     End Property
 
-    Private ReadOnly Property IPopForm_Userview1 As UserAvailableView Implements frmCurrentMessage.PopUpMenuHandler.IUserPopForm.IPopForm_Userview1
+    Private ReadOnly Property IPopForm_Userview1 As UserAvailableView Implements frmCurrentMessage.PopUpMenuHandler.IUserPopForm.Userview1, IClientForm.userview1
         Get
             Return UserView1
         End Get
     End Property
 
-    Public ReadOnly Property gvcurrentMessage As DevExpress.XtraGrid.Views.Grid.GridView
+    Public ReadOnly Property gvcurrentMessage As DevExpress.XtraGrid.Views.Grid.GridView Implements IClientForm.gvcurrentMessage
         Get
             Return Nothing
 
@@ -190,38 +191,38 @@ Partial Public Class frmCurrentUsers
     End Property
 
 
-    Public ReadOnly Property _chd As AldaZa.GridColumnheaderDrawer
+    Public ReadOnly Property _chd As AldaZa.GridColumnheaderDrawer Implements IClientForm._chd
         Get
             Return Nothing
         End Get
     End Property
 
 
-    Public ReadOnly Property form As System.Windows.Forms.Form
+    Public ReadOnly Property form As System.Windows.Forms.Form Implements IClientForm.form
         Get
             Return Me
         End Get
     End Property
 
-    Public ReadOnly Property spl As Splitter
+    Public ReadOnly Property spl As Splitter Implements IClientForm.spl
         Get
             Return Nothing
         End Get
     End Property
 
-    Public ReadOnly Property rc As DevExpress.XtraBars.Ribbon.RibbonControl
+    Public ReadOnly Property rc As DevExpress.XtraBars.Ribbon.RibbonControl Implements IClientForm.rc
         Get
             Return RibbonControl1
         End Get
     End Property
 
-    Public ReadOnly Property rsb As DevExpress.XtraBars.Ribbon.RibbonStatusBar
+    Public ReadOnly Property rsb As DevExpress.XtraBars.Ribbon.RibbonStatusBar Implements IClientForm.rsb
         Get
             Return RibbonStatusBar1
         End Get
     End Property
 
-    Public ReadOnly Property bsz As DevExpress.XtraBars.BarStaticItem
+    Public ReadOnly Property bsz As DevExpress.XtraBars.BarStaticItem Implements IClientForm.bsz
         Get
             Return BarStatusZones
         End Get
@@ -236,6 +237,15 @@ Partial Public Class frmCurrentUsers
     Public Property infotype As CustInfoType = 1 Implements frmCurrentMessage.PopUpMenuHandler.IUserPopForm.infotype
 
 #Region "new style"
+    Public ReadOnly Property Myaction As System.Action(Of Object) Implements IClientForm.Myaction
+        Get
+            Return Sub(obj) RunSub(obj)
+        End Get
+    End Property
+
+    Public Sub RunSub(obj As Object) Implements IClientForm.RunSub
+
+    End Sub
    
 
 

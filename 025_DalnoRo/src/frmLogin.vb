@@ -84,7 +84,7 @@ Public Class frmLogin
     Public Overridable Sub OnUserOK(us As NMUser)
         UserChosen = us
         ALevelApproved = us.AccessLevel
-        Servu.SetCurrentUser(us)
+        Servu.SetCurrentUser(us, True)
         Me.DialogResult = DialogResult.OK
         Me.Hide()
     End Sub

@@ -100,7 +100,7 @@ Public Class frmLoginCancel
                         End If
 
                     Case NMApp.Machines.CloseCallTypes.Cancel_WithAccessLevel
-                        If userChosen.AccessLevel >= NMUser.enmAccessLevels.Supervisor Then
+                        If userChosen.AccessLevel >= NMApp.AccessLevels.Supervisor Then
                             SetOk(userChosen)
                         Else
                             errors = "Insufficient access rights"
@@ -110,7 +110,7 @@ Public Class frmLoginCancel
                     Case NMApp.Machines.CloseCallTypes.Cancel_WithCurrentUserID_OR_AccessLevel
                         If CheckCurrenTuser(userChosen) Then
                             SetOk(userChosen)
-                        ElseIf userChosen.AccessLevel >= NMUser.enmAccessLevels.Supervisor Then
+                        ElseIf userChosen.AccessLevel >= NMApp.AccessLevels.Supervisor Then
                             SetOk(userChosen)
                         Else
                             errors = "Insufficient access rights or wrong user"

@@ -1,5 +1,5 @@
 Imports DAL.OBJ
-Imports frmLoginWizard.NGHandler
+Imports DalnoRo.frmLoginWizard.NGHandler
 Imports NMApp
 Imports NMApp.Users
 Imports DalnoRo.ClientProperties
@@ -45,15 +45,16 @@ Public Class frmManageUsers
         If nmu Is Nothing Then Return
         If nmu.IsLoggedIn Then Return
 
-        Dim aaa As UserStatControllerBase.RetAlevel = frmManageUsers.UserAuthorised(EventType.LogonUsers, nmu:=Nothing, parent:=frmparent)
+        Dim aaa As UserStatControllerBase.RetAlevel = frmManageUsers.UserAuthorised(EventType.Log_In_User, nmu:=Nothing, parent:=frmparent)
         If aaa.ret = False Then
             Return
         End If
 
 
-        ' The wizard opens only when the parent's MdiParent implements IShowFromMDI; otherwise the
-        ' call does nothing. It shares the builder that Load initialises through NgNuBuilder.
-        Dim shower As IShowFromMDI = TryCast(frmparent.MdiParent, IShowFromMDI)
+        ' The wizard opens in the parent's MdiParent when it implements IShowFromMDI, else (a parent
+        ' shown as a dialog) in the main window set as frmCurrentMessage.IShowFromMDI; with neither
+        ' the call does nothing. It shares the builder that Load initialises through NgNuBuilder.
+        Dim shower As IShowFromMDI = If(TryCast(frmparent.MdiParent, IShowFromMDI), frmCurrentMessage.IShowFromMDI)
         If shower IsNot Nothing Then
             Dim fff As FrmWizardTest = shower.Openchild(Of FrmWizardTest)(Nothing, True)
             fff.setUser(nmu, _NgNuilder)
@@ -66,7 +67,7 @@ Public Class frmManageUsers
     Friend Shared Sub ChangeZones(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
 
         If nmu Is Nothing Then Return
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.ChangeZones, Nothing, frmparent)
+        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_Zones, Nothing, frmparent)
         If uaua.ret = False Then
             Return
         End If
@@ -88,7 +89,7 @@ Public Class frmManageUsers
             MsgBox("No Connection")
             Return
         End If
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.ChangeNotifications, nmu:=Nothing, parent:=parent)
+        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_Notifications, nmu:=Nothing, parent:=parent)
         If uaua.ret = False Then
             Return
         End If
@@ -138,7 +139,7 @@ Public Class frmManageUsers
         Dim cl As ClientSetting = ClientSetting.DB.GetOne
         Dim blogin As Boolean
         Select Case etype
-            Case EventType.Logout
+            Case EventType.Log_Out
                 ' A user flagged CannotLogOut is refused without any prompt. The returned level is
                 ' then the default AccessLevels value, because arequired has not been assigned
                 ' yet.
@@ -159,7 +160,7 @@ Public Class frmManageUsers
                     arequired = AccessLevels.ELMIL
                 End If
 
-            Case EventType.AddUser, EventType.EditUsers
+            Case EventType.Add_User, EventType.Edit_User
                 If cl IsNot Nothing Then
                     blogin = cl.RequiresLoginUserAddEdit
                 Else
@@ -195,7 +196,7 @@ Public Class frmManageUsers
     End Function
     Friend Shared Sub AddUser(ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
 
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.AddUser, Nothing, frmparent)
+        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Add_User, Nothing, frmparent)
         If uaua.ret = False Then
             Return
         End If
@@ -208,7 +209,7 @@ Public Class frmManageUsers
     Friend Shared Sub EditUser(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
 
         If nmu Is Nothing Then Return
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.EditUsers, nmu, frmparent)
+        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Edit_User, nmu, frmparent)
         If uaua.ret = False Then
             Return
         End If
@@ -221,7 +222,7 @@ Public Class frmManageUsers
     End Sub
     Friend Shared Sub SendtoBreak(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal parent As Form)
         If nmu Is Nothing Then Return
-        If UserAuthorised(EventType.BreakUsers, parent:=parent).ret = False Then
+        If UserAuthorised(EventType.Send_to_Break, parent:=parent).ret = False Then
             Return
         End If
 
@@ -232,7 +233,7 @@ Public Class frmManageUsers
     End Sub
     Friend Shared Sub CancelBreak(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
         If nmu Is Nothing Then Return
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.BreakCancel, parent:=frmparent)
+        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Cancel_Break, parent:=frmparent)
         If uaua.ret = False Then
             Return
         End If
@@ -249,7 +250,7 @@ Public Class frmManageUsers
     End Sub
     Friend Shared Sub ChangeUserGroups(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
         If nmu Is Nothing Then Return
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.ChangeUserGroups, parent:=frmparent)
+        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_User_Groups, parent:=frmparent)
         If uaua.ret = False Then
             Return
         End If
@@ -262,7 +263,7 @@ Public Class frmManageUsers
     Friend Shared Sub LogOut(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
         ' Authorisation is checked before the null test so that the target user is passed in and
         ' CannotLogOut is enforced.
-        If UserAuthorised(EventType.Logout, nmu, frmparent).ret = False Then
+        If UserAuthorised(EventType.Log_Out, nmu, frmparent).ret = False Then
             Return
         End If
         If nmu Is Nothing Then Return

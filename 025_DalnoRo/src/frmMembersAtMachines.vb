@@ -1,4 +1,4 @@
-Imports DalnoRo.DAL.OBJ
+Imports DAL.OBJ
 Imports NMApp
 Public Class frmMembersAtMachines
     Dim _Zoneht As Hashtable

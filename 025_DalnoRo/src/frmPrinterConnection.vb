@@ -60,7 +60,7 @@ Public Class frmPrinterConnection
     End Sub
     Private Class EditBuilder
         Inherits AldaZa.EditorBuilder
-        Protected Overrides Function GetLookUpEditList(Of t As New)(sproperty As String, ph As CodeEx.STypes.TDWrapper) As ListData
+        Protected Overrides Function GetLookUpEditList(Of t)(sproperty As String, ph As CodeEx.STypes.TDWrapper) As ListData
             If sproperty = "NamePort" Then
                 Dim res As New ListData
                 Dim x As New PrinterFinder

@@ -95,7 +95,7 @@ Public Class frmSensorView
     Private _CMhandler As CMhandler
 
 
-    Public Sub ShowcontextMenu(sender As ASControl, location As Point)
+    Public Sub ShowcontextMenu(sender As ASControl, location As Point) Implements IContextParent.ShowcontextMenu
 
         _CMhandler.ShowcontextMenu(sender, location)
     End Sub

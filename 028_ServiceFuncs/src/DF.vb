@@ -11,7 +11,7 @@ Public Class DF
         CType(ADebug.DebugBase.Current, DebugSettings.IDebugBase)?.DebugWrite(msg)
     End Sub
     Public Shared Sub DebugTask(ByVal msg As String)
-        CType(ADebug.DebugBase.Current, DebugSettings.IDebugBase)?.DebugTask(msg)
+        CType(ADebug.DebugBase.Current, DebugSettings.IDebugBase)?.DebugWrite(msg)
     End Sub
 
 End Class

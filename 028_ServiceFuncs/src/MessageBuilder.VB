@@ -43,7 +43,7 @@ Public Class MessageBuilder
 
 
     End Sub
-    Public Function Buildmessage(cm As CurrentMessage, ByRef dictres As Dictionary(Of MessageItemParts, IMParts)) As String
+    Public Function Buildmessage(cm As CurrentMessage, ByRef dictres As Dictionary(Of MessageItemParts, IMParts)) As String Implements DAL.Interfaces.IMessageBuilder.Buildmessage
         '  Get a sorted list of the message parts with values
         Dim lst As List(Of MIValue) = New List(Of MIValue)
         For Each mp As MIValue In dictres.Values
@@ -73,7 +73,7 @@ Public Class MessageBuilder
 
     End Function
 
-    Public Function GetDictionary(cm As CurrentMessage) As Dictionary(Of MessageItemParts, IMParts)
+    Public Function GetDictionary(cm As CurrentMessage) As Dictionary(Of MessageItemParts, IMParts) Implements DAL.Interfaces.IMessageBuilder.GetDictionary
         Dim dictres As Dictionary(Of MessageItemParts, IMParts) = New Dictionary(Of MessageItemParts, IMParts)
         Dim liMIValues As List(Of MIValue) = New List(Of MIValue)
 
@@ -83,19 +83,19 @@ Public Class MessageBuilder
         If dict Is Nothing Then Return Nothing
 
 
-        Addvalue(dictres, dict, MessageItemParts.LocationName, cm.MsgMachineId)
-        Addvalue(dictres, dict, MessageItemParts.NotName, cm.NotifyEventName)
-        Addvalue(dictres, dict, MessageItemParts.Sequence, cm.SequenceName)
-        Addvalue(dictres, dict, MessageItemParts.MemberGroup, cm.MemberGroupName)
-        Addvalue(dictres, dict, MessageItemParts.Member, cm.MemberName)
-        Addvalue(dictres, dict, MessageItemParts.ProductGroup, cm.ProductName)
-        Addvalue(dictres, dict, MessageItemParts.ZoneName, cm.ZoneName)
+        Addvalue(dictres, dict, MessageItemParts.Machine_Id, cm.MsgMachineId)
+        Addvalue(dictres, dict, MessageItemParts.Notify_Event_Name, cm.NotifyEventName)
+        Addvalue(dictres, dict, MessageItemParts.Sequence_Name, cm.SequenceName)
+        Addvalue(dictres, dict, MessageItemParts.Tier_Name, cm.MemberGroupName)
+        Addvalue(dictres, dict, MessageItemParts.Member_Name, cm.MemberName)
+        Addvalue(dictres, dict, MessageItemParts.Product_Name, cm.ProductName)
+        Addvalue(dictres, dict, MessageItemParts.Zone_Name, cm.ZoneName)
         Addvalue(dictres, dict, MessageItemParts.MemberID, cm.Memberid)
-        Addvalue(dictres, dict, MessageItemParts.NotIdentifier, cm.NotIdentifier)
+        Addvalue(dictres, dict, MessageItemParts.NotificationIdentifier, cm.NotIdentifier)
         Addvalue(dictres, dict, MessageItemParts.DPR, cm.DPR)
         Addvalue(dictres, dict, MessageItemParts.DirectTarget, cm.DirectTarget)
         Addvalue(dictres, dict, MessageItemParts.DirectMessage, cm.DirectMessage)
-        Addvalue(dictres, dict, MessageItemParts.CancelLocations, cm.CancelLocation)
+        Addvalue(dictres, dict, MessageItemParts.CancelMachineId, cm.CancelLocation)
 
         _CustomMapper.SetCustomInfo(cm)
         If cm.Custom1 <> "" Then Addvalue(dictres, dict, MessageItemParts.Custom1, cm.Custom1)
@@ -264,7 +264,7 @@ Public Class MessageBuilder
         Public ReadOnly Property Prefixvalue As String
             Get
                 If mi.Prefix = "" Then Return CMValue
-                If _mip = MessageItemParts.LocationName Then
+                If _mip = MessageItemParts.Machine_Id Then
                     Return GetMachine()
                 End If
                 If CMValue <> "" Then Return mi.Prefix & CMValue

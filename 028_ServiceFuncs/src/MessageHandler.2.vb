@@ -4,7 +4,7 @@ Imports DAL.OBJ
 Imports DAL.Interfaces
 Imports SQLLib
 Imports NMApp.MobileApp
-Imports nm = CR.nm
+Imports nm = NMLogic.DataBaseSaver
 Imports DORMERIX
 Imports NMApp
 Imports NMLogic.DataBaseSaver
@@ -40,7 +40,7 @@ Partial Public Class ServiceBase
                                 cm.ClearUserandAllEscalation(currentuser)
                                 cm.UpdateMessageData()
                                 Dim cmUA = currentuser.RemoveCm(cm)
-                                nm.ServiceSaver.SaveMessageandUserAfterClear(currentuser, cm, cm.MessageData_Parent, cmUA)
+                                nm.ServiceSaver.Inst.SaveMessageandUserAfterClear(currentuser, cm, cm.MessageData_Parent, cmUA)
                                 ' The manual user is assigned only after the old user is cleared
                                 ' and saved. Escalations are spawned only after it is set.
                                 cm.Manual_User = manualuser
@@ -48,10 +48,10 @@ Partial Public Class ServiceBase
                                 ListChange = True
                                 svc.UsersHandler.NotifylistChange(currentuser)
                             Else
-                                DebugWrite("Cannot find user for manual user change")
+                                DF.DebugWrite("Cannot find user for manual user change")
                             End If
                         Else
-                            DebugWrite("No user attachd to message for manual user change")
+                            DF.DebugWrite("No user attachd to message for manual user change")
                         End If
                     End If
                     ' The update row is deleted even when the message or either user was not
@@ -289,14 +289,14 @@ Partial Public Class ServiceBase
                 '1. create NMmobile object
                 Dim cm As New CurrentMessage(NMApp.OutMessageType.InZone)
 
-                DebugWrite("creating alert for " & us.AttandantName & " " & al.NotName)
+                DF.DebugWrite("creating alert for " & us.AttandantName & " " & al.NotName)
                 cm.NotifyEvent_Parent = al.NotifyEvent_Parent
                 ' A missing zone leaves Zone_Parent unset, so the machine id below falls back to
                 ' "Alert".
                 If _dict.ContainsKey(tz.Zonepk) Then
                     cm.Zone_Parent = _dict(tz.Zonepk)
                 Else
-                    DebugWrite("Connot find zone for " & tz.Zonepk)
+                    DF.DebugWrite("Connot find zone for " & tz.Zonepk)
                 End If
 
 
@@ -542,7 +542,7 @@ Partial Public Class ServiceBase
 
                         usidType = "lookupfailed"
                     End Try
-                    DebugWrite("MOBILE_ACK" _
+                    DF.DebugWrite("MOBILE_ACK" _
                            & " mam=" & mam.PrimaryKey _
                            & " device=" & mam.ServiceDevice_ID _
                            & " user=" & usid & "(" & usidType & ")" _
@@ -559,6 +559,15 @@ Partial Public Class ServiceBase
 
             Public Sub CloseallonShutdown()
                 MobileAppMessage.DB.CloseallonShutdown()
+            End Sub
+
+            ''' <summary>
+            ''' Marks the handset reply handled: its status flag goes into WinServAction, so
+            ''' GetUnrepondedByMessageType does not return it again.
+            ''' </summary>
+            Private Sub SaveResponseaction(mam As MobileAppMessage, st As AppStatusTypes)
+                mam.WinServAction = CShort(mam.WinServAction Or CInt(st))
+                MobileAppMessage.DB.SaveObjectOneProperty(mam, MobileAppMessage.Prop.WinServAction)
             End Sub
 
             Partial Private Class ApprejectInfo
@@ -587,6 +596,7 @@ Partial Public Class ServiceBase
                 End Sub
 
 
+                Private _uh As UserHandler
                 Private lstua As New List(Of UserAvailable)
                 Private lstmam As New List(Of MobileAppMessage)
             End Class

@@ -16,7 +16,7 @@ Imports UpgradeLogic
 Partial Public Class ServiceBase
 
     Partial Class PollMeConnection
-        Implements LogicServiceFuncs.IMessageSourceCon
+        Implements NMLogic.LogicServiceFuncs.IMessageSourceCon
 
         Private _parent As ServiceBase
         Private _soc As PMConServer
@@ -24,11 +24,11 @@ Partial Public Class ServiceBase
         ''' The setter stores the value in a ServiceBase field, so a value of any other
         ''' IServiceFunctions type fails the conversion at runtime.
         ''' </summary>
-        Public Property ServiceFuncs As LogicServiceFuncs.IServiceFunctions Implements LogicServiceFuncs.IMessageSourceCon.ServiceFuncs
+        Public Property ServiceFuncs As NMLogic.LogicServiceFuncs.IServiceFunctions Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.ServiceFuncs
             Get
                 Return _parent
             End Get
-            Set(value As LogicServiceFuncs.IServiceFunctions)
+            Set(value As NMLogic.LogicServiceFuncs.IServiceFunctions)
                 _parent = value
             End Set
         End Property
@@ -37,14 +37,14 @@ Partial Public Class ServiceBase
         Public Sub New(nmcon As NMConnection)
             _soc = New PMConServer(nmcon, Me)
         End Sub
-        Public ReadOnly Property AutoAddMessages As Boolean Implements LogicServiceFuncs.IMessageSourceCon.AutoAddMessages
+        Public ReadOnly Property AutoAddMessages As Boolean Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.AutoAddMessages
             Get
                 Return True
             End Get
         End Property
 
 
-        Public ReadOnly Property IsConnected As Boolean Implements LogicServiceFuncs.IMessageSourceCon.IsConnected
+        Public ReadOnly Property IsConnected As Boolean Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.IsConnected
 
             Get
                 ' This assumes a socket server exists. Open or the constructor creates one.
@@ -56,15 +56,15 @@ Partial Public Class ServiceBase
         ''' <summary>
         ''' False keeps one connection open rather than reconnecting for each exchange.
         ''' </summary>
-        Public ReadOnly Property ConnectEachTime As Boolean Implements LogicServiceFuncs.IMessageSourceCon.ConnectEachTime
+        Public ReadOnly Property ConnectEachTime As Boolean Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.ConnectEachTime
             Get
                 Return False
             End Get
         End Property
 
-        Public Property Debugger As DebugSettings.IDebugBase Implements LogicServiceFuncs.IMessageSourceCon.Debugger
+        Public Property Debugger As DebugSettings.IDebugBase Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.Debugger
 
-        Public Property NM_Connection_Parent As DAL.OBJ.NMConnection Implements LogicServiceFuncs.IMessageSourceCon.NM_Connection_Parent
+        Public Property NM_Connection_Parent As DAL.OBJ.NMConnection Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.NM_Connection_Parent
             Get
                 If _soc IsNot Nothing Then
                     Return _soc.NMcon
@@ -80,8 +80,8 @@ Partial Public Class ServiceBase
             End Set
         End Property
 
-        Public Property Sow As DORMERIX.Utilities.Actionsider Implements LogicServiceFuncs.IMessageSourceCon.Sow
-        Public Property LogReceiveDirect As Boolean Implements LogicServiceFuncs.IMessageSourceCon.LogReceiveDirect
+        Public Property Sow As DORMERIX.Utilities.Actionsider Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.Sow
+        Public Property LogReceiveDirect As Boolean Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.LogReceiveDirect
             Get
 
                 ' Without a socket server, logging reads as off and a set value is dropped.
@@ -94,13 +94,18 @@ Partial Public Class ServiceBase
 
         End Property
 
-        Public Property PassInCon As LogicServiceFuncs.IPassInConnection Implements LogicServiceFuncs.IMessageSourceCon.PassInCon
+        Public Property PassInCon As NMLogic.LogicServiceFuncs.IPassInConnection Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.PassInCon
 
         ''' <summary>
         ''' An existing socket server is kept. The PollMe settings are only read from the database
         ''' when none has been created yet.
         ''' </summary>
-        Public Sub Init() Implements LogicServiceFuncs.IMessageSourceCon.Init
+        ''' <summary> Hands one alert's JSON to the service, which decodes it like any other message. </summary>
+        Friend Sub AddAlertData(json As String)
+            If _parent IsNot Nothing Then _parent.AddMessage(json, Me)
+        End Sub
+
+        Public Sub Init() Implements NMLogic.LogicServiceFuncs.IMessageSourcewithInit.Init
 
             If _soc Is Nothing Then
 
@@ -113,11 +118,11 @@ Partial Public Class ServiceBase
         End Sub
 
 
-        Public Sub GetMessages(lst As List(Of String)) Implements LogicServiceFuncs.IMessageSourceCon.GetMessages
+        Public Sub GetMessages(lst As List(Of String)) Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.GetMessages
 
         End Sub
 
-        Public Function Open() As Boolean Implements LogicServiceFuncs.IMessageSourceCon.Open
+        Public Function Open() As Boolean Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.Open
             ' Init runs first so that Open works even when no socket server exists yet.
             Init()
             Return _soc.Connect()
@@ -126,7 +131,7 @@ Partial Public Class ServiceBase
         ''' This assumes Init or the constructor has created the socket server, and it always
         ''' reports True.
         ''' </summary>
-        Public Function Close() As Boolean Implements LogicServiceFuncs.IMessageSourceCon.Close
+        Public Function Close() As Boolean Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.Close
             _soc.Close()
             Return True
         End Function

@@ -480,7 +480,7 @@ Public Class PassThroughServiceFunc2
                 If retstrs.lst.Count = 0 Then
                     DF.DebugWrite("Split Fail " & nmcon.DeviceName & tempstr)
                 End If
-                For Each str In retstrs.lst
+                For Each str As String In retstrs.lst
                     Dim cmstring As New CMString(str)
                     retstrs.CMList.Add(cmstring)
 

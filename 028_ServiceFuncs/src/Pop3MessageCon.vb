@@ -73,7 +73,7 @@ Public Class Pop3MessageCon
         End Get
     End Property
 
-    Property Debugger As DebugSettings.IDebugBase Implements DebugSettings.IDebugClass.Debugger
+    Property Debugger As DebugSettings.IDebugBase Implements DebugSettings.IDebugClass.Debugger, NMLogic.LogicServiceFuncs.IMessageSourceCon.Debugger
 
     Public Property PassInCon As NMLogic.LogicServiceFuncs.IPassInConnection Implements NMLogic.LogicServiceFuncs.IMessageSourceCon.PassInCon
 

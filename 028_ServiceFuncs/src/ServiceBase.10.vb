@@ -29,13 +29,13 @@ Imports System.Net
 
 Partial Public Class ServiceBase
     Inherits CR.ThreadClasses.SafeNewThread
-    Implements LogicServiceFuncs.IServiceFunctions, SQLLib.Serv.Init.IWinServFunctions, Registration.IRegGrandparent
+    Implements NMLogic.LogicServiceFuncs.IServiceFunctions, SQLLib.Serv.Init.IWinServFunctions, UpgraderApp.Registration.IRegGrandparent
     Implements PelroLia.FileClient.IGrandParent
 
 
     Partial Class CashTraxConnection
         Inherits MessageHandler.CurrentMessageHolderBase
-        Implements LogicServiceFuncs.IMessageSourceCon
+        Implements NMLogic.LogicServiceFuncs.IMessageSourceCon
 
         Partial Class Objects
             Partial Class JsonSelbeNorPlayerAlertData

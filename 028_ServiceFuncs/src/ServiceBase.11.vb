@@ -46,7 +46,7 @@ Partial Public Class ServiceBase
     PelroLia.FileClient.IGrandParent
 #Region "Private Class PollMeConnection"
   Partial Public Class PollMeConnection
-    Implements IMessageSourceCon
+    Implements IMessageSourcewithInit
 
 
 #Region "Private Class PMConServer"
@@ -54,15 +54,18 @@ Partial Public Class ServiceBase
       Inherits ASocServer
 
       Public Overrides Function OnReceiveBytes(ba As BawithSoc) As BawithSoc
-        ' Any buffer holding an ETX byte anywhere is answered with an acknowledgement.
+        ' An alert frame (type byte, AusLongDate, JSON, ETX) is queued as its JSON text. Any
+        ' buffer holding an ETX byte anywhere is answered with an acknowledgement.
+        Dim m = PMConServer.OutputProtocol.GetMessage(ba)
+        Select Case m.MsgType
+          Case PMConServer.OutputProtocol.MessageType.AlertDataString
+            _parent.AddAlertData(m.GetJson())
+          Case Else
+        End Select
         If ba.IndexOf(PMConServer.OutputProtocol.ETX) >= 0 Then
           Return New BawithSoc(PMConServer.OutputProtocol.GetReply())
-        Else
-          Dim m = PMConServer.OutputProtocol.GetMessage(ba)
-          Select Case m.MsgType
-            Case Else
-          End Select
         End If
+        Return Nothing
       End Function
       Public Class OutputProtocol
 

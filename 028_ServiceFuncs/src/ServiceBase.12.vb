@@ -19,7 +19,7 @@ Imports DAL.OBJ
 Imports DebugTools
 Partial Public Class ServiceBase
   Inherits CR.ThreadClasses.SafeNewThread
-  Implements LogicServiceFuncs.IServiceFunctions, SQLLib.Serv.Init.IWinServFunctions, IRegGrandparent, IGrandParent
+  Implements NMLogic.LogicServiceFuncs.IServiceFunctions, SQLLib.Serv.Init.IWinServFunctions, IRegGrandparent, IGrandParent
 
   Partial Public Class WalkthroughHandler
     Inherits MessageHandler.CurrentMessageHolderBase
@@ -92,8 +92,15 @@ Partial Public Class ServiceBase
       Public RaisedAt As Date = GPI.Dates.Standard.EMPTYDATE
       Public OwnerUa As DAL.OBJ.UserAvailable
       Public OwnerConfirmed As Boolean
+      ''' <summary>
+      ''' When set, the close of the live call is recorded as missed, with ForcedReason as the
+      ''' abandon reason.
+      ''' </summary>
       Public ForcedMiss As Boolean
       Public ForcedReason As String = ""
+      ''' <summary>
+      ''' ObserveClose sets this and AdvanceWaitingRuns clears it before raising Index + 1.
+      ''' </summary>
       Public NeedsNextStep As Boolean
     End Class
 
@@ -278,24 +285,11 @@ Partial Public Class ServiceBase
     End Interface
   End Class
 
+  ''' <summary> The cancel message the service loads; its group factory and ShouldCreateCancel are in Overides.CMCancelLogic. </summary>
   Public Class CMCancelLogic
-    Inherits DAL.OBJ.CMCancel
+    Inherits ServiceFuncs.Overides.CMCancelLogic
 
     Private _lstpk As List(Of Integer)
-
-    Public Overrides ReadOnly Property GetTypeLookup As Type
-      Get
-        Return GetType(DAL.OBJ.CMCancel)
-      End Get
-    End Property
-
-    Public Overrides Function CreatePropertyObject(spropname As String, stype As Type) As Object
-      If spropname = DAL.OBJ.CMCancel.Prop.NotifyMachineGroup_Parent.ToString() Then
-        Return New ServiceFuncs.Overides.NMGLogic()
-      Else
-        Return MyBase.CreatePropertyObject(spropname, stype)
-      End If
-    End Function
 
     Public Function ContainsMachine(machineid As Integer) As Boolean
       ' With no group or no machine list, the result is False and the database is not asked. The
@@ -362,7 +356,7 @@ Partial Public Class ServiceBase
       End If
       cmcd.CMCancel_ID = CInt(Me.PrimaryKey)
       ' The machine group is recorded only when the call was removed by machine group.
-      If cm.RemoveByType = DAL.OBJ.CurrentMessage.RemoveByTypes.MachineGroup Then
+      If cm.RemoveByType = DAL.OBJ.CurrentMessage.RemoveByTypes.NotifyMachineGroup Then
         cmcd.NotifyMachineGroup_ID = MyBase.NotifyMachineGroupPK
       End If
       cmcd.MemberId = cm.Memberid

@@ -117,7 +117,7 @@ Partial Public Class ServiceBase
             ' The dictionary is rebuilt from the database on each call, so loggers set through
             ' SetLoggers must be applied again after Init.
             _dict.Clear()
-            _NMConnectionList = NMConnection.DB.GetNMConnections(ApplicationTypes.NotificationMobile)
+            _NMConnectionList = NMConnection.DB.GetNMConnections(ConnectionTargets.MsgSession)
             Dim con As IMessageSourceCon = Nothing
             For Each nmcon In _NMConnectionList
                 con = GetnewConnection(nmcon, _parent)
@@ -222,7 +222,7 @@ Partial Public Class ServiceBase
 
 
     Public Class Filterbase
-        Implements IFilter, IHasDebug
+        Implements NMLogic.LogicServiceFuncs.IFilter
         Private _parent As ServiceBase
         Dim _si As SiteInfo
         Private _logger1 As IDebugBase
@@ -231,7 +231,7 @@ Partial Public Class ServiceBase
         End Sub
 
         Public Function ShouldAddMessage(cm As DAL.OBJ.CurrentMessage) As Boolean _
-         Implements ISBMessageFilter.ShouldAddMessage
+         Implements NMLogic.LogicServiceFuncs.IFilter.ShouldAddMessage
             Dim res As Boolean
             ' Any state other than On is rejected outright; ShouldRemoveMessage drops only Off, so
             ' other states are neither added nor removed.
@@ -242,7 +242,8 @@ Partial Public Class ServiceBase
                     Dim ve = cm.Venue_Parent
 
                     If cm.NotifyEvent_Parent.CheckFirstCall OrElse ve Is Nothing Then
-
+                        ' No venue hours to check against.
+                        Return True
                     Else
                         'need to check here for site open and hours open
                         If ve.IsinOpenTime(cm) Then
@@ -265,13 +266,13 @@ Partial Public Class ServiceBase
         End Function
 
         Public Function ShouldRemoveMessage(cm As DAL.OBJ.CurrentMessage) As Boolean _
-            Implements ISBMessageFilter.ShouldRemoveMessage
+            Implements NMLogic.LogicServiceFuncs.IFilter.ShouldRemoveMessage
             If cm.Dispath_Complete = ServiceONOFF.Off Then
                 Return True
             End If
             Return False
         End Function
-        Public Property logger As IDebugBase Implements IHasDebug.logger
+        Public Property logger As IDebugBase Implements NMLogic.LogicServiceFuncs.IFilter.logger
             Get
                 Return _logger1
             End Get
@@ -281,9 +282,6 @@ Partial Public Class ServiceBase
         End Property
     End Class
 
-    Public Class TimeinzoneHandler
-
-    End Class
 
 
 End Class

@@ -90,7 +90,7 @@ Partial Public Class ServiceBase
 
                 DF.DebugWrite("Registration checked " & lastResult.DebugInfo)
                 Select Case lastResult.Result
-                    Case RegistrationResult.SiteNotRegistered
+                    Case RegistrationResult.SiteNotRegistered, RegistrationResult.backdateingRejection
                         _regFail = True
                         If bonstartup Then
                             DF.DebugWrite(lastResult.DebugInfo)

@@ -30,7 +30,7 @@ Partial Public Class ServiceBase
         ''' match in the non-machine holder overrides them all. Each search receives bFirstatmachine
         ''' by reference and may change it.
         ''' </summary>
-        Public Function FindCMOtherType(cmcheck As CurrentMessage, ByRef bFirstatmachine As Boolean) As CurrentMessage
+        Public Function FindCMOtherType(cmcheck As CurrentMessage, ByRef bFirstatmachine As Boolean) As CurrentMessage Implements Interfaces.IMessageHandler.FindCMOtherType
 
 
             If Not cmcheck.ShouldCheckExistingUserAtMachine Then
@@ -68,7 +68,7 @@ Partial Public Class ServiceBase
         ''' The dispatch time starts equal to the receive time. The first message for a machine
         ''' creates its MachineandMessages entry.
         ''' </summary>
-        Public Sub AddnewMessage(cm As CurrentMessage)
+        Public Sub AddnewMessage(cm As CurrentMessage) Implements Interfaces.IMessageHandler.AddnewMessage
 
             Me._ManualDispatchHandler.CheckNeedsManualCallSetDelayed(cm)
             cm.TimeDispatched = cm.Time_Received
@@ -125,7 +125,7 @@ Partial Public Class ServiceBase
             End Get
         End Property
 
-        Public Sub SetListChange()
+        Public Sub SetListChange() Implements Interfaces.IMessageHandler.SetListChange
             Me._blistChange = True
         End Sub
 
@@ -191,7 +191,7 @@ Partial Public Class ServiceBase
         ''' outside the Int32 range. Stores are searched machines first, then holders, then
         ''' non-machine, and the first match wins.
         ''' </summary>
-        Public Function FindMessageByPk(cmpk As Double) As CurrentMessage Implements Interfaces.IMessageHandler.FindMessageByPk
+        Public Function FindMessageByPk(cmpk As Double) As CurrentMessage
             Dim cm As CurrentMessage = Nothing
             For Each mm As MachineandMessages In DictMachine.Values
                 cm = mm.GetMessageByPK(CInt(cmpk))
@@ -237,8 +237,7 @@ Partial Public Class ServiceBase
         ''' Holders are skipped only when their exact runtime type equals stype. Subclasses are
         ''' still included. Machine and non-machine messages are always included.
         ''' </summary>
-        Public Function GetCMListExceptforCurrent(stype As System.Type, bonlyUnallocated As Boolean) As List(Of CurrentMessage) _
-            Implements Interfaces.IMessageHandler.GetCMListExceptforCurrent
+        Public Function GetCMListExceptforCurrent(stype As System.Type, bonlyUnallocated As Boolean) As List(Of CurrentMessage)
 
             Dim lstAll As New List(Of CurrentMessage)
 

@@ -15,7 +15,7 @@ Partial Public Class ServiceBase
 
     Partial Public Class MessageHandler
         Inherits ADebug.FileWriterObject
-        Implements IMessageHandler
+        Implements DAL.Interfaces.IMessageHandler
 
         Partial Public Class NonMachinMessageHolder
 

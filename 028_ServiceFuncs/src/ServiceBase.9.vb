@@ -26,7 +26,7 @@ Imports NMCrypto.Cryptography
 
 Partial Public Class ServiceBase
   Inherits CR.ThreadClasses.SafeNewThread
-  Implements LogicServiceFuncs.IServiceFunctions
+  Implements NMLogic.LogicServiceFuncs.IServiceFunctions
   Implements SQLLib.Serv.Init.IWinServFunctions
   Implements UpgraderApp.Registration.IRegGrandparent
   Implements PelroLia.FileClient.IGrandParent
@@ -34,7 +34,7 @@ Partial Public Class ServiceBase
 #Region "Class CashTraxConnection"
   Partial Public Class CashTraxConnection
     Inherits MessageHandler.CurrentMessageHolderBase
-    Implements LogicServiceFuncs.IMessageSourceCon
+    Implements NMLogic.LogicServiceFuncs.IMessageSourceCon
 
 #Region "Class Objects"
     Partial Public Class Objects
@@ -174,9 +174,9 @@ Partial Public Class ServiceBase
           ' Level name and jackpot can be set to the same custom slot. In that case the jackpot,
           ' written second, overwrites the level name.
           Select Case ncs.LevelGameNameCustomPart
-            Case NMConTraxSettings.CustomPartNumber.First : cm.Custom1 = LevelName
-            Case NMConTraxSettings.CustomPartNumber.Second : cm.Custom2 = LevelName
-            Case NMConTraxSettings.CustomPartNumber.Third : cm.Custom3 = LevelName
+            Case NMConTraxSettings.CustomPartNumber.Custom1 : cm.Custom1 = LevelName
+            Case NMConTraxSettings.CustomPartNumber.Custom2 : cm.Custom2 = LevelName
+            Case NMConTraxSettings.CustomPartNumber.Custom3 : cm.Custom3 = LevelName
           End Select
 
           If cm.Custom1 Is Nothing Then
@@ -186,9 +186,9 @@ Partial Public Class ServiceBase
           Select Case ncs.JackpotCustomPart
             ' "n2" gives two decimals with group separators from the current culture, e.g. 1234.5
             ' becomes "1,234.50".
-            Case NMConTraxSettings.CustomPartNumber.First : cm.Custom1 = Format(Jackpot, "n2")
-            Case NMConTraxSettings.CustomPartNumber.Second : cm.Custom2 = Format(Jackpot, "n2")
-            Case NMConTraxSettings.CustomPartNumber.Third : cm.Custom3 = Format(Jackpot, "n2")
+            Case NMConTraxSettings.CustomPartNumber.Custom1 : cm.Custom1 = Format(Jackpot, "n2")
+            Case NMConTraxSettings.CustomPartNumber.Custom2 : cm.Custom2 = Format(Jackpot, "n2")
+            Case NMConTraxSettings.CustomPartNumber.Custom3 : cm.Custom3 = Format(Jackpot, "n2")
           End Select
 
         End Sub

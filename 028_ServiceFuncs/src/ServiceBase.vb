@@ -33,7 +33,7 @@ Partial Public Class ServiceBase
     Implements IServiceFunctions
     Implements IWinServFunctions
     Implements IRegGrandparent
-    Implements PelroLia.FileClient.IGrandParent
+    Implements PelroLia.FileClient.IGrandParent, PelroLia.FileClient.IParent
     Public Shared ISTESTING As Boolean = False
     Private _workercycles As Long = 0
     Private _workerlastlog As DateTime = DateTime.MinValue
@@ -144,6 +144,10 @@ Partial Public Class ServiceBase
                 If Not Registration.Inst.CheckRegistration(False, Me) Then
                     Exit Sub
                 End If
+            End If
+            If _registration IsNot Nothing Then
+                currentstage = "RegistrationServerCheck"
+                _registration.ThreadFunctions()
             End If
 
             If _Pause Then
@@ -292,6 +296,7 @@ Partial Public Class ServiceBase
     Protected _Flter As Filterbase
     Protected _MessageDecoder As DecoderBase
     Private _MessageHandler As MessageHandler
+    Friend _Userhandler As UserHandler
     Protected _FormSider As Actionsider
     Private _CustomMessageHandler As CustomMessageHandler
 
@@ -540,7 +545,13 @@ Partial Public Class ServiceBase
         End Get
     End Property
 
-    Public Sub StartupComplete() Implements IServiceFunctions.StartupComplete
+    Public ReadOnly Property isConnectedorRunning As Boolean Implements IWinServFunctions.isConnectedorRunning
+        Get
+            Return IsRunningorStarting
+        End Get
+    End Property
+
+    Public Sub StartupComplete() Implements IServiceFunctions.StartupComplete, IWinServFunctions.StartupComplete
         Me.IsServiceStatupComplete = True
         Me.start()
     End Sub
@@ -594,6 +605,11 @@ Partial Public Class ServiceBase
             ' Init checks with True, while each worker cycle checks with False.
             Registration.Inst.CheckRegistration(True, Me)
         End If
+        ' The upgrade file client and the periodic check with the registration server.
+        _Upgrader.Init(Me, Nothing, Nothing)
+        _Upgrader.ConnectandStart()
+        _registration = New PelroLia.RegService.ClientRegistrationServiceFuncs(Me)
+        _registration.Init()
 
         _PassThroughInner.InitMe()
         NMLogic.Init.GeneralInit.UpdateEscalationUserGroupPks()
@@ -661,7 +677,7 @@ Partial Public Class ServiceBase
             _conSourceHandler.OpenAll()
             _Userhandler.OnlineDeviceHandler2.RefreshOnlinestatus()
             _Directprinter.Start()
-
+            Return True
         Catch ex As UpgraderApp.Registration.RegistrationException
             Throw ex
         Catch ex As Exception
@@ -671,14 +687,15 @@ Partial Public Class ServiceBase
     End Function
 
 
-    Public Overrides Sub StopMe()
+    Public Overrides Sub StopMe() Implements IWinServFunctions.StopMe
         MyBase.StopMe()
 
     End Sub
 
 
     Protected Overrides Sub OnStop()
-        Dim bshouldmarkmessagesasinactiveonshutdown As Boolean
+        ' A stopping service marks its calls inactive, so no client shows them as live.
+        Dim bshouldmarkmessagesasinactiveonshutdown As Boolean = True
         RaiseEvent IStartUpFunction_OnStop()
         ' Connections, diagnostics, message lists and the printer are only shut down if startup
         ' completed.
@@ -734,7 +751,7 @@ Partial Public Class ServiceBase
     End Sub
 
 #Region "Registration"
-    Public Property IsStarting As Boolean Implements IRegGrandparent.IsStarting
+    Public Property IsStarting As Boolean Implements IRegGrandparent.IsStarting, IWinServFunctions.IsStarting
     Public Overloads Overrides ReadOnly Property IsRunningorStarting As Boolean Implements PelroLia.FileClient.IParent.IsRunningorStarting
         Get
             Return MyBase.IsRunningorStarting
@@ -780,9 +797,9 @@ Partial Public Class ServiceBase
             Return ""
         End If
     End Function
-    Public ReadOnly Property ApplicationGroup() As ApplicationGroups Implements IParentInfo.ApplicationGroup
+    Public ReadOnly Property ApplicationGroup() As ApplicationGroups Implements IRegGrandparent.ApplicationGroup
         Get
-            Return ApplicationGroups.NotifeMeCustomer
+            Return ApplicationGroups.SelbeNor
         End Get
     End Property
 
@@ -798,21 +815,21 @@ Partial Public Class ServiceBase
 #End Region
 
 #Region "seriveservicefunctions"
-    Private _Upgrader As New ApplicationService.Client_in_ApplicationService(Me)
+    Private _Upgrader As New PelroLia.ParentApps.ApplicationService.Client_in_ApplicationService(Me)
 
-    Public Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long) Implements IServiceFunctions.AfterFileDataReceived
+    Public Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long) Implements IServiceFunctions.AfterFileDataReceived, PelroLia.FileClient.IGrandParent.AfterFileDataReceived
 
     End Sub
 
 
-    Public ReadOnly Property IsUpgraderApp() As Boolean
+    Public ReadOnly Property IsUpgraderApp() As Boolean Implements PelroLia.FileClient.IGrandParent.IsUpgraderApp
 
         Get
             Return False
         End Get
     End Property
 
-    Public ReadOnly Property ApplicationName() As String Implements IParentInfo.ApplicationName
+    Public ReadOnly Property ApplicationName() As String Implements PelroLia.FileClient.IGrandParent.ApplicationName
         Get
             Return "SelbeNor"
         End Get
@@ -830,7 +847,7 @@ Partial Public Class ServiceBase
         End If
     End Sub
 
-    Public Sub Shutdown(ByVal bwasfrombelow As Boolean) Implements PelroLia.FileClient.IParent.Shutdown, IParentInfo.ShutDown
+    Public Sub Shutdown(ByVal bwasfrombelow As Boolean) Implements PelroLia.FileClient.IGrandParent.Shutdown
         ' Only a request flagged as coming from below stops the Windows service. Any other call
         ' does nothing here.
         If bwasfrombelow Then
@@ -845,7 +862,7 @@ Partial Public Class ServiceBase
 
     Public Property WinServiceInit As WinServiceInit Implements IWinServFunctions.WinServiceInit
 
-    Public ReadOnly Property ServiceName As String Implements IParentInfo.ServiceName
+    Public ReadOnly Property ServiceName As String Implements PelroLia.FileClient.IGrandParent.ServiceName
         Get
             Return "SelbeNor Service"
         End Get

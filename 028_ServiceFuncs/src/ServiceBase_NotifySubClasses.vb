@@ -163,7 +163,7 @@ Partial Public Class ServiceBase
                     Dim newb As BawithSoc
                     lportindex = ba.IndexOf(ETX)
                     'maybe the command spans over multiple packets.
-                    newb = ba.RemoveStart1(Of BawithSoc)(lportindex)
+                    newb = New BawithSoc(ba.RemoveStart1(lportindex))
                     HandleSplitba(newb)
 
                 Loop

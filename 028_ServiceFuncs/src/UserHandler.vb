@@ -80,7 +80,7 @@ Partial Public Class ServiceBase
                     Else
                         ' Only the row is reset here. No user object is touched, because none is
                         ' signed in under this key.
-                        DebugWrite("user not found in dictionary for new break " & uau.UserName)
+                        DF.DebugWrite("user not found in dictionary for new break " & uau.UserName)
                         uau.BreakStatus = BreakStatus.NoBreak
                         uau.Break_Parent = Nothing
                         'in case userorpays not wiped down after breek end or somethinG
@@ -164,7 +164,7 @@ Partial Public Class ServiceBase
                     Next
 
                 Catch ex As Exception
-                    WriteEX("", ex)
+                    DF.WriteEX("", ex)
                 End Try
 
             End Sub
@@ -190,18 +190,18 @@ Partial Public Class ServiceBase
                             Else
                                 puser.BreakIsPending = False
 
-                                DebugWrite("found break as nothing clearing uaupdate" & puser.AttandantName)
+                                DF.DebugWrite("found break as nothing clearing uaupdate" & puser.AttandantName)
                                 ServiceSaver.Inst.SaveBreakOver(puser)
 
                             End If
 
                         Else
-                            DebugWrite("user not found" & uau.UserName)
+                            DF.DebugWrite("user not found" & uau.UserName)
                             ServiceSaver.Inst.SaveBreakOverUserNotFound(uau)
                         End If
                     Next
                 Catch ex As Exception
-                    WriteEX("", ex)
+                    DF.WriteEX("", ex)
                 End Try
 
 
@@ -228,7 +228,7 @@ Partial Public Class ServiceBase
                         auser.SetBreakOverUnwarned()
                     Next
                 Catch ex As Exception
-                    WriteEX("", ex)
+                    DF.WriteEX("", ex)
                 End Try
 
                 If lstBreakEnd.Count > 0 Then
@@ -289,7 +289,7 @@ Partial Public Class ServiceBase
             ''' </summary>
             Public Sub RefreshOnlinestatus()
                 Dim olchk As UALogic
-                Dim _dictZone As New Dictionary(Of ConnectionTargets, List(Of LogicServiceFuncs.ISDevicInfo))
+                Dim _dictZone As New Dictionary(Of ConnectionTargets, List(Of NMLogic.LogicServiceFuncs.ISDevicInfo))
                 For Each ua In _parent._lstUSA
                     olchk = TryCast(ua, UALogic)
                     If Not olchk Is Nothing Then olchk.OLChecker.AddToDictionary(_dictZone)
@@ -303,7 +303,7 @@ Partial Public Class ServiceBase
 
             End Sub
             Public Sub UpdateOnlineStatus(ual As UALogic)
-                Dim _dictZone As New Dictionary(Of ConnectionTargets, List(Of LogicServiceFuncs.ISDevicInfo))
+                Dim _dictZone As New Dictionary(Of ConnectionTargets, List(Of NMLogic.LogicServiceFuncs.ISDevicInfo))
 
                 ual.OLChecker.AddToDictionary(_dictZone)
 
@@ -337,12 +337,12 @@ Partial Public Class ServiceBase
                 ' reaches the database only if its property is in this list.
                 Dim uaup = UserAvailUpdate.Prop
 
-                Dim propnames() = {uaup.BreakStatus.PropertyName,
-                uaup.Break_Parent.PropertyName,
-                uaup.LoginStatus.PropertyName,
-                uaup.ServiceDevice_Parent.PropertyName,
-                uaup.ServiceDevice2_ID.PropertyName,
-    uaup.Zones.PropertyName, uaup.NotifyEvents.PropertyName, uaup.NotifyGroups.PropertyName}
+                Dim propnames() = {uaup.BreakStatus,
+                uaup.Break_Parent,
+                uaup.LoginStatus,
+                uaup.ServiceDevice_Parent,
+                uaup.ServiceDevice2_ID,
+    uaup.Zones, uaup.NotifyEvents, uaup.NotifyGroups}
 
 
                 uau.BreakStatus = BreakStatus.NoBreak
@@ -367,7 +367,7 @@ Partial Public Class ServiceBase
             ''' it can no longer be picked for alerts.
             ''' </summary>
             Friend Sub HandleLogOuts()
-                Dim olstStatusChanges As List(Of UserAStatusChanges) = UserAStatusChanges.DB.GetByStatus(Status.logoutok)
+                Dim olstStatusChanges As List(Of UserAStatusChanges) = UserAStatusChanges.DB.GetByStatus(NMApp.Users.StatusChanges.Status.logoutok)
                 Dim olstCms As New List(Of UserAvailCM)
                 For Each uastat In olstStatusChanges
                     Dim auser = _parent.RemoveUserBYpk(uastat.NMUser_ID)
@@ -381,11 +381,11 @@ Partial Public Class ServiceBase
                         If Not uauall Is Nothing Then
                             uauall.LogOutSave()
                         Else
-                            DebugWrite("StatusChangeHandler ,cannot find UserAvailUpdate by userid" & uastat.NMUser_ID)
+                            DF.DebugWrite("StatusChangeHandler ,cannot find UserAvailUpdate by userid" & uastat.NMUser_ID)
                         End If
                         auser.LogoutandSave(olstCms)
                     Else
-                        DebugWrite("StatusChangeHandler ,cannot find UserAvailable by userid" & uastat.NMUser_ID)
+                        DF.DebugWrite("StatusChangeHandler ,cannot find UserAvailable by userid" & uastat.NMUser_ID)
                     End If
                     ' The change row is deleted even when no user was found, so it is not
                     ' processed again.
@@ -419,7 +419,7 @@ Partial Public Class ServiceBase
         ''' A user's own tag is tried first, then the tag of a device. Within each, the first match
         ''' in list order wins, and Nothing is returned if neither matches.
         ''' </summary>
-        Public Function GetUserByTag(tagid As String) As DAL.OBJ.UserAvailable Implements DAL.OBJ.IUserhandler.GetUserByTag
+        Public Function GetUserByTag(tagid As String) As DAL.OBJ.UserAvailable
             For Each usa In _lstUSA
                 If usa.NMUser_Parent.TagID = tagid Then Return usa
             Next
@@ -452,7 +452,7 @@ Partial Public Class ServiceBase
             Next
             Return res
         End Function
-        Public ReadOnly Property dictZone As Dictionary(Of Integer, Zone) Implements DAL.OBJ.IUserhandler.ZoneDict
+        Public ReadOnly Property dictZone As Dictionary(Of Integer, Zone) Implements DAL.OBJ.IUserhandler.dictZone
             Get
                 Return _dictZone
             End Get
@@ -507,7 +507,7 @@ Partial Public Class ServiceBase
                 Return _lstUSA.Count
             End Get
         End Property
-        Public Function GetUserByDevicePk(deviceType As DeviceTypes, pk As Integer) As DAL.OBJ.UserAvailable Implements DAL.OBJ.IUserhandler.GetUserByDevicePk
+        Public Function GetUserByDevicePk(deviceType As DeviceTypes, pk As Integer) As DAL.OBJ.UserAvailable
             For Each ua In _lstUSA
                 If ua.HasDevice(deviceType, pk) Then Return ua
             Next
@@ -523,11 +523,11 @@ Partial Public Class ServiceBase
             'dont put in the db, add to list
             Try
                 If _UADict Is Nothing Then
-                    DebugWrite(" _UADict was nothing")
+                    DF.DebugWrite(" _UADict was nothing")
                     Exit Try
                 End If
                 If usa.NMUserPK = 0 Then
-                    DebugWrite(usa.AttandantName & " & pk was zero")
+                    DF.DebugWrite(usa.AttandantName & " & pk was zero")
                     Exit Try
                 End If
                 If Not _UADict.ContainsKey(usa.NMUserPK) Then
@@ -539,7 +539,7 @@ Partial Public Class ServiceBase
                     Return True
                 End If
             Catch ex As Exception
-                WriteEX("", ex)
+                DF.WriteEX("", ex)
             End Try
 
             Return False
@@ -547,7 +547,7 @@ Partial Public Class ServiceBase
         ''' <summary>
         ''' uau.NMUser_Parent must not be Nothing.
         ''' </summary>
-        Private Function RemoveUA(uau As UserAvailUpdate) As DAL.OBJ.UserAvailable
+        Private Function RemoveUA(uau As UserAvailUpdate) As DAL.OBJ.UserAvailable Implements NMLogic.UAUController.IUserAvailAddRemover.RemoveUA, DAL.OBJ.IUserhandler.RemoveUser
             Return RemoveUserBYpk(uau.NMUser_Parent.PrimaryKey)
         End Function
         'lastloginupdate from uaup table
@@ -607,7 +607,7 @@ Partial Public Class ServiceBase
                         ' A row with a zero user key is logged out and never listed.
                         ServiceSaver.Inst.LoggoutUserNoUserParent(uau)
 
-                        DebugWrite("useravailableupdate with no user attached")
+                        DF.DebugWrite("useravailableupdate with no user attached")
                     End If
                 Next
 
@@ -617,7 +617,7 @@ Partial Public Class ServiceBase
                 End If
 
             Catch ex As Exception
-                WriteEX("", ex)
+                DF.WriteEX("", ex)
 
             End Try
 
@@ -641,7 +641,7 @@ Partial Public Class ServiceBase
                 End If
                 _DeviceOnlineHandler2.RefreshOnlinestatus()
             Catch ex As Exception
-                WriteEX("", ex)
+                DF.WriteEX("", ex)
             End Try
         End Sub
 
@@ -707,7 +707,7 @@ Partial Public Class ServiceBase
                 If dbchanged Then Me.OnlisttChange()
 
             Catch ex As Exception
-                WriteEX("", ex)
+                DF.WriteEX("", ex)
             End Try
 
         End Sub
@@ -733,11 +733,11 @@ Partial Public Class ServiceBase
                 If _UADict.ContainsKey(nmu.PrimaryKey) Then
                     Return _UADict(nmu.PrimaryKey)
                 Else
-                    DebugWrite("UpdateUserUGroup NMUser parent not found in dictionary")
+                    DF.DebugWrite("UpdateUserUGroup NMUser parent not found in dictionary")
                 End If
 
             Else
-                DebugWrite("UpdateUserUGroup no nmuser parent")
+                DF.DebugWrite("UpdateUserUGroup no nmuser parent")
             End If
             Return Nothing
         End Function
@@ -752,11 +752,11 @@ Partial Public Class ServiceBase
                     _UADict(nmu.PrimaryKey).NMUser_Parent.GetGroupsUpdateDictionary()
                     bupdated = True
                 Else
-                    DebugWrite("UpdateUserUGroup NMUser parent not found in dictionary")
+                    DF.DebugWrite("UpdateUserUGroup NMUser parent not found in dictionary")
                 End If
 
             Else
-                DebugWrite("UpdateUserUGroup no nmuser parent")
+                DF.DebugWrite("UpdateUserUGroup no nmuser parent")
             End If
             Return bupdated
         End Function
@@ -778,7 +778,7 @@ Partial Public Class ServiceBase
         ''' ordering, and the first user after sorting is taken as closest. Every target type except
         ''' AllAvailableOtherAttendants gets at most one user. No eligible user gives an empty list.
         ''' </summary>
-        Public Function GetUsersToHandle(cm As CurrentMessage, esc As DAL.OBJ.Escalation) As List(Of DAL.OBJ.UserAvailable) Implements DAL.OBJ.IUserhandler.GetUsersToHandle
+        Public Function GetUsersToHandle(cm As CurrentMessage, esc As DAL.OBJ.Escalation) As List(Of DAL.OBJ.UserAvailable)
             'To handle user must be logged in, be allocated to zone, be not on break, be eligable notably on top usergroups, not take call or has empty cm list,
 
 
@@ -807,7 +807,7 @@ Partial Public Class ServiceBase
         ''' Pages go through NotifyConnectionFinder directly, without the _parent.SendPagerMessages
         ''' check used by BuildandPage.
         ''' </summary>
-        Public Sub SendPagerMessages(cm As DAL.OBJ.CurrentMessage, esc As DAL.OBJ.Escalation, lst As List(Of DAL.OBJ.UserAvailable)) Implements DAL.OBJ.IUserhandler.SendPagerMessages
+        Public Sub SendPagerMessages(cm As DAL.OBJ.CurrentMessage, esc As DAL.OBJ.Escalation, lst As List(Of DAL.OBJ.UserAvailable))
 
             For Each ua In lst
                 Me._parent.NotifyConnectionFinder.BuildandPage(esc, ua, cm)
@@ -901,7 +901,7 @@ Partial Public Class ServiceBase
                     Next
                 End If
             Catch ex As Exception
-                WriteEX("BuildAttendantLoginDetail", ex)
+                DF.WriteEX("BuildAttendantLoginDetail", ex)
             End Try
 
             Dim lstZoneNames As New List(Of String)
@@ -947,29 +947,29 @@ Partial Public Class ServiceBase
         ''' When _parent.SendPagerMessages is False, no page is sent and only a debug note is
         ''' written.
         ''' </summary>
-        Public Sub BuildandPage(csm As CustomMessage, ua As DAL.OBJ.UserAvailable) Implements IUserhandler.BuildandPage
+        Public Sub BuildandPage(csm As CustomMessage, ua As DAL.OBJ.UserAvailable)
             If _parent.SendPagerMessages Then
                 _parent._NCTargetFinder.BuildandPage(csm, ua)
             Else
-                DebugWrite(csm.LocationName & " " & csm.MessageInfo & " page not sent")
+                DF.DebugWrite(csm.LocationName & " " & csm.MessageInfo & " page not sent")
             End If
         End Sub
 
-        Public Sub BuildandPage(esc As DAL.OBJ.Escalation, ua As DAL.OBJ.UserAvailable, cm As DAL.OBJ.CurrentMessage) Implements DAL.OBJ.IUserhandler.BuildandPage
+        Public Sub BuildandPage(esc As DAL.OBJ.Escalation, ua As DAL.OBJ.UserAvailable, cm As DAL.OBJ.CurrentMessage)
             If _parent.SendPagerMessages Then
                 _parent._NCTargetFinder.BuildandPage(esc, ua, cm)
             Else
                 ' Here the message text is built only for the debug note.
-                DebugWrite(cm.GetMessage(esc, NMLogic.MessageBuilder.Inst) & " page not sent")
+                DF.DebugWrite(cm.GetMessage(esc, ServiceFuncs.MessageBuilder.Inst) & " page not sent")
             End If
         End Sub
 
 
-        Public Sub BuildandPage(ua As DAL.OBJ.UserAvailable, msgstring As String, msgoutType As OutMessageType) Implements IUserhandler.BuildandPage
+        Public Sub BuildandPage(ua As DAL.OBJ.UserAvailable, msgstring As String, msgoutType As OutMessageType)
             If _parent.SendPagerMessages Then
                 _parent._NCTargetFinder.BuildandPage(ua, msgstring, msgoutType)
             Else
-                DebugWrite(msgstring & " not sent")
+                DF.DebugWrite(msgstring & " not sent")
             End If
         End Sub
 
@@ -990,7 +990,7 @@ Partial Public Class ServiceBase
             End Get
         End Property
 
-        Public Sub NotifylistChange(ua As DAL.OBJ.UserAvailable) Implements DAL.OBJ.IUserhandler.UserstateChanged
+        Public Sub NotifylistChange(ua As DAL.OBJ.UserAvailable)
             Me.OnlisttChange()
         End Sub
     End Class

@@ -67,7 +67,7 @@ Public Class UCBehaviours
         Me.CompBehaviourBindingSource.DataSource = CompBehaviour.DB.fromParent(bhtype)
         Me.GridView1.RefreshData()
     End Sub
-    Private Sub UCCompBehaviors_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UCCompBehaviors_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CompBehaviourBindingSource.DataSource = CompBehaviour.DB.Getall
         Me._gb.BuildgridLookups()
 

@@ -74,8 +74,8 @@ Public Class frmAlertsNew
         BarDelete.Enabled = Not alm Is Nothing
         If alm Is Nothing Then
         Else
-            barName.Caption = alm.NotName
-            barEdit.Caption = "Edit " & alm.NotName
+            barName.Caption = alm.DisplayName
+            barEdit.Caption = "Edit " & alm.DisplayName
         End If
     End Sub
 

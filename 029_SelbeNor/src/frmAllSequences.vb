@@ -27,7 +27,7 @@ Public Class frmAllSequences
     ''' here gets Nothing.
     ''' </summary>
     Public Function BuildListData(Of t)(ByVal sproperty As String) As AldaZa.EditorBuilder.ListData
-      If sproperty = ZoneSequence.Prop.NMConnection_Parent.ToString Then
+      If sproperty = "NMConnection_Parent" Then
         Return New AldaZa.EditorBuilder.ListData With {.DisplayMember = NMConnection.Prop.DeviceName.ToString,
           .Lst = NMConnection.DB.GetNMConnections(ConnectionTargets.Computers)}
 

@@ -51,7 +51,7 @@ Public Class frmAnaSensorConfig
         ''' <summary>
         ''' Returns the same base-unit list as GetListData, so both paths offer the same choices.
         ''' </summary>
-        Protected Overrides Function GetLookUpEditList(Of t As {New, ICloneableObject, SQLObject, ValidityObject})(ByVal sproperty As String, ByVal ph As STypes.TDWrapper) As ListData
+        Protected Overrides Function GetLookUpEditList(Of t)(ByVal sproperty As String, ByVal ph As STypes.TDWrapper) As ListData
             If sproperty = prop.SensorBaseUnit_Parent.ToString Then
                 Return New ListData(SensorBaseUnit.DB.GetNmconParents, SensorBaseUnit.Prop.UnitName.ToString)
             End If
@@ -86,7 +86,7 @@ Public Class frmAnaSensorConfig
             Protected Overrides Function GetListData(ByVal sproperty As String) As ListData
                 Return MyBase.GetListData(sproperty)
             End Function
-            Protected Overrides Function GetLookUpEditList(Of t As {New, ICloneableObject, SQLObject, ValidityObject})(ByVal sproperty As String, ByVal ph As STypes.TDWrapper) As ListData
+            Protected Overrides Function GetLookUpEditList(Of t)(ByVal sproperty As String, ByVal ph As STypes.TDWrapper) As ListData
                 Return MyBase.GetLookUpEditList(Of t)(sproperty, ph)
             End Function
         End Class

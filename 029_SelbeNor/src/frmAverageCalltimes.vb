@@ -7,7 +7,7 @@ Public Class frmAverageCalltimes
         MyBase.New()
         InitializeComponent()
         Dim editorBuilder As New AldaZa.EditorBuilder
-        editorBuilder.SetService(Of IGetAllerByName)(Alert.DB)
+        editorBuilder.SetService(Alert.DB)
         editorBuilder.BuildEnumLookupandSpins(Of Alert)(Me.LayoutControlGroup2)
         _Alert = alert
 

@@ -71,7 +71,7 @@ Public Class frmBaseUnitAlarm
     Private Class eb
         Inherits EditorBuilder
 
-        Protected Overrides Function GetLookUpEditList(Of t As NotifiableEventParent) _
+        Protected Overrides Function GetLookUpEditList(Of t) _
             (ByVal sproperty As String, ByVal ph As TDWrapper) As ListData
 
 

@@ -107,7 +107,7 @@ Public Class frmCMCancelEdit
         ' Only these two types change visibility; any other value leaves both items as they were.
         ' MachineGroup shows the events list as well as the group.
         Select Case ct
-            Case OBJ.CMCancel.CancelTypes.NotifyEvent
+            Case OBJ.CMCancel.CancelTypes.All_Machines
                 Me.ItemForNotifyMachineGroup_Parent.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
                 Me.ItemForNotifyEventPKs.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
             Case OBJ.CMCancel.CancelTypes.MachineGroup

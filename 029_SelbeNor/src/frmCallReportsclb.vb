@@ -652,7 +652,7 @@ Public Class frmCallReportsclb
         End Class
 
         Private Class ZoneBuilder
-            Inherits GroupCheckBoxBuilder(Of Zone)
+            Inherits NMControls.ReportFilter.GroupCheckBoxBuilder(Of Zone)
 
             Private _parent As ReportControBuilder
 

@@ -52,7 +52,7 @@ Public Class frmClientSettings
 
     End Sub
 
-    Private Sub RequireLogOffAuthorisationCheckEdit_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RequireLogOffAuthorisationCheckEdit_CheckedChanged(sender As Object, e As EventArgs) Handles RequireLogOffAuthorisationCheckEdit.CheckedChanged
         setvis()
     End Sub
     Private Sub setvis()

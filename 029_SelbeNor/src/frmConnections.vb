@@ -18,17 +18,17 @@ Public Class frmConnections
         ' Add any initialization after the InitializeComponent() call.
         _lffConnection = New ConnectionListFuncs(Me)
     End Sub
-    Public ReadOnly Property BarAdd As DevExpress.XtraBars.BarButtonItem
+    Public ReadOnly Property BarAdd As DevExpress.XtraBars.BarButtonItem Implements IListForm(Of NMConnection).BarAdd
         Get
             Return barAddButton
         End Get
     End Property
-    Public ReadOnly Property BarDelete As DevExpress.XtraBars.BarButtonItem
+    Public ReadOnly Property BarDelete As DevExpress.XtraBars.BarButtonItem Implements IListForm(Of NMConnection).BarDelete
         Get
             Return barDeleteButton
         End Get
     End Property
-    Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem
+    Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem Implements IListForm(Of NMConnection).BarEdit
         Get
             Return barEditButton
         End Get

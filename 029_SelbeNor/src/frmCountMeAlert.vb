@@ -39,7 +39,7 @@ Public Class frmCountMeAlert
             End If
 
             dbalert.AlertType = NMApp.AlertTypes.CountMe
-            dbalert.NotName = alert.NotName
+            dbalert.DisplayName = alert.DisplayName
         End If
 
         Me.AlertBindingSource.DataSource = dbalert

@@ -1,4 +1,4 @@
-Imports SelbeNor.CR
+Imports CR
 Imports DAL.OBJ
 Imports WelneRia.NewStuff
 Imports DevExpress.XtraBars
@@ -59,7 +59,7 @@ Public Class frmCountMeReport
     End Class
    
     Private _clsbZone As ZoneHandler
-    Private _cmri As NewStuff.CountmeReportInfo
+    Private _cmri As WelneRia.NewStuff.CountmeReportInfo
     Private popupMenu1 As DevExpress.XtraBars.PopupMenu
     Private btnMinutes As DevExpress.XtraBars.BarButtonItem
     Private btnDaily As DevExpress.XtraBars.BarButtonItem
@@ -72,7 +72,7 @@ Public Class frmCountMeReport
     End Sub
     Sub New(ByVal ri As ReportInfo)
         InitializeComponent()
-        _cmri = New NewStuff.CountmeReportInfo(ri)
+        _cmri = New WelneRia.NewStuff.CountmeReportInfo(ri)
     End Sub
     Private Sub frmSensorReports_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' The lookup is filled from the enum before a value is assigned to it.

@@ -1,6 +1,6 @@
 Imports DORMERIX.Objects
 Imports AldaZa
-Imports SelbeNor.DAL
+Imports DAL
 
 Public Class frmCustomerAdd
     Public Sub New()

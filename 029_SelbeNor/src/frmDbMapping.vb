@@ -33,7 +33,7 @@ Partial Public Class frmDbMapping : Inherits ADebug.DelegateForm
         _tvb = New MappingFromDB.MappingTVBuilder(tvMapp, Me)
         _Decoder = New Decoder(_tvb)
         Dim B As New AldaZa.EditorBuilder(AldaZa.EditorBuilder.TheInstance)
-        B.SetService(NMDAL2.NMDAL.MapItemdb)
+        B.SetService(DAL.OBJ.MapItem.DB)
         B.BuildEnumLookupandSpins(Of DAL.OBJ.MapItem)(LayoutControlGroup2)
 
         ' Selecting dcon(0) raises BarConnection_EditValueChanged, which uses _tvb and _Decoder.
@@ -180,6 +180,15 @@ Partial Public Class frmDbMapping : Inherits ADebug.DelegateForm
         'not used
     End Sub
 
+    ' The mapping screen keeps no connection list, start-up state or file transfer, so these
+    ' service notifications need nothing here.
+    Public Sub OnListChange() Implements LogicServiceFuncs.IServiceFunctions.OnListChange
+    End Sub
+    Public Sub StartupComplete() Implements LogicServiceFuncs.IServiceFunctions.StartupComplete
+    End Sub
+    Public Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long) Implements LogicServiceFuncs.IServiceFunctions.AfterFileDataReceived
+    End Sub
+
     Public Property Filter As LogicServiceFuncs.IFilter Implements LogicServiceFuncs.IServiceFunctions.Filter
         Get
             ' No filter is offered, and any value set is ignored.
@@ -196,6 +205,10 @@ Partial Public Class frmDbMapping : Inherits ADebug.DelegateForm
     End Property
 
     Public Property AllowAction As Boolean Implements IActionRunner.AllowAction
+
+    Public Sub RunSub(obj As Object) Implements IActionRunner.RunSub
+        AddtoGrid(obj)
+    End Sub
 
 
     Private Sub barImportone_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barImportone.ItemClick

@@ -87,6 +87,12 @@ Public Class frmEmailReports
         End Get
     End Property
 
+    Private ReadOnly Property BarEdit1() As DevExpress.XtraBars.BarButtonItem Implements IListForm(Of ReportInfo).BarEdit
+        Get
+            Return barEditItem
+        End Get
+    End Property
+
     Private Sub BarExit_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarExit.ItemClick
         Me.Close()
 

@@ -70,7 +70,7 @@
         '
         'EmailSettingBindingSource
         '
-        Me.EmailSettingBindingSource.DataSource = GetType(SelbeNor.DAL.OBJ.EmailSetting)
+        Me.EmailSettingBindingSource.DataSource = GetType(DAL.OBJ.EmailSetting)
         '
         'DataLayoutControl1
         '

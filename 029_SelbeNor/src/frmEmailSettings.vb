@@ -1,6 +1,6 @@
 #Region " Imports/Inherits "
 
-Imports SelbeNor.DAL.OBJ
+Imports DAL.OBJ
 
 #End Region ' Imports/Inherits
 

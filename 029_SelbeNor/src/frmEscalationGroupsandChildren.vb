@@ -2,12 +2,11 @@ Imports NMApp
 Imports CalviLio
 ''' <summary>
 ''' Lists schedules on the left and the selected schedule's escalation steps on the right. It
-''' implements the list-form interface once per object type; the escalation members are Private and
-''' reached only through that interface.
+''' implements the list-form interface for the schedules; the escalation members are Private and
+''' reached only through EscalationListForm.
 ''' </summary>
 Public Class frmEscalationGroupsandChildren
     Implements CalviLio.IListFormBase(Of DAL.OBJ.EscalationGroup)
-    Implements CalviLio.IListForm(Of DAL.OBJ.Escalation)
     ''' <summary>
     ''' override to change the default "Add" behaviour
     ''' </summary>
@@ -43,7 +42,7 @@ Public Class frmEscalationGroupsandChildren
 
         Sub New(ByVal frm As frmEscalationGroupsandChildren)
             MyBase.New()
-            ListForm = frm
+            ListForm = New EscalationListForm(frm)
             Me.frm = frm
         End Sub
         Protected Overrides Function GetAddButtonText() As String
@@ -80,6 +79,64 @@ Public Class frmEscalationGroupsandChildren
             frm.respinlevel.MaxValue = 99
         End Sub
 
+    End Class
+    ''' <summary>
+    ''' The step list's side of the form. The schedule list already implements the form and data
+    ''' source members that both lists share by name (IForm, IGetDataSource), so the step list
+    ''' reaches its own grid, binding source and data source through this view of the form.
+    ''' </summary>
+    Private Class EscalationListForm
+        Implements CalviLio.IListForm(Of DAL.OBJ.Escalation)
+        Private ReadOnly _f As frmEscalationGroupsandChildren
+        Sub New(f As frmEscalationGroupsandChildren)
+            _f = f
+        End Sub
+        Public ReadOnly Property form As Form Implements CalviLio.IForm.form
+            Get
+                Return _f.EscalForm
+            End Get
+        End Property
+        Public Function GetDatasource() As System.Collections.IList Implements CalviLio.IGetDataSource.GetDatasource
+            Return _f.GetDatasourceEscal()
+        End Function
+        Public ReadOnly Property BS As BindingSource Implements CalviLio.IBindingSource(Of DAL.OBJ.Escalation).BS
+            Get
+                Return _f.EscalBS
+            End Get
+        End Property
+        Public ReadOnly Property GV As DevExpress.XtraGrid.Views.Grid.GridView Implements CalviLio.IGridView(Of DAL.OBJ.Escalation).GV
+            Get
+                Return _f.GVEscal
+            End Get
+        End Property
+        Public Sub UpdateButtons(editobject As DAL.OBJ.Escalation, benable As Boolean) Implements CalviLio.IGridUIEvents(Of DAL.OBJ.Escalation).UpdateButtons
+            _f.UpdateButtons(editobject, benable)
+        End Sub
+        Public ReadOnly Property EditOnCellChange As Boolean Implements CalviLio.IListFormOptions(Of DAL.OBJ.Escalation).EditOnCellChange
+            Get
+                Return _f.EditOnCellChangeEscal
+            End Get
+        End Property
+        Public ReadOnly Property ISERV As CR.Serv.IService(Of DAL.OBJ.Escalation) Implements CalviLio.IListFormFunction(Of DAL.OBJ.Escalation).ISERV
+            Get
+                Return _f.ISERVEscal
+            End Get
+        End Property
+        Public ReadOnly Property BarAdd As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).BarAdd
+            Get
+                Return _f.BarAddEscal1
+            End Get
+        End Property
+        Public ReadOnly Property BarDelete As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).BarDelete
+            Get
+                Return _f.BarDeleteEscal
+            End Get
+        End Property
+        Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListForm(Of DAL.OBJ.Escalation).BarEdit
+            Get
+                Return _f.BarEdit
+            End Get
+        End Property
     End Class
     Sub New()
         ' This call is required by the designer.
@@ -159,22 +216,22 @@ Public Class frmEscalationGroupsandChildren
 
     Private _lffEscalation As EscalationListFuncs
 #Region "Escalation Form Interface"
-    Private ReadOnly Property BarAddEscal1 As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).BarAdd
+    Private ReadOnly Property BarAddEscal1 As DevExpress.XtraBars.BarButtonItem
         Get
             Return BarAddEscalation
         End Get
     End Property
-    Private ReadOnly Property BarDeleteEscal As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).BarDelete
+    Private ReadOnly Property BarDeleteEscal As DevExpress.XtraBars.BarButtonItem
         Get
             Return barDeleteEscalation
         End Get
     End Property
-    Private ReadOnly Property EscalBS As BindingSource Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).BS
+    Private ReadOnly Property EscalBS As BindingSource
         Get
             Return EscalationBindingSource
         End Get
     End Property
-    Private ReadOnly Property EscalForm As System.Windows.Forms.Form Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).form
+    Private ReadOnly Property EscalForm As System.Windows.Forms.Form
         Get
             Return Me
         End Get
@@ -183,15 +240,15 @@ Public Class frmEscalationGroupsandChildren
         ' Steps start empty. Rows come from UpdateButtons when a schedule becomes current.
         Return New List(Of DAL.OBJ.Escalation)
     End Function
-    Private Function GetDatasourceEscal() As System.Collections.IList Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).GetDatasource
+    Private Function GetDatasourceEscal() As System.Collections.IList
         Return GetDatasourcedev()
     End Function
-    Private ReadOnly Property GVEscal As DevExpress.XtraGrid.Views.Grid.GridView Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).GV
+    Private ReadOnly Property GVEscal As DevExpress.XtraGrid.Views.Grid.GridView
         Get
             Return gvEscalation
         End Get
     End Property
-    Private ReadOnly Property ISERVEscal As CR.Serv.IService(Of DAL.OBJ.Escalation) Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).ISERV
+    Private ReadOnly Property ISERVEscal As CR.Serv.IService(Of DAL.OBJ.Escalation)
         Get
             Return DAL.OBJ.Escalation.DB
         End Get
@@ -206,15 +263,15 @@ Public Class frmEscalationGroupsandChildren
             BarEscalationName.Caption = ""
         End If
     End Sub
-    Private Sub UpdateButtons(ByVal editobject As DAL.OBJ.Escalation, ByVal benable As Boolean) Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).UpdateButtons
+    Private Sub UpdateButtons(ByVal editobject As DAL.OBJ.Escalation, ByVal benable As Boolean)
         UpdateButtonsDev(editobject, benable)
     End Sub
-    Private ReadOnly Property EditOnCellChangeEscal As Boolean Implements CalviLio.IListFormBase(Of DAL.OBJ.Escalation).EditOnCellChange
+    Private ReadOnly Property EditOnCellChangeEscal As Boolean
         Get
             Return False
         End Get
     End Property
-    ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListForm(Of DAL.OBJ.Escalation).BarEdit
+    ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem
         Get
             Return EditBar
         End Get

@@ -65,7 +65,7 @@ Public Class frmFRCameras
             End If
             Return ld
         End Function
-        Protected Overrides Sub OnAddnew(ByVal obj As SelbeNor.DAL.OBJ.FRCamera)
+        Protected Overrides Sub OnAddnew(ByVal obj As DAL.OBJ.FRCamera)
             MyBase.OnAddnew(obj)
 
         End Sub

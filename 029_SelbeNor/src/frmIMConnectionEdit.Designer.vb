@@ -93,7 +93,7 @@ Partial Class frmIMConnectionEdit
         '
         'IMSettingsBindingSource
         '
-        Me.IMSettingsBindingSource.DataSource = GetType(SelbeNor.DAL.OBJ.IMSettings)
+        Me.IMSettingsBindingSource.DataSource = GetType(DAL.OBJ.IMSettings)
         '
         'DataLayoutControl1
         '

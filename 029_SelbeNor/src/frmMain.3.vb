@@ -207,7 +207,7 @@ Partial Public Class frmMain
     ''' existing undisposed child of exactly type t is reused and brought to front, and a new
     ''' maximized child is created only when none exists. Returns the form that was shown.
     ''' </summary>
-    Public Function Openchild(Of t As {Form, New})(Optional ByVal frm As t = Nothing, Optional hideribbon As Boolean = False) As t
+    Public Function Openchild(Of t As {Form, New})(Optional ByVal frm As t = Nothing, Optional hideribbon As Boolean = False) As t Implements DalnoRo.IShowFromMDI.Openchild
 
         ' The ribbon is hidden before the lookup, so this applies whether the child is new or
         ' reused. The counter is only raised in GetnewForm, i.e. for a newly created child.

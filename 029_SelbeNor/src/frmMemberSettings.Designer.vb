@@ -135,7 +135,7 @@ Partial Class frmMemberSettings
         '
         'MemberSettingBindingSource
         '
-        Me.MemberSettingBindingSource.DataSource = GetType(SelbeNor.DAL.OBJ.MemberSetting)
+        Me.MemberSettingBindingSource.DataSource = GetType(DAL.OBJ.MemberSetting)
         '
         'DataLayoutControl1
         '
@@ -196,7 +196,7 @@ Partial Class frmMemberSettings
         '
         'StringWrapperBindingSource
         '
-        Me.StringWrapperBindingSource.DataSource = GetType(SelbeNor.CR.KV.KeyValueStrings)
+        Me.StringWrapperBindingSource.DataSource = GetType(CR.KV.KeyValueStrings)
         '
         'LayoutControlGroup1
         '

@@ -1,5 +1,5 @@
-Imports SelbeNor.CR
-Imports SelbeNor.DAL.OBJ
+Imports CR
+Imports DAL.OBJ
 Imports DORMERIX.Objects
 Imports SQLLib
 

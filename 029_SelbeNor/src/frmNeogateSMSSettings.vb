@@ -1,5 +1,5 @@
-Imports SelbeNor.DAL
-Imports SelbeNor.DAL.OBJ
+Imports DAL
+Imports DAL.OBJ
 
 
 Public Class frmNeogateSMSSettings

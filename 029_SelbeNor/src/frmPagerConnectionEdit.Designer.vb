@@ -136,11 +136,11 @@ Partial Class frmPagerConnectionEdit
         '
         'PagerConSettingBindingSource
         '
-        Me.PagerConSettingBindingSource.DataSource = GetType(SelbeNor.DAL.OBJ.PagerConSetting)
+        Me.PagerConSettingBindingSource.DataSource = GetType(DAL.OBJ.PagerConSetting)
         '
         'NMConnectionBindingSource
         '
-        Me.NMConnectionBindingSource.DataSource = GetType(SelbeNor.DAL.OBJ.NMConnection)
+        Me.NMConnectionBindingSource.DataSource = GetType(DAL.OBJ.NMConnection)
         '
         'DataLayoutControl1
         '

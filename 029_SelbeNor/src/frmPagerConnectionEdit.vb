@@ -3,7 +3,7 @@ Imports System.ComponentModel
 Imports DevExpress.XtraBars
 Imports DevExpress.XtraEditors.Controls
 Imports DORMERIX.Objects
-Imports SelbeNor.DAL.OBJ
+Imports DAL.OBJ
 Imports CalviLio
 
 ''' <summary>

@@ -67,7 +67,7 @@ Partial Class frmProtocols
         '
         'ProtocolBindingSource
         '
-        Me.ProtocolBindingSource.DataSource = GetType(SelbeNor.DAL.OBJ.Protocol)
+        Me.ProtocolBindingSource.DataSource = GetType(DAL.OBJ.Protocol)
         '
         'GridView1
         '

@@ -1,4 +1,4 @@
-Imports SelbeNor.DAL.OBJ
+Imports DAL.OBJ
 Imports DORMERIX.Objects
 Imports SQLLib
 

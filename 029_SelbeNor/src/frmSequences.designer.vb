@@ -139,7 +139,7 @@ Partial Class frmSequences
         '
         'ZoneSequenceBindingSource
         '
-        Me.ZoneSequenceBindingSource.DataSource = GetType(SelbeNor.DAL.OBJ.ZoneSequence)
+        Me.ZoneSequenceBindingSource.DataSource = GetType(DAL.OBJ.ZoneSequence)
         '
         'GridView1
         '

@@ -1,7 +1,7 @@
 Imports NMDAL
 Imports CalviLio
-Imports SelbeNor.DAL
-Imports SelbeNor.DAL.OBJ
+Imports DAL
+Imports DAL.OBJ
 Imports NMApp
 Imports CR
 Imports DevExpress.XtraBars 'Add reference to DXPerience from DevExpress

@@ -199,7 +199,7 @@ Partial Class frmTagEdit
         '
         'tagereaderBindingSource
         '
-        Me.tagereaderBindingSource.DataSource = GetType(SelbeNor.DAL.OBJ.TagReader)
+        Me.tagereaderBindingSource.DataSource = GetType(DAL.OBJ.TagReader)
         '
         'TagNumLengthTextEdit
         '

@@ -1,4 +1,4 @@
-Imports SelbeNor.DAL.OBJ
+Imports DAL.OBJ
 Imports CR.Serv
 Imports AldaZa
 Imports SQLLib

@@ -275,7 +275,7 @@ namespace DevExpress.XtraCharts
     }
 
     /// <summary>Shows the chart's series as plain bars with their arguments.</summary>
-    public class ChartControl : Control, ISupportInitialize
+    public class ChartControl : Control, ISupportInitialize, XtraPrinting.IPrintable
     {
         object dataSource;
         public ChartControl() { SetStyle(ControlStyles.SupportsTransparentBackColor, true); DoubleBuffered = true; BackColor = Color.White; Size = new Size(300, 200); }

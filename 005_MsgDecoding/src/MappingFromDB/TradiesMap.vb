@@ -19,8 +19,8 @@ Public Class TradiesMap
             miIGT.DelimitedFixed = MSGStructure.CommaDelimited
             miIGT.Delimiter = Delimiters.Colon
             With miIGT
-                .AddItem("memid", 0, -1, MessagePartNames.memId, Editibility.None)
-                .AddItem("memname", 1, -1, MessagePartNames.MemName, Editibility.None)
+                .AddItem("memid", 0, -1, MessagePartNames.Memberid, Editibility.None)
+                .AddItem("memname", 1, -1, MessagePartNames.MemberName, Editibility.None)
                 .AddItem("tiername", 2, -1, , Editibility.None)
                 Dim miTypeNum = .AddItem("TypeNameNum", 3, -1, , Editibility.None)
                 miTypeNum.DelimitedFixed = MSGStructure.Tokenized

@@ -57,6 +57,20 @@ Public Class MobileAppMessageSv
             performactionquery(.GetMe, SQLLib.SqlObject.JoinInfo.queryTypes.Update)
         End With
     End Sub
+    ''' <summary>
+    ''' ORs the status flag into the given messages; a failure is returned in serr.
+    ''' </summary>
+    Public Sub UpdateMessageStatus(ids As List(Of Integer), status As MobileApp.AppStatusTypes, ByRef serr As String)
+        Try
+            With GetNewJoin
+                .AddUpdate(" [Status] = [Status] | " & status)
+                .WhereIn(prop.PrimaryKey, ids)
+                performactionquery(.GetMe, SQLLib.SqlObject.JoinInfo.queryTypes.Update)
+            End With
+        Catch ex As Exception
+            serr = ex.Message
+        End Try
+    End Sub
     Public Function SampleFunction() As List(Of OBJ.MobileAppMessage)
         Dim sqlj = GetNewJoin()
         With sqlj

@@ -662,6 +662,10 @@ Namespace OBJ
         Public Interface IPrinter
             Sub PrintMessage(cm As CurrentMessage)
             Function ShouldPrint(pt As NMApp.Product.Printing.PrintTiming, cm As CurrentMessage) As Boolean
+            Sub InitRefresh(Optional logger As DebugSettings.IDebugWriter = Nothing)
+            Property SendToHardware As Boolean
+            Sub Close()
+            ReadOnly Property PrintTiming As NMApp.Product.Printing.PrintTiming
         End Interface
 
         Private _EscalationHelpers As EscalationHelpers

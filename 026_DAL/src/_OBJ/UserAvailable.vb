@@ -118,7 +118,7 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
             Select Case esc.EscalationType
                 Case 3
                     If CheckNots(cm) Then Return CheckUserGroup(cm, esc, logger)
-                Case zones
+                Case EscalationType.zones
                     If CheckNots(cm) AndAlso CheckZones(cm) Then
                             Return CheckUserGroup(cm, esc, logger)
                         End If

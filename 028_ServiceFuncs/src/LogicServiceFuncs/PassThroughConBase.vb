@@ -37,7 +37,7 @@ Public MustInherit Class PassThroughConBase
     Private _PassThroughFilter As PassThroughFilter
 
 
-    Public ReadOnly Property Nmcon As NMConnection
+    Public ReadOnly Property Nmcon As NMConnection Implements IPassThroughConnectionOut.Nmcon
         Get
             Return _nmcon
         End Get
@@ -49,14 +49,14 @@ Public MustInherit Class PassThroughConBase
 
 
 
-    Public MustOverride ReadOnly Property IsConnected As Boolean Implements IConnect.IsConnected
+    Public MustOverride ReadOnly Property IsConnected As Boolean Implements IPassThroughConnectionOut.IsConnected
     Protected MustOverride Function SendBytes(ByVal buff As Byte(), bytesread As Integer) As Boolean
 
 
     Protected MustOverride Sub OnClose()
 
 #Region "SendBuffDirect"
-    Public Function SendBuffDirect(ByVal buff As Byte(), bytesread As Integer) As Boolean
+    Public Function SendBuffDirect(ByVal buff As Byte(), bytesread As Integer) As Boolean Implements IPassThroughConnectionOut.SendBuffDirect
         If _PassThroughFilter IsNot Nothing Then
             ' A zero delay sends at once on the calling thread and skips the queue.
             If _PassThroughFilter.DelayMs = 0 Then
@@ -104,9 +104,9 @@ Public MustInherit Class PassThroughConBase
 
 #End Region
 
-    Public Property Logger As IDebugBase Implements IConnect.Logger
+    Public Property Logger As IDebugBase Implements IPassThroughConnectionOut.Logger
 
-    Public Function Close() As Boolean Implements IConnect.Close
+    Public Function Close() As Boolean Implements IPassThroughConnectionOut.Close
         If _qdt IsNot Nothing Then _qdt.stopMe()
         ' Clearing the flag lets the reconnect loop exit at its next 500 ms check; after 3 seconds
         ' the thread is aborted if it is still alive.
@@ -124,23 +124,23 @@ Public MustInherit Class PassThroughConBase
         Return True
 
     End Function
-    Public MustOverride ReadOnly Property Name As String Implements IConnect.Name
+    Public MustOverride ReadOnly Property Name As String Implements IPassThroughConnectionOut.Name
 
 
-    Public MustOverride Property LogReadDirect() As Boolean Implements IConnect.LogReadDirect
+    Public MustOverride Property LogReadDirect() As Boolean Implements IPassThroughConnectionOut.LogReadDirect
 
-    Public MustOverride Property LogWriteDirect() As Boolean Implements IConnect.LogWriteDirect
+    Public MustOverride Property LogWriteDirect() As Boolean Implements IPassThroughConnectionOut.LogWriteDirect
 
-    Public Overridable ReadOnly Property ConnectEachTime As Boolean Implements IConnect.ConnectEachTime
+    Public Overridable ReadOnly Property ConnectEachTime As Boolean Implements IPassThroughConnectionOut.ConnectEachTime
         Get
             Return _nmcon.ConnectEachTime
         End Get
     End Property
 
-    Public Sub Init(ByVal logger As IDebugBase) Implements IConnect.Init
+    Public Sub Init(ByVal logger As IDebugBase) Implements IPassThroughConnectionOut.Init
 
     End Sub
-    Public Function Open() As Boolean Implements IConnect.Open
+    Public Function Open() As Boolean Implements IPassThroughConnectionOut.Open
         ' The queue starts before connecting, so items queued earlier are handled once it runs.
         If _qdt IsNot Nothing Then _qdt.StartRunning()
         Return ConnectCon()
@@ -149,7 +149,7 @@ Public MustInherit Class PassThroughConBase
 
     End Function
 
-    Public Function HandleSplitString(msg As String) As Boolean Implements IConnect.HandleSplitString
+    Public Function HandleSplitString(msg As String) As Boolean Implements IPassThroughConnectionOut.HandleSplitString
         If _PassThroughFilter IsNot Nothing Then
             If _PassThroughFilter.DelayMs = 0 Then
                 Return Sendstring(msg)

@@ -13,6 +13,7 @@ Namespace LogicServiceFuncs
 
         Implements NMLogic.LogicServiceFuncs.IMessageHandler 'so the connection will recieve messages
         Dim icon As IConnectionwithSend
+        Private _filter As DAL.OBJ.PassThroughFilter
         ''' <summary>
         ''' The connection type is chosen from the device settings in nmcon, and the filter is kept
         ''' for the base class.
@@ -189,11 +190,11 @@ Namespace LogicServiceFuncs
 
             Public Property MessageHandler As IMessageHandler Implements IConnection.MessageHandler
 
-            Public Overrides Sub Close(Optional basnyc As Boolean = False)
+            Public Overrides Sub Close(Optional basnyc As Boolean = False) Implements IConnection.Close
                 MyBase.Close(basnyc)
 
             End Sub
-            Public Overrides Function SendBuff(bas As CR.Bytes.ByteAppender, replyRequired As Boolean) As CR.Bytes.ByteAppender
+            Public Overrides Function SendBuff(bas As CR.Bytes.ByteAppender, replyRequired As Boolean) As CR.Bytes.ByteAppender Implements IConnectionwithSend.SendBuff
                 Return MyBase.SendBuff(bas, replyRequired)
                 'everything handeled in the OnBytesRecieved
             End Function
@@ -223,11 +224,13 @@ Namespace LogicServiceFuncs
 
     Public Class TCPClientPassThroughCon
         Inherits PassThroughConBase
+        Private _IPCon As IConnectionwithSend
 
         Public Sub New(ByVal nmcon As DAL.OBJ.NMConnection, ByVal sname As String, filter As DAL.OBJ.PassThroughFilter)
             MyBase.New(nmcon)
             _nmcon = nmcon
             Dim contype = _nmcon.ConnectionType
+            _IPCon = New _Connections.ClientSocketWithRegularReconnectandLog(nmcon)
         End Sub
 
         Protected Overrides Function ConnectCon() As Boolean
@@ -240,8 +243,10 @@ Namespace LogicServiceFuncs
             End Get
         End Property
         Protected Overrides Function SendBytes(buff() As Byte, bytesread As Integer) As Boolean
-
-
+            Dim ba As New CR.Bytes.ByteAppender(buff)
+            ba.Cut(bytesread)
+            _IPCon.SendBuff(ba, False)
+            Return True
         End Function
 
         Protected Overrides Sub OnClose()

@@ -255,7 +255,7 @@ Partial Public Class MobileAppDiagnostics
          "SELECT ISNULL(u.NMUserName,'?') AS Attendant, ISNULL(uau.Devices,'') AS Devices " &
          " FROM UserAvailUpdates uau " &
          " LEFT JOIN NMUsers u ON u.NMUser_ID = uau.NMUser_ID " &
-         "WHERE uau.LoginStatus = " & LoginStatus.SignedIn)
+         "WHERE uau.LoginStatus = " & NMApp.Users.LoginStatus.Logged_In)
         If dt IsNot Nothing Then
             For Each R As DataRow In dt.Rows
                 ' Devices is a comma list, and index 5 (the sixth entry) is the mobile handset.

@@ -211,7 +211,7 @@ Public Class MobileDeviceReaper
                 "SELECT ISNULL(u.NMUserName,'?') AS Attendant, ISNULL(uau.Devices,'') AS Devices " &
                 " FROM UserAvailUpdates uau " &
                 " LEFT JOIN NMUsers u ON u.NMUser_ID = uau.NMUser_ID" &
-                " WHERE uau.LoginStatus = " & CInt(LoginStatus.LoggedIn))
+                " WHERE uau.LoginStatus = " & CInt(NMApp.Users.LoginStatus.Logged_In))
             If dt Is Nothing Then Return ""
             For Each r As DataRow In dt.Rows
                 ' Devices is comma-separated, and index 5 is the sixth value. For example,

@@ -96,14 +96,14 @@ Namespace NewSensors
                 If Me.AcknowledgedState <> AcknowlegedState.Acknowledged Then
                     ainfo = New AnaSensor.AlertInfo(Me)
                     ainfo.IsReset = False
-                    ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.HighAlarm
+                    ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.high
                 End If
             ElseIf Me.AlarmState = AlarmState.LowAlarm Then
                 If Me.AcknowledgedState <> AcknowlegedState.Acknowledged Then
                     ainfo = New AnaSensor.AlertInfo(Me)
                     ainfo.IsReset = False
 
-                    ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.LowAlarm
+                    ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.low
                 End If
 
             ElseIf Me.AlarmState = AlarmState.Normal Then
@@ -113,9 +113,9 @@ Namespace NewSensors
                     ainfo = New AnaSensor.AlertInfo(Me)
                     ainfo.IsReset = False
                     If prev.GetArea = StateArea.HighAlarm Then
-                        ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.HighAlarm
+                        ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.high
                     Else
-                        ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.LowAlarm
+                        ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.low
                     End If
                 End If
             End If

@@ -42,7 +42,7 @@ Namespace Overides
             If cm.RemoveByType = CurrentMessage.RemoveByTypes.CancelMessage Then Return False
 
             Select Case MyBase.CancelType
-                Case CMCancel.CancelTypes.RemoveEvent 'main reason for removal is for emails.
+                Case CMCancel.CancelTypes.All_Machines 'main reason for removal is for emails.
                     ' Applies only when the message's event PK is in the comma-separated
                     ' NotifyEventPKs.
                     If CR.CSV.Converter.Getlist(NotifyEventPKs).Contains(cm.NotifyEventPK) Then
@@ -65,7 +65,7 @@ Namespace Overides
                         End If
 
                     End If
-                Case CMCancel.CancelTypes.RemoveMessagesFromMachine_s_Using_Parent
+                Case CMCancel.CancelTypes.MachineGroup
                     'what this does is when they are going thro the group - when it reaches this section - if its main machine for cancelling - can snapshot really but should jsut remove it.
                     If cm.RemoveByType = CurrentMessage.RemoveByTypes.MessageAction Then
                         'what this does is cancels based on the notifymachinegroup. if its an event like simulate call completion then you may want to stop cancelling other machines in mg
@@ -114,7 +114,7 @@ Namespace Overides
         Public Function ShouldCancelMachines(cm As CurrentMessage) As Boolean
             ' In CancellingMachine mode, only messages from the single cancel machine with a
             ' listed event match.
-            If CancelBy = CancelBys.CancellingMachine Then 'inbuilt
+            If CancelBy = CancelBys.Main_Cancel_Button Then 'inbuilt
                 Return ContainsEventandIsMainCancel(cm)
             Else
                 Return ContainsEventandMachine(cm)
@@ -167,7 +167,7 @@ Namespace Overides
 
             ' CancellingMachine mode compares only _CancelMachineID. Other modes test group
             ' membership.
-            If CancelBy = CancelBys.CancellingMachine Then 'inbuilt
+            If CancelBy = CancelBys.Main_Cancel_Button Then 'inbuilt
                 If _CancelMachineID = cmremove.Machine_ID Then Return True
             Else
                 Return ContainsMachine(cmremove)

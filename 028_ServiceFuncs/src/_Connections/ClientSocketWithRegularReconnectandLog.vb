@@ -16,7 +16,7 @@ Namespace _Connections
         Implements NMLogic.LogicServiceFuncs.IConnectionwithSend
 
         Private _nmcon As NMConnection
-        Property MessageHandler As LogicServiceFuncs.IMessageHandler Implements LogicServiceFuncs.IConnectionwithSend.MessageHandler
+        Property MessageHandler As NMLogic.LogicServiceFuncs.IMessageHandler Implements NMLogic.LogicServiceFuncs.IConnectionwithSend.MessageHandler
 
         Public Sub New(nmcon As DAL.OBJ.NMConnection)
             MyBase.New(nmcon)
@@ -51,7 +51,7 @@ Namespace _Connections
             End Get
         End Property
 
-        Public Overrides Property Debugger As DebugSettings.IDebugBase Implements IDebug.Debugger
+        Public Overrides Property Debugger As DebugSettings.IDebugBase Implements IConnection.Debugger
             Set(value As DebugSettings.IDebugBase)
                 MyBase.Debugger = value
             End Set

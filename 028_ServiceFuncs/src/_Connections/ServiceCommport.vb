@@ -34,7 +34,7 @@ Namespace _Connections
             End Get
         End Property
 
-        Property Debugger As DebugSettings.IDebugBase Implements IDebug.Debugger
+        Property Debugger As DebugSettings.IDebugBase Implements IConnection.Debugger
 
         Public Overrides Property LogReadDirect As Boolean Implements IConnection.LogReadDirect
             Get

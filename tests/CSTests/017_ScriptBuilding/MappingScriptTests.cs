@@ -31,19 +31,27 @@ namespace CSTests.ScriptBuildingTests
             string dll = Path.Combine(root, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServerStandIn.dll");
             _proc = Process.Start(new ProcessStartInfo("dotnet", "\"" + dll + "\" --port " + port + " --data \"" + _folder + "\"")
             { UseShellExecute = false, WorkingDirectory = root });
-            DateTime until = DateTime.Now.AddSeconds(30);
-            while (true)
+            try
             {
-                try { using (var c = new TcpClient()) c.Connect(IPAddress.Loopback, port); break; }
-                catch (SocketException)
+                DateTime until = DateTime.Now.AddSeconds(30);
+                while (true)
                 {
-                    if (DateTime.Now > until || _proc.HasExited) throw new InvalidOperationException("SQL Server stand-in did not start: " + dll);
-                    Thread.Sleep(200);
+                    try { using (var c = new TcpClient()) c.Connect(IPAddress.Loopback, port); break; }
+                    catch (SocketException)
+                    {
+                        if (DateTime.Now > until || _proc.HasExited) throw new InvalidOperationException("SQL Server stand-in did not start: " + dll);
+                        Thread.Sleep(200);
+                    }
                 }
+                var reg = new NMApp.Registry { ServerName = "127.0.0.1," + port, Database = "SelbeNor", User_Id = "sa", PasswordV8 = "sa" };
+                foreach (var p in new[] { "ServerName", "Database", "User_Id", "PasswordV8" }) reg.SaveOne(p);
+                DAL.OBJ.MsgScript.DB.RefreshConnectionSettings();
             }
-            var reg = new NMApp.Registry { ServerName = "127.0.0.1," + port, Database = "SelbeNor", User_Id = "sa", PasswordV8 = "sa" };
-            foreach (var p in new[] { "ServerName", "Database", "User_Id", "PasswordV8" }) reg.SaveOne(p);
-            DAL.OBJ.MsgScript.DB.RefreshConnectionSettings();
+            catch
+            {
+                Dispose();
+                throw;
+            }
         }
 
         public void Dispose()

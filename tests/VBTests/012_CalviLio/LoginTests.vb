@@ -30,7 +30,7 @@ Namespace CalviLioTests
                                            Function() UserStatController.Inst.CheckUserLogin(AccessLevels.Supervisor, CType(Nothing, Form)))
             Assert.True(r.ret)
             Assert.Equal(AccessLevels.Administrator, r.alevel)
-            Assert.Equal(u.PrimaryKey, UserStatController.Inst.CurrentUser.PrimaryKey)
+            Assert.Equal(CInt(u.PrimaryKey), CInt(UserStatController.Inst.CurrentUser.PrimaryKey))
             Assert.True(UserStatController.Inst.IsTimerOn)
         End Sub
 
@@ -57,7 +57,7 @@ Namespace CalviLioTests
             ' Without the level check any level passes.
             Dim ok = us.GetUser(u.NMUserName, "pw1")
             Assert.True(ok.ISAllowed)
-            Assert.Equal(u.PrimaryKey, ok.User.PrimaryKey)
+            Assert.Equal(CInt(u.PrimaryKey), CInt(ok.User.PrimaryKey))
         End Sub
 
         <Fact>

@@ -10,6 +10,12 @@ Namespace DALTests
     <Collection("DAL database")>
     Public Class TableRowTests
 
+        Private Shared Function NewUser(name As String) As NMUser
+            Dim u As New NMUser With {.Name = name, .EmailAddress = name & "@venue.example", .DeviceAddress = "0400111222", .Password = "pw"}
+            Assert.True(NMUser.DB.SaveObject(u))
+            Return u
+        End Function
+
         <Fact>
         Public Sub Zone_SavedReadUpdatedAndDeletedUnderItsNameColumn()
             Dim v As New Venue With {.DisplayName = "Main Floor"}
@@ -29,6 +35,151 @@ Namespace DALTests
 
             Zone.DB.Delete(back)
             Assert.Null(Zone.DB.GetOneByPk(z.PrimaryKey))
+        End Sub
+
+        <Fact>
+        Public Sub GetOneByParent_FiltersOnTheParentKeyAndTakesTheTopRow()
+            Dim a As New Venue With {.DisplayName = "North"}
+            Dim b As New Venue With {.DisplayName = "South"}
+            Venue.DB.SaveObject(a)
+            Venue.DB.SaveObject(b)
+            Zone.DB.SaveObject(New Zone With {.DisplayName = "North Bar", .Venue_Parent = a})
+            Zone.DB.SaveObject(New Zone With {.DisplayName = "South Bar", .Venue_Parent = b})
+            Zone.DB.SaveObject(New Zone With {.DisplayName = "South Deck", .Venue_Parent = b})
+
+            Dim z = Zone.DB.GetOneByParent(Zone.Prop.Venue_Parent, b)
+            Assert.StartsWith("South", z.DisplayName)
+            Assert.Null(Zone.DB.GetOneByParent(Zone.Prop.Venue_Parent, New Venue With {.PrimaryKey = 99999}))
+        End Sub
+
+        <Fact>
+        Public Sub NMUser_ColumnsUnderTheirOwnNames_AndDeletingTheUserRemovesItsAvailabilityRow()
+            Dim u = NewUser("amy")
+            Dim back = NMUser.DB.GetOneByPk(u.PrimaryKey)
+            Assert.Equal("amy", back.Name)
+            Assert.Equal("amy@venue.example", back.EmailAddress)
+            Assert.Equal("0400111222", back.DeviceAddress)
+
+            back.EmailAddress = "amy@bar.example"
+            NMUser.DB.SaveObjectOneProperty(back, NMUser.Prop.Email)
+            Assert.Equal("amy@bar.example", NMUser.DB.GetOneByPk(u.PrimaryKey).EmailAddress)
+
+            UserAvailUpdate.DB.SaveObject(New UserAvailUpdate With {.NMUser_Parent = u, .LoginStatus = NMApp.Users.LoginStatus.Logged_Out})
+            Assert.NotNull(UserAvailUpdate.DB.GetUserAvailUpdateSimple(u))
+            NMUser.DB.Delete(u)
+            Assert.Null(NMUser.DB.GetOneByPk(u.PrimaryKey))
+            Assert.Null(UserAvailUpdate.DB.GetUserAvailUpdateSimple(u))
+        End Sub
+
+        <Fact>
+        Public Sub UserAvailUpdate_ReadWithItsUserAndDeviceJoined_UpdatedByAnActionQuery()
+            Dim u = NewUser("ben")
+            Dim sd As New ServiceDevice With {.DeviceName = "Pager 7", .DeviceType = NMApp.DeviceTypes.Pager, .DeviceAddress = "7"}
+            ServiceDevice.DB.SaveObject(sd)
+            Dim uau As New UserAvailUpdate With {.NMUser_Parent = u, .ServiceDevice_Parent = sd, .LoginStatus = NMApp.Users.LoginStatus.Login_Pending}
+            Assert.True(UserAvailUpdate.DB.SaveObject(uau))
+
+            Dim back = UserAvailUpdate.DB.GetUserAvailUpdate(u)
+            Assert.Equal(CInt(uau.PrimaryKey), CInt(back.PrimaryKey))
+            Assert.Equal("ben", back.NMUser_Parent.Name)
+            Assert.Equal("Pager 7", back.ServiceDevice_Parent.DeviceName)
+            Assert.Equal(NMApp.Users.LoginStatus.Login_Pending, back.LoginStatus)
+
+            UserAvailUpdate.DB.UpdateLoginStatus(u, NMApp.Users.LoginStatus.Logged_In)
+            Assert.Equal(NMApp.Users.LoginStatus.Logged_In, UserAvailUpdate.DB.GetUserAvailUpdateSimple(u).LoginStatus)
+
+            UserAvailUpdate.DB.Delete(back)
+            Assert.Null(UserAvailUpdate.DB.GetUserAvailUpdateSimple(u))
+        End Sub
+
+        <Fact>
+        Public Sub ServiceDevice_AssignedUserReadThroughTheJoin_ReleasedAndDeleted()
+            Dim u = NewUser("cat")
+            Dim sd As New ServiceDevice With {.DeviceName = "Dect 12", .DeviceType = NMApp.DeviceTypes.Dect, .DeviceAddress = "12", .IgnoreOnlineStatus = True}
+            Assert.True(ServiceDevice.DB.SaveObject(sd))
+            sd.SetUserandSave(u)
+
+            Dim back = ServiceDevice.DB.GetServiceDevice(sd.PrimaryKey)
+            Assert.Equal("Dect 12", back.DeviceName)
+            Assert.Equal(NMApp.DeviceTypes.Dect, back.DeviceType)
+            Assert.True(back.IgnoreOnlineStatus)
+            Assert.True(back.IsAllocated)
+            Assert.Equal("cat", back.Username)
+            Assert.Equal(CInt(sd.PrimaryKey), CInt(ServiceDevice.DB.GetDectServiceDevice(u).PrimaryKey))
+            Assert.DoesNotContain(ServiceDevice.DB.GetAvailableDevices(), Function(d) d.PrimaryKey = sd.PrimaryKey)
+
+            ' The user availability check finds devices by key through the same service.
+            Dim finder As UserAvailable.IServiceDeviceFinder = ServiceDevice.DB
+            Assert.Equal("Dect 12", finder.GetServiceDevice(0, sd.PrimaryKey).DeviceName)
+
+            ServiceDevice.DB.ClearDeviceUser(u, NMApp.DeviceTypes.Dect)
+            Assert.False(ServiceDevice.DB.GetServiceDevice(sd.PrimaryKey).IsAllocated)
+            Assert.Contains(ServiceDevice.DB.GetAvailableDevices(), Function(d) d.PrimaryKey = sd.PrimaryKey)
+
+            Assert.False(ServiceDevice.DB.AllowDelete(back).Allow)
+            ServiceDevice.DB.Delete(sd)
+            Assert.Null(ServiceDevice.DB.GetServiceDevice(sd.PrimaryKey))
+        End Sub
+
+        <Fact>
+        Public Sub NotifyEvent_SavedReadUpdatedAndDeleted()
+            Dim ne As New NotifyEvent With {.DisplayName = "Service", .Identifier = "SV"}
+            Assert.True(NotifyEvent.DB.SaveObject(ne))
+            Dim back = NotifyEvent.DB.GetOneByPk(ne.PrimaryKey)
+            Assert.Equal("Service", back.DisplayName)
+            Assert.Equal("SV", back.Identifier)
+
+            back.DisplayName = "Hand Pay"
+            Assert.True(NotifyEvent.DB.SaveObject(back))
+            Assert.Equal("Hand Pay", NotifyEvent.DB.GetOneByPk(ne.PrimaryKey).DisplayName)
+
+            NotifyEvent.DB.Delete(back)
+            Assert.Null(NotifyEvent.DB.GetOneByPk(ne.PrimaryKey))
+        End Sub
+
+        <Fact>
+        Public Sub NMConnection_TimingSettingsKeptUnderTheirColumns()
+            Dim c As New NMConnection With {.DeviceName = "Pager base", .IPAddress = "127.0.0.1", .RemotePort = 4001, .TimeoutMS = 2500, .RegularWaitSecs = 120, .RetryConnectwaitSecs = 15}
+            Assert.True(NMConnection.DB.SaveObject(c))
+            Dim back = NMConnection.DB.GetOneByPk(c.PrimaryKey)
+            Assert.Equal("Pager base", back.DeviceName)
+            Assert.Equal(4001, back.RemotePort)
+            Assert.Equal(2500, back.TimeoutMS)
+            Assert.Equal(120, back.RegularWaitSecs)
+            Assert.Equal(15, back.RetryConnectwaitSecs)
+
+            back.RegularWaitSecs = 300
+            NMConnection.DB.SaveObjectOneProperty(back, NMConnection.Prop.RegularConnectSeconds)
+            Assert.Equal(300, NMConnection.DB.GetOneByPk(c.PrimaryKey).RegularWaitSecs)
+
+            NMConnection.DB.Delete(back)
+            Assert.Null(NMConnection.DB.GetOneByPk(c.PrimaryKey))
+        End Sub
+
+        <Fact>
+        Public Sub CurrentMessage_SavedOnlyWhenComplete_ReadUpdatedAndDeleted()
+            Dim z As New Zone With {.DisplayName = "Pit"}
+            Zone.DB.SaveObject(z)
+            Dim ne As New NotifyEvent With {.DisplayName = "Jackpot", .Identifier = "JP"}
+            NotifyEvent.DB.SaveObject(ne)
+            Dim received = New Date(2026, 3, 4, 10, 30, 0)
+            Dim cm As New CurrentMessage With {.Machine_IDString = "1207", .Zone_Parent = z, .ZPObject = z, .Time_Received = received, .MemberName = "J Smith"}
+            Assert.False(CurrentMessage.DB.SaveObject(cm))
+            Assert.True(cm.IsNew)
+
+            cm.NotifyEvent_Parent = ne
+            Assert.True(CurrentMessage.DB.SaveObject(cm))
+            Dim back = CurrentMessage.DB.GetCurrentMessages(received).Single(Function(m) m.PrimaryKey = cm.PrimaryKey)
+            Assert.Equal("1207", back.Machine_IDString)
+            Assert.Equal("J Smith", back.MemberName)
+            Assert.Equal(received, back.Time_Received)
+
+            back.MemberName = "J Smyth"
+            CurrentMessage.DB.SaveObjectOneProperty(back, CurrentMessage.Prop.MemberName)
+            Assert.Equal("J Smyth", CurrentMessage.DB.GetOneByPk(cm.PrimaryKey).MemberName)
+
+            CurrentMessage.DB.Delete(back)
+            Assert.Null(CurrentMessage.DB.GetOneByPk(cm.PrimaryKey))
         End Sub
 
     End Class

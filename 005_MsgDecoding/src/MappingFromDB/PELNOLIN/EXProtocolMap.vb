@@ -50,7 +50,7 @@ Namespace MappingFromDB.PELNOLIN
             Dim miMachine = miLocation.AddItem("machineId", 0, -1, MessagePartNames.locationid)
             miMachine.TrimStartChar = TrimCharacters.Zero
             Dim miFuncDispatch = miParent.AddItem("FunctionCodeDispatch", 9, 2, MessagePartNames.notificationtype)
-            Dim miTier = miParent.AddItem("Tier", 11, 2, MessagePartNames.Tier, )
+            Dim miTier = miParent.AddItem("Tier", 11, 2, MessagePartNames.MemberTierid, )
             miTier.TrimStartChar = TrimCharacters.Zero
             Dim miMessagelen = miParent.AddItem("MessageLen", 13, 2)
             miMessagelen.TrimStartChar = TrimCharacters.Zero

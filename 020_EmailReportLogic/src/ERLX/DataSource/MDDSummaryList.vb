@@ -17,7 +17,7 @@ Partial Public Class Messagbuilder
         ''' </summary>
         Public Shared Function GetsummaryList(lst As List(Of MDD), rps As RPersistInfo) As SummaryCombo
             Dim sc As New SummaryCombo
-            Dim ugs As List(Of Integer) = GetCSVIntList(rps.UserGroups)
+            Dim ugs As List(Of Integer) = GetCSVIntList(If(rps.UserGroups, ""))
             Dim total As New TimeSpan
             Dim cnt As Integer
             For Each m In lst

@@ -17,7 +17,7 @@ Namespace _Connections.Sources
     ''' the service functions and to Sow.
     ''' </summary>
     Public Class MultiTypeConnection
-        Implements IOldMessageHandler
+        Implements NMLogic.LogicServiceFuncs.IOldMessageHandler
 
         Implements IMessageSourceCon,
                    IMessageHandler
@@ -29,7 +29,7 @@ Namespace _Connections.Sources
         Private _NM_Connection_Parent As DAL.OBJ.NMConnection
         Private _Sow As Actionsider
         Protected _con As IConnectionwithSend
-        Property Debugger As DebugSettings.IDebugBase Implements IDebug.Debugger
+        Property Debugger As DebugSettings.IDebugBase Implements IMessageSourceCon.Debugger
 
         ''' <summary>
         ''' Setting NM_Connection_Parent does all of the setup: it chooses the transport, registers
@@ -42,24 +42,24 @@ Namespace _Connections.Sources
         ''' A Function with no Return gives False. Close therefore always returns False, and Open
         ''' and IsConnected return False when there is no transport.
         ''' </summary>
-        Overridable Function Close() As Boolean Implements IConnection.Close
+        Overridable Function Close() As Boolean Implements IMessageSourceCon.Close
             If _con IsNot Nothing Then _con.Close
         End Function
-        Overridable ReadOnly Property ConnectEachTime As Boolean Implements IConnection.ConnectEachTime
+        Overridable ReadOnly Property ConnectEachTime As Boolean Implements IMessageSourceCon.ConnectEachTime
             Get
                 Return _NM_Connection_Parent.ConnectEachTime
             End Get
         End Property
-        Overridable Function Open() As Boolean Implements IConnection.Open
+        Overridable Function Open() As Boolean Implements IMessageSourceCon.Open
             If _con IsNot Nothing Then Return _con.Connect
         End Function
-        Overridable ReadOnly Property IsConnected As Boolean Implements IConnection.IsConnected
+        Overridable ReadOnly Property IsConnected As Boolean Implements IMessageSourceCon.IsConnected
             Get
                 If _con IsNot Nothing Then Return _con.isConnected
             End Get
         End Property
 
-        Overridable Function HandleMessage(Buffer() As Byte, bytesread As Integer) As Byte() Implements IOldMessageHandler.HandleMessage
+        Overridable Function HandleMessage(Buffer() As Byte, bytesread As Integer) As Byte() Implements NMLogic.LogicServiceFuncs.IOldMessageHandler.HandleMessage
             ' ASCII decodes one character per byte, so cutting to bytesread characters keeps
             ' exactly the bytes that were read. The function always returns Nothing.
             Dim tempstr As String = System.Text.Encoding.ASCII.GetString(Buffer)
@@ -74,7 +74,7 @@ Namespace _Connections.Sources
         ''' Empty text is skipped. Otherwise _Splitter must have been built by SetSplitter before
         ''' this call.
         ''' </summary>
-        Overridable Function HandleMessage(str As String) As String
+        Overridable Function HandleMessage(str As String) As String Implements NMLogic.LogicServiceFuncs.IOldMessageHandler.HandleMessage
             If str.Length > 0 Then
 
                 _Splitter.AddString(str)
@@ -104,7 +104,7 @@ Namespace _Connections.Sources
         ''' Messages are pushed through AddMessages as they arrive rather than pulled, so
         ''' GetMessages adds nothing.
         ''' </summary>
-        ReadOnly Property AutoAddMessages() As Boolean Implements IMessageSourceCon.AutoAddMessages
+        ReadOnly Property AutoAddMessages() As Boolean Implements IMessageSourceCon.AutoAddMessages, NMLogic.LogicServiceFuncs.IOldMessageHandler.AutoAddMessages
             Get
                 Return False
             End Get
@@ -125,7 +125,7 @@ Namespace _Connections.Sources
             If _Splitter Is Nothing Then DF.DebugWrite("splitter not Found")
         End Function
 
-        Property ServiceFuncs As IServiceFunctions Implements IHasServiceFunctions.ServiceFuncs
+        Property ServiceFuncs As IServiceFunctions Implements IMessageSourceCon.ServiceFuncs
             Get
                 Return Me._sf
             End Get
@@ -134,7 +134,7 @@ Namespace _Connections.Sources
             End Set
         End Property
 
-        Public Property Sow() As Actionsider Implements IShortOutputClient.Sow
+        Public Property Sow() As Actionsider Implements IMessageSourceCon.Sow
             Get
                 Return _Sow
             End Get
@@ -144,7 +144,7 @@ Namespace _Connections.Sources
         End Property
 
 
-        Public Property LogReceiveDirect As Boolean Implements IConnection.LogReadDirect
+        Public Property LogReceiveDirect As Boolean Implements IMessageSourceCon.LogReceiveDirect, NMLogic.LogicServiceFuncs.IOldMessageHandler.LogReceiveDirect
             Get
                 If _con IsNot Nothing Then Return _con.LogReadDirect
             End Get
@@ -153,7 +153,7 @@ Namespace _Connections.Sources
             End Set
         End Property
 
-        Property NM_Connection_Parent As DAL.OBJ.NMConnection Implements IHandlesMessageConnection.NM_Connection_Parent
+        Property NM_Connection_Parent As DAL.OBJ.NMConnection Implements IMessageSourceCon.NM_Connection_Parent, NMLogic.LogicServiceFuncs.IOldMessageHandler.NM_Connection_Parent
             Get
                 Return Me._NM_Connection_Parent
             End Get
@@ -178,7 +178,7 @@ Namespace _Connections.Sources
             Implements IConnectionwithSend
 
             Private _nmcon As DAL.OBJ.NMConnection
-            Property MessageHandler As LogicServiceFuncs.IMessageHandler Implements LogicServiceFuncs.IConnectionwithSend.MessageHandler
+            Property MessageHandler As NMLogic.LogicServiceFuncs.IMessageHandler Implements NMLogic.LogicServiceFuncs.IConnectionwithSend.MessageHandler
 
             Public Sub New(nmcon As DAL.OBJ.NMConnection)
                 MyBase.New(nmcon)
@@ -207,7 +207,7 @@ Namespace _Connections.Sources
                     Return MyBase.IsConnectedandRunning
                 End Get
             End Property
-            Public Overrides Property Debugger As DebugSettings.IDebugBase Implements IDebug.Debugger
+            Public Overrides Property Debugger As DebugSettings.IDebugBase Implements IConnection.Debugger
                 Set(value As DebugSettings.IDebugBase)
                     MyBase.Debugger = value
                 End Set

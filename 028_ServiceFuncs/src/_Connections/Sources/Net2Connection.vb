@@ -124,7 +124,7 @@ Public Class Net2Connection
         End Function
 
 
-        Public Function SendBuff(bas As ByteAppender, replyRequired As Boolean) As ByteAppender Implements NMLogic.LogicServiceFuncs.IConnection.SendBuff
+        Public Function SendBuff(bas As ByteAppender, replyRequired As Boolean) As ByteAppender Implements NMLogic.LogicServiceFuncs.IConnectionwithSend.SendBuff
         End Function
 
         Private Function IConnection_Connect() As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.Connect

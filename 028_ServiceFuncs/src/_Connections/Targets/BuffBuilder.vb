@@ -84,7 +84,7 @@ Namespace _Connections.Targets
         ''' </summary>
         Function GetOneString() As String
             Dim tempstr As String = ""
-            For Each str In lstStr
+            For Each str As String In lstStr
                 tempstr &= str
             Next
             Return tempstr

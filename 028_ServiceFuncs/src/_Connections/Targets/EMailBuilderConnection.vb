@@ -12,7 +12,7 @@ Namespace _Connections.Targets
 
         Private _nmcon As New DAL.OBJ.NMConnection
         Private EB As New EmailReportLogic.Messaging.NMEmailBuilder
-        Property SdSend As DAL.OBJ.ServiceDevice
+        Property SdSend As DAL.OBJ.ServiceDevice Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.SdSend
 
         Public Sub New(nmcon As DAL.OBJ.NMConnection)
 
@@ -27,7 +27,7 @@ Namespace _Connections.Targets
             End Get
         End Property
 
-        Property LogAllMessages As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.LogAllMessages
+        Property LogAllMessages As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.LogAllMessages
 
         ''' <summary>
         ''' Each message has exactly one recipient, the device address given to the constructor. The
@@ -84,7 +84,7 @@ Namespace _Connections.Targets
         ''' Success depends only on the error text that SendEmail fills in. An empty string counts
         ''' as sent and any text counts as failed. Exceptions from SendEmail are not caught here.
         ''' </summary>
-        Public Function SendMessage(oo As NMLogic.LogicServiceFuncs.OutputObject) As Boolean Implements NMLogic.LogicServiceFuncs.IServiceFunctionCon.SendMessage
+        Public Function SendMessage(oo As NMLogic.LogicServiceFuncs.OutputObject) As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.SendMessage
             Dim m As New message(oo.msg, oo.deviceaddress, oo.DeviceName)
             Dim errormsg As String = ""
             EB.SendEmail(m, errormsg)
@@ -96,68 +96,68 @@ Namespace _Connections.Targets
         End Sub
 
 
-        Public ReadOnly Property HeartbeatDelay As TimeSpan Implements NMLogic.LogicServiceFuncs.IConnection.HeartbeatDelay
+        Public ReadOnly Property HeartbeatDelay As TimeSpan Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.HeartbeatDelay
             Get
 
             End Get
         End Property
-        Property Debugger As DebugSettings.IDebugBase Implements DebugSettings.IDebug.Debugger
+        Property Debugger As DebugSettings.IDebugBase Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Debugger
 
-        Public Property MessageTimeout As Integer = 10000 Implements NMLogic.LogicServiceFuncs.IConnection.MessageTimeout
+        Public Property MessageTimeout As Integer = 10000 Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.MessageTimeout
 
-        Public ReadOnly Property NMCon As DAL.OBJ.NMConnection Implements NMLogic.LogicServiceFuncs.IConnection.NMCon
+        Public ReadOnly Property NMCon As DAL.OBJ.NMConnection Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.NMCon
             Get
                 Return _nmcon
             End Get
         End Property
-        Public Sub OtherInit(Of t)(obj As t) Implements NMLogic.LogicServiceFuncs.IConnection.OtherInit
+        Public Sub OtherInit(Of t)(obj As t) Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.OtherInit
 
         End Sub
-        Public Function SendHeartBeat() As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.SendHeartBeat
+        Public Function SendHeartBeat() As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.SendHeartBeat
 
         End Function
-        Public Function Close() As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.Close
+        Public Function Close() As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Close
 
         End Function
 
-        Public ReadOnly Property ConnectEachTime As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.ConnectEachTime
+        Public ReadOnly Property ConnectEachTime As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.ConnectEachTime
             Get
                 Return False
             End Get
         End Property
 
-        Public Sub Init(debugger As DebugSettings.IDebugBase) Implements NMLogic.LogicServiceFuncs.IConnection.Init
+        Public Sub Init(debugger As DebugSettings.IDebugBase) Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Init
 
         End Sub
 
-        Public ReadOnly Property IsConnected As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.IsConnected
+        Public ReadOnly Property IsConnected As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.IsConnected
             Get
                 Return True
             End Get
         End Property
 
-        Public Function Open() As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.Open
+        Public Function Open() As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Open
             Return True
         End Function
-        Public ReadOnly Property ShouldSendHeartBeat As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.ShouldSendHeartBeat
+        Public ReadOnly Property ShouldSendHeartBeat As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.ShouldSendHeartBeat
             Get
                 Return False
             End Get
         End Property
-        Public Sub HandleExtraStuffonMainThread() Implements NMLogic.LogicServiceFuncs.IConnection.HandleExtraStuffonMainThread
+        Public Sub HandleExtraStuffonMainThread() Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.HandleExtraStuffonMainThread
 
         End Sub
         ''' <summary>
         ''' Always returns Nothing, so callers must handle a null list.
         ''' </summary>
-        Public Function GetConnectionList() As DAL.ConnectionList Implements NMLogic.LogicServiceFuncs.IConnection.GetConnectionList
+        Public Function GetConnectionList() As DAL.ConnectionList Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.GetConnectionList
             Return Nothing
         End Function
 
         ''' <summary>
         ''' Clears both flags for every listed device. An empty list changes nothing.
         ''' </summary>
-        Sub UpdateOnlineStatus(lst As List(Of NMLogic.LogicServiceFuncs.ISDevicInfo)) Implements NMLogic.LogicServiceFuncs.IConnection.UpdateOnlineStatus
+        Sub UpdateOnlineStatus(lst As List(Of NMLogic.LogicServiceFuncs.ISDevicInfo)) Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.UpdateOnlineStatus
             For Each d In lst
                 d.TestOnlineStatus.IsOnline = False
                 d.TestOnlineStatus.IsOnlineRequired = False

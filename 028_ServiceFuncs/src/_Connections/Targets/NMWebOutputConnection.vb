@@ -23,7 +23,7 @@ Namespace _Connections.Targets
         Public Const ISTEST As Boolean = False
 
 
-        Public Overloads ReadOnly Property NMCon As NMConnection
+        Public Overloads ReadOnly Property NMCon As NMConnection Implements IOutputConnectionBuild.NMCon
             Get
                 Return _ConSettings
             End Get
@@ -230,7 +230,7 @@ Namespace _Connections.Targets.Mobile
         Private _bb As CR.Bytes.ByteAppender
         Public Sub New()
             _bb = New CR.Bytes.ByteAppender
-            _bb.Append(Protocol.ServerMsgType.Heartbeat)
+            _bb.Append(NMApp.Devices.Mobile.Protocol.ServermsgType.Heartbeat)
             Dim db As Double = 0
             'datagroupid,(Double)
             _bb.Append(db)
@@ -238,7 +238,7 @@ Namespace _Connections.Targets.Mobile
             _bb.Append(0.0)
             'escid,(Double)
             _bb.Append(-1.0)
-            _bb.Append(Protocol.ClientMsgType.EscValue)
+            _bb.Append(NMApp.Devices.Mobile.Protocol.ClientMsgType.EscValue)
         End Sub
         Public ReadOnly Property BB As CR.Bytes.ByteAppender
             Get
@@ -253,7 +253,7 @@ Namespace _Connections.Targets.Mobile
         ''' </summary>
         Public Sub New(msg As String, cm As DAL.OBJ.CurrentMessage, esc As Escalation)
             _bb = New CR.Bytes.ByteAppender
-            _bb.Append(Protocol.ServerMsgType.Message)
+            _bb.Append(NMApp.Devices.Mobile.Protocol.ServermsgType.Message)
             ' Stays 0 when cm is Nothing.
             Dim currentitempk As Double
             If cm IsNot Nothing Then
@@ -268,9 +268,9 @@ Namespace _Connections.Targets.Mobile
                 ' An auto-selected reservation asks the client for Yes; any other setting asks for
                 ' Message.
                 If esc.ShouldReserve = NMApp.ShouldReserve.AutoSelect Then
-                    _bb.Append(Protocol.ClientAcceptReject.Yes)
+                    _bb.Append(NMApp.Devices.Mobile.Protocol.ClientAcceptReject.Yes)
                 Else
-                    _bb.Append(Protocol.ClientAcceptReject.Message)
+                    _bb.Append(NMApp.Devices.Mobile.Protocol.ClientAcceptReject.Message)
                 End If
 
             Else
@@ -279,7 +279,7 @@ Namespace _Connections.Targets.Mobile
                 'these are set to 
                 'usereserve(true,yes)
                 'not usereserve(false,message)
-                _bb.Append(Protocol.ClientAcceptReject.Message)
+                _bb.Append(NMApp.Devices.Mobile.Protocol.ClientAcceptReject.Message)
             End If
             If cm IsNot Nothing Then
                 _bb.Append(cm.Colour.ToArgb)
@@ -289,7 +289,7 @@ Namespace _Connections.Targets.Mobile
             End If
             _bb.Append(msg)
             ' Ends with EscValue, the same last item as the heartbeat frame.
-            _bb.Append(Protocol.ClientMsgType.EscValue)
+            _bb.Append(NMApp.Devices.Mobile.Protocol.ClientMsgType.EscValue)
         End Sub
         Public ReadOnly Property BB As CR.Bytes.ByteAppender
             Get
@@ -309,7 +309,7 @@ Namespace _Connections.Targets.Mobile
         Public Sub New(buff() As Byte, len As Integer)
             _bb = New CR.Bytes.ByteAppender(buff, len)
         End Sub
-        Public ReadOnly Property ClientMsgType As Protocol.ClientMsgType
+        Public ReadOnly Property ClientMsgType As NMApp.Devices.Mobile.Protocol.ClientMsgType
             Get
                 Return _bb.Buff(0)
             End Get
@@ -334,9 +334,9 @@ Namespace _Connections.Targets.Mobile
                 Return _bb.GetDouble(7)
             End Get
         End Property
-        Public ReadOnly Property AcceptReject As Protocol.ClientAcceptReject
+        Public ReadOnly Property AcceptReject As NMApp.Devices.Mobile.Protocol.ClientAcceptReject
             Get
-                Return CType(_bb.Buff(6), Protocol.ClientAcceptReject)
+                Return CType(_bb.Buff(6), NMApp.Devices.Mobile.Protocol.ClientAcceptReject)
             End Get
         End Property
         Public ReadOnly Property EscPk As Integer

@@ -57,7 +57,7 @@ Public Class NewYearstarCon
         End Sub
 
     End Class
-    Public Property SdSend As ServiceDevice
+    Public Property SdSend As ServiceDevice Implements IOutputConnectionBuild.SdSend
     Public Shared Function HasNeosettings(nmcon As NMConnection) As Boolean
         Return NeoGateSetting.DB.GetNeoGate(nmcon) IsNot Nothing
     End Function
@@ -117,7 +117,7 @@ Public Class NewYearstarCon
         End Get
     End Property
 
-    Public Overridable Property Debugger As IDebugBase Implements IDebugging.Debugger
+    Public Overridable Property Debugger As IDebugBase Implements IOutputConnectionBuild.Debugger
         Set(value As IDebugBase)
             _Debugger = value
             ' The debugger is forwarded to the current link so both share it.
@@ -161,7 +161,7 @@ Public Class NewYearstarCon
         Return False
     End Function
 
-    Public Function GetConnectionList() As ConnectionList Implements IOutputConnectionBuild.GetConnectionList
+    Public Function GetConnectionList() As DAL.ConnectionList Implements IOutputConnectionBuild.GetConnectionList
         Return Nothing
     End Function
 
@@ -176,7 +176,7 @@ Public Class NewYearstarCon
         Return _con.Connect
     End Function
 
-    Public Function Close() As Boolean Implements IConnectionBase.Close
+    Public Function Close() As Boolean Implements IOutputConnectionBuild.Close
         ' This always reports success.
         _con.Close()
         Return True

@@ -237,7 +237,7 @@ Namespace _Connections.Targets.After_2017_11_12
             Return oOutput
         End Function
 
-        Protected MustOverride Function GetMessage() As String
+        Protected MustOverride Function GetMessage() As String Implements IOutPutMessage.GetMessage
 
 
         Public ReadOnly Property msgoutType As OutMessageType Implements IOutPutMessage.msgoutType

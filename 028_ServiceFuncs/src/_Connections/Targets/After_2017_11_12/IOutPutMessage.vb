@@ -12,6 +12,7 @@ Namespace _Connections.Targets.After_2017_11_12
 
         ReadOnly Property Ua As DAL.OBJ.UserAvailable
         ReadOnly Property msgoutType As NMApp.OutMessageType
+        Function GetMessage() As String
     End Interface
 
 End Namespace

@@ -112,7 +112,7 @@ Check the device is still allocated to a connection and that the connection stil
 
         BuildPage(iom)
     End Sub
-    Public Sub BuildandPage(ua As DAL.OBJ.UserAvailable, msgstring As String, msgoutType As OutMessageType)
+    Public Sub BuildandPage(ua As DAL.OBJ.UserAvailable, msgstring As String, msgoutType As OutMessageType) Implements DAL.OBJ.IPager.BuildandPage
 
         Dim iom As New OtherMessage(ua, msgstring, msgoutType)
         BuildPage(iom)
@@ -120,7 +120,7 @@ Check the device is still allocated to a connection and that the connection stil
     End Sub
 
 
-    Public Sub BuildAlertMessage(cm As CurrentMessage, notifycount As Integer) Implements DAL.OBJ.IPager.BuildAlertMessage
+    Public Sub BuildAlertMessage(cm As CurrentMessage, notifycount As Integer)
 
         Dim iom As New AlertMessage(cm, notifycount)
         BuildPage(iom)
@@ -182,7 +182,7 @@ Check the device is still allocated to a connection and that the connection stil
         MyBase.New()
 
     End Sub
-    Public Sub New(service As NMLogic.ServiceBase)
+    Public Sub New(service As ServiceBase)
         MyBase.New(service)
 
     End Sub
@@ -245,10 +245,10 @@ Check the device is still allocated to a connection and that the connection stil
             End If
         Next
     End Sub
-    Public Function GetConnectionList() As List(Of DAL.ConnectionList) Implements DAL.OBJ.IPager.GetConnectionList
+    Public Function GetConnectionList() As List(Of DAL.ConnectionList)
         Dim lstlst As New List(Of DAL.ConnectionList)
         Dim con As DAL.ConnectionList
-        For Each common In _lst
+        For Each common As IOutputConnectionBuild In _lst
 
             ' Connections that return Nothing are left out, so the list can be shorter than the
             ' connection count.

@@ -8,9 +8,9 @@ Namespace _Connections.Targets.After_2017_11_12
 ''' which connections carry a message for a device or user.
 ''' </summary>
 Public Class TargetFinderBase
-    Protected _dictConTargetTypes As New HTDict(Of ConnectionTargets, Integer, LogicServiceFuncs.IOutputConnectionBuild)
-    Protected _dictZonePK As New Dictionary(Of Integer, LogicServiceFuncs.IOutputConnectionBuild)
-    Protected _lst As New List(Of LogicServiceFuncs.IOutputConnectionBuild)
+    Protected _dictConTargetTypes As New HTDict(Of ConnectionTargets, Integer, NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
+    Protected _dictZonePK As New Dictionary(Of Integer, NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
+    Protected _lst As New List(Of NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
     Protected _dictConPK As New Dictionary(Of Integer, ConHeartBeat)
     Protected _dictSD As New Dictionary(Of Integer, DAL.OBJ.ServiceDevice)
 
@@ -20,8 +20,8 @@ Public Class TargetFinderBase
     ''' Scans the heartbeat entries and returns every connection with this target. The list is empty
     ''' when none match.
     ''' </summary>
-    Public Function GetConnectionByTargetType(ct As ConnectionTargets) As List(Of LogicServiceFuncs.IOutputConnectionBuild)
-        Dim lst As New List(Of LogicServiceFuncs.IOutputConnectionBuild)
+    Public Function GetConnectionByTargetType(ct As ConnectionTargets) As List(Of NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
+        Dim lst As New List(Of NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
         For Each con As ConHeartBeat In _dictConPK.Values
             If con.Con.NMCon.Target = ct Then
                 lst.Add(con.Con)
@@ -50,7 +50,7 @@ Public Class TargetFinderBase
     End Sub
 
     Public Sub AddToConnectionList(lstContargets As List(Of ConnectionTargets), cfd As ConFoundDict, ua As DAL.OBJ.UserAvailable)
-        Dim con As LogicServiceFuncs.IOutputConnectionBuild = Nothing
+        Dim con As NMLogic.LogicServiceFuncs.IOutputConnectionBuild = Nothing
         For Each ct As ConnectionTargets In lstContargets
             Select Case ct
                 Case ConnectionTargets.SQL_WebPage
@@ -100,10 +100,10 @@ Public Class TargetFinderBase
     ''' <param name="ua"></param>
     ''' <returns></returns>
     ''' <remarks>_dictConTargetTypes handles most things, except zone connections</remarks>
-    Public Function GetConnectionList(dictsd As Dictionary(Of DeviceTypes, DAL.OBJ.ServiceDevice), ua As DAL.OBJ.UserAvailable) As List(Of LogicServiceFuncs.IOutputConnectionBuild)
-        Dim lst As New List(Of LogicServiceFuncs.IOutputConnectionBuild)
+    Public Function GetConnectionList(dictsd As Dictionary(Of DeviceTypes, DAL.OBJ.ServiceDevice), ua As DAL.OBJ.UserAvailable) As List(Of NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
+        Dim lst As New List(Of NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
         Dim target As ConnectionTargets
-        Dim _con As LogicServiceFuncs.IOutputConnectionBuild = Nothing
+        Dim _con As NMLogic.LogicServiceFuncs.IOutputConnectionBuild = Nothing
         Dim connectionParent As Integer
 
         For Each sdevice As DAL.OBJ.ServiceDevice In dictsd.Values
@@ -182,7 +182,7 @@ Public Class TargetFinderBase
                     End If
                 Case ConnectionTargets.SQL_WebPage     'per user available device only
                     If ua Is Nothing Then
-                        Dim _dict As Dictionary(Of Integer, LogicServiceFuncs.IOutputConnectionBuild) = Nothing
+                        Dim _dict As Dictionary(Of Integer, NMLogic.LogicServiceFuncs.IOutputConnectionBuild) = Nothing
                         ' Without a UserAvailable there is no zone to choose by, so every
                         ' SQL_WebPage connection is given this device.
                         If _dictConTargetTypes.TryGetDict(ConnectionTargets.SQL_WebPage, _dict) Then
@@ -232,13 +232,13 @@ nextsd:
     ''' These properties return the live dictionaries, so a later Init clears and refills what
     ''' callers hold.
     ''' </summary>
-    Public ReadOnly Property dictConPKTT As HTDict(Of ConnectionTargets, Integer, LogicServiceFuncs.IOutputConnectionBuild)
+    Public ReadOnly Property dictConPKTT As HTDict(Of ConnectionTargets, Integer, NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
         Get
             Return _dictConTargetTypes
         End Get
     End Property
 
-    Public ReadOnly Property dictZonePK As Dictionary(Of Integer, LogicServiceFuncs.IOutputConnectionBuild)
+    Public ReadOnly Property dictZonePK As Dictionary(Of Integer, NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
         Get
             Return _dictZonePK
         End Get
@@ -277,7 +277,7 @@ nextsd:
         Next
     End Sub
 
-    Protected Sub OtherInit(pcon As LogicServiceFuncs.IOutputConnectionBuild)
+    Protected Sub OtherInit(pcon As NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
         Select Case pcon.NMCon.Target
             Case ConnectionTargets.WebServices_MobileApps
                 ' CType throws InvalidCastException if a WebServices_MobileApps connection is not
@@ -300,7 +300,7 @@ nextsd:
         _lst.Clear()
         _dictZonePK.Clear()
         _dictConPK.Clear()
-        Dim pcon As LogicServiceFuncs.IOutputConnectionBuild = Nothing
+        Dim pcon As NMLogic.LogicServiceFuncs.IOutputConnectionBuild = Nothing
         Dim lstCont As List(Of DAL.OBJ.NMConnection) = DAL.OBJ.NMConnection.DB.GetNotifyTargets
         For Each con As DAL.OBJ.NMConnection In lstCont
 
@@ -352,20 +352,20 @@ nextsd:
     ''' ConnectionType.
     ''' </summary>
     Public Class ConFoundDict
-        Private DictCon As New Dictionary(Of Integer, LogicServiceFuncs.IOutputConnectionBuild) 'keyed on PK
+        Private DictCon As New Dictionary(Of Integer, NMLogic.LogicServiceFuncs.IOutputConnectionBuild) 'keyed on PK
 
         ''' <summary>
         ''' only allow one connection with each target per device
         ''' </summary>
         ''' <param name="con"></param>
         ''' <remarks></remarks>
-        Public Sub AddIfNotThere(con As LogicServiceFuncs.IOutputConnectionBuild)
+        Public Sub AddIfNotThere(con As NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
             ' Only one connection per ConnectionType is kept, and the first one added wins. For
             ' example, with SMTP connections 5 and 8 of the same type, adding 5 then 8 keeps only
             ' 5. Adding the same primary key again is ignored.
             If DictCon.Count > 0 Then
                 If DictCon.ContainsKey(con.Connectionpk) = False Then
-                    For Each c As LogicServiceFuncs.IOutputConnectionBuild In DictCon.Values
+                    For Each c As NMLogic.LogicServiceFuncs.IOutputConnectionBuild In DictCon.Values
                         If c.NMCon.ConnectionType = con.NMCon.ConnectionType Then
                             Exit Sub
                         End If
@@ -380,9 +380,9 @@ nextsd:
         ''' <summary>
         ''' Returns a new list, so changes made by the caller do not affect DictCon.
         ''' </summary>
-        Public Function Getlist() As List(Of LogicServiceFuncs.IOutputConnectionBuild)
-            Dim lst As New List(Of LogicServiceFuncs.IOutputConnectionBuild)
-            For Each con As LogicServiceFuncs.IOutputConnectionBuild In DictCon.Values
+        Public Function Getlist() As List(Of NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
+            Dim lst As New List(Of NMLogic.LogicServiceFuncs.IOutputConnectionBuild)
+            For Each con As NMLogic.LogicServiceFuncs.IOutputConnectionBuild In DictCon.Values
                 lst.Add(con)
             Next
             Return lst
@@ -419,7 +419,7 @@ nextsd:
             parent = Nothing
         End Sub
 
-        Friend Function GetServiceDevice(con As LogicServiceFuncs.IOutputConnectionBuild) As DAL.OBJ.ServiceDevice
+        Friend Function GetServiceDevice(con As NMLogic.LogicServiceFuncs.IOutputConnectionBuild) As DAL.OBJ.ServiceDevice
             Dim isPod As Boolean
             Dim sd As DAL.OBJ.ServiceDevice = Nothing
             Dim dt As DeviceTypes = NMApp.DeviceHelper.GetDeviceType(con.NMCon.Target, isPod)

@@ -163,7 +163,7 @@ Public Class AscomConnection
 
     End Sub
 
-    Public Function Open() As Boolean Implements IMessageHandler.Open
+    Public Function Open() As Boolean Implements IOutputConnectionBuild.Open
         If Simulator Is Nothing Then
             ' Returns True whether or not Connect succeeds. Only a successful connect is logged.
             If _con.Connect Then
@@ -213,14 +213,14 @@ Public Class AscomConnection
 
 #Region "From Message Sender"
 
-    Public Property SdSend As DAL.OBJ.ServiceDevice Implements IMessageHandler.SdSend
+    Public Property SdSend As DAL.OBJ.ServiceDevice Implements IOutputConnectionBuild.SdSend
 
     ''' <summary>
     ''' Sends message of object
     ''' </summary>
     ''' <param name="oo"></param>
     ''' <returns></returns>
-    Public Function SendMessage(oo As OutputObject) As Boolean Implements IMessageHandler.SendMessage
+    Public Function SendMessage(oo As OutputObject) As Boolean Implements IOutputConnectionBuild.SendMessage
         ' IsConnected is checked before SendMsgLog. So when _con is not connected the message is
         ' dropped, even if a Simulator is set. True is returned either way.
         If IsConnected Then
@@ -241,7 +241,7 @@ Public Class AscomConnection
     ''' </summary>
     ''' <param name="strmessage">The strmessage.</param>
     ''' <returns></returns>
-    Public Function SendMessage(strmessage As String) Implements IMessageHandler.SendMessage, IOutputConnectionBuild.SendMessage
+    Public Function SendMessage(strmessage As String)
         If IsConnected Then
 
             ' The string is sent as given, without the address framing or trailer that GetMessage
@@ -260,7 +260,7 @@ Public Class AscomConnection
 
     Public Property Debugger As DebugSettings.IDebugBase Implements IOutputConnectionBuild.Debugger
 
-    Public Function Close() As Boolean Implements IMessageHandler.Close, IOutputConnectionBuild.Close
+    Public Function Close() As Boolean Implements IOutputConnectionBuild.Close
         _con.Close(False)
     End Function
 
@@ -273,13 +273,13 @@ Public Class AscomConnection
         Me.Debugger = debugger
     End Sub
 
-    Public ReadOnly Property IsConnected As Boolean Implements IMessageHandler.IsConnected
+    Public ReadOnly Property IsConnected As Boolean Implements IOutputConnectionBuild.IsConnected
         Get
             Return _con.isConnected
         End Get
     End Property
 
-    Public ReadOnly Property Connectionpk As Integer Implements IMessageHandler.Connectionpk
+    Public ReadOnly Property Connectionpk As Integer Implements IOutputConnectionBuild.Connectionpk
         Get
             Return _nmcon.PrimaryKey
         End Get
@@ -290,7 +290,7 @@ Public Class AscomConnection
     ''' Reads and writes the TimeOutMS of the shared NMConnection, so the change is visible to
     ''' everything holding _nmcon.
     ''' </summary>
-    Public Property MessageTimeout As Integer Implements LogicServiceFuncs.IMessageHandler.MessageTimeout
+    Public Property MessageTimeout As Integer Implements IOutputConnectionBuild.MessageTimeout
         Get
             Return _nmcon.TimeOutMS
         End Get
@@ -350,16 +350,16 @@ Public Class AscomConnection
     Public Sub OtherInit(Of t)(obj As t) Implements IOutputConnectionBuild.OtherInit
     End Sub
 
-    Public ReadOnly Property HeartbeatDelay As TimeSpan Implements IMessageHandler.HeartbeatDelay
+    Public ReadOnly Property HeartbeatDelay As TimeSpan Implements IOutputConnectionBuild.HeartbeatDelay
         Get
             Return New TimeSpan(0, 2, 0)
         End Get
     End Property
 
-    Public Function SendHeartBeat() As Boolean Implements IMessageHandler.SendHeartBeat
+    Public Function SendHeartBeat() As Boolean Implements IOutputConnectionBuild.SendHeartBeat
     End Function
 
-    Public Sub HandleExtraStuffonMainThread() Implements IMessageHandler.HandleExtraStuffonMainThread
+    Public Sub HandleExtraStuffonMainThread() Implements IOutputConnectionBuild.HandleExtraStuffonMainThread
 
     End Sub
 

@@ -7,7 +7,7 @@ Imports ServiceFuncs.ServiceDataHandler
 Imports DebugHelpers
 Namespace _Connections.Targets.Mobile
 Public Class WebclientMobileConnection
-    Implements LogicServiceFuncs.IOutputConnectionBuild
+    Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild
     ''' <summary>
     ''' Passes Me during field initialisation. The handler only stores it, so _parent and _nmcon may
     ''' still be unset at that point.
@@ -18,7 +18,7 @@ Public Class WebclientMobileConnection
     Private Const DELETEONFAIL As Boolean = False
     Private _nmcon As DAL.OBJ.NMConnection
 
-    Public Property SdSend As DAL.OBJ.ServiceDevice
+    Public Property SdSend As DAL.OBJ.ServiceDevice Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.SdSend
 
     ' Turns a response (or the absence of one) & its body into one greppable
     ' line & the ack time.
@@ -253,12 +253,12 @@ Public Class WebclientMobileConnection
             Return heartbeatstring
         End Function
 
-        Public Sub UpdateOnlineStatus(ByVal lst As List(Of LogicServiceFuncs.ISDevicInfo))
+        Public Sub UpdateOnlineStatus(ByVal lst As List(Of NMLogic.LogicServiceFuncs.ISDevicInfo))
             Dim heartbeats As Integer
             heartbeats = 60
             heartbeats = _parent._nmcon.AppHeartbeatTimeOutSeconds
             Dim lstsdpk As New List(Of Integer)
-            Dim lstiisdinfo As New Dictionary(Of Integer, LogicServiceFuncs.ISDevicInfo)
+            Dim lstiisdinfo As New Dictionary(Of Integer, NMLogic.LogicServiceFuncs.ISDevicInfo)
             ' A device listed twice keeps its first entry in the dictionary, though its key goes
             ' into the query list each time.
             For Each isdinfo In lst
@@ -304,7 +304,7 @@ Public Class WebclientMobileConnection
         End Function
 
     End Class
-    Public ReadOnly Property NMCon As DAL.OBJ.NMConnection
+    Public ReadOnly Property NMCon As DAL.OBJ.NMConnection Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.NMCon
 
         Get
             Return _nmcon
@@ -317,7 +317,7 @@ Public Class WebclientMobileConnection
     ''' Carries one alert for one handset and builds the JSON body and URL for it.
     ''' </summary>
     Public Class OutputStringBuilder
-        Inherits LogicServiceFuncs.OutputObject
+        Inherits NMLogic.LogicServiceFuncs.OutputObject
         Public mam As DAL.OBJ.MobileAppMessage
         Public Property url As String = ""
         Private Class Bajason
@@ -409,6 +409,29 @@ Public Class WebclientMobileConnection
             _MessageBuilt = bj.GetString
             Return _MessageBuilt
         End Function
+        ''' <summary>
+        ''' The row the handset's replies refer to (mobileAppmessage_Id): the call, event, device,
+        ''' user and text of this push, saved so it gets its key.
+        ''' </summary>
+        Private Function BuildmobileappMessage() As DAL.OBJ.MobileAppMessage
+            Dim m As New DAL.OBJ.MobileAppMessage
+            If cm IsNot Nothing Then
+                m.CurrentMessage_ID = CLng(cm.PrimaryKey)
+                m.NotifyEvent_Parent = cm.NotifyEvent_Parent
+                m.Machine_IDString = cm.Machine_IDString
+                m.Zone_Parent = cm.Zone_Parent
+                m.FREvent_ID = cm.FREvent_ID
+            End If
+            If esc IsNot Nothing Then m.Escalation_ID = CInt(esc.PrimaryKey)
+            If ua IsNot Nothing Then m.NMUser_Parent = ua.NMUser_Parent
+            m.ServiceDevice_ID = DeviceId
+            m.Message = msg
+            m.TimeSent = Now
+            m.Status = CShort(NMApp.MobileApp.AppStatusTypes.OrgMessage)
+            m.ActionEventType = CShort(ActionEventType)
+            DAL.OBJ.MobileAppMessage.DB.SaveObject(m)
+            Return m
+        End Function
         Public Sub BuildUrl(nmcon As DAL.OBJ.NMConnection)
             Dim s As String
             Dim iport As Integer
@@ -423,7 +446,7 @@ Public Class WebclientMobileConnection
         ''' <summary>
         ''' mam, url and MessageBuilt are not copied, so the copy builds its own request and URL.
         ''' </summary>
-        Public Sub New(oo As LogicServiceFuncs.OutputObject)
+        Public Sub New(oo As NMLogic.LogicServiceFuncs.OutputObject)
             MyBase.new
             Me.deviceaddress = oo.deviceaddress
             Me.DeviceId = oo.DeviceId
@@ -695,11 +718,11 @@ Public Class WebclientMobileConnection
             End If
         End Function
     End Class
-    Public Property Debugger As DebugSettings.IDebugBase Implements LogicServiceFuncs.IOutputConnectionBuild.Debugger
+    Public Property Debugger As DebugSettings.IDebugBase Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Debugger
     ''' <summary>
     ''' Always 30000; values set are discarded.
     ''' </summary>
-    Public Property MessageTimeout As Integer Implements LogicServiceFuncs.IOutputConnectionBuild.MessageTimeout
+    Public Property MessageTimeout As Integer Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.MessageTimeout
         Get
             Return 30000
         End Get
@@ -707,17 +730,17 @@ Public Class WebclientMobileConnection
         End Set
     End Property
 
-    Public ReadOnly Property HeartbeatDelay As TimeSpan Implements LogicServiceFuncs.IOutputConnectionBuild.HeartbeatDelay
+    Public ReadOnly Property HeartbeatDelay As TimeSpan Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.HeartbeatDelay
         Get
             Return TimeSpan.FromSeconds(_nmcon.HeartBeatSeconds)
         End Get
     End Property
-    Public ReadOnly Property ShouldSendHeartBeat As Boolean Implements LogicServiceFuncs.IOutputConnectionBuild.ShouldSendHeartBeat
+    Public ReadOnly Property ShouldSendHeartBeat As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.ShouldSendHeartBeat
         Get
             Return True
         End Get
     End Property
-    Public Property LogAllMessages As Boolean Implements LogicServiceFuncs.IOutputConnectionBuild.LogAllMessages
+    Public Property LogAllMessages As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.LogAllMessages
         Get
 
         End Get
@@ -725,39 +748,39 @@ Public Class WebclientMobileConnection
         End Set
     End Property
 
-    Public ReadOnly Property Connectionpk As Integer Implements LogicServiceFuncs.IOutputConnectionBuild.Connectionpk
+    Public ReadOnly Property Connectionpk As Integer Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Connectionpk
         Get
             Return _nmcon.PrimaryKey
         End Get
     End Property
 
-    Public ReadOnly Property IsConnected As Boolean Implements LogicServiceFuncs.IOutputConnectionBuild.IsConnected
+    Public ReadOnly Property IsConnected As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.IsConnected
         Get
             Return True
         End Get
     End Property
-    Public ReadOnly Property ConnectEachTime As Boolean Implements LogicServiceFuncs.IOutputConnectionBuild.ConnectEachTime
+    Public ReadOnly Property ConnectEachTime As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.ConnectEachTime
         Get
             Return False
         End Get
     End Property
 
-    Public Sub BuildConGetSettings(nmcon As DAL.OBJ.NMConnection) Implements LogicServiceFuncs.IOutputConnectionBuild.BuildConGetSettings
+    Public Sub BuildConGetSettings(nmcon As DAL.OBJ.NMConnection) Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.BuildConGetSettings
         _nmcon = nmcon
 
     End Sub
 
-    Public Sub OtherInit(Of t)(obj As t) Implements LogicServiceFuncs.IOutputConnectionBuild.OtherInit
+    Public Sub OtherInit(Of t)(obj As t) Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.OtherInit
     End Sub
 
-    Public Sub HandleExtraStuffonMainThread() Implements LogicServiceFuncs.IOutputConnectionBuild.HandleExtraStuffonMainThread
+    Public Sub HandleExtraStuffonMainThread() Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.HandleExtraStuffonMainThread
     End Sub
 
-    Public Sub Init(debugger As DebugSettings.IDebugBase) Implements LogicServiceFuncs.IOutputConnectionBuild.Init
+    Public Sub Init(debugger As DebugSettings.IDebugBase) Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Init
         Me.Debugger = debugger
     End Sub
 
-    Public Function SendHeartBeat() As Boolean Implements LogicServiceFuncs.IOutputConnectionBuild.SendHeartBeat
+    Public Function SendHeartBeat() As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.SendHeartBeat
         ' Without the ServiceParent the heartbeat cannot be built, so say so
         ' where the next reader will see it.
         If _parent Is Nothing Then
@@ -770,16 +793,16 @@ Public Class WebclientMobileConnection
         ' True does not mean the roster was accepted; the outcome is only logged.
         Return True
     End Function
-    Public Sub UpdateOnlineStatus(lst As List(Of LogicServiceFuncs.ISDevicInfo)) Implements LogicServiceFuncs.IOutputConnectionBuild.UpdateOnlineStatus
+    Public Sub UpdateOnlineStatus(lst As List(Of NMLogic.LogicServiceFuncs.ISDevicInfo)) Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.UpdateOnlineStatus
         _HeartBeatHandler.UpdateOnlineStatus(lst)
     End Sub
-    Public Function GetConnectionList() As DAL.ConnectionList Implements LogicServiceFuncs.IOutputConnectionBuild.GetConnectionList
+    Public Function GetConnectionList() As DAL.ConnectionList Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.GetConnectionList
 
         Return _HeartBeatHandler.GetConnectionList
 
     End Function
 
-    Public Function SendMessage(oo As LogicServiceFuncs.OutputObject) As Boolean Implements LogicServiceFuncs.IOutputConnectionBuild.SendMessage
+    Public Function SendMessage(oo As NMLogic.LogicServiceFuncs.OutputObject) As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.SendMessage
         ' Any other output object is copied into an OutputStringBuilder so it can be built and
         ' sent here.
         Dim oo_sb = TryCast(oo, OutputStringBuilder)
@@ -790,10 +813,10 @@ Public Class WebclientMobileConnection
         Return True
     End Function
 
-    Public Function Open() As Boolean Implements LogicServiceFuncs.IOutputConnectionBuild.Open
+    Public Function Open() As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Open
     End Function
 
-    Public Function Close() As Boolean Implements LogicServiceFuncs.IOutputConnectionBuild.Close
+    Public Function Close() As Boolean Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.Close
     End Function
 
     ''' <summary>

@@ -1,0 +1,30 @@
+Imports DAL.OBJ
+Imports Xunit
+
+Namespace DALTests
+
+    ''' <summary>
+    ''' The report mailer's read of call history: finalised calls received in the period, read from
+    ''' the live MessageDatas table through the two-database connection.
+    ''' </summary>
+    <Collection("DAL database")>
+    Public Class ReportDataTests
+
+        <Fact>
+        Public Sub CurrentMessageData_FinalisedCallsReceivedInThePeriod()
+            Dim day = New Date(2026, 2, 3)
+            Dim inPeriod As New MessageData With {.Time_Received = day.AddHours(9), .TimeFinalised = day.AddHours(9.5), .MemberName = "In period"}
+            Dim open As New MessageData With {.Time_Received = day.AddHours(10), .MemberName = "Not finalised"}
+            Dim before As New MessageData With {.Time_Received = day.AddHours(-2), .TimeFinalised = day.AddHours(-1), .MemberName = "Before"}
+            For Each md In {inPeriod, open, before}
+                Assert.True(MessageData.DB.SaveObject(md))
+            Next
+
+            Dim lst = DAL.SelbeNorX.ArchOld.ArchivedData.MessageData.MessageDataArchivingX.Inst.GetCurrentMDataByDateReceivedOf(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)(day, day.AddDays(1), New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect))
+            Assert.Equal({"In period"}, lst.Select(Function(m) m.MemberName).ToArray())
+            Assert.Equal(day.AddHours(9), lst(0).Time_Received)
+        End Sub
+
+    End Class
+
+End Namespace

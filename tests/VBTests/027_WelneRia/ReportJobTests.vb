@@ -1,0 +1,159 @@
+Imports System.Data.SqlClient
+Imports Xunit
+
+Namespace WelneRiaTests
+
+    ''' <summary>
+    ''' Report jobs on the SQL Server stand-in: a report maker e-mails its PDF and CSV, and the report
+    ''' service sends a due scheduled report and writes LastReportDate.
+    ''' </summary>
+    <Collection("DAL database")>
+    Public Class ReportJobTests
+        Implements IDisposable
+
+        Private ReadOnly _db As DALTests.DalDbFixture
+        Private ReadOnly _peer As New SmtpPeer
+
+        Public Sub New(db As DALTests.DalDbFixture)
+            _db = db
+            For Each sv As Object In {DAL.OBJ.ReportInfo.DB, DAL.OBJ.EmailSetting.DB, DAL.OBJ.CMCancelDataDirect.DB,
+                                                      DAL.OBJ.NotifyMachineGroup.DB, DAL.OBJ.Escalation.DB, DAL.OBJ.CompIncRptSent.DB, DAL.OBJ.FREvent.DB}
+                sv.RefreshConnectionSettings()
+            Next
+            Exec("DELETE FROM EmailSettings")
+            Exec("INSERT INTO EmailSettings (SMTPServer, SMTPUserName, Password, SMPTPort, SmptType, AddressFrom, SettingType) VALUES ('127.0.0.1', '', '', @p0, 1, 'venue@example.com', 1)", _peer.Port)
+        End Sub
+
+        Private Function Exec(sql As String, ParamArray values As Object()) As Long
+            Using cn As New SqlConnection("Data Source=127.0.0.1," & _db.Port & ";Initial Catalog=SelbeNor;User ID=sa;Password=sa"), cmd As New SqlCommand(sql & "; SELECT SCOPE_IDENTITY();", cn)
+                cn.Open()
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Dim o = cmd.ExecuteScalar()
+                Return If(o Is Nothing OrElse o Is DBNull.Value, 0, Convert.ToInt64(o))
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' A user, a notification and two cancellations: one on 1 March 2024 at 10:00, one a week
+        ''' later.
+        ''' </summary>
+        Private Function AddCancellations() As Integer
+            Dim usr = CInt(Exec("INSERT INTO NMUsers (NMUserName, FirstName, LastName, Email) VALUES ('ann', 'Ann', 'Lee', 'manager@example.com')"))
+            Dim ne = CInt(Exec("INSERT INTO NotifyEvents (NotName, Dispath_Complete) VALUES ('Drinks', 1)"))
+            Exec("INSERT INTO CMCancelDatas (NotifyEvent_ID, CancelDate, NMUser_ID, CancellingUser_ID, MachineId, MemberId, MemberName, DefinitionResult) VALUES (@p0, @p1, @p2, @p2, 17, 'M1', 'Bob Day', 'Served')", ne, New Date(2024, 3, 1, 10, 0, 0), usr)
+            Exec("INSERT INTO CMCancelDatas (NotifyEvent_ID, CancelDate, NMUser_ID, CancellingUser_ID, MachineId, MemberId, MemberName, DefinitionResult) VALUES (@p0, @p1, @p2, @p2, 18, 'M2', 'Cy Late', 'Served')", ne, New Date(2024, 3, 8, 10, 0, 0), usr)
+            Return usr
+        End Function
+
+        <Fact>
+        Public Sub CancelDataReport_EmailsPdfAndCsvOfThePeriodsCancellations()
+            Dim usr = AddCancellations()
+            Dim maker As New WelneRia.DevReportStuff.ReportMakers.CancelDataReportMaker()
+            maker.ReportPeriods = New DevReports.DevStartEndDates With {.ReportStart = New Date(2024, 3, 1), .ReportEnd = New Date(2024, 3, 2)}
+            Dim serr As String = ""
+
+            maker.BuildEmailSend(DAL.OBJ.NMUser.DB.GetOneByPk(usr), EmailReportLogic.Messaging.NMEmailBuilder.Inst, serr)
+
+            Assert.Equal("", serr)
+            Dim data = _peer.NextMessage()
+            Assert.NotNull(data)
+            Assert.Contains("Cancelled Call Data", data)
+            Dim name As String = ""
+            Dim csv = SmtpPeer.Attachment(data, "Cancelled Call Data_2024_03_01_00_00_00.csv", name)
+            Assert.StartsWith("CancelDate,MachineId,Notification Name", csv)
+            Assert.Contains("01/03/2024 10:00:00,17,Drinks", csv)
+            Assert.Contains("Bob Day", csv)
+            Assert.DoesNotContain("Cy Late", csv)
+            Dim pdf = SmtpPeer.Attachment(data, "Cancelled Call Data_2024_03_01_00_00_00.pdf", name)
+            Assert.StartsWith("%PDF", pdf)
+        End Sub
+
+        Private Class DateGetter
+            Implements CR.General.IDateGetter
+            Public Property Value As Date
+            Public Function GetDate() As Date Implements CR.General.IDateGetter.GetDate
+                Return Value
+            End Function
+        End Class
+
+        ''' <summary>
+        ''' A daily 06:00 schedule, running on 1 March at 07:00, is due once its period ends on 2 March
+        ''' at 06:00: the service mails that period's report and stores its end as LastReportDate.
+        ''' </summary>
+        <Fact>
+        Public Sub ReportService_SendsTheDueScheduledReportAndWritesLastReportDate()
+            Dim usr = AddCancellations()
+            Dim ri = CInt(Exec("INSERT INTO ReportInfos (ReportType, ReportPeriod, ReportName, TimeofDay, LastReportDate, ReservedBool) VALUES (@p0, @p1, 'Daily cancels', @p2, @p3, 0)",
+                               CInt(NMApp.Reports.ReportTypes.CancelReport), CInt(DateInterval.Day), New Date(1900, 1, 1, 6, 0, 0), New Date(2024, 2, 29, 6, 0, 0)))
+            Exec("INSERT INTO ReportInfoUsers (NMUser_ID, ReportInfo_ID) VALUES (@p0, @p1)", usr, ri)
+            Dim clock As New DateGetter With {.Value = New Date(2024, 3, 1, 7, 0, 0)}
+            Dim svc As New WelneRia.NMReportX.ReportServiceFunctionsX With {.DateGetter = clock}
+            Dim data As String
+            Try
+                svc.ConnectFunctions()
+                Threading.Thread.Sleep(5000)
+                Assert.Null(_peer.NextMessage(0))
+                clock.Value = New Date(2024, 3, 2, 7, 0, 0)
+                data = _peer.NextMessage()
+                ' The date is written once the send has returned.
+                For i = 1 To 40
+                    If DAL.OBJ.ReportInfo.DB.GetOneByPk(ri).LastReportDate <> New Date(2024, 2, 29, 6, 0, 0) Then Exit For
+                    Threading.Thread.Sleep(250)
+                Next
+            Finally
+                svc.StopMe()
+            End Try
+            Assert.NotNull(data)
+            Dim name As String = ""
+            Dim csv = SmtpPeer.Attachment(data, "Cancelled Call Data_2024_03_01_06_00_00.csv", name)
+            Assert.Contains("Bob Day", csv)
+            Assert.Equal(New Date(2024, 3, 2, 6, 0, 0), DAL.OBJ.ReportInfo.DB.GetOneByPk(ri).LastReportDate)
+        End Sub
+
+        ''' <summary>
+        ''' A call report built for e-mail from the period's calls: the chart and the call-count CSV
+        ''' (zones across, completion-time bands down). A call outside the period is left out.
+        ''' </summary>
+        <Fact>
+        Public Sub CallCountReport_CountsThePeriodsCallsPerZone()
+            Dim venue = Exec("INSERT INTO Venues (VenueName) VALUES ('Club')")
+            Dim bar = Exec("INSERT INTO ZoneSequences (Zone_ID, SequenceName) VALUES (@p0, 'Bar 1')", Exec("INSERT INTO Zones (ZoneName, Venue_ID) VALUES ('Bar', @p0)", venue))
+            Dim lounge = Exec("INSERT INTO ZoneSequences (Zone_ID, SequenceName) VALUES (@p0, 'Lounge 1')", Exec("INSERT INTO Zones (ZoneName, Venue_ID) VALUES ('Lounge', @p0)", venue))
+            Dim ne = Exec("INSERT INTO NotifyEvents (NotName, Dispath_Complete) VALUES ('Drinks', 1)")
+            For Each c In {(bar, 10, 2), (bar, 11, 3), (lounge, 12, 12), (bar, 30, 2)}
+                Dim t = New Date(2024, 3, 1, c.Item2 Mod 24, 0, 0).AddDays(c.Item2 \ 24)
+                Exec("INSERT INTO MessageDatas (Time_Received, Time_Notified, TimeFinalised, ZoneSequence_ID, NotifyEvent_ID, ManualRemove) VALUES (@p0, @p1, @p2, @p3, @p4, 0)",
+                     t, t.AddMinutes(1), t.AddMinutes(c.Item3), c.Item1, ne)
+            Next
+            Dim ri As New WelneRia.ReportInfoRI With {.ReportType = NMApp.Reports.ReportTypes.CallCount, .Grouping = DAL.OBJ.MessageData.PropertyGrouping.Zone, .TimeGrouping = 5}
+            ri.SE = New DevReports.DevStartEndDates With {.ReportStart = New Date(2024, 3, 1), .ReportEnd = New Date(2024, 3, 2)}
+            WelneRia.ReportBuilder.Inst.Load()
+
+            Dim attachments = WelneRia.ReportBuilder.Inst.GetAttachmentsCreatorsBuilddates(ri)
+
+            Assert.Equal(2, attachments.Count)
+            Dim csv As String
+            Using att = attachments(1).CreateAttachment(), r As New IO.StreamReader(att.ContentStream)
+                csv = r.ReadToEnd()
+            End Using
+            ' The chart attachment also leaves a copy of its PDF in the current folder.
+            Dim cwd = Environment.CurrentDirectory
+            Environment.CurrentDirectory = IO.Path.GetTempPath()
+            Try
+                Using att = attachments(0).CreateAttachment(), r As New IO.StreamReader(att.ContentStream)
+                    Assert.StartsWith("%PDF", r.ReadToEnd())
+                End Using
+            Finally
+                Environment.CurrentDirectory = cwd
+            End Try
+            Assert.EndsWith(",Bar,Lounge" & vbCrLf & "From 00 to 05 Minutes,2,0" & vbCrLf & "From 10 to 15 Minutes,0,1" & vbCrLf, csv)
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _peer.Dispose()
+        End Sub
+    End Class
+
+End Namespace
