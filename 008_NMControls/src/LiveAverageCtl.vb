@@ -41,7 +41,7 @@ Public Class RepositoryItemLiveAverageCtl
 
     Public Sub New()
 
-        Me.Appearance.BackColor = Drawing.Color.Black
+        Me.Appearance.BackColor = System.Drawing.Color.Black
 
         _laf = New LiveAverageFuncs(Me)
     End Sub
@@ -180,7 +180,7 @@ Public Class RepositoryItemLiveAverageCtl
         '
         Me.Appearance.Font = New Font("Tahoma", 11.25, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         Me.Appearance.Options.UseFont = True
-        Me.Appearance.ForeColor = Drawing.Color.Tomato
+        Me.Appearance.ForeColor = System.Drawing.Color.Tomato
         CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
 
     End Sub

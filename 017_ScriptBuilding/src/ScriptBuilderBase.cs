@@ -175,8 +175,8 @@ namespace ScriptBuilding
           
             string path2 = Registry.Inst.ApplicationPath;
 
-            // Every reference is resolved under the application path, so each listed DLL must sit
-            // there, including the framework names.
+            // Every reference is looked for under the application path first (see
+            // CompileAssemblyFromSource for the framework names).
             foreach (lAssembly a in _lstAssembly)
             {
                 string fn = Path.Combine(path2, a.FullName);

@@ -58,13 +58,13 @@ Public Class NewRegistration
             Get
                 ' Any status not listed here gets the error icon.
                 Select Case _status
-                    Case UpgraderApp.Registration.RegStatus.Expires_Soon
+                    Case UpgraderApp.Registration.RegStatus.InGracePeriod
                         Return My.Resources.Warning
-                    Case UpgraderApp.Registration.RegStatus.ExpiredknownVersion
+                    Case UpgraderApp.Registration.RegStatus.Expired
                         Return My.Resources._Error
-                    Case UpgraderApp.Registration.RegStatus.NeverRegistered, UpgraderApp.Registration.RegStatus.Hold
+                    Case UpgraderApp.Registration.RegStatus.NeverRegistered, UpgraderApp.Registration.RegStatus.Revoked
                         Return My.Resources.Bank_Error
-                    Case UpgraderApp.Registration.RegStatus.Valid
+                    Case UpgraderApp.Registration.RegStatus.Registered
                         Return My.Resources.BlueTick
                     Case Else
                         Return My.Resources._Error
@@ -74,12 +74,12 @@ Public Class NewRegistration
 
         Public ReadOnly Property isred As Boolean Implements IIconMessage.isred
             Get
-                ' Only Valid and Expires_Soon are not red. Every other status, including any
+                ' Only Registered and InGracePeriod are not red. Every other status, including any
                 ' added later, is red.
                 Select Case _status
-                    Case UpgraderApp.Registration.RegStatus.Valid
+                    Case UpgraderApp.Registration.RegStatus.Registered
                         Return False
-                    Case UpgraderApp.Registration.RegStatus.Expires_Soon
+                    Case UpgraderApp.Registration.RegStatus.InGracePeriod
                         Return False
                     Case Else
                         Return True

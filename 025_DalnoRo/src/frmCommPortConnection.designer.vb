@@ -128,7 +128,7 @@ Partial Class frmCommPortConnection
 		CommPortSetings1.DataBits = 8
 		CommPortSetings1.Handshake = TComSettings.CommPort.CPHandshake.None
 		CommPortSetings1.Parity = TComSettings.CommPort.CPParity.None
-		CommPortSetings1.StopBits = TComSettings.CommPort.CPStopBits.One1
+		CommPortSetings1.StopBits = TComSettings.CommPort.CPStopBits.One
 		Me.SerialSettings1.Settings = CommPortSetings1
 		Me.SerialSettings1.Size = New System.Drawing.Size(365, 225)
 		Me.SerialSettings1.TabIndex = 0

@@ -543,7 +543,7 @@ Partial Public Class frmCurrentMessage
         Dim s As String = ""
         _cust.Deserialise(Me, s)
         UserView1.Cust = _cust.UserCustInfo
-        _chd = New GridColumnheaderDrawer(Me.gvcurrentMessage, Color.FromArgb(255, 72, 125, 177))
+        _chd = New AldaZa.GridColumnheaderDrawer(Me.gvcurrentMessage, Color.FromArgb(255, 72, 125, 177))
         UserView1.SetLogicItems(NMLogic.Client.BackwardsCompat.Inst, CalviLio.UserView.DeviceHelper.Inst, NMApp.Debugging.ClientDebugger.This)
 
     End Sub
@@ -766,13 +766,13 @@ Partial Public Class frmCurrentMessage
     End Sub
 
 #End Region
-    Private _chd As GridColumnheaderDrawer
-    Private ReadOnly Property _chd2 As GridColumnheaderDrawer Implements Customisation.New.IClientForm._chd
+    Private _chd As AldaZa.GridColumnheaderDrawer
+    Private ReadOnly Property _chd2 As AldaZa.GridColumnheaderDrawer Implements Customisation.New.IClientForm._chd
         Get
             Return _chd
         End Get
     End Property
-    ReadOnly Property spl As Splitter Implements Customisation.New.IClientForm.spl
+    ReadOnly Property spl As System.Windows.Forms.Splitter Implements Customisation.New.IClientForm.spl
         Get
             Return Splitter1
         End Get

@@ -112,7 +112,7 @@ Public Class frmManageUsers
     ''' True, with bNeedsRefresh left False.
     ''' </summary>
     Friend Shared Function CreateCall(ByVal nmu As NMUser, ByVal ua As UserAvailable, ByRef bNeedsRefresh As Boolean, parent As Form) As Boolean
-        If ua Is Nothing Then ua = UserAvailable.DB.GetUAFromNM(nmu)
+        If ua Is Nothing Then ua = DAL.OBJ.UserAvailable.DB.GetUAFromNM(nmu)
         If ua IsNot Nothing Then
             Dim frmua As New frmCreateCall(ua)
             If frmua.ShowDialog = DialogResult.OK Then
@@ -269,7 +269,7 @@ Public Class frmManageUsers
         If nmu Is Nothing Then Return
         ' A busy attendant goes through frmLogoutChoice, which decides how to log out. Otherwise
         ' the user is logged out directly and the event is recorded.
-        If UserAvailable.DB.UserAvailableIsBusy(nmu) Then
+        If DAL.OBJ.UserAvailable.DB.UserAvailableIsBusy(nmu) Then
             Dim frmHandler As New frmLogoutChoice(nmu)
             If frmHandler.ShowDialog = DialogResult.OK Then
                 bNeedsRefresh = True
@@ -568,7 +568,7 @@ Public Class frmManageUsers
             Dim frmsend As frmChooseUserSend
             Dim nmu As NMUser = CType(GridView1.GetRow(GridView1.FocusedRowHandle), NMUser)
             If nmu IsNot Nothing Then
-                Dim ua As UserAvailable = UserAvailable.DB.GetUAFromNM(nmu)
+                Dim ua As UserAvailable = DAL.OBJ.UserAvailable.DB.GetUAFromNM(nmu)
                 frmsend = New frmChooseUserSend(ua)
             Else
                 frmsend = New frmChooseUserSend()
@@ -731,7 +731,7 @@ Public Class frmManageUsers
     Private Sub gvUserAvailable_CustomDrawCell(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs) Handles GridView1.CustomDrawCell
         Dim gv As DevExpress.XtraGrid.Views.Grid.GridView = DirectCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
         ' Image columns return before any custom drawing.
-        If e.Column.FieldName = UserAvailable.NProp.Images Or e.Column.FieldName = UserAvailable.NProp.UserGroupImages Then Return
+        If e.Column.FieldName = DAL.OBJ.UserAvailable.NProp.Images Or e.Column.FieldName = DAL.OBJ.UserAvailable.NProp.UserGroupImages Then Return
 
         ' Only the focused row's name cell is painted navy with white text. Setting Handled stops
         ' the grid drawing over it; other cells keep the default drawing.

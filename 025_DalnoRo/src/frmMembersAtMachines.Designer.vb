@@ -117,7 +117,7 @@ Partial Class frmMembersAtMachines
         '
         'CardMovementBindingSource
         '
-        Me.CardMovementBindingSource.DataSource = GetType(DalnoRo.DAL.OBJ.CardMovement)
+        Me.CardMovementBindingSource.DataSource = GetType(DAL.OBJ.CardMovement)
         '
         'CardMovementGridControl
         '

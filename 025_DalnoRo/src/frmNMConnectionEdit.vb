@@ -13,7 +13,7 @@ Public Class frmNMConnectionEdit
 
     Private Sub frmNMConnectionEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim coltypes = ConTypeEnum.Getlist()
+        Dim coltypes As IList = ConTypeEnum.Getlist()
         Me.ConTypeEnumBindingSource.DataSource = coltypes
         ' Sizes the drop-down to the item count so every entry shows without scrolling.
         Me.ConnectionTypeLookUpEdit.Properties.DropDownRows = coltypes.Count

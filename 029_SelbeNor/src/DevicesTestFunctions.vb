@@ -29,7 +29,7 @@ Public Class DevicesTestFunctions
     ''' No connection is needed when the target is the output connection, the service was last seen
     ''' in use, or running is simulated. _con must already be set.
     ''' </summary>
-    Public ReadOnly Property isConnectionrequired(ByVal stat As CpStatus) As Boolean
+    Default Public ReadOnly Property isConnectionrequired(ByVal stat As CpStatus) As Boolean
         Get
             If _con.NMCon.Target = NMApp.ConnectionTargets.OutbutConn Then Return False
             If stat = CpStatus.Use_Service Then

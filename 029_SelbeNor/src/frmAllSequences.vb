@@ -22,11 +22,12 @@ Public Class frmAllSequences
 
   End Sub
   Private Class ebNMConnects
+    Implements AldaZa.EditorBuilder.IListDataBuilder
     ''' <summary>
     ''' Chooses the lookup list and its display member by property name; any property not matched
     ''' here gets Nothing.
     ''' </summary>
-    Public Function BuildListData(Of t)(ByVal sproperty As String) As AldaZa.EditorBuilder.ListData
+    Public Function BuildListData(Of t)(ByVal sproperty As String) As AldaZa.EditorBuilder.ListData Implements AldaZa.EditorBuilder.IListDataBuilder.BuildListData
       If sproperty = "NMConnection_Parent" Then
         Return New AldaZa.EditorBuilder.ListData With {.DisplayMember = NMConnection.Prop.DeviceName.ToString,
           .Lst = NMConnection.DB.GetNMConnections(ConnectionTargets.Computers)}

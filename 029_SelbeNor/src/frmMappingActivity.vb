@@ -279,12 +279,12 @@ Public Class frmMappingActivity : Inherits ADebug.DelegateForm : Implements  ILo
 
         ' Switches between the Current and Last modes; the caption and hint always describe the
         ' other mode.
-        If ActivityLogBuilder.Inst.ViewingMode = Mode.Current Then
-            ActivityLogBuilder.Inst.ViewingMode = Mode.Last
+        If ActivityLogBuilder.Inst.ViewingMode = Mode.NormalFromTime Then
+            ActivityLogBuilder.Inst.ViewingMode = Mode.Last_Ten_Items
             BarViewLast.Caption = "View Current Activity"
             BarViewLast.Hint = "View Only Current Activity"
         Else
-            ActivityLogBuilder.Inst.ViewingMode = Mode.Current
+            ActivityLogBuilder.Inst.ViewingMode = Mode.NormalFromTime
             BarViewLast.Caption = "View Last 10 Items"
             BarViewLast.Hint = "View the most recently created data if there is no current activity"
         End If
@@ -400,7 +400,7 @@ Public Class frmMappingActivity : Inherits ADebug.DelegateForm : Implements  ILo
     ''' <summary>
     ''' Same steps as the end of the break-down click, and it replaces any earlier _frm.
     ''' </summary>
-    Public Sub SetDatasource(cm As CurrentMessage)
+    Public Sub SetDatasource(cm As CurrentMessage) Implements ILoggerandMessage.SetDatasource
         _frm = New frmMappingResult()
         _frm.setcm(cm)
         If Not cm Is Nothing Then

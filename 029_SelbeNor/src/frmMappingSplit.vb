@@ -265,7 +265,7 @@ Public Class frmMappingSplit
     Public Sub RunSub(ByVal obj As Object) Implements ALTEVIA.Utilities.IActionRunner.RunSub
         Dim lst As List(Of CurrentMessage) = CurrentMessageBindingSource.DataSource
         Dim msg As String = CType(obj, String)
-        Dim cm As CurrentMessage = DbMappControl1.Decode(msg, GetLogger, Nothing, Nothing)
+        Dim cm As CurrentMessage = DbMappControl1.Decode(msg, GetLogger)
         If cm IsNot Nothing Then
 
             CustomMapper2.Inst.SetCustomInfo(cm)
@@ -311,6 +311,15 @@ Public Class frmMappingSplit
         For Each s As String In lst
             _sadel.ActionSub(s)
         Next
+    End Sub
+
+    ' The workbench keeps no connection list, start-up state or file transfer, so these
+    ' service notifications need nothing here.
+    Public Sub OnListChange() Implements NMLogic.LogicServiceFuncs.IServiceFunctions.OnListChange
+    End Sub
+    Public Sub StartupComplete() Implements NMLogic.LogicServiceFuncs.IServiceFunctions.StartupComplete
+    End Sub
+    Public Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long) Implements NMLogic.LogicServiceFuncs.IServiceFunctions.AfterFileDataReceived
     End Sub
 
     Public Property Filter() As NMLogic.LogicServiceFuncs.IFilter Implements NMLogic.LogicServiceFuncs.IServiceFunctions.Filter
@@ -485,7 +494,7 @@ Public Class frmMappingSplit
     ''' <summary>
     ''' Replaces the bound list with a new one. A Nothing message leaves the grid empty.
     ''' </summary>
-    Public Sub SetDatasource(ByVal cm As CurrentMessage)
+    Public Sub SetDatasource(ByVal cm As CurrentMessage) Implements NMControls.DbMappControl.ILoggerandMessage.SetDatasource
         Dim lst As New List(Of CurrentMessage)
         If cm IsNot Nothing Then
             lst.Add(cm)

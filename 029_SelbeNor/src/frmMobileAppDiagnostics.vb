@@ -180,7 +180,7 @@ Public Class frmMobileAppDiagnostics
                 e.Appearance.BackColor = Color.FromArgb(255, 210, 210)
             Case MobileCheckStatus.Warn
                 e.Appearance.BackColor = Color.FromArgb(255, 245, 190)
-            Case MobileCheckStatus.OK
+            Case MobileCheckStatus.Pass
                 e.Appearance.BackColor = Color.FromArgb(215, 245, 215)
             Case MobileCheckStatus.Skipped
                 e.Appearance.BackColor = Color.FromArgb(238, 238, 238)

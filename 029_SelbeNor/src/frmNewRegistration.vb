@@ -130,6 +130,10 @@ Public Class frmNewRegistration
             End If
             Return ""
         End Function
+        ' Re-registering from this screen always checks, and this screen has no start-up phase.
+        Public ReadOnly Property ShouldCheckReg As Boolean = True Implements IRegGrandparent.ShouldCheckReg
+        Public Property IsStarting As Boolean Implements IRegGrandparent.IsStarting
+
         Public ReadOnly Property ApplicationGroup As ApplicationGroups Implements IRegGrandparent.ApplicationGroup
             Get
                 Return ApplicationGroups.SelbeNor

@@ -59,12 +59,13 @@ Public Class frmNotifyEvents
     Private _bwasFileImport As Boolean
 #End Region
     Private Class NELookupBuilder
+        Implements AldaZa.EditorBuilder.IListDataBuilder
         Public Sub New()
         End Sub
         ''' <summary>
         ''' Only ReverseNotType gets a lookup list. Any other property returns Nothing.
         ''' </summary>
-        Public Function BuildListData(Of t)(sproperty As String) As AldaZa.EditorBuilder.ListData
+        Public Function BuildListData(Of t)(sproperty As String) As AldaZa.EditorBuilder.ListData Implements AldaZa.EditorBuilder.IListDataBuilder.BuildListData
             If sproperty = DAL.OBJ.NotifyEvent.Prop.ReverseNotType.ToString Then
                 Return New AldaZa.EditorBuilder.ListData With {.DisplayMember = DAL.OBJ.NotifyEvent.Prop.NotName.ToString, .Lst = DAL.OBJ.NotifyEvent.DB.GetNotifyEvents(NMApp.MessageParts.ServiceONOFF.emOn), .ValueMember = ""}
             Else
@@ -429,7 +430,7 @@ Public Class frmNotifyEvents
                     ' to 2047, which is exactly 2048 bytes.
                     Dim loadedImage(CInt(fs.Length - 1)) As Byte
                     fs.Read(loadedImage, 0, CInt(fs.Length))
-                    ne.EventImage = loadedImage
+                    ne.ImageBytes = loadedImage
                     fs.Close()
                 Catch ex As Exception
                     MsgBox(ex.Message)

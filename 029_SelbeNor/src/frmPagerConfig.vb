@@ -92,9 +92,9 @@ Public Class frmPagerConfig
             barSendmessage.Enabled = False
             barExit.Enabled = True
         Else
-            ' When _Df(stat) is true, only sending and exit are enabled, whatever the connection
-            ' state.
-            If _Df(stat) Then
+            ' When no connection is required, only sending and exit are enabled, whatever the
+            ' connection state.
+            If Not _Df(stat) Then
                 barSendmessage.Enabled = True
                 BarOpenPort.Enabled = False
                 barCloseComport.Enabled = False

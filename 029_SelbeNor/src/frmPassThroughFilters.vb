@@ -88,7 +88,7 @@ Public Class frmPassThroughFilters
         Me.ControlBox = False
     End Sub
 
-    Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.PassThroughFilter).BarEdit
+    Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListForm(Of DAL.OBJ.PassThroughFilter).BarEdit
         Get
             Return Me.BarEditPass
         End Get

@@ -21,6 +21,7 @@ Public Class frmPollmeConnection
         If _nmcon.ListeningPort = 0 Then
             _nmcon.ListeningPort = 2347
         End If
+        NMConnectionBindingSource.DataSource = _nmcon
 
     End Sub
 

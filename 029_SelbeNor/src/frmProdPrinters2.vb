@@ -22,7 +22,7 @@ Public Class frmProdPrinters2
         Me.Timer1.Enabled = True
         MessageServiceDebugger.This.DelegateForm = Me
         DirectPrinter.Inst.InitRefresh(MessageServiceDebugger.This)
-        reOutputType.CreateFromropertyType(GetType(OutPutTypes), Nothing)
+        AldaZa.ReLookUpBuilder.CreateFromropertyType(reOutputType, GetType(OutPutTypes), Nothing)
         DirectPrinter.Inst.Start()
         ' With no control box, Exit is the only way to close the form, so DirectPrinter.Close
         ' always runs before closing.

@@ -201,7 +201,7 @@ Public Class frmReportOptions
 
         PopulateColumns(def.Columns)
 
-        Dim outcomeFilter = def.Filters.FirstOrDefault(Function(f) f.FieldKey = "Outcome" AndAlso f.Operation = FilterOperator.[In])
+        Dim outcomeFilter = def.Filters.FirstOrDefault(Function(f) f.FieldKey = "Outcome" AndAlso f.Operation = FilterOperator.InList)
         If outcomeFilter Is Nothing Then
             _chkServed.Checked = True
             _chkMissed.Checked = True
@@ -212,7 +212,7 @@ Public Class frmReportOptions
             _chkUnassigned.Checked = outcomeFilter.Values.Contains("Unassigned")
         End If
 
-        Dim cancelSourceFilter = def.Filters.FirstOrDefault(Function(f) f.FieldKey = CANCELSOURCEKEY AndAlso f.Operation = FilterOperator.[In])
+        Dim cancelSourceFilter = def.Filters.FirstOrDefault(Function(f) f.FieldKey = CANCELSOURCEKEY AndAlso f.Operation = FilterOperator.InList)
         For ci As Integer = 0 To _clbCancelSource.Items.Count - 1
             Dim ckey = CType(_clbCancelSource.Items(ci), SortItem).Key
             _clbCancelSource.SetItemChecked(ci, cancelSourceFilter Is Nothing OrElse cancelSourceFilter.Values.Contains(ckey))
@@ -249,16 +249,16 @@ Public Class frmReportOptions
 
         ' Only the In filters on Outcome and on the cancel-source key are replaced. Any other
         ' filters in the definition pass through unchanged.
-        def.Filters.RemoveAll(Function(f) f.FieldKey = "Outcome" AndAlso f.Operation = FilterOperator.[In])
+        def.Filters.RemoveAll(Function(f) f.FieldKey = "Outcome" AndAlso f.Operation = FilterOperator.InList)
         Dim picked As New List(Of String)
         If _chkServed.Checked Then picked.Add("Served")
         If _chkMissed.Checked Then picked.Add("Missed")
         If _chkUnassigned.Checked Then picked.Add("Unassigned")
         ' With nothing ticked no Outcome filter is written, and on reload that shows all three
         ' ticked. All three ticked still writes a filter naming all three.
-        If picked.Count > 0 Then def.Filters.Add(New FieldFilter("Outcome", FilterOperator.[In], picked))
+        If picked.Count > 0 Then def.Filters.Add(New FieldFilter("Outcome", FilterOperator.InList, picked))
 
-        def.Filters.RemoveAll(Function(f) f.FieldKey = CANCELSOURCEKEY AndAlso f.Operation = FilterOperator.[In])
+        def.Filters.RemoveAll(Function(f) f.FieldKey = CANCELSOURCEKEY AndAlso f.Operation = FilterOperator.InList)
         Dim cancelPicked As New List(Of String)
         For ci As Integer = 0 To _clbCancelSource.Items.Count - 1
             If _clbCancelSource.GetItemChecked(ci) Then cancelPicked.Add(CType(_clbCancelSource.Items(ci), SortItem).Key)
@@ -266,7 +266,7 @@ Public Class frmReportOptions
         ' A filter is written only when some but not all sources are ticked. With five sources,
         ' ticking two stores those two keys. Ticking all five or none stores nothing, and
         ' reopening then shows all five ticked.
-        If cancelPicked.Count > 0 AndAlso cancelPicked.Count < _clbCancelSource.Items.Count Then def.Filters.Add(New FieldFilter(CANCELSOURCEKEY, FilterOperator.[In], cancelPicked))
+        If cancelPicked.Count > 0 AndAlso cancelPicked.Count < _clbCancelSource.Items.Count Then def.Filters.Add(New FieldFilter(CANCELSOURCEKEY, FilterOperator.InList, cancelPicked))
 
         def.SortKeys.Clear()
         Dim chosenSort = TryCast(_cboSort.SelectedItem, SortItem)

@@ -8,13 +8,11 @@ Public Class frmScheduledEventEdit
 
 
     ''' <summary>
-    ''' This constructor binds the event at once but does not create _neImages; only the
-    ''' parameterless constructor builds the image list.
+    ''' This constructor builds the image list through the parameterless one, then binds the event.
     ''' </summary>
     Sub New(ByVal se As ScheduledEvent)
 
-        ' This call is required by the designer.
-        InitializeComponent()
+        Me.New()
 
         ' Add any initialization after the InitializeComponent() call.
         SetObject(se)

@@ -144,7 +144,9 @@ Public Class frmScheduledEvents
     End Sub
 
     Private Sub BarSaveToFile_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarSaveToFile.ItemClick
-        Dim frm As New frmSerialiseLst(lfb.GetList)
+        ' A scheduled event keeps its settings on its notification event, which the list
+        ' serialiser saves.
+        Dim frm As New frmSerialiseLst(lfb.GetList.Select(Function(se) se.NotifyEvent_Parent).Where(Function(ne) ne IsNot Nothing).ToList)
         frm.ShowDialog()
     End Sub
     Private Sub InitImageList()
@@ -231,7 +233,7 @@ Public Class frmScheduledEvents
         Dim sn As Image = ImageCollection1.Images(sImage)
     End Sub
 
-    Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem Implements IListFormBase(Of DAL.OBJ.ScheduledEvent).BarEdit
+    Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem Implements IListForm(Of DAL.OBJ.ScheduledEvent).BarEdit
         Get
             Return barEditSch
         End Get

@@ -116,7 +116,8 @@ Public Class frmSensoryCategorys
 
         ' This runs on every close, including Exit, so the sensor buttons show any category
         ' changes.
-        CalviLio.Sensors.SensorButtonsHandler.Inst.UpdateSensorButtons()
+        Dim hascats As Boolean
+        CalviLio.Sensors.SensorButtonsHandler.Inst.UpdateSensorButtons(hascats)
 
     End Sub
 End Class

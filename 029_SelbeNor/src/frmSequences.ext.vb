@@ -98,10 +98,11 @@ Partial Public Class frmSequences
     End Class
 
     Private Class ebNMConnects
-        Public Function BuildListData(Of t)(ByVal sproperty As String) As AldaZa.EditorBuilder.ListData
+        Implements AldaZa.EditorBuilder.IListDataBuilder
+        Public Function BuildListData(Of t)(ByVal sproperty As String) As AldaZa.EditorBuilder.ListData Implements AldaZa.EditorBuilder.IListDataBuilder.BuildListData
 
             ' Connection lookups offer only sensor connections, shown by device name.
-            If sproperty = NMConnection.Prop.NMConnection_Parent.ToString Then
+            If sproperty = "NMConnection_Parent" Then
                 Return New AldaZa.EditorBuilder.ListData With {.Lst = NMConnection.DB.GetNMConnections(NMApp.ConnectionTargets.Sensors), .DisplayMember = NMConnection.Prop.DeviceName.ToString}
             ElseIf sproperty = ZoneSequence.Prop.Zone_Parent.ToString Then
                 Return New AldaZa.EditorBuilder.ListData With {.Lst = Zone.DB.GetLookupList, .DisplayMember = Zone.Prop.ZoneName.ToString}

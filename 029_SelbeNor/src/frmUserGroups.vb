@@ -16,35 +16,35 @@ Public Class frmUserGroups
 
     End Sub
 
-    Public ReadOnly Property BS() As BindingSource Implements INMUIGridControl.BS
+    Public ReadOnly Property BS() As BindingSource Implements IListFormBase(Of UserGroup).BS
         Get
             Return UserGroupBindingSource
         End Get
     End Property
 
-    Public ReadOnly Property EditOnCellChange() As Boolean Implements INMUIGridControl.EditOnCellChange
+    Public ReadOnly Property EditOnCellChange() As Boolean Implements IListFormBase(Of UserGroup).EditOnCellChange
         Get
             Return True
         End Get
     End Property
 
-    Public ReadOnly Property form() As System.Windows.Forms.Form Implements INMUIGridControl.form
+    Public ReadOnly Property form() As System.Windows.Forms.Form Implements IListFormBase(Of UserGroup).form
         Get
             Return Me
         End Get
     End Property
 
-    Public Function GetDatasource() As System.Collections.IList Implements INMUIGridControl.GetDatasource
+    Public Function GetDatasource() As System.Collections.IList Implements IListFormBase(Of UserGroup).GetDatasource
         Return UserGroup.DB.Getall
     End Function
 
-    Public ReadOnly Property GV() As DevExpress.XtraGrid.Views.Grid.GridView Implements INMUIGridControl.GV
+    Public ReadOnly Property GV() As DevExpress.XtraGrid.Views.Grid.GridView Implements IListFormBase(Of UserGroup).GV
         Get
             Return GridView1
         End Get
     End Property
 
-    Public ReadOnly Property ISERV() As CR.Serv.IService(Of UserGroup) Implements INMUIGridControl.ISERV
+    Public ReadOnly Property ISERV() As CR.Serv.IService(Of UserGroup) Implements IListFormBase(Of UserGroup).ISERV
         Get
             Return UserGroup.DB
         End Get

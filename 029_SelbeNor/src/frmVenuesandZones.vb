@@ -4,7 +4,7 @@ Imports DevExpress.XtraBars
 Imports NMApp
 Imports NMLogic
 Public Class frmVenuesandZones
-  Implements IListFormBase(Of Venue), IListForm(Of Zone)
+  Implements IListFormBase(Of Venue)
 
   Private _rifd As RitemImagesFromDir
   Private lfb As New lffVenue
@@ -25,15 +25,74 @@ Public Class frmVenuesandZones
         Public Sub New()
         End Sub
         Public Overrides Sub BeforeSave(editobject As Zone)
-            Dim ifrm = DirectCast(Me.ifrm, frmVenuesandZones)
+            Dim ifrm = DirectCast(Me.ifrm.form, frmVenuesandZones)
             ' A zone is always saved under the venue focused in the venue grid at save time, so
             ' changing the venue selection before saving moves the zone to that venue.
             editobject.Venue_Parent = ifrm.lfb.GetCurrent
         End Sub
     End Class
+  ''' <summary>
+  ''' The zone list's side of the form. The venue list already implements the form and data source
+  ''' members that both lists share by name (IForm, IGetDataSource), so the zone list reaches its
+  ''' own grid, binding source and data source through this view of the form.
+  ''' </summary>
+  Private Class ZoneListForm
+    Implements IListForm(Of Zone)
+    Private ReadOnly _f As frmVenuesandZones
+    Sub New(f As frmVenuesandZones)
+      _f = f
+    End Sub
+    Public ReadOnly Property form As Form Implements IForm.form
+      Get
+        Return _f.ZoneForm
+      End Get
+    End Property
+    Public Function GetDatasource() As IList Implements IGetDataSource.GetDatasource
+      Return _f.GetDatasource1()
+    End Function
+    Public ReadOnly Property BS As BindingSource Implements IBindingSource(Of Zone).BS
+      Get
+        Return _f.ZoneBS
+      End Get
+    End Property
+    Public ReadOnly Property GV As DevExpress.XtraGrid.Views.Grid.GridView Implements IGridView(Of Zone).GV
+      Get
+        Return _f.ZoneGV
+      End Get
+    End Property
+    Public Sub UpdateButtons(editobject As Zone, benable As Boolean) Implements IGridUIEvents(Of Zone).UpdateButtons
+      _f.UpdateButtons1(editobject, benable)
+    End Sub
+    Public ReadOnly Property EditOnCellChange As Boolean Implements IListFormOptions(Of Zone).EditOnCellChange
+      Get
+        Return _f.ZoneEditOnCellChange
+      End Get
+    End Property
+    Public ReadOnly Property ISERV As CR.Serv.IService(Of Zone) Implements IListFormFunction(Of Zone).ISERV
+      Get
+        Return _f.ZoneISERV
+      End Get
+    End Property
+    Public ReadOnly Property BarAdd As BarButtonItem Implements IListFormBase(Of Zone).BarAdd
+      Get
+        Return _f.ZoneBarAdd
+      End Get
+    End Property
+    Public ReadOnly Property BarDelete As BarButtonItem Implements IListFormBase(Of Zone).BarDelete
+      Get
+        Return _f.ZoneBarDelete
+      End Get
+    End Property
+    Public ReadOnly Property BarEdit As BarButtonItem Implements IListForm(Of Zone).BarEdit
+      Get
+        Return _f.BarEdit
+      End Get
+    End Property
+  End Class
   Private Class ebNMConnects
+      Implements AldaZa.EditorBuilder.IListDataBuilder
 
-      Function BuildListData(Of t)(sproperty As String) As AldaZa.EditorBuilder.ListData
+      Function BuildListData(Of t)(sproperty As String) As AldaZa.EditorBuilder.ListData Implements AldaZa.EditorBuilder.IListDataBuilder.BuildListData
           Dim ld As AldaZa.EditorBuilder.ListData
           ' Only the pager connection column gets lookup data, listing pager connections by device
           ' name. Every other property gets Nothing.
@@ -52,7 +111,7 @@ Public Class frmVenuesandZones
       ' This call is required by the Windows Form Designer.
       InitializeComponent()
       lfb.ListForm = Me
-      lfz.ListForm = Me
+      lfz.ListForm = New ZoneListForm(Me)
 
       ' The zone grid's pager connection lookup is filled through this builder.
       lfz.SetLookupBuilder(Zone.Prop.NMConnection_Parent.ToString, New ebNMConnects)
@@ -140,43 +199,43 @@ Public Class frmVenuesandZones
     Me.ControlBox = False
   End Sub
 
-  Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem Implements IListForm(Of Zone).BarEdit
+  Public ReadOnly Property BarEdit As DevExpress.XtraBars.BarButtonItem
     Get
 
     End Get
   End Property
 
-  Private ReadOnly Property ZoneBarAdd As DevExpress.XtraBars.BarButtonItem Implements IListForm(Of Zone).BarAdd
+  Private ReadOnly Property ZoneBarAdd As DevExpress.XtraBars.BarButtonItem
     Get
       Return BarAddZone
     End Get
   End Property
 
-  Private ReadOnly Property ZoneBarDelete As DevExpress.XtraBars.BarButtonItem Implements IListForm(Of Zone).BarDelete
+  Private ReadOnly Property ZoneBarDelete As DevExpress.XtraBars.BarButtonItem
     Get
       Return BarDeleteZone1
     End Get
   End Property
 
-  Private ReadOnly Property ZoneBS As BindingSource Implements IListForm(Of Zone).BS
+  Private ReadOnly Property ZoneBS As BindingSource
     Get
       Return ZoneBindingSource
     End Get
   End Property
 
-  Private ReadOnly Property ZoneEditOnCellChange As Boolean Implements IListForm(Of Zone).EditOnCellChange
+  Private ReadOnly Property ZoneEditOnCellChange As Boolean
     Get
       Return True
     End Get
   End Property
 
-  Private ReadOnly Property ZoneForm As System.Windows.Forms.Form Implements IListForm(Of Zone).form
+  Private ReadOnly Property ZoneForm As System.Windows.Forms.Form
     Get
       Return Me
     End Get
   End Property
 
-  Public Function GetDatasource1() As System.Collections.IList Implements CalviLio.IListForm(Of DAL.OBJ.Zone).GetDatasource
+  Public Function GetDatasource1() As System.Collections.IList
     ' With no focused venue row GetRow gives Nothing, and an empty list is returned instead of
     ' querying.
     Dim v As Venue = GridView1.GetRow(GridView1.FocusedRowHandle)
@@ -187,19 +246,19 @@ Public Class frmVenuesandZones
 
   End Function
 
-  Private ReadOnly Property ZoneGV As DevExpress.XtraGrid.Views.Grid.GridView Implements IListForm(Of Zone).GV
+  Private ReadOnly Property ZoneGV As DevExpress.XtraGrid.Views.Grid.GridView
     Get
       Return gvZone
     End Get
   End Property
 
-  Private ReadOnly Property ZoneISERV As CR.Serv.IService(Of Zone) Implements IListForm(Of Zone).ISERV
+  Private ReadOnly Property ZoneISERV As CR.Serv.IService(Of Zone)
     Get
       Return Zone.DB
     End Get
   End Property
 
-  Public Sub UpdateButtons1(editobject As Zone, benable As Boolean) Implements CalviLio.IListForm(Of DAL.OBJ.Zone).UpdateButtons
+  Public Sub UpdateButtons1(editobject As Zone, benable As Boolean)
     If editobject IsNot Nothing Then
       BarZoneName.Caption = editobject.ZoneName
       ' The caption is rebuilt from the sequence object name each time a zone is selected.

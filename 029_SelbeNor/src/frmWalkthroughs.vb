@@ -7,7 +7,6 @@ Imports DAL.OBJ
 ''' </summary>
 Public Class frmWalkthroughs
     Implements CalviLio.IListFormBase(Of DAL.OBJ.Walkthrough)
-    Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep)
 
     Public Sub New()
         MyBase.New()
@@ -104,43 +103,43 @@ Public Class frmWalkthroughs
 
 #Region " IStepListFormBase implementation "
 
-    Private ReadOnly Property form1 As System.Windows.Forms.Form Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).form
+    Private ReadOnly Property form1 As System.Windows.Forms.Form
         Get
             Return Me
         End Get
     End Property
 
-    Private ReadOnly Property BS1 As BindingSource Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).BS
+    Private ReadOnly Property BS1 As BindingSource
         Get
             Return WalkthroughStepBindingSource
         End Get
     End Property
 
-    Private ReadOnly Property GV1 As DevExpress.XtraGrid.Views.Grid.GridView Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).GV
+    Private ReadOnly Property GV1 As DevExpress.XtraGrid.Views.Grid.GridView
         Get
             Return gvSteps
         End Get
     End Property
 
-    Private ReadOnly Property BarAdd1 As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).BarAdd
+    Private ReadOnly Property BarAdd1 As DevExpress.XtraBars.BarButtonItem
         Get
             Return barAddStep
         End Get
     End Property
 
-    Private ReadOnly Property BarDelete1 As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).BarDelete
+    Private ReadOnly Property BarDelete1 As DevExpress.XtraBars.BarButtonItem
         Get
             Return barDeleteStep
         End Get
     End Property
 
-    Private ReadOnly Property ISERV1 As CR.Serv.IService(Of DAL.OBJ.WalkthroughStep) Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).ISERV
+    Private ReadOnly Property ISERV1 As CR.Serv.IService(Of DAL.OBJ.WalkthroughStep)
         Get
             Return DAL.OBJ.WalkthroughStep.DB
         End Get
     End Property
 
-    Private ReadOnly Property EditOnCellChange1 As Boolean Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).EditOnCellChange
+    Private ReadOnly Property EditOnCellChange1 As Boolean
         Get
             Return True
         End Get
@@ -155,7 +154,7 @@ Public Class frmWalkthroughs
 
         Return New List(Of DAL.OBJ.WalkthroughStep)
     End Function
-    Private Function GetDatasource1() As System.Collections.IList Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).GetDatasource
+    Private Function GetDatasource1() As System.Collections.IList
         Return StGetDatasource()
     End Function
 
@@ -165,7 +164,7 @@ Public Class frmWalkthroughs
     Public Sub StUpdateButtons(editobject As WalkthroughStep, benable As Boolean)
         SetMoveButtons()
     End Sub
-    Private Sub UpdateButtons1(editobject As WalkthroughStep, benable As Boolean) Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).UpdateButtons
+    Private Sub UpdateButtons1(editobject As WalkthroughStep, benable As Boolean)
         StUpdateButtons(editobject, benable)
     End Sub
 
@@ -641,13 +640,67 @@ Public Class frmWalkthroughs
         End Sub
     End Class
 
+    ''' <summary>
+    ''' The step list's side of the form. The walkthrough list already implements the form and data
+    ''' source members that both lists share by name (IForm, IGetDataSource), so the step list
+    ''' reaches its own grid, binding source and data source through this view of the form.
+    ''' </summary>
+    Private Class StepListForm
+        Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep)
+        Private ReadOnly _f As frmWalkthroughs
+        Sub New(f As frmWalkthroughs)
+            _f = f
+        End Sub
+        Public ReadOnly Property form As Form Implements CalviLio.IForm.form
+            Get
+                Return _f.form1
+            End Get
+        End Property
+        Public Function GetDatasource() As System.Collections.IList Implements CalviLio.IGetDataSource.GetDatasource
+            Return _f.GetDatasource1()
+        End Function
+        Public ReadOnly Property BS As BindingSource Implements CalviLio.IBindingSource(Of DAL.OBJ.WalkthroughStep).BS
+            Get
+                Return _f.BS1
+            End Get
+        End Property
+        Public ReadOnly Property GV As DevExpress.XtraGrid.Views.Grid.GridView Implements CalviLio.IGridView(Of DAL.OBJ.WalkthroughStep).GV
+            Get
+                Return _f.GV1
+            End Get
+        End Property
+        Public Sub UpdateButtons(editobject As DAL.OBJ.WalkthroughStep, benable As Boolean) Implements CalviLio.IGridUIEvents(Of DAL.OBJ.WalkthroughStep).UpdateButtons
+            _f.UpdateButtons1(editobject, benable)
+        End Sub
+        Public ReadOnly Property EditOnCellChange As Boolean Implements CalviLio.IListFormOptions(Of DAL.OBJ.WalkthroughStep).EditOnCellChange
+            Get
+                Return _f.EditOnCellChange1
+            End Get
+        End Property
+        Public ReadOnly Property ISERV As CR.Serv.IService(Of DAL.OBJ.WalkthroughStep) Implements CalviLio.IListFormFunction(Of DAL.OBJ.WalkthroughStep).ISERV
+            Get
+                Return _f.ISERV1
+            End Get
+        End Property
+        Public ReadOnly Property BarAdd As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).BarAdd
+            Get
+                Return _f.BarAdd1
+            End Get
+        End Property
+        Public ReadOnly Property BarDelete As DevExpress.XtraBars.BarButtonItem Implements CalviLio.IListFormBase(Of DAL.OBJ.WalkthroughStep).BarDelete
+            Get
+                Return _f.BarDelete1
+            End Get
+        End Property
+    End Class
+
     Private Class StepListFuncs
         Inherits CalviLio.ListFormFuncBase(Of DAL.OBJ.WalkthroughStep)
 
         Private frm As frmWalkthroughs
 
         Public Sub New(frm As frmWalkthroughs)
-            ListForm = frm
+            ListForm = New StepListForm(frm)
             Me.frm = frm
         End Sub
 

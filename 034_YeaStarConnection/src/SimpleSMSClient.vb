@@ -19,6 +19,8 @@ Public Class SimpleSMSClient
 
     Public Sub New(ByVal settings As TComSettings.Sock.ISMSSetting)
         MyBase.New(settings, Nothing)
+        ' The thread below reconnects; a second reconnect from the base would open a second link.
+        HasReconnection = False
         If settings IsNot Nothing AndAlso settings.RegularWaitSecs > 0 Then
             _Reconcount = Math.Max(1, settings.RegularWaitSecs \ Math.Max(1, settings.RetryConnectwaitSecs))
         End If

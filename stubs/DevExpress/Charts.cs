@@ -248,7 +248,7 @@ namespace DevExpress.XtraCharts
         {
             var fields = (values ?? "").Split(new[] { ';', ',' }, StringSplitOptions.RemoveEmptyEntries);
             foreach (var row in ListHelper.GetList(ds))
-                yield return new SeriesPoint(ListHelper.GetValue(row, arg), fields.Select(f => { var v = ListHelper.GetValue(row, f.Trim()); try { return v is TimeSpan t ? t.TotalSeconds : Convert.ToDouble(v ?? 0); } catch (Exception) { return 0d; } }).ToArray());
+                yield return new SeriesPoint(ListHelper.GetValue(row, arg), fields.Select(f => { var v = ListHelper.GetValue(row, f.Trim()); try { return (object)(v is TimeSpan t ? t.TotalSeconds : Convert.ToDouble(v ?? 0)); } catch (Exception) { return 0d; } }).ToArray());
         }
 
         /// <summary>The series as text lines: titles, then argument = values per point (grouped by SeriesDataMember when set).</summary>

@@ -159,7 +159,7 @@ Namespace Client
         End Function
 
         Public Function GetMessages(Filter As IFilter, lastmessages As List(Of CurrentMessage)) As MessagesDiff
-            Return ActionMessages(Actions.GetMessages, Filter, Nothing)
+            Return ActionMessages(Actions.GetMessages, Filter, lastmessages)
         End Function
 
         ''' <summary>

@@ -81,15 +81,27 @@ Public Class ComputerInfo
             End If
         Next nic
 
-        Dim searcher As New ManagementObjectSearcher("SELECT * FROM Win32_ComputerSystem")
-        ' Each returned instance overwrites the previous values, so if there are several, the last
-        ' one is kept.
-        For Each queryObj As ManagementBaseObject In searcher.Get()
-            manufacturerName = queryObj("manufacturer").ToString()
-            Model = queryObj("model").ToString()
-            SystemType = queryObj("systemtype").ToString()
-        Next queryObj
+        Try
+            Dim searcher As New ManagementObjectSearcher("SELECT * FROM Win32_ComputerSystem")
+            ' Each returned instance overwrites the previous values, so if there are several, the last
+            ' one is kept.
+            For Each queryObj As ManagementBaseObject In searcher.Get()
+                manufacturerName = queryObj("manufacturer").ToString()
+                Model = queryObj("model").ToString()
+                SystemType = queryObj("systemtype").ToString()
+            Next queryObj
+        Catch ex As NotImplementedException
+            ' Mono has no WMI: the same three values come from the DMI table and the OS.
+            manufacturerName = ReadDmi("sys_vendor")
+            Model = ReadDmi("product_name")
+            SystemType = If(Environment.Is64BitOperatingSystem, "x64-based PC", "X86-based PC")
+        End Try
     End Sub
+    Private Shared Function ReadDmi(name As String) As String
+        Dim f = IO.Path.Combine("/sys/class/dmi/id", name)
+        If IO.File.Exists(f) Then Return IO.File.ReadAllText(f).Trim()
+        Return ""
+    End Function
 
     ''' <summary>
     ''' Unlike the outer class, these properties apply no 40-character cap and start as Nothing.

@@ -680,7 +680,7 @@ Namespace LiveAv
         ' Lengths also count in halves, but a V line scales with the width and an H line with the
         ' height, so len 2 on a 48 wide rect gives 48. The result is narrowed back into Int16, so
         ' values above 32767 throw an OverflowException.
-        If orient = xline.HV.V Then
+        If orient = xline.HV.Horizontal Then
           len = CShort(rect.Width * len / 2)
         Else
           len = CShort(rect.Height * len / 2)
@@ -699,11 +699,11 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.V, 2I).Lengthen(0, 1)
+        addline(0I, 0.0F, xline.HV.Horizontal, 2I).Lengthen(0, 1)
 
-        addline(0I, 0.0F, xline.HV.H, 2I).Lengthen(0, 1)
-        addline(0I, 2.0F, xline.HV.V, 2I).Lengthen(0, 1)
-        addline(2I, 0.0F, xline.HV.H, 2I).Lengthen(0, 1)
+        addline(0I, 0.0F, xline.HV.Vertical, 2I).Lengthen(0, 1)
+        addline(0I, 2.0F, xline.HV.Horizontal, 2I).Lengthen(0, 1)
+        addline(2I, 0.0F, xline.HV.Vertical, 2I).Lengthen(0, 1)
       End Sub
     End Class
     Private Class one
@@ -712,7 +712,7 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(1I, 0.0F, xline.HV.H, 2I).Lengthen(1, 2)
+        addline(1I, 0.0F, xline.HV.Vertical, 2I).Lengthen(1, 2)
 
       End Sub
     End Class
@@ -722,11 +722,11 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.V, 2I)
-        addline(2I, 0.0F, xline.HV.H, 1I)
-        addline(0I, 1.0F, xline.HV.V, 2I)
-        addline(0I, 1.0F, xline.HV.H, 1I)
-        addline(0I, 2.0F, xline.HV.V, 2I)
+        addline(0I, 0.0F, xline.HV.Horizontal, 2I)
+        addline(2I, 0.0F, xline.HV.Vertical, 1I)
+        addline(0I, 1.0F, xline.HV.Horizontal, 2I)
+        addline(0I, 1.0F, xline.HV.Vertical, 1I)
+        addline(0I, 2.0F, xline.HV.Horizontal, 2I)
 
       End Sub
     End Class
@@ -736,10 +736,10 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.V, 2I)
-        addline(2I, 0.0F, xline.HV.H, 2I)
-        addline(0I, 1.0F, xline.HV.V, 2I)
-        addline(0I, 2.0F, xline.HV.V, 2I)
+        addline(0I, 0.0F, xline.HV.Horizontal, 2I)
+        addline(2I, 0.0F, xline.HV.Vertical, 2I)
+        addline(0I, 1.0F, xline.HV.Horizontal, 2I)
+        addline(0I, 2.0F, xline.HV.Horizontal, 2I)
       End Sub
     End Class
     Private Class four
@@ -748,9 +748,9 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.H, 1I).Lengthen(1, 0)
-        addline(0I, 1.0F, xline.HV.V, 2I)
-        addline(2I, 0.0F, xline.HV.H, 2I).Lengthen(1, 2)
+        addline(0I, 0.0F, xline.HV.Vertical, 1I).Lengthen(1, 0)
+        addline(0I, 1.0F, xline.HV.Horizontal, 2I)
+        addline(2I, 0.0F, xline.HV.Vertical, 2I).Lengthen(1, 2)
 
       End Sub
     End Class
@@ -760,11 +760,11 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.V, 2I)
-        addline(0I, 0.0F, xline.HV.H, 1I)
-        addline(0I, 1.0F, xline.HV.V, 2I)
-        addline(2I, 1.0F, xline.HV.H, 1I)
-        addline(0I, 2.0F, xline.HV.V, 2I)
+        addline(0I, 0.0F, xline.HV.Horizontal, 2I)
+        addline(0I, 0.0F, xline.HV.Vertical, 1I)
+        addline(0I, 1.0F, xline.HV.Horizontal, 2I)
+        addline(2I, 1.0F, xline.HV.Vertical, 1I)
+        addline(0I, 2.0F, xline.HV.Horizontal, 2I)
       End Sub
     End Class
     Private Class six
@@ -773,10 +773,10 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.H, 2I)
-        addline(0I, 1.0F, xline.HV.V, 2I)
-        addline(2I, 1.0F, xline.HV.H, 1I)
-        addline(0I, 2.0F, xline.HV.V, 2I)
+        addline(0I, 0.0F, xline.HV.Vertical, 2I)
+        addline(0I, 1.0F, xline.HV.Horizontal, 2I)
+        addline(2I, 1.0F, xline.HV.Vertical, 1I)
+        addline(0I, 2.0F, xline.HV.Horizontal, 2I)
       End Sub
     End Class
     Private Class seven
@@ -785,8 +785,8 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.V, 2I)
-        addline(2I, 0.0F, xline.HV.H, 2I).Lengthen(1, 2)
+        addline(0I, 0.0F, xline.HV.Horizontal, 2I)
+        addline(2I, 0.0F, xline.HV.Vertical, 2I).Lengthen(1, 2)
 
       End Sub
     End Class
@@ -796,11 +796,11 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.V, 2I)
-        addline(0I, 0.0F, xline.HV.H, 2I)
-        addline(2I, 0.0F, xline.HV.H, 2I)
-        addline(0I, 1.0F, xline.HV.V, 2I)
-        addline(0I, 2.0F, xline.HV.V, 2I)
+        addline(0I, 0.0F, xline.HV.Horizontal, 2I)
+        addline(0I, 0.0F, xline.HV.Vertical, 2I)
+        addline(2I, 0.0F, xline.HV.Vertical, 2I)
+        addline(0I, 1.0F, xline.HV.Horizontal, 2I)
+        addline(0I, 2.0F, xline.HV.Horizontal, 2I)
       End Sub
     End Class
     Private Class nine
@@ -809,11 +809,11 @@ Namespace LiveAv
 
       Public Overrides Sub setRect(rect As Rectangle)
         MyBase.setRect(rect)
-        addline(0I, 0.0F, xline.HV.V, 2I)
-        addline(0I, 0.0F, xline.HV.H, 1I)
-        addline(2I, 0.0F, xline.HV.H, 2I).Lengthen(1, 2)
+        addline(0I, 0.0F, xline.HV.Horizontal, 2I)
+        addline(0I, 0.0F, xline.HV.Vertical, 1I)
+        addline(2I, 0.0F, xline.HV.Vertical, 2I).Lengthen(1, 2)
 
-        addline(0I, 1.0F, xline.HV.V, 2I)
+        addline(0I, 1.0F, xline.HV.Horizontal, 2I)
 
       End Sub
     End Class

@@ -89,6 +89,16 @@ Public Class MappingTVBuilder
     Public Sub SaveAll()
         MIDummyParent.Save()
     End Sub
+    ''' <summary>
+    ''' SaveAll, with the message of a failed save in serr.
+    ''' </summary>
+    Public Sub SaveAll(ByRef serr As String)
+        Try
+            SaveAll()
+        Catch ex As Exception
+            serr = ex.Message
+        End Try
+    End Sub
 
 
     ''' <summary>
@@ -168,6 +178,18 @@ Public Class MappingTVBuilder
 
     End Sub
     ''' <summary>
+    ''' Adds a new item under parentNode (a clicked node); with no parent node, as AddNode(nmcon).
+    ''' </summary>
+    Public Sub AddNode(nmcon As DAL.OBJ.NMConnection, parentNode As TreeNode)
+        Dim pn = TryCast(parentNode, MapNode)
+        If pn Is Nothing Then
+            AddNode(nmcon)
+            Return
+        End If
+        pn.AddNewLowerNode("New Item")
+        pn.ExpandAll()
+    End Sub
+    ''' <summary>
     ''' The paste is a new MapItem filled from the source's serial form. A top-level paste takes the
     ''' source's inherited connection.
     ''' </summary>
@@ -210,6 +232,18 @@ Public Class MappingTVBuilder
     Private Sub _mi_PropertyChanged(sender As Object, e As PropertyChangedEventArgs)
         Dim mi As DAL.OBJ.MapItem = sender
         CType(mi.TAG, TreeNode).Text = mi.GeneralPartName
+    End Sub
+    ''' <summary>
+    ''' Deletes the given node (a clicked one, not necessarily the selection) and its item.
+    ''' </summary>
+    Public Sub DeleteNode(node As TreeNode)
+        If node Is Nothing Then Return
+        CType(node.Tag, DAL.OBJ.MapItem).RemoveMeFromParent()
+        If node.Parent IsNot Nothing Then
+            node.Parent.Nodes.Remove(node)
+        Else
+            _tv.Nodes.Remove(node)
+        End If
     End Sub
     Public Sub DeleteSelectedNode()
         Dim node As MapNode = _tv.SelectedNode

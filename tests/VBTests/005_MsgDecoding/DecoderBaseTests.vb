@@ -83,6 +83,18 @@ Namespace MsgDecodingTests
         End Sub
 
         <Fact>
+        Public Sub Decode_NumberInsideAZoneSequence_GivesACallForThatSequence()
+            Dim con As NMConnection = Nothing
+            Setup("4715", "ZS", con)
+            Dim z = Zone.DB.GetAll().Find(Function(x) x.DisplayName = "Zone ZS")
+            Dim zs As New ZoneSequence With {.SequenceName = "Tables 810xx", .StartNumber = 81000, .EndNumber = 81099, .Zone_Parent = z}
+            ZoneSequence.DB.SaveObject(zs)
+            Dim cm = NewDecoder().Decode("81042,ZS,Lu", CInt(con.PrimaryKey))
+            Assert.Equal(CInt(zs.PrimaryKey), CInt(cm.ZoneSequence_Parent.PrimaryKey))
+            Assert.Equal(81042, cm.Machine_ID)
+        End Sub
+
+        <Fact>
         Public Sub Decode_UnknownMachineEventOrFieldCount_GivesNoCall()
             Dim con As NMConnection = Nothing
             Setup("4714", "NF", con)
@@ -91,6 +103,25 @@ Namespace MsgDecodingTests
             Assert.Null(d.Decode("9999,NF,Di", CInt(con.PrimaryKey)))
             Assert.Null(d.Decode("4714,XX,Di", CInt(con.PrimaryKey)))
             Assert.Null(d.Decode("4714,NF", CInt(con.PrimaryKey)))
+        End Sub
+
+    End Class
+
+    ''' <summary>
+    ''' The direct targets a mapped message carries for e-mail and SMS outputs.
+    ''' </summary>
+    Public Class MessageWithItemTests
+
+        <Fact>
+        Public Sub DirectTargets_SplitOnTheSeparator_AndOnlyValidOnesAreKept()
+            Dim mb As New MessageWithItem With {.DirectTarget = "0412345678;;ann@club.test;;041234", .DirectSeperationString = ";;"}
+            Assert.Equal({"0412345678", "ann@club.test", "041234"}, mb.GetDirectTargets())
+            Assert.Equal({"0412345678"}, mb.GetValidSMSs())
+            Assert.Equal({"ann@club.test"}, mb.GetValidEmails())
+            Assert.False(mb.IsValidSMS)
+            Assert.False(mb.IsValidEmail)
+            mb.DirectTarget = "bo@club.test;;cy@club.test"
+            Assert.True(mb.IsValidEmail)
         End Sub
 
     End Class

@@ -94,11 +94,11 @@ Namespace CalviLioTests
                 Application.DoEvents()
                 Assert.Equal("Add Zone", frm.AddItem.Caption)
                 Dim row = lfb.GetList.FindIndex(Function(x) CInt(x.PrimaryKey) = pk)
-                Assert.True(row >= 0, "row " & row & " n=" & lfb.GetList.Count)
+                Assert.True(row >= 0)
 
                 frm.View.FocusedRowHandle = frm.View.GetRowHandle(If(row = 0, 1, 0))
                 frm.View.FocusedRowHandle = frm.View.GetRowHandle(row)
-                Assert.True(frm.DeleteItem.Enabled, "focused " & frm.View.FocusedRowHandle & " row " & row & " rows " & frm.View.RowCount & " shown " & (frm.Shown IsNot Nothing))
+                Assert.True(frm.DeleteItem.Enabled)
                 Assert.Equal(pk, CInt(frm.Shown.PrimaryKey))
 
                 ' A cell edit saves the focused row at once.

@@ -47,6 +47,11 @@ Public Class DebugLogTests
         Protected Overrides Sub WorkerFunction()
             Interlocked.Increment(Runs)
         End Sub
+        Public ReadOnly Stopped As New ManualResetEventSlim
+        Protected Overrides Sub OnStop()
+            MyBase.OnStop()
+            Stopped.Set()
+        End Sub
     End Class
 
     Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "debuglogtest_" & Guid.NewGuid().ToString("N"))
@@ -82,6 +87,8 @@ Public Class DebugLogTests
             Thread.Sleep(20)
         End While
         w.StopMe()
+        ' StopMe returns once the loop has signalled its end; the thread logs its finish just after.
+        w.Stopped.Wait(5000)
 
         Dim text = File.ReadAllText(_dbg.TodaysFile.FullName)
         Assert.Contains("Worker1 thread started", text)

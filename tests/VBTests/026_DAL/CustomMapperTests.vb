@@ -10,15 +10,13 @@ Namespace DALTests
     ''' </summary>
     <Collection("DAL database")>
     Public Class CustomMapperTests
+        Inherits SavedRowsRemoved
 
         <Fact>
         Public Sub CustomParts_NamedFromTheSavedColumnsWithTheirMappings()
-            Dim seat As New CustomColName With {.CustomNum = MessageParts.CustomNumbers.Custom1, .DisplayName = "Seat"}
-            Assert.True(CustomColName.DB.SaveObject(seat))
-            Dim a1 As New CustomMapping With {.CustomColName_Parent = seat, .CustomIdentifier = "A1", .DisplayValue = "Window"}
-            Dim b2 As New CustomMapping With {.CustomColName_Parent = seat, .CustomIdentifier = "B2", .DisplayValue = "Aisle"}
-            CustomMapping.DB.SaveObject(a1)
-            CustomMapping.DB.SaveObject(b2)
+            Dim seat = Saved(CustomColName.DB, New CustomColName With {.CustomNum = MessageParts.CustomNumbers.Custom1, .DisplayName = "Seat"})
+            Saved(CustomMapping.DB, New CustomMapping With {.CustomColName_Parent = seat, .CustomIdentifier = "A1", .DisplayValue = "Window"})
+            Dim b2 = Saved(CustomMapping.DB, New CustomMapping With {.CustomColName_Parent = seat, .CustomIdentifier = "B2", .DisplayValue = "Aisle"})
 
             Dim map As New DAL.Decoding.CustomMapper
             map.InitRefresh()

@@ -39,34 +39,39 @@ Namespace DALTests
             _proc = Process.Start(psi)
             _proc.BeginOutputReadLine()
             _proc.BeginErrorReadLine()
-            Dim until = Now.AddSeconds(30)
-            Do
-                Try
-                    Using c As New TcpClient()
-                        c.Connect(IPAddress.Loopback, Port)
-                    End Using
-                    Exit Do
-                Catch ex As SocketException
-                    If Now > until OrElse _proc.HasExited Then Throw New InvalidOperationException("SQL Server stand-in did not start: " & dll)
-                    Threading.Thread.Sleep(200)
-                End Try
-            Loop
+            Try
+                Dim until = Now.AddSeconds(30)
+                Do
+                    Try
+                        Using c As New TcpClient()
+                            c.Connect(IPAddress.Loopback, Port)
+                        End Using
+                        Exit Do
+                    Catch ex As SocketException
+                        If Now > until OrElse _proc.HasExited Then Throw New InvalidOperationException("SQL Server stand-in did not start: " & dll)
+                        Threading.Thread.Sleep(200)
+                    End Try
+                Loop
 
-            Dim reg As New NMApp.Registry
-            reg.ServerName = "127.0.0.1," & Port
-            reg.Database = "SelbeNor"
-            reg.User_Id = "sa"
-            reg.PasswordV8 = "sa"
-            For Each p In {"ServerName", "Database", "User_Id", "PasswordV8"}
-                reg.SaveOne(p)
-            Next
-            ' The services are singletons that read the connection once; start them on this server.
-            For Each sv As SQLLib.Serv.ServiceBase In {DAL.OBJ.Venue.DB, DAL.OBJ.Zone.DB, DAL.OBJ.NMUser.DB, DAL.OBJ.NotifyEvent.DB,
-                                                      DAL.OBJ.NMConnection.DB, DAL.OBJ.ServiceDevice.DB, DAL.OBJ.CurrentMessage.DB,
-                                                      DAL.OBJ.UserAvailUpdate.DB, DAL.OBJ.ReportInfoUser.DB, DAL.OBJ.MessageData.DB,
-                                                      DAL.OBJ.CustomColName.DB, DAL.OBJ.CustomMapping.DB, DAL.OBJ.MobileAppMessage.DB}
-                sv.RefreshConnectionSettings()
-            Next
+                Dim reg As New NMApp.Registry
+                reg.ServerName = "127.0.0.1," & Port
+                reg.Database = "SelbeNor"
+                reg.User_Id = "sa"
+                reg.PasswordV8 = "sa"
+                For Each p In {"ServerName", "Database", "User_Id", "PasswordV8"}
+                    reg.SaveOne(p)
+                Next
+                ' The services are singletons that read the connection once; start them on this server.
+                For Each sv As SQLLib.Serv.ServiceBase In {DAL.OBJ.Venue.DB, DAL.OBJ.Zone.DB, DAL.OBJ.NMUser.DB, DAL.OBJ.NotifyEvent.DB,
+                                                          DAL.OBJ.NMConnection.DB, DAL.OBJ.ServiceDevice.DB, DAL.OBJ.CurrentMessage.DB,
+                                                          DAL.OBJ.UserAvailUpdate.DB, DAL.OBJ.ReportInfoUser.DB, DAL.OBJ.MessageData.DB,
+                                                          DAL.OBJ.CustomColName.DB, DAL.OBJ.CustomMapping.DB, DAL.OBJ.MobileAppMessage.DB}
+                    sv.RefreshConnectionSettings()
+                Next
+            Catch
+                Dispose()
+                Throw
+            End Try
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -76,6 +81,27 @@ Namespace DALTests
                 Directory.Delete(_folder, True)
             Catch
             End Try
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Base of the test classes that share the stand-in's database: the rows a test saves through
+    ''' Saved are deleted after it, so each test class sees only its own rows.
+    ''' </summary>
+    Public MustInherit Class SavedRowsRemoved
+        Implements IDisposable
+        Private ReadOnly _deletes As New List(Of Action)
+
+        Protected Function Saved(Of t As GPI.IPK)(svc As CR.Serv.IService(Of t), obj As t) As t
+            Assert.True(svc.SaveObject(obj))
+            _deletes.Add(Sub() svc.Delete(obj))
+            Return obj
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            For i = _deletes.Count - 1 To 0 Step -1
+                _deletes(i)()
+            Next
         End Sub
     End Class
 

@@ -10,16 +10,14 @@ Namespace DALTests
     ''' </summary>
     <Collection("DAL database")>
     Public Class FacialRecognitionRowTests
+        Inherits SavedRowsRemoved
 
         <Fact>
         Public Sub GetAftertwodays_FindsOnlyTheGroupsEventsOlderThanTwoDays_WhichAreThenDeleted()
             Dim dtnow = New Date(2026, 5, 10, 12, 0, 0)
-            Dim old As New FREvent With {.Groups = "Stranger Detected", .VisitTime = dtnow.AddDays(-3), .ImageExtension = "JPG"}
-            Dim recent As New FREvent With {.Groups = "Stranger Detected", .VisitTime = dtnow.AddDays(-1), .ImageExtension = "jpg"}
-            Dim staff As New FREvent With {.Groups = "Staff", .VisitTime = dtnow.AddDays(-5), .ImageExtension = "png"}
-            For Each e In {old, recent, staff}
-                FREvent.DB.SaveObject(e)
-            Next
+            Dim old = Saved(FREvent.DB, New FREvent With {.Groups = "Stranger Detected", .VisitTime = dtnow.AddDays(-3), .ImageExtension = "JPG"})
+            Saved(FREvent.DB, New FREvent With {.Groups = "Stranger Detected", .VisitTime = dtnow.AddDays(-1), .ImageExtension = "jpg"})
+            Saved(FREvent.DB, New FREvent With {.Groups = "Staff", .VisitTime = dtnow.AddDays(-5), .ImageExtension = "png"})
 
             Dim found = FREvent.DB.GetAftertwodays(Of FREvent)(dtnow, "Stranger Detected")
             Assert.Equal({CLng(old.PrimaryKey)}, found.Values.Select(Function(e) CLng(e.PrimaryKey)).ToArray())
@@ -31,18 +29,14 @@ Namespace DALTests
 
         <Fact>
         Public Sub Notifications_ComeOldestFirst_AndCamerasWithTheirZone()
-            Dim z As New Zone With {.DisplayName = "Entrance"}
-            Zone.DB.SaveObject(z)
-            Dim cam As New FRCamera With {.Identifier = "cam-1", .SName = "Front door", .Zone_Parent = New BPZone With {.PrimaryKey = z.PrimaryKey}}
-            FRCamera.DB.SaveObject(cam)
+            Dim z = Saved(Zone.DB, New Zone With {.DisplayName = "Entrance"})
+            Dim cam = Saved(FRCamera.DB, New FRCamera With {.Identifier = "cam-1", .SName = "Front door", .Zone_Parent = New BPZone With {.PrimaryKey = z.PrimaryKey}})
             Dim withZone = FRCamera.DB.Withzone(Of FRCamera)().Values.Single(Function(c) CInt(c.PrimaryKey) = CInt(cam.PrimaryKey))
             Assert.Equal("Front door", withZone.SName)
             Assert.Equal("Entrance", withZone.Zone_Parent.DisplayName)
 
-            Dim first As New FRNotification With {.Categories = "VIP,Staff", .PersonName = "Ann", .Camera_ID = CInt(cam.PrimaryKey), .Zone_ID = CInt(z.PrimaryKey)}
-            Dim second As New FRNotification With {.Categories = "Staff", .PersonName = "Bob"}
-            FRNotification.DB.SaveObject(first)
-            FRNotification.DB.SaveObject(second)
+            Saved(FRNotification.DB, New FRNotification With {.Categories = "VIP,Staff", .PersonName = "Ann", .Camera_ID = CInt(cam.PrimaryKey), .Zone_ID = CInt(z.PrimaryKey)})
+            Saved(FRNotification.DB, New FRNotification With {.Categories = "Staff", .PersonName = "Bob"})
             Dim waiting = FRNotification.DB.GetpkOrder(Of FRNotification)().Values.ToList()
             Assert.Equal({"Ann", "Bob"}, waiting.Select(Function(n) n.PersonName).ToArray())
             Assert.Equal(CInt(z.PrimaryKey), waiting(0).Zone_ID)

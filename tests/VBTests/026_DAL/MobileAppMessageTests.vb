@@ -10,17 +10,15 @@ Namespace DALTests
     ''' </summary>
     <Collection("DAL database")>
     Public Class MobileAppMessageTests
+        Inherits SavedRowsRemoved
 
         <Fact>
         Public Sub ManualClose_FlagsOnlyThatCallsMessages_AndUnansweredActionsAreFound()
             Dim cm As New CurrentMessage With {.PrimaryKey = 9001}
             Dim other As New CurrentMessage With {.PrimaryKey = 9002}
-            Dim arrived As New MobileAppMessage With {.CurrentMessage_ID = 9001, .Status = AppStatusTypes.Arrival, .Message = "a"}
-            Dim sent As New MobileAppMessage With {.CurrentMessage_ID = 9001, .Message = "b"}
-            Dim elsewhere As New MobileAppMessage With {.CurrentMessage_ID = 9002, .Status = AppStatusTypes.Arrival, .WinServAction = AppStatusTypes.Arrival, .Message = "c"}
-            For Each m In {arrived, sent, elsewhere}
-                Assert.True(MobileAppMessage.DB.SaveObject(m))
-            Next
+            Dim arrived = Saved(MobileAppMessage.DB, New MobileAppMessage With {.CurrentMessage_ID = 9001, .Status = AppStatusTypes.Arrival, .Message = "a"})
+            Saved(MobileAppMessage.DB, New MobileAppMessage With {.CurrentMessage_ID = 9001, .Message = "b"})
+            Saved(MobileAppMessage.DB, New MobileAppMessage With {.CurrentMessage_ID = 9002, .Status = AppStatusTypes.Arrival, .WinServAction = AppStatusTypes.Arrival, .Message = "c"})
             Assert.Equal(2, MobileAppMessage.DB.GetwhereNotClosed(cm).Count)
             Dim unanswered = MobileAppMessage.DB.GetUnrepondedByMessageType(AppStatusTypes.Arrival)
             Assert.Equal({"a"}, unanswered.Select(Function(m) m.Message).ToArray())

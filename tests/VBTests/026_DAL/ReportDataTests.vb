@@ -9,16 +9,14 @@ Namespace DALTests
     ''' </summary>
     <Collection("DAL database")>
     Public Class ReportDataTests
+        Inherits SavedRowsRemoved
 
         <Fact>
         Public Sub CurrentMessageData_FinalisedCallsReceivedInThePeriod()
             Dim day = New Date(2026, 2, 3)
-            Dim inPeriod As New MessageData With {.Time_Received = day.AddHours(9), .TimeFinalised = day.AddHours(9.5), .MemberName = "In period"}
-            Dim open As New MessageData With {.Time_Received = day.AddHours(10), .MemberName = "Not finalised"}
-            Dim before As New MessageData With {.Time_Received = day.AddHours(-2), .TimeFinalised = day.AddHours(-1), .MemberName = "Before"}
-            For Each md In {inPeriod, open, before}
-                Assert.True(MessageData.DB.SaveObject(md))
-            Next
+            Saved(MessageData.DB, New MessageData With {.Time_Received = day.AddHours(9), .TimeFinalised = day.AddHours(9.5), .MemberName = "In period"})
+            Saved(MessageData.DB, New MessageData With {.Time_Received = day.AddHours(10), .MemberName = "Not finalised"})
+            Saved(MessageData.DB, New MessageData With {.Time_Received = day.AddHours(-2), .TimeFinalised = day.AddHours(-1), .MemberName = "Before"})
 
             Dim lst = DAL.SelbeNorX.ArchOld.ArchivedData.MessageData.MessageDataArchivingX.Inst.GetCurrentMDataByDateReceivedOf(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)(day, day.AddDays(1), New List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect))
             Assert.Equal({"In period"}, lst.Select(Function(m) m.MemberName).ToArray())

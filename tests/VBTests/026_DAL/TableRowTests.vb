@@ -9,19 +9,16 @@ Namespace DALTests
     ''' </summary>
     <Collection("DAL database")>
     Public Class TableRowTests
+        Inherits SavedRowsRemoved
 
-        Private Shared Function NewUser(name As String) As NMUser
-            Dim u As New NMUser With {.Name = name, .EmailAddress = name & "@venue.example", .DeviceAddress = "0400111222", .Password = "pw"}
-            Assert.True(NMUser.DB.SaveObject(u))
-            Return u
+        Private Function NewUser(name As String) As NMUser
+            Return Saved(NMUser.DB, New NMUser With {.Name = name, .EmailAddress = name & "@venue.example", .DeviceAddress = "0400111222", .Password = "pw"})
         End Function
 
         <Fact>
         Public Sub Zone_SavedReadUpdatedAndDeletedUnderItsNameColumn()
-            Dim v As New Venue With {.DisplayName = "Main Floor"}
-            Assert.True(Venue.DB.SaveObject(v))
-            Dim z As New Zone With {.DisplayName = "Bar Area", .ZoneNumber = 4, .Venue_Parent = v}
-            Assert.True(Zone.DB.SaveObject(z))
+            Dim v = Saved(Venue.DB, New Venue With {.DisplayName = "Main Floor"})
+            Dim z = Saved(Zone.DB, New Zone With {.DisplayName = "Bar Area", .ZoneNumber = 4, .Venue_Parent = v})
             Assert.True(CInt(z.PrimaryKey) > 0)
 
             Dim back = Zone.DB.GetOneByPk(z.PrimaryKey)
@@ -39,13 +36,11 @@ Namespace DALTests
 
         <Fact>
         Public Sub GetOneByParent_FiltersOnTheParentKeyAndTakesTheTopRow()
-            Dim a As New Venue With {.DisplayName = "North"}
-            Dim b As New Venue With {.DisplayName = "South"}
-            Venue.DB.SaveObject(a)
-            Venue.DB.SaveObject(b)
-            Zone.DB.SaveObject(New Zone With {.DisplayName = "North Bar", .Venue_Parent = a})
-            Zone.DB.SaveObject(New Zone With {.DisplayName = "South Bar", .Venue_Parent = b})
-            Zone.DB.SaveObject(New Zone With {.DisplayName = "South Deck", .Venue_Parent = b})
+            Dim a = Saved(Venue.DB, New Venue With {.DisplayName = "North"})
+            Dim b = Saved(Venue.DB, New Venue With {.DisplayName = "South"})
+            Saved(Zone.DB, New Zone With {.DisplayName = "North Bar", .Venue_Parent = a})
+            Saved(Zone.DB, New Zone With {.DisplayName = "South Bar", .Venue_Parent = b})
+            Saved(Zone.DB, New Zone With {.DisplayName = "South Deck", .Venue_Parent = b})
 
             Dim z = Zone.DB.GetOneByParent(Zone.Prop.Venue_Parent, b)
             Assert.StartsWith("South", z.DisplayName)
@@ -74,10 +69,8 @@ Namespace DALTests
         <Fact>
         Public Sub UserAvailUpdate_ReadWithItsUserAndDeviceJoined_UpdatedByAnActionQuery()
             Dim u = NewUser("ben")
-            Dim sd As New ServiceDevice With {.DeviceName = "Pager 7", .DeviceType = NMApp.DeviceTypes.Pager, .DeviceAddress = "7"}
-            ServiceDevice.DB.SaveObject(sd)
-            Dim uau As New UserAvailUpdate With {.NMUser_Parent = u, .ServiceDevice_Parent = sd, .LoginStatus = NMApp.Users.LoginStatus.Login_Pending}
-            Assert.True(UserAvailUpdate.DB.SaveObject(uau))
+            Dim sd = Saved(ServiceDevice.DB, New ServiceDevice With {.DeviceName = "Pager 7", .DeviceType = NMApp.DeviceTypes.Pager, .DeviceAddress = "7"})
+            Dim uau = Saved(UserAvailUpdate.DB, New UserAvailUpdate With {.NMUser_Parent = u, .ServiceDevice_Parent = sd, .LoginStatus = NMApp.Users.LoginStatus.Login_Pending})
 
             Dim back = UserAvailUpdate.DB.GetUserAvailUpdate(u)
             Assert.Equal(CInt(uau.PrimaryKey), CInt(back.PrimaryKey))
@@ -95,8 +88,7 @@ Namespace DALTests
         <Fact>
         Public Sub ServiceDevice_AssignedUserReadThroughTheJoin_ReleasedAndDeleted()
             Dim u = NewUser("cat")
-            Dim sd As New ServiceDevice With {.DeviceName = "Dect 12", .DeviceType = NMApp.DeviceTypes.Dect, .DeviceAddress = "12", .IgnoreOnlineStatus = True}
-            Assert.True(ServiceDevice.DB.SaveObject(sd))
+            Dim sd = Saved(ServiceDevice.DB, New ServiceDevice With {.DeviceName = "Dect 12", .DeviceType = NMApp.DeviceTypes.Dect, .DeviceAddress = "12", .IgnoreOnlineStatus = True})
             sd.SetUserandSave(u)
 
             Dim back = ServiceDevice.DB.GetServiceDevice(sd.PrimaryKey)
@@ -123,8 +115,7 @@ Namespace DALTests
 
         <Fact>
         Public Sub NotifyEvent_SavedReadUpdatedAndDeleted()
-            Dim ne As New NotifyEvent With {.DisplayName = "Service", .Identifier = "SV"}
-            Assert.True(NotifyEvent.DB.SaveObject(ne))
+            Dim ne = Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Service", .Identifier = "SV"})
             Dim back = NotifyEvent.DB.GetOneByPk(ne.PrimaryKey)
             Assert.Equal("Service", back.DisplayName)
             Assert.Equal("SV", back.Identifier)
@@ -139,8 +130,7 @@ Namespace DALTests
 
         <Fact>
         Public Sub NMConnection_TimingSettingsKeptUnderTheirColumns()
-            Dim c As New NMConnection With {.DeviceName = "Pager base", .IPAddress = "127.0.0.1", .RemotePort = 4001, .TimeoutMS = 2500, .RegularWaitSecs = 120, .RetryConnectwaitSecs = 15}
-            Assert.True(NMConnection.DB.SaveObject(c))
+            Dim c = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "Pager base", .IPAddress = "127.0.0.1", .RemotePort = 4001, .TimeoutMS = 2500, .RegularWaitSecs = 120, .RetryConnectwaitSecs = 15})
             Dim back = NMConnection.DB.GetOneByPk(c.PrimaryKey)
             Assert.Equal("Pager base", back.DeviceName)
             Assert.Equal(4001, back.RemotePort)
@@ -158,17 +148,15 @@ Namespace DALTests
 
         <Fact>
         Public Sub CurrentMessage_SavedOnlyWhenComplete_ReadUpdatedAndDeleted()
-            Dim z As New Zone With {.DisplayName = "Pit"}
-            Zone.DB.SaveObject(z)
-            Dim ne As New NotifyEvent With {.DisplayName = "Jackpot", .Identifier = "JP"}
-            NotifyEvent.DB.SaveObject(ne)
+            Dim z = Saved(Zone.DB, New Zone With {.DisplayName = "Pit"})
+            Dim ne = Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Jackpot", .Identifier = "JP"})
             Dim received = New Date(2026, 3, 4, 10, 30, 0)
             Dim cm As New CurrentMessage With {.Machine_IDString = "1207", .Zone_Parent = z, .ZPObject = z, .Time_Received = received, .MemberName = "J Smith"}
             Assert.False(CurrentMessage.DB.SaveObject(cm))
             Assert.True(cm.IsNew)
 
             cm.NotifyEvent_Parent = ne
-            Assert.True(CurrentMessage.DB.SaveObject(cm))
+            Saved(CurrentMessage.DB, cm)
             Dim back = CurrentMessage.DB.GetCurrentMessages(received).Single(Function(m) m.PrimaryKey = cm.PrimaryKey)
             Assert.Equal("1207", back.Machine_IDString)
             Assert.Equal("J Smith", back.MemberName)

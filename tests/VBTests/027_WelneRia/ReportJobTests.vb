@@ -151,6 +151,123 @@ Namespace WelneRiaTests
             Assert.EndsWith(",Bar,Lounge" & vbCrLf & "From 00 to 05 Minutes,2,0" & vbCrLf & "From 10 to 15 Minutes,0,1" & vbCrLf, csv)
         End Sub
 
+        ''' <summary>
+        ''' Each tick the service deletes "Stranger Detected" face events older than two days with
+        ''' their images; newer ones stay.
+        ''' </summary>
+        <Fact>
+        Public Sub ReportService_DeletesOldStrangerEventsAndTheirImages()
+            Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "fr_" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(folder)
+            Dim oldFolder = NMApp.Registry.Inst.FacialRecImagePath
+            NMApp.Registry.Inst.FacialRecImagePath = folder
+            Dim old = Exec("INSERT INTO FREvents (VisitTime, Groups, ImageExtension) VALUES (@p0, 'Stranger Detected', 'JPG')", New Date(2024, 2, 20))
+            Dim recent = Exec("INSERT INTO FREvents (VisitTime, Groups, ImageExtension) VALUES (@p0, 'Stranger Detected', 'JPG')", New Date(2024, 2, 29))
+            IO.File.WriteAllText(IO.Path.Combine(folder, old & ".jpg"), "x")
+            Dim svc As New WelneRia.NMReportX.ReportServiceFunctionsX With {.DateGetter = New DateGetter With {.Value = New Date(2024, 3, 1, 7, 0, 0)}}
+            Try
+                svc.ConnectFunctions()
+                For i = 1 To 80
+                    If Not IO.File.Exists(IO.Path.Combine(folder, old & ".jpg")) Then Exit For
+                    Threading.Thread.Sleep(250)
+                Next
+            Finally
+                svc.StopMe()
+                NMApp.Registry.Inst.FacialRecImagePath = oldFolder
+            End Try
+            Assert.False(IO.File.Exists(IO.Path.Combine(folder, old & ".jpg")))
+            Dim left = DAL.OBJ.FREvent.DB.GetAftertwodays(Of DAL.OBJ.FREvent)(New Date(2024, 3, 10), "Stranger Detected")
+            Assert.Equal({CLng(recent)}, left.Values.Select(Function(f) CLng(f.PrimaryKey)).ToArray())
+        End Sub
+
+        ''' <summary>
+        ''' The people-count report for e-mail: the chart report and the count rows of the chosen
+        ''' zone in the period.
+        ''' </summary>
+        <Fact>
+        Public Sub PeopleCountReport_ListsTheZonesCountsInThePeriod()
+            Dim venue = Exec("INSERT INTO Venues (VenueName) VALUES ('Club')")
+            Dim zone = Exec("INSERT INTO Zones (ZoneName, Venue_ID) VALUES ('Foyer', @p0)", venue)
+            For Each c In {(New Date(2024, 3, 1, 10, 0, 0), 5, 5, 0), (New Date(2024, 3, 1, 10, 30, 0), 3, 0, 2), (New Date(2024, 3, 3, 10, 0, 0), 9, 9, 0)}
+                Exec("INSERT INTO CMeZoneDatas (Zone_ID, currentdate, CurrentCount, ChangeType, innum, outnum) VALUES (@p0, @p1, @p2, 0, @p3, @p4)", zone, c.Item1, c.Item2, c.Item3, c.Item4)
+            Next
+            Dim ri As New WelneRia.NewStuff.CountmeReportInfo(New DAL.OBJ.ReportInfo With {.ReportType = NMApp.Reports.ReportTypes.CountmeReportsingle,
+                .ZoneInts = CStr(zone), .SummaryPeriod = NMApp.Reports.CmeReportperiods.OneDayeach, .TimeGrouping = 0})
+            ri.SE = New DevReports.DevStartEndDates With {.ReportStart = New Date(2024, 3, 1), .ReportEnd = New Date(2024, 3, 2)}
+
+            Dim attachments = WelneRia.NewStuff.NewReportBuilder.Inst.GetAttachmentsCreatorsBuilddates(ri)
+
+            Dim csv As String
+            Using att = attachments(1).CreateAttachment(), r As New IO.StreamReader(att.ContentStream)
+                csv = r.ReadToEnd()
+            End Using
+            Assert.StartsWith("People Counts" & vbCrLf, csv)
+            Assert.EndsWith(DAL.OBJ.CmeZoneData.CSVColumns & vbCrLf & "Foyer,01/03/2024 10:00:00,5,5,0" & vbCrLf & "Foyer,01/03/2024 10:30:00,3,0,2" & vbCrLf, csv)
+            Using att = attachments(0).CreateAttachment(), r As New IO.StreamReader(att.ContentStream)
+                Assert.StartsWith("%PDF", r.ReadToEnd())
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' "Send test" on an attendant response-time schedule mails the last finished period's
+        ''' report to its users, with the per-attendant CSV.
+        ''' </summary>
+        <Fact>
+        Public Sub SendTestEmail_MailsTheAttendantResponseTimesOfTheLastPeriod()
+            Dim usr = CInt(Exec("INSERT INTO NMUsers (NMUserName, FirstName, LastName, Email) VALUES ('dee', 'Dee', 'Fox', 'boss@example.com')"))
+            Dim ng = Exec("INSERT INTO NotifyGroups (GroupName) VALUES ('Floor')")
+            Dim eg = Exec("INSERT INTO EscalationGroups (GroupName) VALUES ('Standard')")
+            Dim ne = Exec("INSERT INTO NotifyEvents (NotName, Dispath_Complete, NotifyGroup_ID, EscalationGroup_ID) VALUES ('Service', 1, @p0, @p1)", ng, eg)
+            Dim t = Today.AddDays(-1).AddHours(12)
+            For Each secs In {30, 90}
+                Exec("INSERT INTO MessageDatas (Time_Received, Time_Notified, TimeFinalised, NMUser_ID, NotifyEvent_ID, ManualRemove) VALUES (@p0, @p0, @p1, @p2, @p3, 0)", t, t.AddSeconds(secs), usr, ne)
+            Next
+            Dim ri = CInt(Exec("INSERT INTO ReportInfos (ReportType, ReportPeriod, ReportName, TimeofDay, DayofMonth, MonthOfYear, TimeGrouping, Filter, LastReportDate) VALUES (@p0, @p1, 'Response times', @p2, 1, 1, @p3, '', @p2)",
+                               CInt(NMApp.Reports.ReportTypes.AttendantResponseTime), CInt(DateInterval.Day), New Date(1900, 1, 1),
+                               CInt(NMApp.NmAPPX.Reports.AttendantResponseGrouping.NotificationsIn1Group)))
+            Exec("INSERT INTO ReportInfoUsers (NMUser_ID, ReportInfo_ID) VALUES (@p0, @p1)", usr, ri)
+            Dim serr As String = ""
+
+            ' The schedules screen lists the stored reports with their users.
+            Dim row = DAL.OBJ.ReportInfo.DB.GetReportInfosandParents(Of WelneRia.OverrideObjects.RILogic)().First(Function(r) CInt(r.PrimaryKey) = ri)
+
+            Assert.True(New WelneRia.NMReportX.ReportServiceFunctionsX().SendTestEmail(row, serr), serr)
+
+            Dim data = _peer.NextMessage(10)
+            Dim name As String = ""
+            Dim csv = SmtpPeer.Attachment(data, "Attendant Reponse Times_" & GPI.Dates.Standard.GetFiledateTimeFull(Today.AddDays(-1)) & ".csv", name)
+            Assert.Equal("User Name,Average Response Time,Response Count,Calls Closed by Time Out" & vbCrLf & "Dee,00:01:00,2,0" & vbCrLf, csv)
+        End Sub
+
+        ''' <summary>
+        ''' The Call Details report e-mailed from its screen: its CSV in the default layout (header,
+        ''' blank line, one line per finalised call of the period).
+        ''' </summary>
+        <Fact>
+        Public Sub CallDetailsReport_EmailsOneCsvLinePerCallOfThePeriod()
+            Dim usr = AddCancellations()
+            Dim ne = Exec("INSERT INTO NotifyEvents (NotName, Dispath_Complete) VALUES ('Valet', 1)")
+            For Each t In {New Date(2024, 4, 1, 9, 0, 0), New Date(2024, 4, 1, 11, 0, 0), New Date(2024, 4, 5, 9, 0, 0)}
+                Exec("INSERT INTO MessageDatas (Time_Received, Time_Notified, TimeFinalised, NotifyEvent_ID, NMUser_ID, ManualRemove) VALUES (@p0, @p1, @p2, @p3, @p4, 0)",
+                     t, t.AddMinutes(1), t.AddMinutes(4), ne, usr)
+            Next
+            Dim maker As New WelneRia.DevReportStuff.ReportMakers.CalDetailsReportMaker(New WelneRia.OverrideObjects.RILogic With {.Filter = ""})
+            maker.ReportPeriods = New DevReports.DevStartEndDates With {.ReportStart = New Date(2024, 4, 1), .ReportEnd = New Date(2024, 4, 2)}
+            Dim serr As String = ""
+
+            maker.BuildEmailSend(DAL.OBJ.NMUser.DB.GetOneByPk(usr), EmailReportLogic.Messaging.NMEmailBuilder.Inst, serr)
+
+            Assert.Equal("", serr)
+            Dim name As String = ""
+            Dim csv = SmtpPeer.Attachment(_peer.NextMessage(), "Call Details_2024_04_01_00_00_00.csv", name)
+            Dim lines = csv.Split({vbCrLf}, StringSplitOptions.None)
+            Assert.StartsWith("Time Received,Time Assigned,Time Finalised,Duration (mm:ss),", lines(0))
+            Assert.Equal("", lines(1))
+            Assert.StartsWith("01/04/2024 09:00:00,01/04/2024 09:01:00,01/04/2024 09:04:00,04:00,", lines(2))
+            Assert.StartsWith("01/04/2024 11:00:00,", lines(3))
+            Assert.Equal({""}, lines.Skip(4).ToArray())
+        End Sub
+
         Public Sub Dispose() Implements IDisposable.Dispose
             _peer.Dispose()
         End Sub

@@ -19,7 +19,7 @@ Namespace LogicServiceFuncs.Splitters
 			CurrentMessage &= str
 		End Sub
 		''' <summary>
-		''' Cuts after each char whose code equals StartCharAscValue, keeping that char at the end
+		''' Cuts after each char whose code equals EndCharAscValue, keeping that char at the end
 		''' of the piece; any text after the last such char is not returned.
 		''' </summary>
 		Protected Overridable Function SplitByETX(msg As String) As List(Of String)
@@ -29,7 +29,7 @@ Namespace LogicServiceFuncs.Splitters
 			For cnt = 0 To msg.Length - 1
 				c = msg.Chars(cnt)
 				str &= c
-				If Asc(c) = _si.StartCharAscValue Then
+				If Asc(c) = _si.EndCharAscValue Then
 					tmplist.Add(str)
 					str = ""
 				End If

@@ -115,7 +115,7 @@ Public Class Net2Connection
                 Dim retba As ByteAppender = _parent.HandleMessage(ba, ba.ReadWritelen)
                 ' Nothing from HandleMessage means no reply is sent.
                 If retba Is Nothing = False Then
-                    SendToAll(retba)
+                    SendToAll(New BawithSoc(retba))
 
                 End If
 
@@ -125,9 +125,12 @@ Public Class Net2Connection
 
 
         Public Function SendBuff(bas As ByteAppender, replyRequired As Boolean) As ByteAppender Implements NMLogic.LogicServiceFuncs.IConnectionwithSend.SendBuff
+            SendToAll(New BawithSoc(bas))
+            Return Nothing
         End Function
 
         Private Function IConnection_Connect() As Boolean Implements NMLogic.LogicServiceFuncs.IConnection.Connect
+            Return MyBase.Connect()
         End Function
 
         Private Property IConnection_Debugger As DebugSettings.IDebugBase Implements NMLogic.LogicServiceFuncs.IConnection.Debugger

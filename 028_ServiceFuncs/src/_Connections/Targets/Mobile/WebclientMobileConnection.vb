@@ -381,7 +381,7 @@ Public Class WebclientMobileConnection
             ' A key of 0 means no acknowledgement can be matched to this push. The push is still
             ' sent rather than dropped.
             If mam IsNot Nothing AndAlso mam.PrimaryKey <> 0 Then
-                bj.Append(mam.PrimaryKey)
+                bj.Append(CStr(mam.PrimaryKey))
             Else
                 bj.Append("0")
                 Dim reason As String

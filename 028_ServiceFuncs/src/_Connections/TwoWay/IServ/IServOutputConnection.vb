@@ -5,7 +5,8 @@ Imports ServiceFuncs._Connections.TwoWay.IServ.XM
 Namespace _Connections.TwoWay.IServ
     ''' <summary>
     ''' An I-Serv DECT server: each message is a job request (request.BuildAlarm) posted as XML over
-    ''' HTTP to http://IPAddress:RemotePort/; the server's XML response confirms it. Every sent
+    ''' HTTP to IPAddress (a URL, or host[:port] for http://host[:port]/; RemotePort holds
+    ''' ISERVHandSetReplyTimeOutMS for this kind of connection); the server's XML response confirms it. Every sent
     ''' request is kept in MsgSynDict under its externalid: a confirmed one is dropped, an
     ''' unconfirmed one is resent after ISERVHandSetReplyTimeOutMS until ISERVMaxRetries is passed.
     ''' </summary>
@@ -33,7 +34,8 @@ Namespace _Connections.TwoWay.IServ
 
         Private ReadOnly Property Url As String
             Get
-                Return "http://" & _nmcon.IPAddress & ":" & _nmcon.RemotePort & "/"
+                If _nmcon.IPAddress.Contains("://") Then Return _nmcon.IPAddress
+                Return "http://" & _nmcon.IPAddress & "/"
             End Get
         End Property
 

@@ -1,0 +1,118 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports DAL.OBJ
+
+Namespace DalnoRoTests
+
+    ''' <summary>
+    ''' Helpers of the front-office tests: rows in the SQL Server stand-in that DALTests.DalDbFixture
+    ''' started, the designer's controls of a screen, clicks, and answers to the dialogs a job opens.
+    ''' </summary>
+    Friend Module FrontOffice
+
+        Function Rows(port As Integer, sql As String, ParamArray values As Object()) As DataTable
+            Using cn As New SqlConnection("Data Source=127.0.0.1," & port & ";Initial Catalog=SelbeNor;User ID=sa;Password=sa")
+                cn.Open()
+                Using cmd As New SqlCommand(sql, cn)
+                    For i = 0 To values.Length - 1
+                        cmd.Parameters.AddWithValue("@p" & i, values(i))
+                    Next
+                    Dim dt As New DataTable
+                    Using r = cmd.ExecuteReader()
+                        dt.Load(r)
+                    End Using
+                    Return dt
+                End Using
+            End Using
+        End Function
+
+        ''' <summary>Runs an INSERT or UPDATE with @p0.. parameters and returns the new identity.</summary>
+        Function Exec(port As Integer, sql As String, ParamArray values As Object()) As Long
+            Dim t = Rows(port, sql & "; SELECT SCOPE_IDENTITY() AS id", values)
+            If t.Rows.Count = 0 OrElse t.Rows(0)(0) Is DBNull.Value Then Return 0
+            Return Convert.ToInt64(t.Rows(0)(0))
+        End Function
+
+        ''' <summary>A designer field (Friend WithEvents) of a form, by name.</summary>
+        Function Field(Of T)(owner As Object, name As String) As T
+            Dim fl = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase
+            Dim p = owner.GetType().GetProperty(name, fl)
+            If p IsNot Nothing Then Return CType(p.GetValue(owner), T)
+            Return CType(owner.GetType().GetField(name, fl).GetValue(owner), T)
+        End Function
+
+        Sub ClickBar(owner As Object, name As String)
+            Field(Of DevExpress.XtraBars.BarItem)(owner, name).PerformClick()
+        End Sub
+
+        Sub ClickControl(c As Control)
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        End Sub
+
+        Function FindText(f As Control, text As String) As Control
+            Return CalviLioTests.DialogAnswer.AllControls(f).First(Function(c) c.Text = text)
+        End Function
+
+        ''' <summary>Calls a Friend Shared member of a DalnoRo type.</summary>
+        Function CallShared(t As Type, name As String, ParamArray args As Object()) As Object
+            Try
+                Return t.GetMethod(name, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(Nothing, args)
+            Catch ex As TargetInvocationException
+                Throw ex.InnerException
+            End Try
+        End Function
+
+        ''' <summary>Lets the forms' timers and handlers run for ms milliseconds.</summary>
+        Sub Pump(ms As Integer)
+            Dim until = Now.AddMilliseconds(ms)
+            While Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+        End Sub
+
+        ''' <summary>
+        ''' Runs run, answering each new dialog it opens with the next of answers, in turn; a dialog
+        ''' beyond them is closed. Returns the dialogs seen, in order.
+        ''' </summary>
+        Function Answer(run As Action, ParamArray answers As Action(Of Form)()) As List(Of Form)
+            Dim before = Application.OpenForms.Cast(Of Form).ToList()
+            Dim seen As New List(Of Form)
+            Dim tm As New Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If before.Contains(f) OrElse seen.Contains(f) OrElse Not f.Visible Then Continue For
+                                        tm.Stop()
+                                        seen.Add(f)
+                                        If seen.Count <= answers.Length Then answers(seen.Count - 1)(f) Else f.Close()
+                                        tm.Start()
+                                        Exit For
+                                    Next
+                                End Sub
+            tm.Start()
+            Try
+                run()
+            Finally
+                tm.Stop()
+                tm.Dispose()
+            End Try
+            Return seen
+        End Function
+
+        ''' <summary>Types a user name and password into a login dialog and presses OK.</summary>
+        Sub Login(f As Form, u As NMUser, Optional pw As String = "pw1")
+            f.Controls.Find("UsernameTextBox", True)(0).Text = u.NMUserName
+            f.Controls.Find("PasswordTextBox", True)(0).Text = pw
+            CalviLioTests.DialogAnswer.Click(f, "OK")
+        End Sub
+
+        Function NewUser(level As NMApp.AccessLevels, Optional pw As String = "pw1") As NMUser
+            Dim u As New NMUser With {.NMUserName = "u" & Guid.NewGuid.ToString("N").Substring(0, 8), .Password = pw, .AccessLevel = level}
+            If Not NMUser.DB.SaveObject(u) Then Throw New InvalidOperationException("user not saved")
+            Return u
+        End Function
+
+    End Module
+
+End Namespace
