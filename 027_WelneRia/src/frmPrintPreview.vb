@@ -1,4 +1,4 @@
-Partial Class frmPrintPreview
+Partial Public Class frmPrintPreview
     Inherits System.Windows.Forms.Form
 
     Private _rMaker As DevReports.IReportmaker

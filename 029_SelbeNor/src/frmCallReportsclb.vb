@@ -685,7 +685,7 @@ Public Class frmCallReportsclb
             Friend Sub Init()
                 ecgnots.BuildFromBaseObjects(NotifyEvent.DB.GetNotifyeventsForReportForm)
 
-                Dim lstgroups As List(Of NotifyGroup) = NotifyGroup.DB.GetALLandNotifyEvents
+                Dim lstgroups As List(Of DAL.OBJ.NotifyGroup) = DAL.OBJ.NotifyGroup.DB.GetALLandNotifyEvents
 
                 ecgNotGroups.BuildFromBaseObjects(lstgroups)
 

@@ -215,7 +215,7 @@ Public Class frmCountmeDeviceRpt
         If ShowDaily.Checked Then
             _cmri.IsDaily = WelneRia.NewStuff.CMDReportInfo.DailyOrNonDaily.daily
         Else
-            _cmri.IsDaily = WelneRia.NewStuff.CMDReportInfo.DailyOrNonDaily.NotDaily
+            _cmri.IsDaily = WelneRia.NewStuff.CMDReportInfo.DailyOrNonDaily.NonDaily
         End If
 
         ' The grouping is stored even when daily is checked and the spin edit is hidden.

@@ -98,10 +98,19 @@ namespace DevExpress.XtraBars
         public void PerformClick(BarItemLink link) => OnClick(link);
         protected internal virtual void OnClick(BarItemLink link)
         {
+            if (CausesValidation) PushFocusedEditor(Manager?.Form ?? Form.ActiveForm);
             var e = new ItemClickEventArgs(this, link);
             ItemPress?.Invoke(this, e);
             ItemClick?.Invoke(this, e);
             Manager?.RaiseItemClick(this, e);
+        }
+        /// <summary>As a validating click does: the focused editor's bound value reaches its record before ItemClick.</summary>
+        static void PushFocusedEditor(Control form)
+        {
+            var c = form;
+            for (var k = form; k != null; k = k.Controls.Cast<Control>().FirstOrDefault(x => x.ContainsFocus)) c = k;
+            for (; c != null && c != form; c = c.Parent)
+                foreach (Binding b in c.DataBindings) if (b.DataSourceUpdateMode == DataSourceUpdateMode.OnValidation) b.WriteValue();
         }
         internal void RaiseDoubleClick(BarItemLink link) => ItemDoubleClick?.Invoke(this, new ItemClickEventArgs(this, link));
 

@@ -62,6 +62,13 @@ namespace DevExpress.XtraEditors
             Size = new Size(100, 20);
             inner = CreateInner();
             if (inner != null) { inner.Dock = DockStyle.Fill; Controls.Add(inner); HookInner(inner); }
+            DataBindings.CollectionChanged += (s, e) => { if (e.Action == CollectionChangeAction.Add && e.Element is Binding b) b.Parse += ParseNull; };
+        }
+
+        /// <summary>Mono parses an empty value as DBNull, which a String property refuses; .NET hands such a property null.</summary>
+        static void ParseNull(object s, ConvertEventArgs e)
+        {
+            if (e.Value is DBNull && !e.DesiredType.IsValueType && !(((Binding)s).BindingManagerBase?.Current is System.Data.DataRowView)) e.Value = null;
         }
 
         protected virtual Control CreateInner() => null;

@@ -19,14 +19,15 @@ Namespace Decoding
         End Sub
 
         ''' <summary>
-        ''' Only Email-type events can be found by identifier, but every event goes into the
+        ''' Only the events incoming messages raise (type Server, which the notify event form gives
+        ''' every event it saves) can be found by identifier, but every event goes into the
         ''' primary-key map. When a key repeats, the first event read is kept.
         ''' </summary>
         Friend Sub Build()
             DictPk.Clear()
             _dictIdent.Clear()
             For Each nne In NotifyEvent.DB.GetNotificationListForService
-                If nne.EventType = NMApp.service.EventTypes.Email Then
+                If nne.EventType = NMApp.service.EventTypes.Server Then
                     If Not _dictIdent.ContainsKey(nne.Identifier) Then
                         _dictIdent.Add(nne.Identifier, nne)
                     ElseIf nne.Identifier <> "" Then

@@ -27,5 +27,13 @@ Public Class Converter
     Public Shared Function GetPropertyFromList(Of t As GPI.IPK)(lst As IList) As String
         Return GetPkStringFromList(lst)
     End Function
+
+    ''' <summary>
+    ''' alltext when as many ids are chosen as dict holds, else the chosen items' names, comma-joined.
+    ''' </summary>
+    Public Shared Function GetChosenStringFromDict(Of t As {GPI.IPK, GPI.IDisplayFieldObject})(strvalue As String, dict As Dictionary(Of Integer, t), alltext As String) As String
+        If Getlist(strvalue).Count = dict.Count Then Return alltext
+        Return GetNameStrings(dict, strvalue)
+    End Function
 End Class
 End Namespace

@@ -71,6 +71,14 @@ Public Class MobileAppMessageSv
             serr = ex.Message
         End Try
     End Sub
+    ''' <summary>
+    ''' Marks one handset reply handled: the flag goes into WinServAction, so
+    ''' GetUnrepondedByMessageType does not return the row again.
+    ''' </summary>
+    Public Sub UpdateMessageStatus(mam As OBJ.MobileAppMessage, status As MobileApp.AppStatusTypes)
+        mam.WinServAction = CShort(mam.WinServAction Or CInt(status))
+        SaveObjectOneProperty(mam, prop.WinServAction)
+    End Sub
     Public Function SampleFunction() As List(Of OBJ.MobileAppMessage)
         Dim sqlj = GetNewJoin()
         With sqlj

@@ -308,6 +308,23 @@ Public Class Alert
             End Set
         End Property
 
+        ''' <summary>
+        ''' The name of the alert's notify event (the DisplayField).
+        ''' </summary>
+        Public Property NotName() As String
+            Get
+                If _NotifyEvent_Parent IsNot Nothing Then
+                    Return _NotifyEvent_Parent.NotName
+                End If
+                Return ""
+            End Get
+            Set(ByVal Value As String)
+                If _NotifyEvent_Parent IsNot Nothing Then
+                    _NotifyEvent_Parent.NotName = Value
+                End If
+            End Set
+        End Property
+
     <ComponentModel.DataAnnotations.Required(ErrorMessage:="Please choose an escalation group")> _
     Public Property EscalationGroup_Parent() As EscalationGroup
         Get

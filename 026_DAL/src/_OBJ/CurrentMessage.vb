@@ -822,6 +822,12 @@ Namespace OBJ
             Other = 1
             NotifyMachineGroup = 2
             Escalation = 3
+            CancelMessage = 4
+            MessageAction = 5
+            Internal = 6
+            Cancel = 7
+            ' A call whose escalations ran out is removed by its escalation.
+            Expired = Escalation
         End Enum
 
         Private _MobieAppInfo As AppInfo
@@ -1846,6 +1852,20 @@ Namespace OBJ
             CancelSource = cs
             _ToBeDeleted = True
 
+        End Sub
+
+        ''' <summary>
+        ''' Keeps the cancel source of a call already flagged.
+        ''' </summary>
+        Public Sub SetToBedeletedIfNotSet(cs As Misc.CancelSources)
+            If Not _ToBeDeleted Then SetToBedeleted(cs)
+        End Sub
+
+        ''' <summary>
+        ''' Writes one entry about this call to the application log.
+        ''' </summary>
+        Public Sub LogCall(level As NMApp.AppLogging.AppLogLevel, source As String, msg As String, tags As String(), Optional detail As String = Nothing)
+            NMApp.AppLogging.AppLogger.Inst.Log(level, source, msg, tags, detail)
         End Sub
 
         Private _ToBeDeleted As Boolean = False

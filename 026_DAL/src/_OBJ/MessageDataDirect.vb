@@ -266,8 +266,8 @@ Namespace OBJ
             End Set
         End Property
         ''' <summary>
-        ''' An empty or missing stored value triggers a second read that passes Prop.Machine_ID as
-        ''' the first argument. If that still yields Nothing, the string "0" is returned, so callers
+        ''' An empty or missing stored value falls back to the Machine_ID column. If that still
+        ''' yields Nothing, the string "0" is returned, so callers
         ''' never get Nothing. VB string equality treats Nothing as equal to "", so both cases reach
         ''' the second read.
         ''' </summary>
@@ -275,7 +275,7 @@ Namespace OBJ
             Get
                 Dim ms As String = GetValue(Nothing, "Machine_IDString")
                 If ms = "" Then
-                    ms = GetValue(Prop.Machine_ID, "Machine_IDString")
+                    ms = GetValue(Nothing, Prop.Machine_ID)
                 End If
                 If ms Is Nothing Then
                     Return 0.ToString

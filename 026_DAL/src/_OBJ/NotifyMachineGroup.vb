@@ -181,6 +181,13 @@ Namespace OBJ
             End Get
         End Property
 
+        ''' <summary>
+        ''' True when the event's PlayerAlertType is one of the group's PlayerAlertTypes.
+        ''' </summary>
+        Public Function IscorrectPlayerAlertType(ne As NotifyEvent) As Boolean
+            Return CR.CSV.Converter.Getlist(PlayerAlertTypes).Contains(CInt(ne.PlayerAlertType))
+        End Function
+
         Public Overloads Overrides Function Equals(obj As Object) As Boolean
             Dim r = MyBase.Equals(obj)
             Return r

@@ -78,6 +78,18 @@ Public Class ServiceDevice
             Return NMUser_Parent.Name
         End Get
     End Property
+    ''' <summary>
+    ''' The device's app data row (sound file), attached by the mobile connection's roster.
+    ''' </summary>
+    Public Property ServiceDAppData_Child As ServiceDAppData
+
+    ''' <summary>
+    ''' The position of the device's type in a user's device string.
+    ''' </summary>
+    Public Function GetDeviceStringPos() As Integer
+        Return NMApp.DeviceHelper.GetStringPos(DeviceType)
+    End Function
+
     Public ReadOnly Property IsAllocated As Boolean
         Get
             Return NMUser_Parent IsNot Nothing

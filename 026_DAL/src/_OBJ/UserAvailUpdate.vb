@@ -80,7 +80,7 @@ Public Class UserAvailUpdate
         Dim asrray = _Devices.Split(",")
         Dim pos, key As Integer
         Dim match As Boolean
-        For Each el As DeviceTypes In [Enum].GetValues(GetType(DeviceTypes))
+        For Each el As DeviceTypes In [Enum].GetValues(GetType(DeviceTypes)).Cast(Of DeviceTypes).Distinct()
             match = False
             pos = DeviceHelper.GetStringPos(el)
             If asrray.Count > pos And pos >= 0 Then

@@ -996,7 +996,7 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
         Dim stringposdevexists, pk As Integer
         Dim bfound As Boolean
 
-        For Each n In [Enum].GetValues(GetType(DeviceTypes))
+        For Each n In [Enum].GetValues(GetType(DeviceTypes)).Cast(Of DeviceTypes).Distinct()
 
             Dim d As DeviceTypes = CInt(n)
             bfound = False

@@ -284,6 +284,8 @@ Public Class CMCancel
     Public Enum CancelTypes
         All_Machines = 2
         MachineGroup = 3
+        CMRemoveByGameStatusChange = 4
+        CreditCancel = 5
     End Enum
 
     Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent

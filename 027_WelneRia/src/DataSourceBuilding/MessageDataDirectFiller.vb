@@ -192,7 +192,7 @@ Namespace DataSourceBuilding
             If ri.ZoneInts = "" Then
                 Return "All Zones"
             Else
-                Return Converter.GetNameStrings(Me._dictZone, ri.ZoneInts)
+                Return Converter.GetChosenStringFromDict(Of Zone)(ri.ZoneInts, Me._dictZone, "All Zones")
             End If
 
         End Function
@@ -234,7 +234,7 @@ Namespace DataSourceBuilding
             ' An empty TierInts keeps the "All Tiers" text.
             If ri.TierInts = "" Then
             Else
-                tierallstr = Converter.GetNameStrings(_dictMemberGroup, ri.TierInts)
+                tierallstr = Converter.GetChosenStringFromDict(Of MemberGroup)(ri.TierInts, _dictMemberGroup, tierallstr)
             End If
             Return tierallstr
 
@@ -243,7 +243,7 @@ Namespace DataSourceBuilding
         Public Function GetNotifyGroupsnames(ByVal ri As ReportInfo) As String
 
 
-            Return Converter.GetNameStrings(_dictNG, ri.ZoneInts)
+            Return Converter.GetChosenStringFromDict(Of NGlogic)(ri.ZoneInts, _dictNG, "All Notification Groups")
 
         End Function
 

@@ -17,7 +17,8 @@ Namespace _Connections
                     Return New ServerSocketWithLog(nmcon)
                 Case ConnectionType.Comm_Port
                     If nmcon.CPSetting_Parent Is Nothing Then Return Nothing
-                    Return New ServiceCommport(nmcon.CPSetting_Parent, nmcon)
+                    ' The port reads all the time, so what the device sends reaches MessageHandler.
+                    Return New ServiceCommport(nmcon.CPSetting_Parent, nmcon) With {.AlwaysReadingPort = True}
             End Select
             Return Nothing
         End Function

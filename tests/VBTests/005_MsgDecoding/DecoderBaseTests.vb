@@ -14,8 +14,8 @@ Namespace MsgDecodingTests
     Public Class DecoderBaseTests
 
         ''' <summary>
-        ''' A machine in a zone, an e-mail notify event found by its identifier and a connection whose
-        ''' map reads "machine,event,member" (column names for a database source).
+        ''' A machine in a zone, a notify event as the event form saves it (type Server) and a
+        ''' connection whose map reads "machine,event,member" (column names for a database source).
         ''' </summary>
         Private Shared Function Setup(machineid As String, ident As String, ByRef con As NMConnection) As NotifyEvent
             Dim v As New Venue With {.DisplayName = "Decode " & ident}
@@ -23,7 +23,7 @@ Namespace MsgDecodingTests
             Dim z As New Zone With {.DisplayName = "Zone " & ident, .ZoneNumber = 70, .Venue_Parent = v}
             Zone.DB.SaveObject(z)
             NMMachine.DB.SaveObject(New NMMachine With {.MachineIdentifier = machineid, .Machine_ID = CInt(machineid), .Zone_Parent = z})
-            Dim ne As New NotifyEvent With {.DisplayName = "Event " & ident, .Identifier = ident, .EventType = NMApp.service.EventTypes.Email}
+            Dim ne As New NotifyEvent With {.DisplayName = "Event " & ident, .Identifier = ident, .EventType = NMApp.service.EventTypes.Server}
             NotifyEvent.DB.SaveObject(ne)
             con = New NMConnection With {.DeviceName = "Feed " & ident}
             NMConnection.DB.SaveObject(con)

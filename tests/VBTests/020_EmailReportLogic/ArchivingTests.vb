@@ -17,6 +17,9 @@ Namespace EmailReportLogicTests
         Public Sub GetTableDataBetweenDates_SplitsAtTheLastArchivedDate()
             ' Through the program's own archive connection, as the archiving creates its tables.
             DAL.ArchOld.ArchivedData.Base.ArchivingWithTwoConnectionsFuncs.Inst.PerformArchSqlNonquery("CREATE TABLE MD202401202403 (MessageData_ID bigint NOT NULL PRIMARY KEY, Time_Received datetime NULL)")
+            ' The table lands in the archiving database, not in the live one.
+            Assert.Equal(0, DAL.ArchOld.ArchivedData.Base.ArchivingWithTwoConnectionsFuncs.BS.GetDataTableFromsql(
+                "SELECT TABLE_NAME FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'MD202401202403'", DAL.Serv.DataDirect.Connections.NMCON).Rows.Count)
             Dim arch = NMApp.Registry.Inst.ArchiveData
             Dim last = arch.LastArchivedDate
             arch.LastArchivedDate = New Date(2024, 4, 1)

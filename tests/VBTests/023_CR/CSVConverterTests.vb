@@ -42,4 +42,14 @@ Public Class CSVConverterTests
         Assert.Equal("Name" & vbCrLf & "row1" & vbCrLf & "row2" & vbCrLf, b.GetCsvstring)
         Assert.Equal("Name" & vbCrLf, New CSVBuilder(Of Item)(New List(Of Item)).GetCsvstring)
     End Sub
+
+    ''' <summary>
+    ''' A report's filter line: the chosen zones by name, or "All Zones" when every zone is chosen.
+    ''' </summary>
+    <Fact>
+    Public Sub GetChosenStringFromDict_NamesTheChosen_OrAllWhenEveryOneIsChosen()
+        Dim zones As New Dictionary(Of Integer, DAL.OBJ.Zone) From {{2, New DAL.OBJ.Zone With {.PrimaryKey = 2, .ZoneName = "Bar"}}, {5, New DAL.OBJ.Zone With {.PrimaryKey = 5, .ZoneName = "Lounge"}}}
+        Assert.Equal("Lounge", Converter.GetChosenStringFromDict(Of DAL.OBJ.Zone)("5", zones, "All Zones"))
+        Assert.Equal("All Zones", Converter.GetChosenStringFromDict(Of DAL.OBJ.Zone)("2,5", zones, "All Zones"))
+    End Sub
 End Class

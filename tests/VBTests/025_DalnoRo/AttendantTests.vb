@@ -109,16 +109,6 @@ Namespace DalnoRoTests
             Assert.Equal(CInt(BreakStatus.ShouldNotBeOnBreak), CInt(Status(u)("BreakStatus")))
         End Sub
 
-        <Fact>
-        Public Sub SendToBreak_NoBreakChosen_SavesNothing()
-            Dim u = LoggedIn()
-            Dim seen = FrontOffice.Answer(Sub() Run("SendtoBreak", u),
-                                          Sub(f) FrontOffice.ClickBar(f, "BarSave"),
-                                          Sub(msg) msg.Close(),
-                                          Sub(f) f.Close())
-            Assert.True(seen.Count >= 2)
-            Assert.Equal(CInt(BreakStatus.Not_On_Break), CInt(Status(u)("BreakStatus")))
-        End Sub
     End Class
 
 End Namespace

@@ -83,10 +83,11 @@ Namespace DalnoRoTests
             AddHandler tm.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                         If before.Contains(f) OrElse seen.Contains(f) OrElse Not f.Visible Then Continue For
-                                        tm.Stop()
                                         seen.Add(f)
-                                        If seen.Count <= answers.Length Then answers(seen.Count - 1)(f) Else f.Close()
-                                        tm.Start()
+                                        Dim i = seen.Count - 1
+                                        ' Answered after this tick: Mono runs no tick while one runs, so a
+                                        ' message box the answer opens is answered by the next tick.
+                                        f.BeginInvoke(Sub() If i < answers.Length Then answers(i)(f) Else f.Close())
                                         Exit For
                                     Next
                                 End Sub

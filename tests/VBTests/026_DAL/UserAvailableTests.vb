@@ -23,6 +23,20 @@ Namespace DALTests
             Assert.False(ua.CheckCanHandle(cm, esc, Nothing))
         End Sub
 
+        ''' <summary>The service's target finder maps each device type to the user's device; alias members of DeviceTypes must not add a type twice.</summary>
+        <Fact>
+        Public Sub GetAlldevices_OneEntryPerDeviceTypeTheUserHolds()
+            Dim pager As New ServiceDevice With {.PrimaryKey = 12, .DeviceType = DeviceTypes.Pager}
+            Dim dect As New ServiceDevice With {.PrimaryKey = 14, .DeviceType = DeviceTypes.Dect}
+            Dim dict As New Dictionary(Of Integer, ServiceDevice) From {{12, pager}, {14, dect}}
+
+            Dim found = (New UserAvailable With {.Devices = "12,14"}).GetAlldevices(dict)
+            Assert.Equal(2, found.Count)
+            Assert.Same(pager, found(DeviceTypes.Pager))
+            Assert.Same(dect, found(DeviceTypes.Dect))
+            Assert.Same(pager, (New UserAvailUpdate With {.Devices = "12"}).GetAlldevices(dict)(DeviceTypes.Pager))
+        End Sub
+
     End Class
 
 End Namespace

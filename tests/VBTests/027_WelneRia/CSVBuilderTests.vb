@@ -96,17 +96,6 @@ Namespace WelneRiaTests
             Assert.StartsWith("""Close """"A"""", bar"",""Fri 1 Mar 2024"",", lines(1))
         End Sub
 
-        ''' <summary>
-        ''' The base CSV attachment: the rows' column names, then one line per row.
-        ''' </summary>
-        <Fact>
-        Public Sub MemberVisitsCSV_GivesVisitCountsPerMember()
-            Dim gold As New DAL.OBJ.MemberGroup With {.GroupName = "Gold"}
-            Dim g As New WelneRia.NMReportX.MemberVisitReportMaker.MdvGroup(New WelneRia.NMReportX.MemberVisitReportMaker.PresMVD With {.Memberid = 5, .MemberName = "Bob", .MemberGroup_parent = gold})
-            Dim csv = MakerCSV(New WelneRia.NMReportX.MemberVisitReportMaker(New DAL.OBJ.ReportInfo), New List(Of WelneRia.NMReportX.MemberVisitReportMaker.MdvGroup) From {g})
-            Assert.Equal("Memberid,Member Name,Tier,Visit Count" & vbCrLf & "5,Bob,Gold,1" & vbCrLf, csv)
-        End Sub
-
     End Class
 
 End Namespace

@@ -268,6 +268,94 @@ Namespace WelneRiaTests
             Assert.Equal({""}, lines.Skip(4).ToArray())
         End Sub
 
+        ''' <summary>
+        ''' Member visit counts e-mailed for the period: members of the chosen tiers with at least the
+        ''' minimum number of visits.
+        ''' </summary>
+        <Fact>
+        Public Sub MemberVisitsReport_CountsVisitsOfChosenTiersAboveTheMinimum()
+            Dim usr = AddCancellations()
+            Dim gold = Exec("INSERT INTO MemberGroups (GroupName) VALUES ('Gold')")
+            Dim silver = Exec("INSERT INTO MemberGroups (GroupName) VALUES ('Silver')")
+            For Each v In {(5, "Bob", gold, 1), (5, "Bob", gold, 2), (6, "Al", gold, 1), (7, "Cy", silver, 1), (7, "Cy", silver, 2), (5, "Bob", gold, 20)}
+                Exec("INSERT INTO MemberVisitDatas (Memberid, VisitTime, MemberName, MemberGroup_ID) VALUES (@p0, @p1, @p2, @p3)", v.Item1, New Date(2024, 5, v.Item4, 20, 0, 0), v.Item2, v.Item3)
+            Next
+            Dim ri As New DAL.OBJ.ReportInfo With {.ReservedInt = 2, .TierInts = CStr(gold)}
+            Dim maker As New WelneRia.NMReportX.MemberVisitReportMaker(ri)
+            maker.ReportPeriods = New DevReports.DevStartEndDates With {.ReportStart = New Date(2024, 5, 1), .ReportEnd = New Date(2024, 5, 8)}
+            Dim serr As String = ""
+
+            maker.BuildEmailSend(DAL.OBJ.NMUser.DB.GetOneByPk(usr), EmailReportLogic.Messaging.NMEmailBuilder.Inst, serr)
+
+            Assert.Equal("", serr)
+            Dim name As String = ""
+            Dim csv = SmtpPeer.Attachment(_peer.NextMessage(), "Member Visit Counts_2024_05_01_00_00_00.csv", name)
+            Assert.Equal("Memberid,Member Name,Tier,Visit Count" & vbCrLf & "5,Bob,Gold,2" & vbCrLf, csv)
+        End Sub
+
+        ''' <summary>
+        ''' The preview a report screen opens for a report maker shows the maker's built report.
+        ''' </summary>
+        <Fact>
+        Public Sub PrintPreview_ShowsTheMakersBuiltReport()
+            Dim maker As New WelneRia.DevReportStuff.ReportMakers.WalkthroughReportMaker()
+            maker.ReportPeriods = New DevReports.DevStartEndDates With {.ReportStart = New Date(2024, 6, 1), .ReportEnd = New Date(2024, 6, 2)}
+            Using frm As New WelneRia.frmPrintPreview(maker)
+                Dim viewer = frm.Controls.OfType(Of DevExpress.XtraPrinting.Preview.DocumentViewer)().Single()
+                Assert.Same(maker.RPT, viewer.DocumentSource)
+                Assert.Contains("Walkthroughs", viewer.Controls(0).Text)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The Count Me device report, daily: entries and exits of the device's flow areas summed per
+        ''' day of the period.
+        ''' </summary>
+        <Fact>
+        Public Sub CountMeDeviceReport_SumsEntriesAndExitsPerDay()
+            Dim zone = Exec("INSERT INTO Zones (ZoneName, Venue_ID) VALUES ('Foyer', @p0)", Exec("INSERT INTO Venues (VenueName) VALUES ('Club')"))
+            Dim dev = Exec("INSERT INTO CMeDevices (DeviceName, Zone_ID) VALUES ('Door 1', @p0)", zone)
+            Dim area = Exec("INSERT INTO CMeFlowAreas (Name, CMeDevice_ID, Zone_ID) VALUES ('In', @p0, @p1)", dev, zone)
+            For Each c In {(New Date(2024, 6, 1, 9, 0, 0), 3, 1), (New Date(2024, 6, 1, 17, 0, 0), 2, 1), (New Date(2024, 6, 2, 9, 0, 0), 4, 0)}
+                Exec("INSERT INTO CMeCounts (CMeFlowArea_ID, innum, outnum, curtime, EndTime) VALUES (@p0, @p1, @p2, @p3, @p3)", area, c.Item2, c.Item3, c.Item1)
+            Next
+            Dim ri As New WelneRia.NewStuff.CMDReportInfo(New DAL.OBJ.ReportInfo With {.ReportType = NMApp.Reports.ReportTypes.CmeDeviceReport, .ReservedInt = CInt(dev)})
+            ri.IsDaily = WelneRia.NewStuff.CMDReportInfo.DailyOrNonDaily.Daily
+            ri.SE = New DevReports.DevStartEndDates With {.ReportStart = New Date(2024, 6, 1), .ReportEnd = New Date(2024, 6, 3)}
+
+            Dim attachments = WelneRia.NewStuff.NewReportBuilder.Inst.GetAttachmentsCreatorsBuilddates(ri)
+
+            Dim csv As String
+            Using att = attachments(1).CreateAttachment(), r As New IO.StreamReader(att.ContentStream)
+                csv = r.ReadToEnd()
+            End Using
+            Assert.StartsWith("Device Entries and Exits" & vbCrLf, csv)
+            Assert.EndsWith(DAL.OBJ.CmeCountDirect.CSVColumns & vbCrLf & "Foyer,Door 1,01/06/2024 00:00:00,5,2" & vbCrLf & "Foyer,Door 1,02/06/2024 00:00:00,4,0" & vbCrLf, csv)
+        End Sub
+
+        ''' <summary>
+        ''' A compliance incident mailed as its PDF report, with the incident's fields in the header.
+        ''' </summary>
+        <Fact>
+        Public Sub ComplianceIncidentReport_MailsTheIncidentPdf()
+            Dim usr = AddCancellations()
+            Dim inc = Exec("INSERT INTO CompIncidents (EventType, MemberId, MemberName, Comment, IncidentTime, BehaviourPKS, HasImage) VALUES (1, 'M9', 'Rex Roe', 'Refused service', @p0, '', 0)", New Date(2024, 7, 1, 21, 0, 0))
+            Dim maker As New WelneRia.DevReportStuff.ReportMakers.CompIncidentReportmaker(inc, Nothing)
+            maker.Init()
+            Dim serr As String = ""
+
+            maker.BuildEmailSend(New List(Of DAL.OBJ.NMUser) From {DAL.OBJ.NMUser.DB.GetOneByPk(usr)}, EmailReportLogic.Messaging.NMEmailBuilder.Inst, serr)
+
+            Assert.Equal("", serr)
+            Dim data = _peer.NextMessage()
+            Assert.Contains("Compliance Incident", data)
+            Dim name As String = ""
+            Dim pdf = SmtpPeer.Attachment(data, "Compliance Incident.pdf", name)
+            Assert.StartsWith("%PDF", pdf)
+            Assert.Contains("Rex Roe", pdf)
+            Assert.Contains("Refused service", pdf)
+        End Sub
+
         Public Sub Dispose() Implements IDisposable.Dispose
             _peer.Dispose()
         End Sub

@@ -15,7 +15,7 @@ Public Class SmsGatewayTests
 
     Private ReadOnly _peer As New GatewayPeer("smsuser", "smspw", 2)
     Private ReadOnly _settings As New NeoSettings
-    Private ReadOnly _client As DbgClient
+    Private ReadOnly _client As SimpleSMSClient
 
     ''' <summary>
     ''' The gateway settings as NeoGateSetting hands them in.
@@ -44,32 +44,9 @@ Public Class SmsGatewayTests
         End Sub
     End Class
 
-    Private Class TmpDbg
-        Inherits ADebug.DebugBase
-        Public Overrides Sub DebugWrite(msg As String)
-            MyBase.DebugWrite(System.Threading.Thread.CurrentThread.ManagedThreadId & " " & msg)
-        End Sub
-    End Class
-    Private Class DbgClient
-        Inherits SimpleSMSClient
-        Public Sub New(s As TComSettings.Sock.ISMSSetting)
-            MyBase.New(s)
-        End Sub
-        Public Overrides Function Connect() As Boolean
-            ADebug.DebugBase.Current.DebugWrite("CONNECT begin " & New StackTrace().GetFrame(1).GetMethod().Name)
-            Dim r = MyBase.Connect()
-            ADebug.DebugBase.Current.DebugWrite("CONNECT end " & r & " " & If(_TP?.Client?.LocalEndPoint?.ToString, "?"))
-            Return r
-        End Function
-        Public Function Ep() As String
-            Return If(_TP?.Client?.LocalEndPoint?.ToString, "?")
-        End Function
-    End Class
     Public Sub New()
-        ADebug.DebugBase.Current = New TmpDbg With {.BasePath = "/tmp/smsdbg", .BaseFile = "x" & Guid.NewGuid().ToString("N").Substring(0, 6)}
         _settings.RemotePort = _peer.Port
-        _client = New DbgClient(_settings)
-        _client.LogReadandWrite = True
+        _client = New SimpleSMSClient(_settings)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -101,11 +78,8 @@ Public Class SmsGatewayTests
 
         _peer.Drop()
 
-        Dim ok1 = TestSockSettings.WaitFor(Function() _peer.Logins = 2 AndAlso _peer.SpanQueries = 2)
-        Assert.True(ok1, "DBG1 L=" & _peer.Logins & " S=" & _peer.SpanQueries & " F=" & _peer.FailedLogins)
-        ADebug.DebugBase.Current.DebugWrite("SENDING on " & _client.Ep())
+        Assert.True(TestSockSettings.WaitFor(Function() _peer.Logins = 2 AndAlso _peer.SpanQueries = 2))
         _client.SendMessage("0400333444", New ByteAppender("after drop"))
-        Dim ok2 = TestSockSettings.WaitFor(Function() _peer.Sent.Count = 1)
-        Assert.True(ok2, "DBG2 L=" & _peer.Logins & " S=" & _peer.SpanQueries & " C=" & _peer.Sent.Count & " conn=" & _client.IsConnected)
+        Assert.True(TestSockSettings.WaitFor(Function() _peer.Sent.Count = 1))
     End Sub
 End Class

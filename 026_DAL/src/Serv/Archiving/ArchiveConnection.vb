@@ -13,7 +13,12 @@ Public Class ArchiveConnection
         MyBase.New
         ' Every instance has Index 1.
         Index = 1
+        _built = True
     End Sub
+    ''' <summary>
+    ''' False while Registry's constructor sets Database to its default "", which is not the archiving database.
+    ''' </summary>
+    Private _built As Boolean
 
     Public Overrides Property Database As String
         Get
@@ -22,9 +27,17 @@ Public Class ArchiveConnection
         End Get
 
         Set(value As String)
-            MyBase.ArchiveData.ArchivingDatabase = value
+            If _built Then MyBase.ArchiveData.ArchivingDatabase = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Database is kept under the Archiving key, so the main key's Database is neither read into it nor written from it.
+    ''' </summary>
+    Protected Overrides Function GetRegkey(sprop As String) As String
+        If sprop = "Database" Then Return ""
+        Return MyBase.GetRegkey(sprop)
+    End Function
 End Class
 
 End Namespace

@@ -26,14 +26,27 @@ Namespace ArchOld.ArchivedData.Base
                 Return ArchiveData.ArchivingDatabase
             End Get
             Set(value As String)
-                ArchiveData.ArchivingDatabase = value
+                If _built Then ArchiveData.ArchivingDatabase = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' Database is kept under the Archiving key, so the main key's Database is neither read into it nor written from it.
+        ''' </summary>
+        Protected Overrides Function GetRegkey(sprop As String) As String
+            If sprop = "Database" Then Return ""
+            Return MyBase.GetRegkey(sprop)
+        End Function
 
         Public Sub New()
             MyBase.New()
             Me.Index = 1
+            _built = True
         End Sub
+        ''' <summary>
+        ''' False while Registry's constructor sets Database to its default "", which is not the archiving database.
+        ''' </summary>
+        Private _built As Boolean
     End Class
 
     ''' <summary>

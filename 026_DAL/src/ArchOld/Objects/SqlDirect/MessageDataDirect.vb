@@ -416,7 +416,7 @@ Namespace ArchOld.Objects.SqlDirect
 			Get
 				Dim ok As String = GetPropertyValue(Nothing, Prop.Machine_IDString)
 				If ok = "" Then
-					ok = GetPropertyValue(Prop.Machine_ID, "Machine_IDString")
+					ok = GetPropertyValue(Nothing, Prop.Machine_ID)
 				End If
 				' When both lookups give Nothing the result is "0", so the CSV column is never
 				' empty for a missing value.

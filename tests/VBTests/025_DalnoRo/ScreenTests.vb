@@ -1,0 +1,68 @@
+Imports System.Windows.Forms
+Imports DAL.OBJ
+Imports NMApp
+Imports Xunit
+
+Namespace DalnoRoTests
+
+    ''' <summary>
+    ''' Front-office screens opened as the client opens them (NMClient.frmMain as the MDI host, or
+    ''' CalviLio's Screencontroller for the count tiles), over rows in the SQL Server stand-in.
+    ''' </summary>
+    <Collection("DAL database")>
+    Public Class ScreenTests
+        Private ReadOnly _db As DALTests.DalDbFixture
+
+        Public Sub New(db As DALTests.DalDbFixture)
+            _db = db
+            FrontOffice.Exec(_db.Port, "DELETE FROM ClientSettings")
+            FrontOffice.Exec(_db.Port, "INSERT INTO ClientSettings (RequiresLoginGeneral, LogOffPemissionLevel, RequireLogOffAuthorisation, RequiresLoginUserAddEdit, AutoClientScreen, AllowTransfers) VALUES (0, 70, 1, 0, 0, 1)")
+        End Sub
+
+        <Fact>
+        Public Sub CallBoard_ShowsTheOpenCallsAndTheRegistrationState()
+            Dim ne As New NotifyEvent With {.NotName = "Hopper " & Guid.NewGuid.ToString("N").Substring(0, 4), .AllowDelete = Users.UserDelete.Always}
+            Assert.True(NotifyEvent.DB.SaveObject(ne))
+            Dim pk = FrontOffice.Exec(_db.Port, "INSERT INTO CurrentMessages (NotifyEvent_ID, Time_Received, Machine_IDString, IsFinalised, TimeAcknowleged) VALUES (@p0, @p1, 'M7', 0, @p2)", CInt(ne.PrimaryKey), Now, New Date(1900, 1, 1))
+
+            Using main As New NMClient.frmMain()
+                DalnoRo.frmCurrentMessage.IShowFromMDI = main
+                main.Show()
+                Dim board = main.Openchild(Of DalnoRo.frmCurrentMessage)(Nothing, True)
+                Dim bs = FrontOffice.Field(Of BindingSource)(board, "CurrentMessageBindingSource")
+                Dim until = Now.AddSeconds(10)
+                While Now < until AndAlso Not bs.List.Cast(Of CurrentMessage).Any(Function(c) c.PrimaryKey = pk)
+                    FrontOffice.Pump(200)
+                End While
+                Assert.Contains(bs.List.Cast(Of CurrentMessage), Function(c) c.PrimaryKey = pk)
+                ' The licence state is shown, never hidden.
+                Dim reg = FrontOffice.Field(Of DevExpress.XtraBars.BarItem)(board, "barreg")
+                Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, reg.Visibility)
+                FrontOffice.ClickBar(board, "barexit")
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub PeopleCounts_AdjustCount_SavesTheZonesNewCount()
+            Dim z As New Zone With {.ZoneName = "Bar " & Guid.NewGuid.ToString("N").Substring(0, 4)}
+            Assert.True(Zone.DB.SaveObject(z))
+            Dim cmz = FrontOffice.Exec(_db.Port, "INSERT INTO CMeZones (Zone_ID, CurrentCount, MaxValue, MinValue, HighAlarm, HighHighAlarm, LowAlarm, DeadBand, AlarmState, AcknowledgedState) VALUES (@p0, 12, 500, 0, 400, 450, 0, 1, 0, 0)", CInt(z.PrimaryKey))
+            Dim view As New DalnoRo.frmCountmeClientView()
+            view.Show()
+            Try
+                FrontOffice.Pump(300)
+                FrontOffice.Answer(Sub() FrontOffice.ClickBar(view, "barReset"),
+                                   Sub(f)
+                                       Assert.IsType(Of DalnoRo.frmCountReset)(f)
+                                       Assert.Equal(12D, FrontOffice.Field(Of DevExpress.XtraEditors.SpinEdit)(f, "SpinEdit1").Value)
+                                       FrontOffice.Field(Of DevExpress.XtraEditors.SpinEdit)(f, "SpinEdit1").Value = 30
+                                       FrontOffice.ClickBar(f, "barReset")
+                                   End Sub)
+            Finally
+                view.Close()
+            End Try
+            Assert.Equal(30, CInt(FrontOffice.Rows(_db.Port, "SELECT CurrentCount FROM CMeZones WHERE CMeZone_ID = @p0", CInt(cmz)).Rows(0)(0)))
+        End Sub
+    End Class
+
+End Namespace
