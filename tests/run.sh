@@ -8,7 +8,7 @@ runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2
 passed=0; failed=0; log=$(mktemp)
 for dll in tests/*/bin/Debug/net48/*Tests.dll; do
   [ "$(basename "$dll" .dll)" = "$(basename "$(dirname "$(dirname "$(dirname "$(dirname "$dll")")")")")" ] || continue
-  xvfb-run -a mono "$runner" "$dll" -noshadow > "$log" 2>&1; cat "$log"
+  timeout 1800 xvfb-run -a mono "$runner" "$dll" -noshadow > "$log" 2>&1; cat "$log"
   line=$(grep -E "Total: [0-9]+" "$log" | tail -1)
   t=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); e=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
   f=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); s=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
@@ -17,7 +17,7 @@ for dll in tests/*/bin/Debug/net48/*Tests.dll; do
 done
 for proj in tests/*/*.csproj; do
   grep -q "<TargetFramework>net10.0</TargetFramework>" "$proj" || continue
-  dotnet test "$proj" --no-build -nologo > "$log" 2>&1; cat "$log"
+  timeout 1200 dotnet test "$proj" --no-build -nologo > "$log" 2>&1; cat "$log"
   p=$(grep -oE "Passed: +[0-9]+" "$log" | tail -1 | grep -oE "[0-9]+"); f=$(grep -oE "Failed: +[0-9]+" "$log" | tail -1 | grep -oE "[0-9]+")
   [ -n "$p$f" ] || f=1
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0}))

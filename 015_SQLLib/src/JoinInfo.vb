@@ -974,12 +974,12 @@ Public MustInherit Class SqlObject
                     If lstprop IsNot Nothing Then
                         For Each ci As ColInfo In localdict.Values
                             If ci.Includeinsave Then
-                                If lstprop.Contains(ci.pdw.PD.Name) Then lst.Add(ci)
+                                If lstprop.Contains(ci.pdw.ColName) Then lst.Add(ci)
                             End If
                         Next
                     ElseIf excludeprop <> "" Then
                         For Each ci As ColInfo In localdict.Values
-                            If ci.pdw.PD.Name.ToUpper <> excludeprop.ToUpper Then
+                            If ci.pdw.ColName.ToUpper <> excludeprop.ToUpper Then
                                 If ci.Includeinsave Then lst.Add(ci)
                             End If
                         Next
@@ -1219,7 +1219,7 @@ Public MustInherit Class SqlObject
             ''' <summary>
             ''' An object property maps to PDW.JC.SourceCol when PDW.JC is set, otherwise to the
             ''' referenced type's key name. PrimaryKey maps to this table's key name, and anything
-            ''' else to the property name.
+            ''' else to its XProp field's value.
             ''' </summary>
             Public Function GetRawColumName(ByVal pdw As PDWrap, ByVal parent As SqlObject) As String
                 Dim SourceColname As String = ""
@@ -1237,7 +1237,7 @@ Public MustInherit Class SqlObject
                 If pdw.PD.Name.ToUpper = "PrimaryKey".ToUpper Then
                     Return parent.PrimaryKeyName
                 Else
-                    Return pdw.PD.Name
+                    Return pdw.ColName
                 End If
             End Function
 

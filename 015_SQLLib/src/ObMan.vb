@@ -155,6 +155,10 @@ Public Class PDWrap
     Public PD As System.ComponentModel.PropertyDescriptor
     Public ptyp As Ptypes = Ptypes.plain
     Public JC As JoinColumn
+    ''' <summary>
+    ''' The XProp field's value: the column name, and the name callers pass for this property.
+    ''' </summary>
+    Public ColName As String
 
     Public ReadOnly Property PDName As String
         Get
@@ -205,7 +209,8 @@ Public Class PDWrap
     End Function
 End Class
 ''' <summary>
-''' Maps the fields of a nested type of stype to stype's properties of the same name.
+''' Maps the fields of a nested type of stype to stype's properties of the same name, keyed
+''' by each field's value.
 ''' </summary>
 Public Class TypewithMembers
     Friend Dict As New Dictionary(Of String, PDWrap)
@@ -219,6 +224,7 @@ Public Class TypewithMembers
         Dim tp As Type = If(ass Is Nothing, Nothing, ass.GetType(stype.FullName & "+" & membertypeName))
         If tp IsNot Nothing Then
             miarr = tp.GetMembers
+            If tp.GetConstructor(Type.EmptyTypes) IsNot Nothing Then xprop = Activator.CreateInstance(tp)
             ' With BuildProps False, Dict stays empty until BuildAllProps is called.
             If Not BuildProps Then Return
             BuildAllProps(stype)
@@ -237,10 +243,13 @@ Public Class TypewithMembers
         If miarr Is Nothing Then Return ""
         For Each mi As Reflection.MemberInfo In miarr
             If mi.MemberType = Reflection.MemberTypes.Field Then
-                If Not Dict.ContainsKey(mi.Name) Then
+                Dim fi As Reflection.FieldInfo = mi
+                Dim scol As String = If(fi.IsStatic OrElse xprop IsNot Nothing, TryCast(fi.GetValue(xprop), String), Nothing)
+                If String.IsNullOrEmpty(scol) Then scol = mi.Name
+                If Not Dict.ContainsKey(scol) Then
                     pd = props(mi.Name)
                     If pd IsNot Nothing Then
-                        pdw = New PDWrap(pd)
+                        pdw = New PDWrap(pd) With {.ColName = scol}
                     Else
                         If Buildstring Then
                             serr &= stype.Name & " property Not found " & mi.Name & vbCrLf
@@ -248,7 +257,7 @@ Public Class TypewithMembers
                             Throw New Exception(stype.Name & " property Not found " & mi.Name)
                         End If
                     End If
-                    Dict.Add(mi.Name, pdw)
+                    Dict.Add(scol, pdw)
                 End If
             End If
         Next
@@ -291,6 +300,7 @@ Public Class TypewithMembers
     End Function
 
     Private miarr() As System.Reflection.MemberInfo
+    Private xprop As Object
 End Class
 
 

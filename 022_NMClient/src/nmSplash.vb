@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The client's start: a small splash window shown while the main window is built
 ''' (AStartupFunc.Startup). It stays the application's main form, hidden, and frmMain closes it
-''' when it closes, which ends the program.
+''' when it closes, which ends the message loop.
 ''' </summary>
 Public Class nmSplash
     Inherits Form
@@ -9,6 +9,9 @@ Public Class nmSplash
     <System.STAThread()>
     Public Shared Sub Main()
         Application.Run(New nmSplash)
+        ' The screens' data getters run on their own threads: stop them, so the program ends.
+        NMApp.AppLogging.SafeShutdown.RunStep("nmSplash", "UserAvailableListGetter2", Sub() CalviLio.UserView.UserAvailableListGetter2.Inst.StopMe())
+        NMApp.AppLogging.SafeShutdown.RunStep("nmSplash", "CurrentMessageGetter3", Sub() NMLogic.Client.CurrentMessageGetter3.Inst.StopMe())
     End Sub
 
     Public Sub New()

@@ -219,7 +219,7 @@ Partial Class frmIPOutputEdit
         '
         'TimeOutMSTextEdit
         '
-        Me.TimeOutMSTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.NMConnectionBindingSource, "TimeOutMS", True))
+        Me.TimeOutMSTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.NMConnectionBindingSource, "TimeoutMS", True))
         Me.TimeOutMSTextEdit.Location = New System.Drawing.Point(97, 180)
         Me.TimeOutMSTextEdit.MenuManager = Me.BarManager1
         Me.TimeOutMSTextEdit.Name = "TimeOutMSTextEdit"

@@ -89,7 +89,7 @@ Public Class ucNMGMachines
                 Dim par As NotifyMachineGroup = getngParent()
                 ' Unless any machine may cancel, the group's NFCTagId must match one of its listed
                 ' machines. If none matches, the first row becomes the cancel location.
-                If par.CancelBy <> CancelBys.AnyMachine Then
+                If par.CancelBy <> CancelBys.All_In_Group Then
 
                     If Not ParentContains(par, ls) Then
                         If nm.MachineId <> -1L Then SetParentCancelID(ls.Item(0))

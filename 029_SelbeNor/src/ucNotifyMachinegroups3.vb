@@ -117,7 +117,7 @@ Public Class ucNotifyMachinegroups3
 
                 c = New CMCancel
                 obj.CMCancel_Parent = c
-                c.CancelType = CMCancel.CancelTypes.Group
+                c.CancelType = CMCancel.CancelTypes.MachineGroup
                 c.CloseCallType = NMApp.Machines.CloseCallTypes.DoInputStop3
 
             End If

@@ -79,6 +79,23 @@ Public Class MessageData
         Venue
         Machine_ID
         Sequence
+        ' Names the report controls (008 GroupingControl, DateControl) use.
+        weekdays = DayofWeek
+        hours24 = HourofDay
+        month = Monthly
+        none
+        callingcardno
+        areacode
+        callingareaname
+        calloption
+        pricegroup
+        description
+        time
+        MinuteGrouping
+        HalfHourGrouping
+        HourGrouping
+        SixHourGrouping
+        NoonGrouping
     End Enum
 #End Region
 

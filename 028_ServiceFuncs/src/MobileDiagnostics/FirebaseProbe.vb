@@ -24,6 +24,13 @@ Namespace MobileDiagnostics
         Private _clientEmail As String = ""
         Private _privateKeyPem As String = ""
         Private _accessToken As String = ""
+        ''' <summary>
+        ''' Where the credentials point the sign-in (the service-account file's token_uri, Google's
+        ''' own by default); a token_uri on another host is a stand-in that also answers the FCM
+        ''' calls (stubs/FcmServer).
+        ''' </summary>
+        Private _tokenUri As String = TokenEndpoint
+        Private _fcmBase As String = "https://fcm.googleapis.com/"
         Private _credentialPath As String = ""
 
         Public ReadOnly Property ProjectId As String
@@ -70,6 +77,11 @@ Namespace MobileDiagnostics
                 _projectId = ValueOf(cred, "project_id")
                 _clientEmail = ValueOf(cred, "client_email")
                 _privateKeyPem = ValueOf(cred, "private_key")
+                If ValueOf(cred, "token_uri") <> "" Then
+                    _tokenUri = ValueOf(cred, "token_uri")
+                    Dim u As New Uri(_tokenUri)
+                    If u.Host <> New Uri(TokenEndpoint).Host Then _fcmBase = u.GetLeftPart(UriPartial.Authority) & "/"
+                End If
                 _credentialPath = path
 
                 If _projectId = "" OrElse _clientEmail = "" OrElse _privateKeyPem = "" Then
@@ -144,7 +156,7 @@ Namespace MobileDiagnostics
                     })
                     ' Blocks on the async call. Failures surface as an AggregateException, which
                     ' InnerMost unwraps for the message.
-                    Dim response = http.PostAsync(TokenEndpoint, form).Result
+                    Dim response = http.PostAsync(_tokenUri, form).Result
                     Dim body = response.Content.ReadAsStringAsync().Result
 
                     If Not response.IsSuccessStatusCode Then
@@ -183,7 +195,8 @@ Namespace MobileDiagnostics
         Private Shared Function SignRs256(ByVal data As Byte(), ByVal key As RSAParameters) As Byte()
             ' ImportParameters needs D as long as Modulus and the CRT values at half that length,
             ' which is why ParsePkcs1 pads every component.
-            Using rsa As RSA = New RSACng()
+            ' RSA.Create gives the platform's RSA (RSACng is not implemented under Mono).
+            Using rsa As RSA = RSA.Create()
                 rsa.ImportParameters(key)
                 Return rsa.SignData(data, HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1)
             End Using
@@ -358,7 +371,7 @@ Namespace MobileDiagnostics
             Dim body = "{""validate_only"":true,""message"":{""token"":""" & JsonEscape(deviceToken) & """," &
                 """data"":{""probe"":""selbenor-diagnostics""}}}"
 
-            Dim url = "https://fcm.googleapis.com/v1/projects/" & _projectId & "/messages:send"
+            Dim url = _fcmBase & "v1/projects/" & _projectId & "/messages:send"
 
             Try
                 Using http = NewClient(timeoutSeconds:=20)

@@ -27,7 +27,10 @@ Public Class CountMeNotificationTests
         Using frm As New frmCountMeEventEdit(Nothing)
             frm.Show()
             Dim cme = CType(CType(Member(frm, "CMENotificationBindingSource"), BindingSource).DataSource, CMENotification)
-            cme.NotName = name
+            ' Typing the name; leaving the box writes it to the record (and closing the form writes it again).
+            Dim nameEdit = CType(Member(frm, "NotNameTextEdit"), DevExpress.XtraEditors.TextEdit)
+            nameEdit.EditValue = name
+            nameEdit.DataBindings("EditValue").WriteValue()
             cme.NotifyGroup_Parent = ng
             cme.EscalationGroup_Parent = eg
             ' Each token goes in at the caret, which stays at the start of the box.

@@ -61,6 +61,7 @@ Namespace NMClientTests
             DalnoRoTests.FrontOffice.Pump(200)
             Assert.True(main.IsDisposed)
             Assert.True(splash.IsDisposed)
+            DalnoRoTests.FrontOffice.StopDataGetters()
         End Sub
 
         <Fact>

@@ -74,6 +74,30 @@ Namespace DalnoRoTests
             Assert.Equal(CInt(LoginStatus.Log_Out_After_Call), CInt(Status(after)("LoginStatus")))
         End Sub
 
+        <Fact>
+        Public Sub SendMessage_ToTheChosenAttendant_QueuesACustomMessage()
+            Dim u = LoggedIn()
+            Dim ua = UserAvailable.DB.GetUAFromNM(u)
+            Dim chooser As Form = Nothing
+            FrontOffice.Answer(Sub()
+                                   Using f As New DalnoRo.frmChooseUserSend(ua)
+                                       f.ShowDialog()
+                                   End Using
+                               End Sub,
+                               Sub(f)
+                                   chooser = f
+                                   FrontOffice.Field(Of Control)(f, "MemoEdit1").Text = "Table 4 please"
+                                   FrontOffice.ClickBar(f, "barAction")
+                               End Sub,
+                               Sub(msg)
+                                   msg.DialogResult = DialogResult.OK
+                                   chooser.BeginInvoke(Sub() FrontOffice.ClickBar(chooser, "barexit"))
+                               End Sub)
+            Dim r = FrontOffice.Rows(_db.Port, "SELECT * FROM CustomMessages WHERE NMUser_ID = @p0", CInt(u.PrimaryKey))
+            Assert.Equal(1, r.Rows.Count)
+            Assert.Equal("Table 4 please", r.Rows(0)("MessageInfo"))
+        End Sub
+
         Private Function NewBreak() As Break
             Dim b As New Break With {.BreakName = "Tea " & Guid.NewGuid.ToString("N").Substring(0, 4), .BreakTimeSeconds = 600}
             Assert.True(Break.DB.SaveObject(b))
@@ -109,6 +133,15 @@ Namespace DalnoRoTests
             Assert.Equal(CInt(BreakStatus.ShouldNotBeOnBreak), CInt(Status(u)("BreakStatus")))
         End Sub
 
+        <Fact>
+        Public Sub CancelBreak_AttendantOnBreak_AsksTheServiceToEndIt()
+            Dim u = LoggedIn()
+            Dim b = NewBreak()
+            FrontOffice.Exec(_db.Port, "UPDATE UserAvailUpdates SET Break_ID = @p0, BreakStatus = @p1 WHERE NMUser_ID = @p2", CInt(b.PrimaryKey), CInt(BreakStatus.Break_Start_Acknowledged), CInt(u.PrimaryKey))
+            u.UserAvailUpdate_Child = UserAvailUpdate.DB.GetUAUandBreakFrom(u)
+            FrontOffice.Answer(Sub() Run("CancelBreak", u))
+            Assert.Equal(CInt(BreakStatus.Break_Cancel_Pending), CInt(Status(u)("BreakStatus")))
+        End Sub
     End Class
 
 End Namespace

@@ -193,6 +193,45 @@ Namespace DalnoRoTests
             Assert.Equal(0, Removals(waits).Rows.Count)
             Assert.Equal(1, Removals(goes).Rows.Count)
         End Sub
+        <Fact>
+        Public Sub CancelPoint_UserOrSupervisor_EitherMayCloseButNotAnother()
+            Dim dispatched = FrontOffice.NewUser(AccessLevels.Standard_Read_Only)
+            Dim other = FrontOffice.NewUser(AccessLevels.Standard_Read_Only)
+            Dim supervisor = FrontOffice.NewUser(AccessLevels.Supervisor)
+            For Each closer In {dispatched, supervisor}
+                Dim cm = NewCall()
+                WithCancelPoint(cm, CloseCallTypes.Cancel_WithCurrentUserID_OR_AccessLevel)
+                cm.UserAvailable_Parent = New UserAvailable With {.NMUser_Parent = dispatched}
+                Dim refused As String = Nothing
+                FrontOffice.Answer(Sub() CancelCall(cm),
+                                   Sub(f)
+                                       FrontOffice.Login(f, other)
+                                       refused = ErrorText(f)
+                                       FrontOffice.Login(f, closer)
+                                   End Sub)
+                Assert.Equal("Insufficient access rights or wrong user", refused)
+                Assert.Equal(CInt(closer.PrimaryKey), CInt(Removals(cm).Rows(0)("CancellingUser_ID")))
+            Next
+        End Sub
+
+        <Fact>
+        Public Sub Dispatch_ConfirmedCall_QueuesADispatchForTheService()
+            Dim cm = NewCall(acknowledged:=False)
+            cm.Machine_IDString = "M9"
+            Dim board As New DalnoRo.frmCurrentMessage()
+            Try
+                Dim handler = FrontOffice.Field(Of Object)(board, "_PopUpMenuHandler")
+                Dim seen = FrontOffice.Answer(Sub() handler.GetType().GetMethod("TransferDispatchCall", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(handler, {cm, Messaging.CurrentMessageUpdateType.Dispatch}),
+                                              Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+                Assert.IsType(Of DalnoRo.frmOKCancel)(seen.Single())
+            Finally
+                board.Dispose()
+            End Try
+            Dim r = FrontOffice.Rows(_db.Port, "SELECT * FROM CurMessageUpdates WHERE CurrentMessage_ID = @p0", cm.PrimaryKey)
+            Assert.Equal(1, r.Rows.Count)
+            Assert.Equal(CInt(Messaging.CurrentMessageUpdateType.Dispatch), CInt(r.Rows(0)("CMUpdateType")))
+            Assert.Equal("M9", r.Rows(0)("Machine_IDString"))
+        End Sub
     End Class
 
 End Namespace

@@ -72,11 +72,23 @@ Namespace DalnoRoTests
             End While
         End Sub
 
+        Private _catching As Boolean
+        ''' <summary>
+        ''' An error in a screen's event handler is written to the test output instead of Mono's
+        ''' error dialog, which no test answers; the test's assertions still see its effect.
+        ''' </summary>
+        Sub CatchUiErrors()
+            If _catching Then Return
+            _catching = True
+            AddHandler Application.ThreadException, Sub(s, e) Console.Error.WriteLine("UI error: " & e.Exception.ToString())
+        End Sub
+
         ''' <summary>
         ''' Runs run, answering each new dialog it opens with the next of answers, in turn; a dialog
         ''' beyond them is closed. Returns the dialogs seen, in order.
         ''' </summary>
         Function Answer(run As Action, ParamArray answers As Action(Of Form)()) As List(Of Form)
+            CatchUiErrors()
             Dim before = Application.OpenForms.Cast(Of Form).ToList()
             Dim seen As New List(Of Form)
             Dim tm As New Timer With {.Interval = 100}
@@ -97,9 +109,20 @@ Namespace DalnoRoTests
             Finally
                 tm.Stop()
                 tm.Dispose()
+                ' Dialogs are left to the caller undisposed; disposed here, not by Mono's finalizer
+                ' thread, which fails on WinForms controls.
+                For Each f In seen
+                    If Not f.IsDisposed Then f.Dispose()
+                Next
             End Try
             Return seen
         End Function
+
+        ''' <summary>Stops the data getters the call board and user views start, as the programs do on leaving.</summary>
+        Sub StopDataGetters()
+            CalviLio.UserView.UserAvailableListGetter2.Inst.StopMe()
+            NMLogic.Client.CurrentMessageGetter3.Inst.StopMe()
+        End Sub
 
         ''' <summary>Types a user name and password into a login dialog and presses OK.</summary>
         Sub Login(f As Form, u As NMUser, Optional pw As String = "pw1")

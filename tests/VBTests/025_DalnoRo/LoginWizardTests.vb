@@ -49,6 +49,7 @@ Namespace DalnoRoTests
                 FrontOffice.ClickBar(wiz, "BarSave")
                 Assert.True(wiz.IsDisposed OrElse Not wiz.Visible)
             End Using
+            FrontOffice.StopDataGetters()
 
             Dim r = FrontOffice.Rows(_db.Port, "SELECT * FROM UserAvailUpdates WHERE NMUser_ID = @p0", CInt(u.PrimaryKey)).Rows(0)
             Assert.Equal(CInt(LoginStatus.Login_Pending), CInt(r("LoginStatus")))

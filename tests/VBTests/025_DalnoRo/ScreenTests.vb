@@ -40,6 +40,7 @@ Namespace DalnoRoTests
                 Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, reg.Visibility)
                 FrontOffice.ClickBar(board, "barexit")
             End Using
+            FrontOffice.StopDataGetters()
         End Sub
 
         <Fact>
@@ -62,6 +63,45 @@ Namespace DalnoRoTests
                 view.Close()
             End Try
             Assert.Equal(30, CInt(FrontOffice.Rows(_db.Port, "SELECT CurrentCount FROM CMeZones WHERE CMeZone_ID = @p0", CInt(cmz)).Rows(0)(0)))
+        End Sub
+        <Fact>
+        Public Sub MembersAtMachines_ShowsTheMembersCardedIn()
+            Dim member = "Member " & Guid.NewGuid.ToString("N").Substring(0, 6)
+            FrontOffice.Exec(_db.Port, "INSERT INTO CardMovements (CardInTime, MemberId, MemberName, MachineId_In, MovementStatus) VALUES (@p0, '77', @p1, 'M3', @p2)", Now, member, CInt(NMApp.Misc.CardInOutStatus.okIN))
+            FrontOffice.Exec(_db.Port, "INSERT INTO CardMovements (CardInTime, CardOutTime, MemberId, MemberName, MachineId_In, MovementStatus) VALUES (@p0, @p0, '78', 'Gone', 'M4', @p1)", Now, CInt(NMApp.Misc.CardInOutStatus.okIN) + 1)
+            Using main As New NMClient.frmMain()
+                main.Show()
+                Dim f = main.Openchild(Of DalnoRo.frmMembersAtMachines)(Nothing, False)
+                Dim rows = FrontOffice.Field(Of BindingSource)(f, "CardMovementBindingSource").List.Cast(Of CardMovementDirect).ToList()
+                Assert.Contains(rows, Function(r) r.MemberName = member)
+                Assert.DoesNotContain(rows, Function(r) r.MemberName = "Gone")
+            End Using
+        End Sub
+        <Fact>
+        Public Sub SensorView_FromTheClientRibbon_ShowsTheCategorysGauges()
+            Dim cat = "Fridges " & Guid.NewGuid.ToString("N").Substring(0, 4)
+            Dim sc = FrontOffice.Exec(_db.Port, "INSERT INTO SensorCategorys (CategoryName, ReAlarmOnAckMinutes) VALUES (@p0, 5)", cat)
+            Dim con = FrontOffice.Exec(_db.Port, "INSERT INTO NMConnections (DeviceName, IPAddress, Target) VALUES ('Sensor base', '127.0.0.1', 0)")
+            Dim unit = FrontOffice.Exec(_db.Port, "INSERT INTO SensorBaseUnits (UnitIdentifier, UnitName, NMConnection_ID) VALUES ('B1', 'Base 1', @p0)", CInt(con))
+            For Each n In {"Fridge 1", "Fridge 2"}
+                FrontOffice.Exec(_db.Port, "INSERT INTO AnaSensors (SensorName, SensorCategory_ID, SensorBaseUnit_ID, LowAlarm, HighAlarm, CurrentLevel, MaxValue, MinValue, SensorState, AlarmState, AcknowledgedState, BatteryAckState, ErrorShort) VALUES (@p0, @p1, @p2, 1, 8, 4, 20, 0, 0, 0, 0, 0, 0)", n, CInt(sc), CInt(unit))
+            Next
+            Using main As New NMClient.frmMain()
+                main.Show()
+                Dim before = Application.OpenForms.Cast(Of Form).ToList()
+                ' The ribbon's sensor buttons carry the categories; press the one of this category.
+                Dim button = {"barViewSensor1", "barViewSensor2", "BarViewSensors3", "barViewSensors4", "barViewSensors5", "barViewSensors6"}.
+                    Select(Function(n) FrontOffice.Field(Of DevExpress.XtraBars.BarItem)(main, n)).
+                    First(Function(b) TypeOf b.Tag Is SensorCategory AndAlso CType(b.Tag, SensorCategory).PrimaryKey = sc)
+                button.PerformClick()
+                Dim view = Application.OpenForms.OfType(Of DalnoRo.frmSensorView).Single(Function(f) Not before.Contains(f))
+                Try
+                    Assert.Equal(cat, view.Text)
+                    Assert.Equal(2, FrontOffice.Field(Of IDictionary)(view, "dictsc").Count)
+                Finally
+                    view.Close()
+                End Try
+            End Using
         End Sub
     End Class
 

@@ -65,7 +65,8 @@ Namespace DALTests
                 For Each sv As SQLLib.Serv.ServiceBase In {DAL.OBJ.Venue.DB, DAL.OBJ.Zone.DB, DAL.OBJ.NMUser.DB, DAL.OBJ.NotifyEvent.DB,
                                                           DAL.OBJ.NMConnection.DB, DAL.OBJ.ServiceDevice.DB, DAL.OBJ.CurrentMessage.DB,
                                                           DAL.OBJ.UserAvailUpdate.DB, DAL.OBJ.ReportInfoUser.DB, DAL.OBJ.MessageData.DB,
-                                                          DAL.OBJ.CustomColName.DB, DAL.OBJ.CustomMapping.DB, DAL.OBJ.MobileAppMessage.DB}
+                                                          DAL.OBJ.CustomColName.DB, DAL.OBJ.CustomMapping.DB, DAL.OBJ.MobileAppMessage.DB,
+                                                          DAL.OBJ.CMRemove.DB, DAL.OBJ.MemberDefinition.DB}
                     sv.RefreshConnectionSettings()
                 Next
             Catch

@@ -170,6 +170,19 @@ Namespace DALTests
             Assert.Null(CurrentMessage.DB.GetOneByPk(cm.PrimaryKey))
         End Sub
 
+        <Fact>
+        Public Sub CMRemove_CancelSourceKeptUnderItsSourceColumn()
+            Dim r = Saved(CMRemove.DB, New CMRemove With {.CancelSource = NMApp.Misc.CancelSources.User, .CancellingUser_ID = 12, .Definition = "Served"})
+            Dim back = CMRemove.DB.GetOneByPk(r.PrimaryKey)
+            Assert.Equal(NMApp.Misc.CancelSources.User, back.CancelSource)
+            Assert.Equal(12, back.CancellingUser_ID)
+            Assert.Equal("Served", back.Definition)
+
+            back.CancelSource = NMApp.Misc.CancelSources.Mobileapp
+            CMRemove.DB.SaveObjectOneProperty(back, CMRemove.Prop.CancelSource)
+            Assert.Equal(NMApp.Misc.CancelSources.Mobileapp, CMRemove.DB.GetOneByPk(r.PrimaryKey).CancelSource)
+        End Sub
+
     End Class
 
 End Namespace

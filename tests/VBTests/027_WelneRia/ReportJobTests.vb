@@ -24,14 +24,28 @@ Namespace WelneRiaTests
             Exec("INSERT INTO EmailSettings (SMTPServer, SMTPUserName, Password, SMPTPort, SmptType, AddressFrom, SettingType) VALUES ('127.0.0.1', '', '', @p0, 1, 'venue@example.com', 1)", _peer.Port)
         End Sub
 
+        ''' <summary>
+        ''' The table and key of each row the test inserted, deleted again after it: the report
+        ''' service reads every stored schedule, so no test may leave one for another.
+        ''' </summary>
+        Private ReadOnly _saved As New List(Of KeyValuePair(Of String, Long))
+
+        Private Function Connect() As SqlConnection
+            Dim cn As New SqlConnection("Data Source=127.0.0.1," & _db.Port & ";Initial Catalog=SelbeNor;User ID=sa;Password=sa")
+            cn.Open()
+            Return cn
+        End Function
+
         Private Function Exec(sql As String, ParamArray values As Object()) As Long
-            Using cn As New SqlConnection("Data Source=127.0.0.1," & _db.Port & ";Initial Catalog=SelbeNor;User ID=sa;Password=sa"), cmd As New SqlCommand(sql & "; SELECT SCOPE_IDENTITY();", cn)
-                cn.Open()
+            Using cn = Connect(), cmd As New SqlCommand(sql & "; SELECT SCOPE_IDENTITY();", cn)
                 For i = 0 To values.Length - 1
                     cmd.Parameters.AddWithValue("@p" & i, values(i))
                 Next
                 Dim o = cmd.ExecuteScalar()
-                Return If(o Is Nothing OrElse o Is DBNull.Value, 0, Convert.ToInt64(o))
+                Dim id = If(o Is Nothing OrElse o Is DBNull.Value, 0, Convert.ToInt64(o))
+                Dim m = Text.RegularExpressions.Regex.Match(sql, "^INSERT INTO (\w+)")
+                If m.Success Then _saved.Add(New KeyValuePair(Of String, Long)(m.Groups(1).Value, id))
+                Return id
             End Using
         End Function
 
@@ -358,6 +372,14 @@ Namespace WelneRiaTests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             _peer.Dispose()
+            ' Each table's key is its first column.
+            For i = _saved.Count - 1 To 0 Step -1
+                Dim key As String
+                Using cn = Connect(), cmd As New SqlCommand("SELECT TOP 0 * FROM " & _saved(i).Key, cn), r = cmd.ExecuteReader()
+                    key = r.GetName(0)
+                End Using
+                Exec("DELETE FROM " & _saved(i).Key & " WHERE " & key & " = @p0", _saved(i).Value)
+            Next
         End Sub
     End Class
 

@@ -434,6 +434,43 @@ Namespace ServiceFuncsTests
         End Sub
 
         <Fact>
+        Public Sub MobileDeviceReaperClearsOnlyTheTokenFcmCallsUnregistered()
+            Using fcm As New FcmServer.FcmPeer
+                Dim live = "live-" & New String("a"c, 30), dead = "dead-" & New String("b"c, 30)
+                fcm.LiveTokens.Add(live)
+                Dim dLive As New ServiceDevice With {.DeviceName = "phone live", .DeviceType = DeviceTypes.Mobile, .AppDeviceToken = live}
+                Dim dDead As New ServiceDevice With {.DeviceName = "phone dead", .DeviceType = DeviceTypes.Mobile, .AppDeviceToken = dead, .AppUserId = "u9"}
+                ServiceDevice.DB.SaveObject(dLive)
+                ServiceDevice.DB.SaveObject(dDead)
+                ' The site's service-account file, its token_uri pointing at the stand-in.
+                Dim gen = Process.Start(New ProcessStartInfo("openssl", "genpkey -algorithm RSA -pkeyopt rsa_keygen_bits:2048") With {
+                    .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                gen.StandardError.ReadToEndAsync()
+                Dim pem = gen.StandardOutput.ReadToEnd()
+                gen.WaitForExit()
+                Dim cred As New Newtonsoft.Json.Linq.JObject From {{"project_id", "selbenor-test"}, {"client_email", "svc@selbenor-test.example"},
+                    {"private_key", pem}, {"token_uri", fcm.TokenUri}}
+                ' The reaper reads it from the install folder, "C:\..." relative to the working folder under MONO_IOMAP=all.
+                Dim oldDir = Environment.CurrentDirectory
+                Dim work = Path.Combine(Path.GetTempPath(), "reaper_" & Guid.NewGuid.ToString("N"))
+                Directory.CreateDirectory(Path.Combine(work, "C:/Program Files (x86)/SelbeNor/SelbeNor App/API"))
+                File.WriteAllText(Path.Combine(work, "C:/Program Files (x86)/SelbeNor/SelbeNor App/API/firebase-service-account-file.json"), cred.ToString())
+                Environment.CurrentDirectory = work
+                Try
+                    Assert.True(New ServiceFuncs.MobileDiagnostics.MobileDeviceReaper(NMApp.Debugging.MessageServiceDebugger.This).SweepOnce() >= 1)
+                Finally
+                    Environment.CurrentDirectory = oldDir
+                    Directory.Delete(work, True)
+                End Try
+                Assert.Contains(dead, fcm.Checked)
+                Assert.Equal(live, ServiceDevice.DB.GetOneByPk(dLive.PrimaryKey).AppDeviceToken)
+                Dim back = ServiceDevice.DB.GetOneByPk(dDead.PrimaryKey)
+                Assert.Equal("", back.AppDeviceToken)
+                Assert.Equal("", back.AppUserId)
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub MobileDiagListenerStoresAHandsetLogInTodaysFile()
             Dim dir = Path.Combine(Path.GetTempPath(), "mdiag_" & Guid.NewGuid.ToString("N"))
             Dim oldLogPath = Registry.Inst.LogFilePath

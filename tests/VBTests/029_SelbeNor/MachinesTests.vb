@@ -1,31 +1,22 @@
-Imports System.Windows.Forms
 Imports DAL.OBJ
 Imports Xunit
 
 Namespace SelbeNorTests
 
-    ''' <summary>
-    ''' Set Up > Location "Machines": the screen lists the machines (of zones in venues) and saves an
-    ''' edited row.
-    ''' </summary>
+    ''' <summary>Set Up > Location "Machines": lists the machines of zones in venues and saves an edited cell.</summary>
     <Collection("DAL database")>
     Public Class MachinesTests
+        Inherits ScreenTestBase
 
         <Fact>
         Public Sub Machines_ListsTheTableAndSavesAnEditedRow()
-            Screens.LogIn()
-            Dim z = TestData.NewZone()
-            Dim m As New NMMachine With {.MachineName = "M" & TestData.Tag, .Zone_Parent = z}
-            Assert.True(NMMachine.DB.SaveObject(m))
-            Using f = Screens.Open(Of SelbeNor.frmMachines)()
-                Dim lst = CType(f.BS.DataSource, IList).Cast(Of NMMachine).ToList
-                Dim row = lst.FindIndex(Function(x) CLng(x.PrimaryKey) = CLng(m.PrimaryKey))
-                f.GV.FocusedRowHandle = f.GV.GetRowHandle(row)
-                f.GV.SetRowCellValue(f.GV.FocusedRowHandle, f.GV.Columns("MachineIdentifier"), "EGM-7")
-                Application.DoEvents()
-                Assert.Equal("EGM-7", NMMachine.DB.GetOneByPk(m.PrimaryKey).MachineIdentifier)
-            End Using
-            NMMachine.DB.Delete(m)
+            Dim m = Saved(NMMachine.DB, New NMMachine With {.MachineName = "M" & SiteData.Tag, .Zone_Parent = SiteData.NewZone()})
+            Dim f = Open(Of SelbeNor.frmMachines)()
+            Dim lst = Rows(Of NMMachine)(f, "MachineBindingSource")
+            f.GV.FocusedRowHandle = f.GV.GetRowHandle(lst.FindIndex(Function(x) CInt(x.PrimaryKey) = CInt(m.PrimaryKey)))
+            f.GV.SetRowCellValue(f.GV.FocusedRowHandle, f.GV.Columns("MachineIdentifier"), "EGM-7")
+            Pump()
+            Assert.Equal("EGM-7", NMMachine.DB.GetOneByPk(m.PrimaryKey).MachineIdentifier)
         End Sub
 
     End Class

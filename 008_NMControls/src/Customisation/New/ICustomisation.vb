@@ -24,7 +24,7 @@ Public Interface IClientForm
     ReadOnly Property CMGrid() As GridControl 
     ReadOnly Property gvcurrentMessage() As GridView
     ReadOnly Property userview1() As UserAvailableView
-    ReadOnly Property _chd() As GridColumnHeaderDrawer
+    ReadOnly Property _chd() As AldaZa.GridColumnHeaderDrawer
     ReadOnly Property form As Form
     ReadOnly Property spl As Splitter
     ReadOnly Property rc As RibbonControl

@@ -1,0 +1,52 @@
+Imports DAL.OBJ
+Imports Xunit
+
+Namespace SelbeNorTests
+
+    ''' <summary>
+    ''' The back office's settings screens: what is edited on screen is saved where the programs read it.
+    ''' </summary>
+    <Collection("DAL database")>
+    Public Class SettingsScreenTests
+        Inherits ScreenTestBase
+
+        <Fact>
+        Public Sub EmailSettings_SaveStoresTheSmtpSettingsAndClosesWithOK()
+            Dim f = Open(Of SelbeNor.frmEmailSettings)()
+            Dim es = Rows(Of EmailSetting)(f, "EmailSettingBindingSource").Single()
+            es.SMTPServer = "127.0.0.1"
+            es.SMPTPort = 2525
+            es.AddressFrom = "office@venue.example"
+            Click(f, "barSave")
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Dim back As EmailSetting = If(EmailSetting.DB.GetEmailReportsettings(), EmailSetting.DB.GetOne())
+            Assert.Equal("127.0.0.1", back.SMTPServer)
+            Assert.Equal(2525, back.SMPTPort)
+            Assert.Equal("office@venue.example", back.AddressFrom)
+        End Sub
+
+        <Fact>
+        Public Sub ArchiveSettings_SaveWritesTheArchivingRegistryValues()
+            Dim f = Open(Of SelbeNor.frmArchiveSettings)()
+            Dim a = Rows(Of NMApp.Registry.Archiving)(f, "Registry_ArchivingBindingSource").Single()
+            a.ArchivePeriodMonths = 14
+            Click(f, "barSave")
+            Dim back As New NMApp.Registry.Archiving
+            back.ReadAll()
+            Assert.Equal(14, back.ArchivePeriodMonths)
+            Assert.True(f.IsDisposed OrElse Not f.Visible)
+        End Sub
+
+        <Fact>
+        Public Sub ClientSettings_SaveStoresTheSingleSettingRow()
+            Dim f = Open(Of SelbeNor.frmClientSettings)()
+            Dim cs = Rows(Of ClientSetting)(f, "ClientSettingBindingSource").Single()
+            cs.RequireLogOffAuthorisation = Not cs.RequireLogOffAuthorisation
+            Dim want = cs.RequireLogOffAuthorisation
+            Click(f, "barEdit")
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal(want, ClientSetting.DB.GetSetting().RequireLogOffAuthorisation)
+        End Sub
+    End Class
+
+End Namespace
