@@ -1,10 +1,17 @@
 Imports DORMERIX.Classes.SQLClassSave
 Imports SQLLib.Serv
+''' <summary>
+''' Serializable for the saved lists (NMLogic's Serialiser): the query node and TAG, which holds
+''' screen objects such as tree nodes, are left out.
+''' </summary>
+<Serializable()>
 Public MustInherit Class SqlObject
     Inherits DORMERIX.Objects.ValidityObject
     Implements GPI.IPK
     Implements SQLLib.Common.IDbCloneable
+    <NonSerialized>
     Private _Jinfo As JoinInfo
+    <NonSerialized>
     Public TAG As Object
 
     Public MustOverride ReadOnly Property GetTableName As String

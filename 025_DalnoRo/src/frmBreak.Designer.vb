@@ -23,6 +23,7 @@ Partial Class frmBreak
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim Break_ParentLabel As System.Windows.Forms.Label
+        Me.components = New System.ComponentModel.Container()
         Me.BreakBindingSource = New System.Windows.Forms.BindingSource()
         Me.UserAvailUpdateBindingSource = New System.Windows.Forms.BindingSource()
         Me.Break_ParentLookUpEdit = New DevExpress.XtraEditors.LookUpEdit()
@@ -34,7 +35,7 @@ Partial Class frmBreak
         Me.RibbonPage1 = New DevExpress.XtraBars.Ribbon.RibbonPage()
         Me.RibbonPageGroup1 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
         Me.lbAvailStatus = New System.Windows.Forms.Label()
-        Me.Timer1 = New System.Windows.Forms.Timer()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Break_ParentLabel = New System.Windows.Forms.Label()
         CType(Me.BreakBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.UserAvailUpdateBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -573,9 +573,10 @@ Partial Public Class ServiceBase
 										Crt = True
 										bMobileAppDeviceMatch = True
 									End If
-									' A credit cancel also requires the call's machine to belong
-									' to the group; otherwise the tag match is discarded.
-									If Crt = True AndAlso ClsCancel.CancelType = DAL.OBJ.CMCancel.CancelTypes.CreditCancel Then
+									' A credit cancel, or a rule locked to its own machines, also requires
+									' the call's machine to belong to the group; otherwise the tag match
+									' is discarded.
+									If Crt = True AndAlso (ClsCancel.CancelType = DAL.OBJ.CMCancel.CancelTypes.CreditCancel OrElse ClsCancel.CancelType = DAL.OBJ.CMCancel.CancelTypes.ScanMatchesFromMachine) Then
 										If NmGLogic.ContainsMachine(cm) = False Then
 											Crt = False
 											bMobileAppDeviceMatch = False

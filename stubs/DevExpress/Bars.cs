@@ -48,6 +48,7 @@ namespace DevExpress.XtraBars
         internal RibbonItemInfoStub(BarItemLink link) { Item = link; }
         public BarItemLink Item { get; }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public Rectangle GlyphBounds { get; set; }
     }
     public delegate void BarItemCustomDrawEventHandler(object sender, BarItemCustomDrawEventArgs e);
 

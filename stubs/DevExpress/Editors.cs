@@ -125,6 +125,7 @@ namespace DevExpress.XtraEditors
             {
                 if (ListHelper.SameValue(editValue, value) && (editValue == null) == (value == null)) return;
                 if (syncing) { editValue = value; return; }
+                if (Properties.IsLoading) { editValue = value; SyncToInner(); return; }
                 var args = new ChangingEventArgs(editValue, value);
                 OnEditValueChanging(args);
                 if (args.Cancel) { SyncToInner(); return; }

@@ -285,8 +285,11 @@ namespace DevExpress.XtraEditors.Repository
         protected void Changed() { if (updating == 0) PropertiesChanged?.Invoke(this, EventArgs.Empty); }
         public void BeginUpdate() => updating++;
         public void EndUpdate() { if (updating > 0) updating--; Changed(); }
-        public void BeginInit() => BeginUpdate();
-        public void EndInit() => EndUpdate();
+        int loading;
+        public void BeginInit() { loading++; BeginUpdate(); }
+        public void EndInit() { if (loading > 0) loading--; EndUpdate(); }
+        /// <summary>True between BeginInit and EndInit (a form's InitializeComponent): values set then raise no change events.</summary>
+        public bool IsLoading => loading > 0;
 
         public BaseEdit OwnerEdit { get; internal set; }
         public virtual string EditorTypeName => GetType().Name.StartsWith("RepositoryItem") ? GetType().Name.Substring(14) : GetType().Name;

@@ -96,6 +96,18 @@ Public Class MessageData
         HourGrouping
         SixHourGrouping
         NoonGrouping
+        ' Names the call report screen (029 frmCallReportsclb) offers for the Escalation Summary.
+        Undefined
+        Hours
+        Days
+        Weeks
+        Fortnights
+        Months
+        StartofHour
+        StartOfDay
+        StartofWeek
+        StartOfFortnight
+        StartOfMonth
     End Enum
 #End Region
 

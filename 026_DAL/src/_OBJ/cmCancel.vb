@@ -193,7 +193,7 @@ Public Class CMCancel
             Case CancelTypes.All_Machines
                 Dim pks As List(Of Integer) = CSV.Converter.Getlist(NotifyEventPKs)
                 If pks.Contains(cm.NotifyEventPK) Then Return True
-            Case CancelTypes.MachineGroup
+            Case CancelTypes.MachineGroup, CancelTypes.ScanMatchesFromMachine
                 If cm.RemoveByType = CurrentMessage.RemoveByTypes.NotifyMachineGroup Then
                     If cm.NotifyMachineGroup_Parent IsNot Nothing Then
                         If NotifyMachineGroupPK = cm.NotifyMachineGroupPK Then Return True
@@ -229,7 +229,7 @@ Public Class CMCancel
     Public ReadOnly Property MachineIdDisplayString As String
         Get
             If CancelType = CancelTypes.All_Machines Then Return ""
-            If CancelType = CancelTypes.MachineGroup Then
+            If CancelType = CancelTypes.MachineGroup OrElse CancelType = CancelTypes.ScanMatchesFromMachine Then
                 Dim nmg As NotifyMachineGroup = NotifyMachineGroup_Parent
                 If nmg IsNot Nothing Then
                     If nmg.CancelBy = CancelBys.Main_Cancel_Button Then Return nmg.CancelMachineID.ToString
@@ -242,7 +242,7 @@ Public Class CMCancel
 
     Public ReadOnly Property NotifyMachineGroupName As String
         Get
-            If CancelType = CancelTypes.MachineGroup Then
+            If CancelType = CancelTypes.MachineGroup OrElse CancelType = CancelTypes.ScanMatchesFromMachine Then
                 If NotifyMachineGroup_Parent IsNot Nothing Then Return NotifyMachineGroup_Parent.DisplayName
             End If
             Return ""
@@ -286,6 +286,8 @@ Public Class CMCancel
         MachineGroup = 3
         CMRemoveByGameStatusChange = 4
         CreditCancel = 5
+        ''' <summary>A MachineGroup rule locked to its own machines: a scan at the group's tag closes only calls from the group's machines.</summary>
+        ScanMatchesFromMachine = 6
     End Enum
 
     Public Sub SetParent(obj As GPI.IPK) Implements GPI.IDisplayFieldObject.SetParent

@@ -65,7 +65,7 @@ Namespace Overides
                         End If
 
                     End If
-                Case CMCancel.CancelTypes.MachineGroup
+                Case CMCancel.CancelTypes.MachineGroup, CMCancel.CancelTypes.ScanMatchesFromMachine
                     'what this does is when they are going thro the group - when it reaches this section - if its main machine for cancelling - can snapshot really but should jsut remove it.
                     If cm.RemoveByType = CurrentMessage.RemoveByTypes.MessageAction Then
                         'what this does is cancels based on the notifymachinegroup. if its an event like simulate call completion then you may want to stop cancelling other machines in mg

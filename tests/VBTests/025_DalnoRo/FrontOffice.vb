@@ -91,6 +91,7 @@ Namespace DalnoRoTests
             CatchUiErrors()
             Dim before = Application.OpenForms.Cast(Of Form).ToList()
             Dim seen As New List(Of Form)
+            Dim failed As Exception = Nothing
             Dim tm As New Timer With {.Interval = 100}
             AddHandler tm.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -99,13 +100,22 @@ Namespace DalnoRoTests
                                         Dim i = seen.Count - 1
                                         ' Answered after this tick: Mono runs no tick while one runs, so a
                                         ' message box the answer opens is answered by the next tick.
-                                        f.BeginInvoke(Sub() If i < answers.Length Then answers(i)(f) Else f.Close())
+                                        ' A failed answer closes its dialog, so the run returns and the failure is reported.
+                                        f.BeginInvoke(Sub()
+                                                          Try
+                                                              If i < answers.Length Then answers(i)(f) Else f.Close()
+                                                          Catch ex As Exception
+                                                              failed = If(failed, ex)
+                                                              f.Close()
+                                                          End Try
+                                                      End Sub)
                                         Exit For
                                     Next
                                 End Sub
             tm.Start()
             Try
                 run()
+                If failed IsNot Nothing Then Throw New Exception("Answering a dialog failed", failed)
             Finally
                 tm.Stop()
                 tm.Dispose()

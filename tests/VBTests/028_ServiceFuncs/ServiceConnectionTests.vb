@@ -450,17 +450,23 @@ Namespace ServiceFuncsTests
                 gen.WaitForExit()
                 Dim cred As New Newtonsoft.Json.Linq.JObject From {{"project_id", "selbenor-test"}, {"client_email", "svc@selbenor-test.example"},
                     {"private_key", pem}, {"token_uri", fcm.TokenUri}}
-                ' The reaper reads it from the install folder, "C:\..." relative to the working folder under MONO_IOMAP=all.
+                ' The reaper reads it from the install folder, "C:\..." relative to the working folder under MONO_IOMAP=all:
+                ' Mono's File.Exists takes the backslashes literally (one folder, one file name), FileStream maps them to folders.
                 Dim oldDir = Environment.CurrentDirectory
                 Dim work = Path.Combine(Path.GetTempPath(), "reaper_" & Guid.NewGuid.ToString("N"))
                 Directory.CreateDirectory(Path.Combine(work, "C:/Program Files (x86)/SelbeNor/SelbeNor App/API"))
-                File.WriteAllText(Path.Combine(work, "C:/Program Files (x86)/SelbeNor/SelbeNor App/API/firebase-service-account-file.json"), cred.ToString())
+                Dim mapped = Path.Combine(work, "C:/Program Files (x86)/SelbeNor/SelbeNor App/API/firebase-service-account-file.json")
+                File.WriteAllText(mapped, cred.ToString())
+                Dim cp = Process.Start(New ProcessStartInfo("sh", "-c 'mkdir -p ""$0"" && cp ""$1"" ""$0/API\firebase-service-account-file.json""' " &
+                    """" & work & "/C:\Program Files (x86)\SelbeNor\SelbeNor App"" """ & mapped & """") With {.UseShellExecute = False})
+                cp.WaitForExit()
                 Environment.CurrentDirectory = work
                 Try
                     Assert.True(New ServiceFuncs.MobileDiagnostics.MobileDeviceReaper(NMApp.Debugging.MessageServiceDebugger.This).SweepOnce() >= 1)
                 Finally
                     Environment.CurrentDirectory = oldDir
-                    Directory.Delete(work, True)
+                    ' rm, since Mono's Directory.Delete maps the backslashes of the literal names and misses them.
+                    Process.Start(New ProcessStartInfo("rm", "-rf """ & work & """") With {.UseShellExecute = False}).WaitForExit()
                 End Try
                 Assert.Contains(dead, fcm.Checked)
                 Assert.Equal(live, ServiceDevice.DB.GetOneByPk(dLive.PrimaryKey).AppDeviceToken)

@@ -1,0 +1,171 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
+Imports DAL.OBJ
+Imports NMApp
+Imports NMLogic.LogicServiceFuncs
+Imports ServiceFuncs
+Imports Xunit
+
+Namespace ServiceFuncsTests
+
+    ''' <summary>
+    ''' The service's main job, begun behind the licence check (no licence here, so Init throws
+    ''' before these steps): Init's steps after the check, then the worker cycle's steps, against the
+    ''' SQL Server stand-in with a TCP peer as the input and a 127.0.0.1 listener as the pager.
+    ''' </summary>
+    <Collection("DAL database")>
+    Public Class ServiceMessageFlowTests
+
+        ''' <summary> ServiceBase with the steps Init and WorkerFunction run after the licence check. </summary>
+        Private Class ServiceAfterLicence
+            Inherits ServiceBase
+            Public Sub InitAfterLicence()
+                _MessageDecoder.Init(Writer)
+                MsgHandler.Writer = Writer
+                UsersHandler.onstartup()
+                UsersHandler.Refresh(True)
+                _NCTargetFinder.Init(Writer)
+                MsgHandler.Init()
+                _MessageDecoder.Refresh()
+                _NCTargetFinder.OpenAll()
+            End Sub
+            Public Sub Cycle(lst As List(Of ServiceBase.PKStringDRQue.PKStringDR))
+                MsgHandler.HandleNewStringMessages(lst)
+                MsgHandler.HandlemessageUdates()
+                UsersHandler.AddUsersAvailable(False)
+                UsersHandler.UpdateFromLoginstatus()
+                UsersHandler.HandleOnMainThread()
+                UsersHandler.StatusChangeH.HandleLogOuts()
+                MsgHandler.CreateScheduledEventsandAlerts()
+                MsgHandler.UpdateCurrentMessages2()
+                _NCTargetFinder.SendAllHeartBeatsIfTimeUP(Now)
+                _NCTargetFinder.HandleExtraStuffonMainThread()
+            End Sub
+            Public Sub CloseOutputs()
+                _NCTargetFinder.CloseAll()
+            End Sub
+        End Class
+
+        ''' <summary> Queues what the input hands the service, as ServiceBase.AddMessage does. </summary>
+        Private Class InputQueue
+            Implements IServiceFunctions
+            Public ReadOnly Que As New ServiceBase.PKStringDRQue
+            Public Sub AddMessages(lst As List(Of String), con As IMessageSourceCon) Implements IServiceFunctions.AddMessages
+                For Each m In lst
+                    Que.AddMessage(m, con.NM_Connection_Parent.PrimaryKey)
+                Next
+            End Sub
+            Public Sub AddMessage(msg As String, con As IMessageSourceCon) Implements IServiceFunctions.AddMessage
+                Que.AddMessage(msg, con.NM_Connection_Parent.PrimaryKey)
+            End Sub
+            Public Sub AddDataRow(dr As DataRow, con As IMessageSourceCon) Implements IServiceFunctions.AddDataRow
+            End Sub
+            Public Property Filter As IFilter Implements IServiceFunctions.Filter
+            Public Sub OnListChange() Implements IServiceFunctions.OnListChange
+            End Sub
+            Public Sub StartupComplete() Implements IServiceFunctions.StartupComplete
+            End Sub
+            Public Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long) Implements IServiceFunctions.AfterFileDataReceived
+            End Sub
+        End Class
+
+        Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional secs As Integer = 10)
+            Dim until = Now.AddSeconds(secs)
+            While Not cond() AndAlso Now < until
+                Threading.Thread.Sleep(50)
+            End While
+        End Sub
+
+        <Fact>
+        Public Sub TcpMessageBecomesASavedCallPagedToTheZonesAttendantThenClosed()
+            ' A machine in a zone, an event whose escalation goes to the zone's attendants of a group.
+            Dim v As New Venue With {.DisplayName = "Flow venue"}
+            Venue.DB.SaveObject(v)
+            Dim z As New Zone With {.DisplayName = "Flow zone", .ZoneNumber = 81, .Venue_Parent = v}
+            Zone.DB.SaveObject(z)
+            NMMachine.DB.SaveObject(New NMMachine With {.MachineIdentifier = "8101", .Machine_ID = 8101, .Zone_Parent = z})
+            Dim ug As New UserGroup With {.DisplayName = "Flow hosts"}
+            UserGroup.DB.SaveObject(ug)
+            Dim eg As New EscalationGroup With {.GroupName = "Flow steps"}
+            EscalationGroup.DB.SaveObject(eg)
+            Escalation.DB.SaveObject(New Escalation With {.EscalationGroup_Parent = eg, .EscalationLevel = 0, .UserGroup_Parent = ug,
+                .EscalationType = EscalationType.Same_Zone, .UserTargetType = UserTargetType.Attendant})
+            Dim ne As New NotifyEvent With {.DisplayName = "Flow service", .Identifier = "FS", .EventType = NMApp.service.EventTypes.Server, .EscalationGroup_Parent = eg}
+            NotifyEvent.DB.SaveObject(ne)
+
+            ' The input: a TCP server source whose map reads "machine,event," (the splitter keeps the end character).
+            Dim inport As Integer
+            Dim probe As New TcpListener(IPAddress.Loopback, 0)
+            probe.Start()
+            inport = CType(probe.LocalEndpoint, IPEndPoint).Port
+            probe.Stop()
+            Dim incon As New NMConnection With {.DeviceName = "flow input", .ConnectionType = ConnectionType.IP_Connection_Server, .IPAddress = "127.0.0.1", .ListeningPort = inport}
+            incon.Splitter_Parent = New Splitter With {.SplitterType = Splitters.End_Char_Splitter, .SingleEndChar = True, .EndCharAscValue = 13}
+            NMConnection.DB.SaveObject(incon)
+            Dim root As New MapItem("flow input") With {.NMConnection_Parent = incon, .DelimitedFixed = NMApp.MessageParts.MSGStructure.Delimited,
+                .Delimiter = NMApp.MessageParts.Delimiters.Comma, .Expectedlength = 3}
+            root.AddItem("machine", 0, -1, NMApp.MessageParts.MessagePartNames.MachineId)
+            root.AddItem("event", 1, -1, NMApp.MessageParts.MessagePartNames.NotificationType)
+            root.Save()
+
+            ' The output: a pager transmitter on a 127.0.0.1 listener, and the attendant's pager.
+            Dim pagerPeer As New TcpListener(IPAddress.Loopback, 0)
+            pagerPeer.Start()
+            Dim outcon As New NMConnection With {.DeviceName = "flow pager tx", .Target = ConnectionTargets.Pager, .ConnectionType = ConnectionType.IP_Connection_Client,
+                .IPAddress = "127.0.0.1", .RemotePort = CType(pagerPeer.LocalEndpoint, IPEndPoint).Port, .Enabled = True}
+            NMConnection.DB.SaveObject(outcon)
+            Dim sd As New ServiceDevice With {.DeviceName = "flow pager", .DeviceAddress = "0081", .DeviceType = DeviceTypes.Pager, .NMConnection_Parent = outcon}
+            ServiceDevice.DB.SaveObject(sd)
+            Dim u As New NMUser With {.Name = "flowann"}
+            NMUser.DB.SaveObject(u)
+            NMUserUGroup.DB.SaveObject(New NMUserUGroup With {.NMUser_Parent = u, .UserGroup_Parent = ug})
+            ' The attendant signs in to the zone and event with the pager, as the client's login wizard does.
+            Dim serr = ""
+            NMLogic.DataBaseSaver.ClientSaver.Inst.SaveAsLoginPending(u, New UserAvailUpdate With {.Devices = CStr(sd.PrimaryKey),
+                .Zones = CStr(z.PrimaryKey), .NotifyEvents = CStr(ne.PrimaryKey)}, serr)
+
+            Dim sb As New ServiceAfterLicence
+            Dim input As New InputQueue
+            Dim src = ServiceBase.MsgConnectionSourceHandler.GetnewConnection(incon)
+            src.ServiceFuncs = input
+            Assert.True(src.Open())
+            sb.InitAfterLicence()
+            Try
+                Using peer = pagerPeer.AcceptTcpClient()
+                    Using c As New TcpClient("127.0.0.1", inport)
+                        Dim b = Encoding.ASCII.GetBytes("8101,FS," & vbCr)
+                        c.GetStream().Write(b, 0, b.Length)
+                        WaitFor(Function() input.Que.Count >= 1)
+                    End Using
+                    Dim lst As New List(Of ServiceBase.PKStringDRQue.PKStringDR)
+                    input.Que.GetMessages(lst, 10)
+                    sb.Cycle(lst)
+                    sb.Cycle(New List(Of ServiceBase.PKStringDRQue.PKStringDR))
+
+                    Dim saved = CurrentMessage.DB.GetAll().Where(Function(m) m.Machine_ID = 8101).ToList()
+                    Dim cm = Assert.Single(saved)
+                    Console.WriteLine("DBG z=" & cm.Zone_ID & " ne=" & cm.NotifyEventPK & " zs=" & If(cm.ZoneSequence_Parent Is Nothing, "-", "x") & " m=" & If(cm.NMMachine_Parent Is Nothing, "-", CStr(cm.NMMachine_Parent.PrimaryKey)))
+                    Assert.Equal(CInt(z.PrimaryKey), cm.Zone_ID)
+                    Assert.Equal(CInt(ne.PrimaryKey), cm.NotifyEventPK)
+
+                    peer.ReceiveTimeout = 5000
+                    Dim buf(255) As Byte
+                    Dim n = peer.GetStream().Read(buf, 0, buf.Length)
+                    Assert.StartsWith("0081,", Encoding.ASCII.GetString(buf, 0, n))
+
+                    ' Back-office closes the call; the next cycle takes it off the live list.
+                    CMRemove.DB.SaveObject(New CMRemove With {.CurrentMessage_Parent = cm})
+                    sb.Cycle(New List(Of ServiceBase.PKStringDRQue.PKStringDR))
+                    Assert.DoesNotContain(sb.MsgHandler.GetCurrentList(), Function(m) m.Machine_ID = 8101)
+                    Assert.Empty(CurrentMessage.DB.GetAll().Where(Function(m) m.Machine_ID = 8101))
+                End Using
+            Finally
+                src.Close()
+                sb.CloseOutputs()
+                pagerPeer.Stop()
+            End Try
+        End Sub
+    End Class
+End Namespace
