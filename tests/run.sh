@@ -3,6 +3,8 @@
 set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+# A Mono registry (HKLM) of this run's own: the fixtures point it at their SQL stand-ins, and runs at once must not share it.
+export MONO_REGISTRY_PATH=$(mktemp -d)
 dotnet build SelbeNor.sln -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 passed=0; failed=0; log=$(mktemp)
@@ -22,6 +24,6 @@ for proj in tests/*/*.csproj; do
   [ -n "$p$f" ] || f=1
   passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0}))
 done
-rm -f "$log"
+rm -rf "$log" "$MONO_REGISTRY_PATH"
 echo "$passed passed, $failed failed"
 [ "$failed" -eq 0 ]

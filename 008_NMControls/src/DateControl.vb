@@ -88,12 +88,13 @@ Public Class DateControl
     End Function
 
     ''' <summary>
-    ''' A Nothing result is replaced by a fresh range so the editors never bind to Nothing.
+    ''' A Nothing result is replaced by a fresh range so the editors never bind to Nothing; with
+    ''' nothing saved both dates are EMPTYDATE, as in AldaZa's DevdateControl.
     ''' </summary>
     Sub desrialise()
         Dim se As DevStartEndDates = _ser.Deserialise(Of DevStartEndDates)
         If se Is Nothing Then
-            se = New DevStartEndDates
+            se = New DevStartEndDates With {.ReportStart = GPI.Dates.Standard.EMPTYDATE, .ReportEnd = GPI.Dates.Standard.EMPTYDATE}
         End If
         StartEndTimesBindingSource.DataSource = se
 

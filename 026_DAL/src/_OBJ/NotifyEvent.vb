@@ -8,8 +8,8 @@ Imports SQLLib.InitOld
 
 Namespace OBJ
 ''' <summary>
-''' Both parent references and the image child are NonSerialized, so serializing an event never
-''' carries its groups or image with it.
+''' The group references (notify, escalation and user group) and the image child are
+''' NonSerialized, so serializing an event never carries its groups or image with it.
 ''' </summary>
 <Serializable()>
 Public Class NotifyEvent
@@ -95,7 +95,16 @@ Public Class NotifyEvent
     Public Property ApplicationType As Notifications.ApplicationTypes = Notifications.ApplicationTypes.NETDPlayerApp
     Public Property TagCheckType As Devices.Tags.CheckType = Devices.Tags.CheckType.NoCheck
     Public Property MobileEventType As Short = 0
+    <NonSerialized>
+    Private _UserGroup_Parent As UserGroup
     Public Property UserGroup_Parent As UserGroup
+        Get
+            Return _UserGroup_Parent
+        End Get
+        Set(value As UserGroup)
+            _UserGroup_Parent = value
+        End Set
+    End Property
     Private _EventType As service.EventTypes
     Public Property EventType() As service.EventTypes
         Get

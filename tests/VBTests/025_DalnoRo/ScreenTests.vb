@@ -103,6 +103,33 @@ Namespace DalnoRoTests
                 End Try
             End Using
         End Sub
+        <Fact>
+        Public Sub CloseCallData_WithNoSavedDates_OpensEmptyAndPickedDatesShowTheirClosedCalls()
+            Dim reason = "Closed " & Guid.NewGuid.ToString("N").Substring(0, 6)
+            FrontOffice.Exec(_db.Port, "INSERT INTO CMCancelDatas (CancelDate, DefinitionResult) VALUES (@p0, @p1)", Now, reason)
+            Dim olddir = Environment.CurrentDirectory
+            Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "closecalls_" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(dir)
+            Environment.CurrentDirectory = dir
+            Try
+                Using main As New NMClient.frmMain()
+                    main.Show()
+                    Dim f = main.Openchild(Of DalnoRo.frmCloseCallData)(Nothing, False)
+                    f.Hideschedule()
+                    Assert.False(f.IsDisposed)
+                    Dim rows = FrontOffice.Field(Of BindingSource)(f, "CMCancelDataDirectBindingSource")
+                    Assert.Empty(rows.List)
+                    ' Each date picked in the panel reloads the grid.
+                    Dim dc = FrontOffice.Field(Of NMControls.DateControl)(f, "DateControl1")
+                    FrontOffice.Field(Of DevExpress.XtraEditors.DateEdit)(dc, "EndDateDateEdit").EditValue = Today.AddDays(1)
+                    FrontOffice.Field(Of DevExpress.XtraEditors.DateEdit)(dc, "StartDateDateEdit").EditValue = Today
+                    Assert.Contains(rows.List.Cast(Of CMCancelDataDirect), Function(r) r.DefinitionResult = reason)
+                End Using
+            Finally
+                Environment.CurrentDirectory = olddir
+                IO.Directory.Delete(dir, True)
+            End Try
+        End Sub
     End Class
 
 End Namespace

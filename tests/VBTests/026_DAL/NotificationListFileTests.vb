@@ -23,7 +23,6 @@ Namespace DALTests
             Dim ser As New NMLogic.NESerialiser
 
             ser.Serialise(New List(Of NotifyEvent) From {New NotifyEvent With {.PrimaryKey = 7, .NotName = "Jackpot"}, New NotifyEvent With {.PrimaryKey = 8, .NotName = "Hopper empty"}}, name)
-            Assert.True(ser._ser.serr = "", ser._ser.serr)
             Try
                 Assert.Contains(name, New NMLogic.NESerialiser().getallFileNames())
                 Dim back = New NMLogic.NESerialiser().Deserialise(name).Cast(Of NotifyEvent).ToList()

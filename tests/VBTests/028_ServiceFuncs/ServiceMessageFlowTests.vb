@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Text
@@ -17,6 +16,10 @@ Namespace ServiceFuncsTests
     ''' </summary>
     <Collection("DAL database")>
     Public Class ServiceMessageFlowTests
+        Private ReadOnly _db As DALTests.DalDbFixture
+        Public Sub New(db As DALTests.DalDbFixture)
+            _db = db
+        End Sub
 
         ''' <summary> ServiceBase with the steps Init and WorkerFunction run after the licence check. </summary>
         Private Class ServiceAfterLicence
@@ -70,6 +73,22 @@ Namespace ServiceFuncsTests
             Public Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long) Implements IServiceFunctions.AfterFileDataReceived
             End Sub
         End Class
+
+        ''' <summary> The saved calls of a machine: key, zone and event, read from the stand-in's table. </summary>
+        Private Function SavedCalls(machine As Integer) As List(Of Tuple(Of Long, Integer, Integer))
+            Dim res As New List(Of Tuple(Of Long, Integer, Integer))
+            Using sc As New SqlClient.SqlConnection("Server=127.0.0.1," & _db.Port & ";Database=SelbeNor;User Id=sa;Password=sa")
+                sc.Open()
+                Dim cmd As New SqlClient.SqlCommand("SELECT CurrentMessage_ID, Zone_ID, NotifyEvent_ID FROM CurrentMessages WHERE Machine_ID = @m", sc)
+                cmd.Parameters.AddWithValue("@m", machine)
+                Using r = cmd.ExecuteReader()
+                    While r.Read()
+                        res.Add(Tuple.Create(CLng(r(0)), CInt(r(1)), CInt(r(2))))
+                    End While
+                End Using
+            End Using
+            Return res
+        End Function
 
         Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional secs As Integer = 10)
             Dim until = Now.AddSeconds(secs)
@@ -144,11 +163,8 @@ Namespace ServiceFuncsTests
                     sb.Cycle(lst)
                     sb.Cycle(New List(Of ServiceBase.PKStringDRQue.PKStringDR))
 
-                    Dim saved = CurrentMessage.DB.GetAll().Where(Function(m) m.Machine_ID = 8101).ToList()
-                    Dim cm = Assert.Single(saved)
-                    Console.WriteLine("DBG z=" & cm.Zone_ID & " ne=" & cm.NotifyEventPK & " zs=" & If(cm.ZoneSequence_Parent Is Nothing, "-", "x") & " m=" & If(cm.NMMachine_Parent Is Nothing, "-", CStr(cm.NMMachine_Parent.PrimaryKey)))
-                    Assert.Equal(CInt(z.PrimaryKey), cm.Zone_ID)
-                    Assert.Equal(CInt(ne.PrimaryKey), cm.NotifyEventPK)
+                    Dim saved = SavedCalls(8101)
+                    Assert.Equal({Tuple.Create(CInt(z.PrimaryKey), CInt(ne.PrimaryKey))}, saved.Select(Function(r) Tuple.Create(r.Item2, r.Item3)).ToArray())
 
                     peer.ReceiveTimeout = 5000
                     Dim buf(255) As Byte
@@ -156,10 +172,10 @@ Namespace ServiceFuncsTests
                     Assert.StartsWith("0081,", Encoding.ASCII.GetString(buf, 0, n))
 
                     ' Back-office closes the call; the next cycle takes it off the live list.
-                    CMRemove.DB.SaveObject(New CMRemove With {.CurrentMessage_Parent = cm})
+                    CMRemove.DB.SaveObject(New CMRemove With {.CurrentMessage_Parent = New CurrentMessage With {.PrimaryKey = saved(0).Item1}})
                     sb.Cycle(New List(Of ServiceBase.PKStringDRQue.PKStringDR))
                     Assert.DoesNotContain(sb.MsgHandler.GetCurrentList(), Function(m) m.Machine_ID = 8101)
-                    Assert.Empty(CurrentMessage.DB.GetAll().Where(Function(m) m.Machine_ID = 8101))
+                    Assert.Empty(SavedCalls(8101))
                 End Using
             Finally
                 src.Close()
