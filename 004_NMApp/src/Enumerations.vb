@@ -301,11 +301,12 @@ Public Enum ConnectionTargets
     ECS = 24
     OutPutProtocol = 25
     both = 26
-    ComboDevice = 27
-    CommUpdate = 28
-    Display = 29
-    MacIODoorDevice = 30
-    NotifyDevice = 31
+    ' The service's notify targets (NMConnection.DB.GetNotifyTargets) beside Pager and Dect.
+    MacIODoorDevice = SMS_Output
+    ComboDevice = Email
+    NotifyDevice = MobileApp
+    CommUpdate = WebOutput
+    Display = IPOutput
     SQL_WebPage = 41
     FileGeneration = 42
     File_Records_ = 43

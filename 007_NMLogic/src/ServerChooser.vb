@@ -250,7 +250,7 @@ Public Class ServerChooser
         Dim sc As ServerIP
         If reg.ServerName <> "" Then
             Dim split = reg.ServerName.Split("\")
-            sc = New ServerIP With {.Address = split(0), .Server = split(1), .sAlias = "Default", .IsDefault = True}
+            sc = New ServerIP With {.Address = split(0), .Server = If(split.Length > 1, split(1), ""), .sAlias = "Default", .IsDefault = True}
         Else
             sc = Nothing
         End If
@@ -375,7 +375,7 @@ Public Class ServerChooser
         End Property
         Public ReadOnly Property ConnectString As String
             Get
-                Return _IpAddress & "\" & Server
+                Return _IpAddress & If(String.IsNullOrEmpty(Server), "", "\" & Server)
             End Get
         End Property
         ''' <summary>

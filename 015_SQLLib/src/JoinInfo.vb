@@ -637,7 +637,7 @@ Public MustInherit Class SqlObject
         ''' </summary>
         Public Function GetDeleteCommand(ByVal obj As SqlObject) As SqlClient.SqlCommand
             Dim stext As String = "Delete from " & obj.GetTableName
-            stext &= " Where " & obj.PrimaryKeyName & " = @PrimaryKey"
+            stext &= " Where [" & obj.PrimaryKeyName & "] = @PrimaryKey"
             Dim cmd As New SqlClient.SqlCommand(stext)
             cmd.Parameters.Add(New SqlClient.SqlParameter("@PrimaryKey", obj.PrimaryKey))
             Return cmd
@@ -1093,7 +1093,7 @@ Public MustInherit Class SqlObject
                 End Property
                 Protected Overrides ReadOnly Property GetPostText As String
                     Get
-                        Return "Where " & pkinfo.RawcolName & " = @PrimaryKey"
+                        Return "Where [" & pkinfo.RawcolName & "] = @PrimaryKey"
                     End Get
                 End Property
                 Protected Overrides Function GetProperty(ByVal ci As ColInfo) As String
@@ -1393,7 +1393,7 @@ Public MustInherit Class SqlObject
 
                 If s = "" Then
                     If prop.ToUpper = "PrimaryKey".ToUpper Then
-                        s = _parentSqlObj.PrimaryKeyName
+                        s = "[" & _parentSqlObj.PrimaryKeyName & "]"
                     Else
                         s = prop
                     End If

@@ -183,11 +183,11 @@ namespace DevExpress.XtraBars
 
     public class BarHeaderItem : BarStaticItem { }
 
-    /// <summary>A sub menu: its links show as a drop-down.</summary>
-    public class BarSubItem : BarItem
+    /// <summary>A container of links that show as a drop-down; BarSubItem is one.</summary>
+    public class BarLinkContainerItem : BarItem
     {
-        public BarSubItem() { ItemLinks = new BarItemLinkCollection(null); }
-        public BarSubItem(BarManager manager, string caption) : this() { Manager = manager; Caption = caption; manager?.Items.Add(this); }
+        public BarLinkContainerItem() { ItemLinks = new BarItemLinkCollection(null); }
+        public BarLinkContainerItem(BarManager manager, string caption) : this() { Manager = manager; Caption = caption; manager?.Items.Add(this); }
         public BarItemLinkCollection ItemLinks { get; }
         public LinksInfo LinksPersistInfo { get; } = new LinksInfo();
         public BarItemLink AddItem(BarItem item) => ItemLinks.Add(item);
@@ -212,7 +212,12 @@ namespace DevExpress.XtraBars
     }
     public enum MenuDrawMode { Default, LargeImagesText, SmallImagesText }
 
-    public class BarLinkContainerItem : BarSubItem { }
+    /// <summary>A sub menu: its links show as a drop-down.</summary>
+    public class BarSubItem : BarLinkContainerItem
+    {
+        public BarSubItem() { }
+        public BarSubItem(BarManager manager, string caption) : base(manager, caption) { }
+    }
     public class BarLinkContainerExItem : BarSubItem { }
 
     public class BarButtonGroup : BarSubItem

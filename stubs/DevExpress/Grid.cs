@@ -47,6 +47,11 @@ namespace DevExpress.XtraGrid
 
     public class ControlNavigator { public Padding Margin { get; set; } public bool Visible { get; set; } }
 
+    class GridDataView : DataGridView
+    {
+        // Mono's grid still leaves the current cell of a row that a list reset removed (column -1): there is nothing to leave.
+        protected override void OnCellLeave(DataGridViewCellEventArgs e) { if (e.ColumnIndex >= 0) base.OnCellLeave(e); }
+    }
     /// <summary>Shows its MainView's rows in a DataGridView.</summary>
     public class GridControl : UserControl, ISupportInitialize
     { void ISupportInitialize.BeginInit() { } void ISupportInitialize.EndInit() { }
@@ -56,7 +61,7 @@ namespace DevExpress.XtraGrid
         object dataSource; string dataMember = ""; BaseView mainView;
         public GridControl()
         {
-            Grid = new DataGridView
+            Grid = new GridDataView
             {
                 Dock = DockStyle.Fill, AutoGenerateColumns = false, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
                 SelectionMode = DataGridViewSelectionMode.FullRowSelect, RowHeadersWidth = 24, BackgroundColor = SystemColors.Window,
@@ -549,7 +554,7 @@ namespace DevExpress.XtraGrid.Views.Base
 
         void OnCellValueChanged(int rowHandle, GridColumn c)
         {
-            if (c == null) return;
+            if (c == null) return; Console.WriteLine("CVC " + c.FieldName + Environment.StackTrace);
             var value = GetRowCellValue(rowHandle, c);
             if (c.ColumnEdit != null)
             {

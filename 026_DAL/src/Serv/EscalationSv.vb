@@ -77,6 +77,7 @@ Public Class EscalationSv
     If Not obj.EscalationGroup_Parent Is Nothing Then
       EscalationGroup.DB.SaveObject(obj.EscalationGroup_Parent)
     End If
+    Return True
 
   End Function
 

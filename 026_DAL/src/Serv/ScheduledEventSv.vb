@@ -107,7 +107,7 @@ Public Class ScheduledEventSv : Inherits NMService(Of ScheduledEvent)
     ''' </summary>
     Overrides Function Delete(obj As ScheduledEvent) As Boolean
         MyBase.Delete(obj)
-        DAL.OBJ.ScheduleCycle.DB.Delete(obj.ScheduleCycle_Parent)
+        If obj.ScheduleCycle_Parent IsNot Nothing Then DAL.OBJ.ScheduleCycle.DB.Delete(obj.ScheduleCycle_Parent)
         DAL.OBJ.NotifyEvent.DB.Delete(obj.NotifyEvent_Parent)
         Return True
 

@@ -193,7 +193,7 @@ Public Class CMCancel
             Case CancelTypes.All_Machines
                 Dim pks As List(Of Integer) = CSV.Converter.Getlist(NotifyEventPKs)
                 If pks.Contains(cm.NotifyEventPK) Then Return True
-            Case CancelTypes.MachineGroup
+            Case CancelTypes.MachineGroup, CancelTypes.ScanMatchesFromMachine
                 If cm.RemoveByType = CurrentMessage.RemoveByTypes.NotifyMachineGroup Then
                     If cm.NotifyMachineGroup_Parent IsNot Nothing Then
                         If NotifyMachineGroupPK = cm.NotifyMachineGroupPK Then Return True

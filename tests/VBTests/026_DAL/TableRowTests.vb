@@ -183,6 +183,32 @@ Namespace DALTests
             Assert.Equal(NMApp.Misc.CancelSources.Mobileapp, CMRemove.DB.GetOneByPk(r.PrimaryKey).CancelSource)
         End Sub
 
+        <Fact>
+        Public Sub CompAssesmentType_ReadUpdatedAndDeletedByItsSpacedKeyColumn()
+            Dim t = Saved(CompAssesmentType.DB, New CompAssesmentType With {.SName = "Clarity"})
+            t.SName = "Tone"
+            CompAssesmentType.DB.SaveObject(t)
+            Assert.Equal("Tone", CompAssesmentType.DB.GetOneByPk(t.PrimaryKey).SName)
+            CompAssesmentType.DB.Delete(t)
+            Assert.Null(CompAssesmentType.DB.GetOneByPk(t.PrimaryKey))
+        End Sub
+
+        <Fact>
+        Public Sub Escalation_SaveObjectReportsTheNewStepSaved()
+            Dim esc = Saved(Escalation.DB, Escalation.GetCancelCall(Nothing, 2))
+            Assert.Equal(2, Escalation.DB.GetOneByPk(esc.PrimaryKey).EscalationLevel)
+        End Sub
+
+        <Fact>
+        Public Sub ScheduledEvent_WithoutACycleDeletedWithItsNotifyEvent()
+            Dim ne = Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cleaning", .Identifier = "CL"})
+            Dim se As New ScheduledEvent With {.NotifyEvent_Parent = ne}
+            ScheduledEvent.DB.SaveObject(se)
+            ScheduledEvent.DB.Delete(se)
+            Assert.Null(ScheduledEvent.DB.GetOneByPk(se.PrimaryKey))
+            Assert.Null(NotifyEvent.DB.GetOneByPk(ne.PrimaryKey))
+        End Sub
+
     End Class
 
 End Namespace

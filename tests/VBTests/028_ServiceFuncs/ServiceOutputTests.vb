@@ -124,7 +124,6 @@ Namespace ServiceFuncsTests
                 UsersHandler.UpdateFromLoginstatus()
                 UsersHandler.HandleOnMainThread()
                 _NCTargetFinder.SendAllHeartBeatsIfTimeUP(dtnow)
-                Console.WriteLine("DBG pks=" & String.Join(",", UsersHandler.GetMobileappks) & " cons=" & String.Join(",", _NCTargetFinder.dictConPK.Keys) & " users=" & UsersHandler.UserList.Count)
             End Sub
         End Class
 
