@@ -47,11 +47,6 @@ namespace DevExpress.XtraGrid
 
     public class ControlNavigator { public Padding Margin { get; set; } public bool Visible { get; set; } }
 
-    class GridDataView : DataGridView
-    {
-        // Mono's grid still leaves the current cell of a row that a list reset removed (column -1): there is nothing to leave.
-        protected override void OnCellLeave(DataGridViewCellEventArgs e) { if (e.ColumnIndex >= 0) base.OnCellLeave(e); }
-    }
     /// <summary>Shows its MainView's rows in a DataGridView.</summary>
     public class GridControl : UserControl, ISupportInitialize
     { void ISupportInitialize.BeginInit() { } void ISupportInitialize.EndInit() { }
@@ -61,11 +56,12 @@ namespace DevExpress.XtraGrid
         object dataSource; string dataMember = ""; BaseView mainView;
         public GridControl()
         {
-            Grid = new GridDataView
+            Grid = new DataGridView
             {
                 Dock = DockStyle.Fill, AutoGenerateColumns = false, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
                 SelectionMode = DataGridViewSelectionMode.FullRowSelect, RowHeadersWidth = 24, BackgroundColor = SystemColors.Window,
-                MultiSelect = false, EditMode = DataGridViewEditMode.EditOnEnter
+                // No editor stays open on the focused cell: when the list is reset, Mono commits an open editor into the new rows (CellValueChanged) or fails on it.
+                MultiSelect = false, EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
             };
             Grid.DataError += (s, e) => e.ThrowException = false;
             Controls.Add(Grid);
@@ -554,7 +550,7 @@ namespace DevExpress.XtraGrid.Views.Base
 
         void OnCellValueChanged(int rowHandle, GridColumn c)
         {
-            if (c == null) return; Console.WriteLine("CVC " + c.FieldName + Environment.StackTrace);
+            if (c == null) return;
             var value = GetRowCellValue(rowHandle, c);
             if (c.ColumnEdit != null)
             {

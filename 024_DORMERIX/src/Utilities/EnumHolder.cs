@@ -12,14 +12,14 @@ namespace DORMERIX.Utilities
     public class EnumHolder
     {
         /// <summary>
-        /// Builds one holder per enum value; t must be an enum or Enum.GetValues throws. Enums with
-        /// duplicate numeric values make Add throw on the repeated key.
+        /// Builds one holder per enum value; t must be an enum or Enum.GetValues throws. A second
+        /// name for the same value gets no holder of its own.
         /// </summary>
         public static Dictionary<t, c> GetHolderDict<t, c>() where c : EnumHolder, new()
         {
             Dictionary<t, c> Rdict = new Dictionary<t, c>();
             c Reh;
-            foreach (Object rEnum in Enum.GetValues(typeof(t)))
+            foreach (Object rEnum in Enum.GetValues(typeof(t)).Cast<Object>().Distinct())
             {
                 Reh = new c();
                 Reh.setEnumVal(rEnum);
@@ -30,14 +30,14 @@ namespace DORMERIX.Utilities
         public static Dictionary<t, EnumHolder> GetHolderDict<t>()
         {
             Dictionary<t, EnumHolder> Rdict = new Dictionary<t, EnumHolder>();
-            foreach (Object rEnum in Enum.GetValues(typeof(t)))
+            foreach (Object rEnum in Enum.GetValues(typeof(t)).Cast<Object>().Distinct())
                 Rdict.Add((t)rEnum, new EnumHolder(rEnum));
             return Rdict;
         }
         public static List<EnumHolder> GetHolderList<t>()
         {
             List<EnumHolder> Rdict = new List<EnumHolder>();
-            foreach (Object rEnum in Enum.GetValues(typeof(t)))
+            foreach (Object rEnum in Enum.GetValues(typeof(t)).Cast<Object>().Distinct())
                 Rdict.Add(new EnumHolder(rEnum));
             return Rdict;
         }
@@ -60,7 +60,7 @@ namespace DORMERIX.Utilities
         {
             List<c> Rdict = new List<c>();
             c Reh;
-            foreach (Object rEnum in Enum.GetValues(typeof(t)))
+            foreach (Object rEnum in Enum.GetValues(typeof(t)).Cast<Object>().Distinct())
             {
                 Reh = new c();
                 Reh.setEnumVal(rEnum);
@@ -130,7 +130,7 @@ namespace DORMERIX.Utilities
             int i = 0;
             // When the list has as many entries as the enum has values, sdefault is returned
             // instead, e.g. an "all selected" label.
-            if (nums.Count() == Enum.GetValues(typeof(t)).Length)
+            if (nums.Count() == Enum.GetValues(typeof(t)).Cast<Object>().Distinct().Count())
             {
                 return sdefault;
             }

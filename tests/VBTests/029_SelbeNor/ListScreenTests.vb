@@ -69,6 +69,30 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub ComplianceBehaviours_OpeningKeepsEachBehaviourInItsType()
+            Dim t = Saved(CompBehaviourType.DB, New CompBehaviourType With {.TypeName = "Conduct"})
+            Dim b = Saved(CompBehaviour.DB, New CompBehaviour With {.SName = "Shouting", .CompBehaviourType_Parent = t})
+            Open(Of SelbeNor.FrmCompBehaviors)()
+            Assert.Equal(CInt(b.PrimaryKey), CInt(CompBehaviour.DB.fromParent(t).Single.PrimaryKey))
+        End Sub
+
+        <Fact>
+        Public Sub CustomColumnNames_GridShowsTheRows_AndAnEditInTheGridIsSaved()
+            Dim n = Saved(CustomColName.DB, New CustomColName With {.ColumnName = "Loyalty", .CustomNum = 1})
+            Dim f = Open(Of SelbeNor.frmCustomColNames)()
+            Dim gv = Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "GridView1")
+            Dim h = Enumerable.Range(0, gv.RowCount).Single(Function(i) CInt(CType(gv.GetRow(i), CustomColName).PrimaryKey) = CInt(n.PrimaryKey))
+            ' The user types into the cell, as in the grid on screen.
+            Dim dgv = Ctl(Of Control)(f, "GridControl1").Controls.OfType(Of DataGridView).Single
+            dgv.CurrentCell = dgv.Rows(h).Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ColumnName").Index)
+            dgv.BeginEdit(True)
+            dgv.EditingControl.Text = "Tier"
+            dgv.NotifyCurrentCellDirty(True)
+            dgv.EndEdit()
+            Assert.Equal("Tier", CustomColName.DB.GetOneByPk(n.PrimaryKey).ColumnName)
+        End Sub
+
+        <Fact>
         Public Sub CustomColumns_ListNamesAndMappings()
             Dim n = Saved(CustomColName.DB, New CustomColName With {.ColumnName = "Loyalty", .CustomNum = 1})
             Dim m = Saved(CustomMapping.DB, New CustomMapping With {.CustomIdentifier = "G", .DisplayValue = "Gold", .CustomColName_Parent = n})
@@ -157,6 +181,25 @@ Namespace SelbeNorTests
             Dim p = Saved(CustomerFirstCard.DB, New CustomerFirstCard With {.CustomerName = "Bob Smith", .MemberId = "M502"})
             Assert.True(HasRow(Open(Of SelbeNor.frmCustomers)(), "CustomerBindingSource", c))
             Assert.True(HasRow(Open(Of SelbeNor.frmCustomerFirstCards)(), "CustomerFirstCardBindingSource", p))
+        End Sub
+
+        <Fact>
+        Public Sub AttendantEvents_ListsEachEventOnce_AndPrintShowsTheEventsLoggedInThePeriod()
+            Dim inside = Saved(ApplicationEvent.DB, New ApplicationEvent With {.Date_Time = New Date(2031, 5, 2, 10, 0, 0), .EventType = NMApp.Reports.AppEvents.Login_Attendant, .EventInfo = "in"})
+            Dim outside = Saved(ApplicationEvent.DB, New ApplicationEvent With {.Date_Time = New Date(2031, 6, 2, 10, 0, 0), .EventType = NMApp.Reports.AppEvents.Login_Attendant, .EventInfo = "out"})
+            Dim f = Open(Of SelbeNor.frmAppEventReports)()
+            Dim listed = Rows(Of DORMERIX.Utilities.EnumHolder)(f, "AppeventsEnumHolderBindingSource")
+            Assert.Equal([Enum].GetValues(GetType(NMApp.Reports.AppEvents)).Cast(Of Integer).Distinct.Count, listed.Count)
+            Dim se = CType(Ctl(Of BindingSource)(f, "StartEndTimesBindingSource").DataSource, DevReports.DevStartEndDates)
+            se.ReportStart = New Date(2031, 5, 1)
+            se.ReportEnd = New Date(2031, 5, 31)
+            Dim shown As IList = Nothing
+            Answering(Sub() Click(f, "BarPrint"), Sub(d)
+                                                        shown = CType(Ctl(Of WelneRia.ReportInfoRI)(d, "rir").ResultList, IList)
+                                                        d.Close()
+                                                    End Sub)
+            Assert.Contains(shown.Cast(Of ApplicationEvent), Function(r) CInt(r.PrimaryKey) = CInt(inside.PrimaryKey))
+            Assert.DoesNotContain(shown.Cast(Of ApplicationEvent), Function(r) CInt(r.PrimaryKey) = CInt(outside.PrimaryKey))
         End Sub
 
         <Fact>
