@@ -301,12 +301,11 @@ Public Enum ConnectionTargets
     ECS = 24
     OutPutProtocol = 25
     both = 26
-    ' The service's notify targets (NMConnection.DB.GetNotifyTargets) beside Pager and Dect.
-    MacIODoorDevice = SMS_Output
-    ComboDevice = Email
-    NotifyDevice = MobileApp
-    CommUpdate = WebOutput
-    Display = IPOutput
+    ComboDevice = 27
+    CommUpdate = 28
+    Display = 29
+    MacIODoorDevice = 30
+    NotifyDevice = 31
     SQL_WebPage = 41
     FileGeneration = 42
     File_Records_ = 43

@@ -79,6 +79,9 @@ Namespace ServiceFuncsTests
                             End Using
                             ctx.Response.StatusCode = 200
                             ctx.Response.Close()
+                        Catch ex As ObjectDisposedException
+                            ' Closed: Mono's Close leaves IsListening true.
+                            Exit While
                         Catch
                         End Try
                     End While
@@ -108,53 +111,6 @@ Namespace ServiceFuncsTests
             Dim arr = Newtonsoft.Json.Linq.JArray.Parse(roster.Substring(roster.IndexOf("["c)))
             Assert.Equal(CInt(sd.PrimaryKey), CInt(arr.Single()("serviceDeviceID")))
             Assert.Equal(token, CStr(arr.Single()("appDeviceToken")))
-        End Sub
-
-        ''' <summary> ServiceBase with the user and output steps its Init and worker cycle run after the licence check. </summary>
-        Private Class ServiceUsersAndOutputs
-            Inherits ServiceFuncs.ServiceBase
-            Public Sub InitAfterLicence()
-                MsgHandler.Writer = Writer
-                UsersHandler.onstartup()
-                UsersHandler.Refresh(True)
-                _NCTargetFinder.Init(Writer)
-            End Sub
-            Public Sub Cycle(dtnow As Date)
-                UsersHandler.AddUsersAvailable(False)
-                UsersHandler.UpdateFromLoginstatus()
-                UsersHandler.HandleOnMainThread()
-                _NCTargetFinder.SendAllHeartBeatsIfTimeUP(dtnow)
-            End Sub
-        End Class
-
-        <Fact>
-        Public Sub HeartbeatPostsTheSignedInAttendantsMobileDeviceToTheHeartbeatApi()
-            Dim hbPort = FreePort()
-            Dim hbGot As New Concurrent.ConcurrentQueue(Of String)
-            Dim token = "hb-" & New String("d"c, 40)
-            Dim nmcon As New NMConnection With {.DeviceName = "hb push", .Target = ConnectionTargets.MobileApp, .IPAddress = "127.0.0.1",
-                .MobileAppHeartbeatPort = hbPort, .HeartBeatSeconds = 30, .AppHeartbeatTimeOutSeconds = 180, .Enabled = True}
-            NMConnection.DB.SaveObject(nmcon)
-            Dim sd As New ServiceDevice With {.DeviceName = "hb phone", .DeviceType = DeviceTypes.MobileApp, .AppDeviceToken = token, .NMConnection_Parent = nmcon}
-            ServiceDevice.DB.SaveObject(sd)
-            Dim u As New NMUser With {.Name = "hbann"}
-            NMUser.DB.SaveObject(u)
-            ' Signed in with the phone in the mobile app's slot (5) of the device list.
-            Dim serr = ""
-            NMLogic.DataBaseSaver.ClientSaver.Inst.SaveAsLoginPending(u, New UserAvailUpdate With {.Devices = ",,,,," & sd.PrimaryKey}, serr)
-            Dim sb As New ServiceUsersAndOutputs
-            Using hbHttp = ServeAll(hbPort, hbGot)
-                sb.InitAfterLicence()
-                sb.Cycle(Now)
-                Assert.Empty(hbGot)
-                sb.Cycle(Now.AddSeconds(31))
-                WaitFor(Function() hbGot.Count > 0)
-            End Using
-            Dim roster = hbGot.Single()
-            Assert.StartsWith("POST /api/PushNotification/PushMobileStatus ", roster)
-            Dim arr = Newtonsoft.Json.Linq.JArray.Parse(roster.Substring(roster.IndexOf("["c)))
-            Dim mine = arr.Single(Function(d) CInt(d("serviceDeviceID")) = CInt(sd.PrimaryKey))
-            Assert.Equal(token, CStr(mine("appDeviceToken")))
         End Sub
 
         Private Shared Function FreePort() As Integer

@@ -45,6 +45,8 @@ Public Class SmsGatewayTests
     End Class
 
     Public Sub New()
+        ' Clients of earlier tests that keep reconnecting hold pool threads; the async connect and the peer need free ones.
+        Threading.ThreadPool.SetMinThreads(100, 100)
         _settings.RemotePort = _peer.Port
         _client = New SimpleSMSClient(_settings)
     End Sub
