@@ -136,13 +136,14 @@ Public Class KV
     End Interface
     ''' <summary>
     ''' c is built with New and then filled by SetKV, so subclasses need a parameterless
-    ''' constructor. Items follow the order Enum.GetValues returns.
+    ''' constructor. Items follow the order Enum.GetValues returns; a second name for the same
+    ''' value gets no item of its own.
     ''' </summary>
     Public Shared Function GetEnumListofKVPTC(Of t, c As {New, KeyValueEnum(Of t)})() As List(Of c)
         Dim lst As New List(Of c)
         Dim obj As c
         ' t must be an enum type, or Enum.GetValues throws ArgumentException.
-        For Each e As Object In System.Enum.GetValues(GetType(t))
+        For Each e As Object In System.Enum.GetValues(GetType(t)).Cast(Of Object).Distinct()
             obj = New c
             obj.SetKV(CType(e, t))
             lst.Add(obj)
@@ -152,7 +153,7 @@ Public Class KV
     Public Shared Function GetEnumListofKVP(Of t)() As List(Of KeyValueEnum(Of t))
         Dim lst As New List(Of KeyValueEnum(Of t))
         Dim obj As KeyValueEnum(Of t)
-        For Each e As Object In System.Enum.GetValues(GetType(t))
+        For Each e As Object In System.Enum.GetValues(GetType(t)).Cast(Of Object).Distinct()
             obj = New KeyValueEnum(Of t)(CType(e, t))
             lst.Add(obj)
         Next
