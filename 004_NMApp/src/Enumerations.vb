@@ -290,8 +290,10 @@ Public Enum ConnectionTargets
     Database = 15
     Configuration = 16
     [Interface] = 17
-    IServInterface = 18
-    PuronMobileDevice = IServInterface
+    ' The IServ editor saves its connections under these names, with the IServ protocol; the
+    ' service builds them as Dect outputs (NotifyConnectionTargetFinder.GetNewConnection).
+    IServInterface = Dect
+    PuronMobileDevice = Dect
     CoasterNET = 19
     CountMe = 20
     CME = CountMe
@@ -301,11 +303,13 @@ Public Enum ConnectionTargets
     ECS = 24
     OutPutProtocol = 25
     both = 26
-    ComboDevice = 27
-    CommUpdate = 28
-    Display = 29
-    MacIODoorDevice = 30
-    NotifyDevice = 31
+    ' The service's notify targets (NMConnection.DB.GetNotifyTargets) beside Pager and Dect, as the
+    ' connection editors save them.
+    MacIODoorDevice = SMS_Output
+    ComboDevice = Email
+    NotifyDevice = MobileApp
+    CommUpdate = WebOutput
+    Display = IPOutput
     SQL_WebPage = 41
     FileGeneration = 42
     File_Records_ = 43

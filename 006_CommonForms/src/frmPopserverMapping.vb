@@ -103,6 +103,9 @@ Public Class frmPopserverMapping
     Private Sub BarSaveDB_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
 
         DbMappControl1.SaveToDatabase()
+        ' The service forwards POP3 mail by the map items in this file (Pop3DirectMessageHandler).
+        Dim serr As String = ""
+        MsgDecoding.Pop3MappingSerialiser.Inst.Serialise(serr)
     End Sub
 
     Private Sub BarAddTop_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barAddToplevel.ItemClick

@@ -33,6 +33,8 @@ Namespace CommonFormsTests
                                                                          End Function)
             End Using
             Assert.Equal(2, DAL.OBJ.MapItem.DB.GetHeirachyMapItemsforConnection(sett.NMConnection).Count)
+            ' The message service forwards mail by the maps the save writes to its file.
+            Assert.Equal(2, MsgDecoding.Pop3MappingSerialiser.Inst.Deserialise().Where(Function(m) m.NMConnection_ID = sett.NMConnection.PrimaryKey).Count())
         End Sub
 
     End Class

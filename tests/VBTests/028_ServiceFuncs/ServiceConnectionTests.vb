@@ -11,10 +11,12 @@ Namespace ServiceFuncsTests
 
     ''' <summary>
     ''' The service's input and output connections and its mobile diagnostics listener, each with a
-    ''' peer on 127.0.0.1, against the SQL Server stand-in (activity rows).
+    ''' peer on 127.0.0.1, against the SQL Server stand-in (activity rows). The rows a test saves are
+    ''' deleted after it.
     ''' </summary>
     <Collection("DAL database")>
     Public Class ServiceConnectionTests
+        Inherits DALTests.SavedRowsRemoved
 
         Private ReadOnly _db As DALTests.DalDbFixture
 
@@ -35,6 +37,29 @@ Namespace ServiceFuncsTests
             While Not cond() AndAlso Now < until
                 Threading.Thread.Sleep(50)
             End While
+        End Sub
+
+        ''' <summary>
+        ''' Deletes the output connections other tests left in the shared database, so the service's
+        ''' target list (NMConnection.DB.GetNotifyTargets) holds only the calling test's own.
+        ''' </summary>
+        Friend Shared Sub RemoveOtherOutputs()
+            For Each c In NMConnection.DB.GetNotifyTargets()
+                NMConnection.DB.Delete(c)
+            Next
+        End Sub
+
+        ''' <summary> Points the site's e-mail settings (table EmailSettings) at an SMTP peer on 127.0.0.1. </summary>
+        Friend Shared Sub UseSmtpPeer(db As DALTests.DalDbFixture, port As Integer)
+            EmailSetting.DB.RefreshConnectionSettings()
+            Using cn As New SqlClient.SqlConnection("Data Source=127.0.0.1," & db.Port & ";Initial Catalog=SelbeNor;User ID=sa;Password=sa"),
+                  cmd As New SqlClient.SqlCommand("DELETE FROM EmailSettings; INSERT INTO EmailSettings (SMTPServer, SMTPUserName, Password, SMPTPort, SmptType, AddressFrom, SettingType) VALUES ('127.0.0.1', '', '', @p0, 1, 'venue@example.com', 1)", cn)
+                cmd.Parameters.AddWithValue("@p0", port)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            ' The service's mail builder reads the settings once, on first use.
+            NMLogic.Messaging.NMEmailBuilder.Inst.SetSettings(EmailSetting.DB.GetOne)
         End Sub
 
         ''' <summary> What the service is handed by a message source. </summary>
@@ -65,7 +90,7 @@ Namespace ServiceFuncsTests
             Dim port = FreePort()
             Dim nmcon As New NMConnection With {.DeviceName = "tcp input", .ConnectionType = ConnectionType.IP_Connection_Server, .IPAddress = "127.0.0.1", .ListeningPort = port}
             nmcon.Splitter_Parent = New Splitter With {.SplitterType = Splitters.End_Char_Splitter, .SingleEndChar = True, .EndCharAscValue = 13}
-            NMConnection.DB.SaveObject(nmcon)
+            Saved(NMConnection.DB, nmcon)
             Dim con As New ServiceFuncs._Connections.Sources.MultiTypeConnection(nmcon)
             Dim rec As New ServiceRecorder
             con.ServiceFuncs = rec
@@ -93,7 +118,7 @@ Namespace ServiceFuncsTests
             Dim nmcon As New NMConnection With {.DeviceName = "tcp client input", .ConnectionType = ConnectionType.IP_Connection_Client, .IPAddress = "127.0.0.1",
                 .RemotePort = CType(l.LocalEndpoint, IPEndPoint).Port, .RetryConnectwaitSecs = 1}
             nmcon.Splitter_Parent = New Splitter With {.SplitterType = Splitters.End_Char_Splitter, .SingleEndChar = True, .EndCharAscValue = 13}
-            NMConnection.DB.SaveObject(nmcon)
+            Saved(NMConnection.DB, nmcon)
             Dim con = ServiceFuncs.ServiceBase.MsgConnectionSourceHandler.GetnewConnection(nmcon)
             Assert.IsType(Of ServiceFuncs._Connections.Sources.MultiTypeConnection)(con)
             Dim rec As New ServiceRecorder
@@ -128,7 +153,7 @@ Namespace ServiceFuncsTests
                 nmcon.CPSetting_Parent = New CPSetting With {.NMConnection_Parent = nmcon, .BaudRate = 9600, .DataBits = 8,
                     .Parity = TComSettings.CommPort.CPParity.None, .StopBits = TComSettings.CommPort.CPStopBits.One}
                 nmcon.Splitter_Parent = New Splitter With {.SplitterType = Splitters.End_Char_Splitter, .SingleEndChar = True, .EndCharAscValue = 13}
-                NMConnection.DB.SaveObject(nmcon)
+                Saved(NMConnection.DB, nmcon)
                 Dim con = ServiceFuncs.ServiceBase.MsgConnectionSourceHandler.GetnewConnection(nmcon)
                 con.ServiceFuncs = rec
                 Assert.True(con.Open())
@@ -154,7 +179,7 @@ Namespace ServiceFuncsTests
         Public Sub Net2SourceAcknowledgesEachReadAndPassesOnItsDoorEvents()
             Dim port = FreePort()
             Dim nmcon As New NMConnection With {.DeviceName = "net2", .ConnectionType = ConnectionType.Net2, .IPAddress = "127.0.0.1", .ListeningPort = port}
-            NMConnection.DB.SaveObject(nmcon)
+            Saved(NMConnection.DB, nmcon)
             Dim con = ServiceFuncs.ServiceBase.MsgConnectionSourceHandler.GetnewConnection(nmcon)
             Assert.IsType(Of ServiceFuncs._Connections.Sources.Net2Connection)(con)
             Dim rec As New ServiceRecorder
@@ -183,14 +208,15 @@ Namespace ServiceFuncsTests
 
         <Fact>
         Public Sub PageToADeviceGoesThroughItsPagerConnectionAsOneLine()
+            RemoveOtherOutputs()
             Dim l As New TcpListener(IPAddress.Loopback, 0)
             l.Start()
             Dim port = CType(l.LocalEndpoint, IPEndPoint).Port
             Dim nmcon As New NMConnection With {.DeviceName = "pager tx", .Target = ConnectionTargets.Pager, .ConnectionType = ConnectionType.IP_Connection_Client,
                 .IPAddress = "127.0.0.1", .RemotePort = port, .Enabled = True}
-            NMConnection.DB.SaveObject(nmcon)
+            Saved(NMConnection.DB, nmcon)
             Dim sd As New ServiceDevice With {.DeviceName = "pager 7", .DeviceAddress = "0077", .DeviceType = DeviceTypes.Pager, .NMConnection_Parent = nmcon}
-            ServiceDevice.DB.SaveObject(sd)
+            Saved(ServiceDevice.DB, sd)
             Dim finder As New ServiceFuncs._Connections.Targets.After_2017_11_12.NotifyConnectionTargetFinder(New ServiceFuncs.ServiceBase)
             finder.Init(Nothing)
             Dim con = finder.dictConPK(CInt(nmcon.PrimaryKey)).Con
@@ -229,12 +255,37 @@ Namespace ServiceFuncsTests
         End Sub
 
         <Fact>
+        Public Sub OutputsAfterAnSmsGatewayThatIsDownStillOpen()
+            RemoveOtherOutputs()
+            Dim sms = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "neogate down", .Target = ConnectionTargets.SMS_Output, .IPAddress = "127.0.0.1",
+                .RemotePort = FreePort(), .TimeOutMS = 500, .RetryConnectwaitSecs = 1, .Enabled = True})
+            Saved(NeoGateSetting.DB, New NeoGateSetting With {.NMConnection_Parent = sms, .UserId = "smsuser", .Password = "smspw", .SMSPortNo = 2})
+            Dim l As New TcpListener(IPAddress.Loopback, 0)
+            l.Start()
+            Dim pager = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "pager after sms", .Target = ConnectionTargets.Pager, .ConnectionType = ConnectionType.IP_Connection_Client,
+                .IPAddress = "127.0.0.1", .RemotePort = CType(l.LocalEndpoint, IPEndPoint).Port, .Enabled = True})
+            Dim finder As New ServiceFuncs._Connections.Targets.After_2017_11_12.NotifyConnectionTargetFinder(New ServiceFuncs.ServiceBase)
+            finder.Init(Nothing)
+            Try
+                ' The service opens its outputs one after another (ConnectFunctions); the SMS output keeps retrying on its own thread.
+                Assert.True(Threading.Tasks.Task.Run(AddressOf finder.OpenAll).Wait(10000))
+                Using peer = l.AcceptTcpClient()
+                    WaitFor(Function() finder.dictConPK(CInt(pager.PrimaryKey)).Con.IsConnected)
+                    Assert.True(finder.dictConPK(CInt(pager.PrimaryKey)).Con.IsConnected)
+                End Using
+            Finally
+                finder.CloseAll()
+                l.Stop()
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub SmsOutputSendsThePageThroughTheGatewayToTheDevicesNumber()
             Using peer As New SmsGateway.GatewayPeer("smsuser", "smspw", 2)
                 Dim nmcon As New NMConnection With {.DeviceName = "neogate", .Target = ConnectionTargets.SMS_Output, .IPAddress = "127.0.0.1", .RemotePort = peer.Port,
                     .TimeOutMS = 3000, .RetryConnectwaitSecs = 1}
-                NMConnection.DB.SaveObject(nmcon)
-                NeoGateSetting.DB.SaveObject(New NeoGateSetting With {.NMConnection_Parent = nmcon, .UserId = "smsuser", .Password = "smspw", .SMSPortNo = 2})
+                Saved(NMConnection.DB, nmcon)
+                Saved(NeoGateSetting.DB, New NeoGateSetting With {.NMConnection_Parent = nmcon, .UserId = "smsuser", .Password = "smspw", .SMSPortNo = 2})
                 Dim con = ServiceFuncs._Connections.Targets.After_2017_11_12.NotifyConnectionTargetFinder.GetNewConnection(nmcon)
                 Assert.IsType(Of ServiceFuncs._Connections.Targets.NewYearstarCon)(con)
                 Try
@@ -306,13 +357,7 @@ Namespace ServiceFuncsTests
         <Fact>
         Public Sub EmailOutputMailsThePageToTheDevicesAddress()
             Using peer As New SmtpPeer
-                EmailSetting.DB.RefreshConnectionSettings()
-                Using cn As New SqlClient.SqlConnection("Data Source=127.0.0.1," & _db.Port & ";Initial Catalog=SelbeNor;User ID=sa;Password=sa"),
-                      cmd As New SqlClient.SqlCommand("DELETE FROM EmailSettings; INSERT INTO EmailSettings (SMTPServer, SMTPUserName, Password, SMPTPort, SmptType, AddressFrom, SettingType) VALUES ('127.0.0.1', '', '', @p0, 1, 'venue@example.com', 1)", cn)
-                    cmd.Parameters.AddWithValue("@p0", peer.Port)
-                    cn.Open()
-                    cmd.ExecuteNonQuery()
-                End Using
+                UseSmtpPeer(_db, peer.Port)
                 Dim con = ServiceFuncs._Connections.Targets.After_2017_11_12.NotifyConnectionTargetFinder.GetNewConnection(New NMConnection With {.DeviceName = "mail", .Target = ConnectionTargets.EMail})
                 Assert.IsType(Of ServiceFuncs._Connections.Targets.EMailBuilderConnection)(con)
                 Dim oo As New OutputObject With {.deviceaddress = "duty@venue.example", .DeviceName = "duty manager"}
@@ -326,8 +371,8 @@ Namespace ServiceFuncsTests
 
         <Fact>
         Public Sub WebOutputPostsTheCallsPartsAsJsonWithItsBearerToken()
-            MessageItem.DB.SaveObject(New MessageItem With {.MessageItemName = MessageParts.MessageItemParts.Machine_Id, .PartIndex = 1})
-            MessageItem.DB.SaveObject(New MessageItem With {.MessageItemName = MessageParts.MessageItemParts.Zone_Name, .PartIndex = 2})
+            Saved(MessageItem.DB, New MessageItem With {.MessageItemName = MessageParts.MessageItemParts.Machine_Id, .PartIndex = 1})
+            Saved(MessageItem.DB, New MessageItem With {.MessageItemName = MessageParts.MessageItemParts.Zone_Name, .PartIndex = 2})
             ServiceFuncs.MessageBuilder.Inst.Initrefresh(Nothing)
             Dim port = FreePort()
             Dim body As String = Nothing
@@ -383,7 +428,8 @@ Namespace ServiceFuncsTests
                             ctx.Response.Close()
                         Next
                     End Sub)
-                Dim nmcon As New NMConnection With {.DeviceName = "iserv", .Target = ConnectionTargets.Dect, .DectProtocolType = NMApp.Devices.DectProtocolTypes.IServ,
+                ' As the back office's IServ editor (frmIServConnection) saves it.
+                Dim nmcon As New NMConnection With {.DeviceName = "iserv", .Target = ConnectionTargets.PuronMobileDevice, .ConnectionType = ConnectionType.ISERV, .DectProtocolType = NMApp.Devices.DectProtocolTypes.IServ,
                     .IPAddress = "127.0.0.1:" & port, .ISERVHandSetReplyTimeOutMS = 1, .ISERVMaxRetries = 3}
                 Dim con = ServiceFuncs._Connections.Targets.After_2017_11_12.NotifyConnectionTargetFinder.GetNewConnection(nmcon)
                 Assert.IsType(Of ServiceFuncs._Connections.TwoWay.IServ.IServConnection)(con)
@@ -440,8 +486,8 @@ Namespace ServiceFuncsTests
                 fcm.LiveTokens.Add(live)
                 Dim dLive As New ServiceDevice With {.DeviceName = "phone live", .DeviceType = DeviceTypes.Mobile, .AppDeviceToken = live}
                 Dim dDead As New ServiceDevice With {.DeviceName = "phone dead", .DeviceType = DeviceTypes.Mobile, .AppDeviceToken = dead, .AppUserId = "u9"}
-                ServiceDevice.DB.SaveObject(dLive)
-                ServiceDevice.DB.SaveObject(dDead)
+                Saved(ServiceDevice.DB, dLive)
+                Saved(ServiceDevice.DB, dDead)
                 ' The site's service-account file, its token_uri pointing at the stand-in.
                 Dim gen = Process.Start(New ProcessStartInfo("openssl", "genpkey -algorithm RSA -pkeyopt rsa_keygen_bits:2048") With {
                     .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})

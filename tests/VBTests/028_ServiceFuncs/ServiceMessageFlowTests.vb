@@ -16,6 +16,7 @@ Namespace ServiceFuncsTests
     ''' </summary>
     <Collection("DAL database")>
     Public Class ServiceMessageFlowTests
+        Inherits DALTests.SavedRowsRemoved
         Private ReadOnly _db As DALTests.DalDbFixture
         Public Sub New(db As DALTests.DalDbFixture)
             _db = db
@@ -97,49 +98,53 @@ Namespace ServiceFuncsTests
             End While
         End Sub
 
-        <Fact>
-        Public Sub TcpMessageBecomesASavedCallPagedToTheZonesAttendantThenClosed()
-            ' A machine in a zone, an event whose escalation goes to the zone's attendants of a group.
-            Dim v As New Venue With {.DisplayName = "Flow venue"}
-            Venue.DB.SaveObject(v)
-            Dim z As New Zone With {.DisplayName = "Flow zone", .ZoneNumber = 81, .Venue_Parent = v}
-            Zone.DB.SaveObject(z)
-            NMMachine.DB.SaveObject(New NMMachine With {.MachineIdentifier = "8101", .Machine_ID = 8101, .Zone_Parent = z})
-            Dim ug As New UserGroup With {.DisplayName = "Flow hosts"}
-            UserGroup.DB.SaveObject(ug)
-            Dim eg As New EscalationGroup With {.GroupName = "Flow steps"}
-            EscalationGroup.DB.SaveObject(eg)
-            Escalation.DB.SaveObject(New Escalation With {.EscalationGroup_Parent = eg, .EscalationLevel = 0, .UserGroup_Parent = ug,
+        ''' <summary>
+        ''' A machine in a zone, an event whose escalation goes to the zone's attendants of a group, and
+        ''' the input: a TCP server source whose map reads "machine,event," (the splitter keeps the end character).
+        ''' </summary>
+        Private Function SaveSiteAndInput(machine As Integer, ident As String, ByRef z As Zone, ByRef ne As NotifyEvent, ByRef ug As UserGroup) As NMConnection
+            Dim v = Saved(Venue.DB, New Venue With {.DisplayName = "Flow venue " & ident})
+            z = Saved(Zone.DB, New Zone With {.DisplayName = "Flow zone " & ident, .ZoneNumber = 81, .Venue_Parent = v})
+            Saved(NMMachine.DB, New NMMachine With {.MachineIdentifier = CStr(machine), .Machine_ID = machine, .Zone_Parent = z})
+            ug = Saved(UserGroup.DB, New UserGroup With {.DisplayName = "Flow hosts " & ident})
+            Dim eg = Saved(EscalationGroup.DB, New EscalationGroup With {.GroupName = "Flow steps " & ident})
+            Saved(Escalation.DB, New Escalation With {.EscalationGroup_Parent = eg, .EscalationLevel = 0, .UserGroup_Parent = ug,
                 .EscalationType = EscalationType.Same_Zone, .UserTargetType = UserTargetType.Attendant})
-            Dim ne As New NotifyEvent With {.DisplayName = "Flow service", .Identifier = "FS", .EventType = NMApp.service.EventTypes.Server, .EscalationGroup_Parent = eg}
-            NotifyEvent.DB.SaveObject(ne)
+            ne = Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Flow service " & ident, .Identifier = ident, .EventType = NMApp.service.EventTypes.Server, .EscalationGroup_Parent = eg})
 
-            ' The input: a TCP server source whose map reads "machine,event," (the splitter keeps the end character).
-            Dim inport As Integer
             Dim probe As New TcpListener(IPAddress.Loopback, 0)
             probe.Start()
-            inport = CType(probe.LocalEndpoint, IPEndPoint).Port
+            Dim inport = CType(probe.LocalEndpoint, IPEndPoint).Port
             probe.Stop()
-            Dim incon As New NMConnection With {.DeviceName = "flow input", .ConnectionType = ConnectionType.IP_Connection_Server, .IPAddress = "127.0.0.1", .ListeningPort = inport}
+            Dim incon As New NMConnection With {.DeviceName = "flow input " & ident, .ConnectionType = ConnectionType.IP_Connection_Server, .IPAddress = "127.0.0.1", .ListeningPort = inport}
             incon.Splitter_Parent = New Splitter With {.SplitterType = Splitters.End_Char_Splitter, .SingleEndChar = True, .EndCharAscValue = 13}
-            NMConnection.DB.SaveObject(incon)
-            Dim root As New MapItem("flow input") With {.NMConnection_Parent = incon, .DelimitedFixed = NMApp.MessageParts.MSGStructure.Delimited,
+            Saved(NMConnection.DB, incon)
+            Dim root As New MapItem("flow input " & ident) With {.NMConnection_Parent = incon, .DelimitedFixed = NMApp.MessageParts.MSGStructure.Delimited,
                 .Delimiter = NMApp.MessageParts.Delimiters.Comma, .Expectedlength = 3}
             root.AddItem("machine", 0, -1, NMApp.MessageParts.MessagePartNames.MachineId)
             root.AddItem("event", 1, -1, NMApp.MessageParts.MessagePartNames.NotificationType)
             root.Save()
+            Return incon
+        End Function
+
+        <Fact>
+        Public Sub TcpMessageBecomesASavedCallPagedToTheZonesAttendantThenClosed()
+            ServiceConnectionTests.RemoveOtherOutputs()
+            Dim z As Zone = Nothing, ne As NotifyEvent = Nothing, ug As UserGroup = Nothing
+            Dim incon = SaveSiteAndInput(8101, "FS", z, ne, ug)
+            Dim inport = incon.ListeningPort
 
             ' The output: a pager transmitter on a 127.0.0.1 listener, and the attendant's pager.
             Dim pagerPeer As New TcpListener(IPAddress.Loopback, 0)
             pagerPeer.Start()
             Dim outcon As New NMConnection With {.DeviceName = "flow pager tx", .Target = ConnectionTargets.Pager, .ConnectionType = ConnectionType.IP_Connection_Client,
                 .IPAddress = "127.0.0.1", .RemotePort = CType(pagerPeer.LocalEndpoint, IPEndPoint).Port, .Enabled = True}
-            NMConnection.DB.SaveObject(outcon)
+            Saved(NMConnection.DB, outcon)
             Dim sd As New ServiceDevice With {.DeviceName = "flow pager", .DeviceAddress = "0081", .DeviceType = DeviceTypes.Pager, .NMConnection_Parent = outcon}
-            ServiceDevice.DB.SaveObject(sd)
+            Saved(ServiceDevice.DB, sd)
             Dim u As New NMUser With {.Name = "flowann"}
-            NMUser.DB.SaveObject(u)
-            NMUserUGroup.DB.SaveObject(New NMUserUGroup With {.NMUser_Parent = u, .UserGroup_Parent = ug})
+            Saved(NMUser.DB, u)
+            Saved(NMUserUGroup.DB, New NMUserUGroup With {.NMUser_Parent = u, .UserGroup_Parent = ug})
             ' The attendant signs in to the zone and event with the pager, as the client's login wizard does.
             Dim serr = ""
             NMLogic.DataBaseSaver.ClientSaver.Inst.SaveAsLoginPending(u, New UserAvailUpdate With {.Devices = CStr(sd.PrimaryKey),
@@ -181,6 +186,32 @@ Namespace ServiceFuncsTests
                 src.Close()
                 sb.CloseOutputs()
                 pagerPeer.Stop()
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub HandsetCloseReplyInMobileAppMessageClosesTheCall()
+            ServiceConnectionTests.RemoveOtherOutputs()
+            Dim z As Zone = Nothing, ne As NotifyEvent = Nothing, ug As UserGroup = Nothing
+            Dim incon = SaveSiteAndInput(8201, "MC", z, ne, ug)
+            Dim sb As New ServiceAfterLicence
+            sb.InitAfterLicence()
+            Try
+                Dim que As New ServiceBase.PKStringDRQue
+                que.AddMessage("8201,MC," & vbCr, incon.PrimaryKey)
+                Dim lst As New List(Of ServiceBase.PKStringDRQue.PKStringDR)
+                que.GetMessages(lst, 10)
+                sb.Cycle(lst)
+                Dim calls = SavedCalls(8201)
+                Assert.Single(calls)
+                ' The push API writes the handset's answer to the call's message row; the service acts on it once.
+                Dim mam = Saved(MobileAppMessage.DB, New MobileAppMessage With {.CurrentMessage_ID = calls(0).Item1, .Status = NMApp.MobileApp.AppStatusTypes.CloseCall, .Message = "closed on phone"})
+                sb.Cycle(New List(Of ServiceBase.PKStringDRQue.PKStringDR))
+                Assert.DoesNotContain(sb.MsgHandler.GetCurrentList(), Function(m) m.Machine_ID = 8201)
+                Assert.Empty(SavedCalls(8201))
+                Assert.Empty(MobileAppMessage.DB.GetUnrepondedByMessageType(NMApp.MobileApp.AppStatusTypes.CloseCall).Where(Function(m) m.PrimaryKey = mam.PrimaryKey))
+            Finally
+                sb.CloseOutputs()
             End Try
         End Sub
     End Class

@@ -50,9 +50,9 @@ Namespace Sock.Client
         End Sub
 
         ''' <summary>
-        ''' Each call creates a new TcpClient. On timeout or failure, Reconnect runs on this thread,
-        ''' so the call blocks for the retry wait and any nested attempts. The result reports only
-        ''' this attempt; IsConnected shows whether a retry connected.
+        ''' Each call creates a new TcpClient. On timeout or failure, when HasReconnection is set,
+        ''' Reconnect runs on this thread, so the call blocks for the retry wait and any nested
+        ''' attempts. The result reports only this attempt; IsConnected shows whether a retry connected.
         ''' </summary>
         Overridable Function Connect() As Boolean
             ' Cleared so a client stopped with Close can connect and retry again.
@@ -68,11 +68,11 @@ Namespace Sock.Client
 
                 ADebug.DebugBase.Current?.DebugWrite("Timeout on Connect")
 
-                Reconnect()
+                If HasReconnection Then Reconnect()
 
             Catch ex As Exception
                 ADebug.DebugBase.Current?.WriteEX("", ex)
-                Reconnect()
+                If HasReconnection Then Reconnect()
             End Try
             Return False
         End Function
