@@ -6,7 +6,8 @@ Namespace Devices
         KirkDect4080 = Kirk
         AscomAorell = Ascom
         IServ = IServer
-        GSPACTOsCV2Protocol = 4
+        ' The protocol the IServ editor saves (frmIServConnection) and the connections list opens it by.
+        GSPACTOsCV2Protocol = IServer
         TCP = 5
     End Enum
 
