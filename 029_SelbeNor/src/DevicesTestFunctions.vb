@@ -93,8 +93,8 @@ Public Class DevicesTestFunctions
                 If Not _con Is Nothing Then Return
             End If
             _con = ConFinder.GetNewConnection(nmcon, NMApp.ConnectionTargets.OutbutConn)
-            _con.BuildConGetSettings(nmcon)
             If Not _con Is Nothing Then
+                _con.BuildConGetSettings(nmcon)
                 _con.Debugger = Me.Debugger
             End If
         End If

@@ -114,10 +114,10 @@ Public Class frmCountmeDeviceRpt
         Me.cmedeviceLookUpEdit.Properties.DropDownRows = devs.Count
         Me.CMeDeviceBindingSource.DataSource = devs
 
-        ' A DevicePK of 0 means no device was saved, so the first device by name is chosen.
-        ' Setting EditValue raises EditValueChanged, which writes the key back to _cmri.
+        ' A DevicePK of 0 means no device was saved, so the first device by name (if any) is
+        ' chosen. Setting EditValue raises EditValueChanged, which writes the key back to _cmri.
         If _cmri.DevicePK = 0 Then
-            Me.cmedeviceLookUpEdit.EditValue = devs(0)
+            Me.cmedeviceLookUpEdit.EditValue = devs.FirstOrDefault
         Else
             Me.cmedeviceLookUpEdit.EditValue = DAL.OBJ.CMeDevice.DB.GetOneByPk(_cmri.DevicePK)
         End If

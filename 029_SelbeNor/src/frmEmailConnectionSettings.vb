@@ -43,12 +43,12 @@ Public Class frmEmailConnectionSettings
 
     Private Sub frmPrinterConnection_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Nothing means no setting is saved for this connection yet, so the report mail settings
-        ' become the starting values.
+        ' (blank ones if none are saved) become the starting values.
         Dim printerconn As DAL.OBJ.EmailSetting = DAL.OBJ.EmailSetting.DB.GetOneAndConParent(_nmcon.PrimaryKey)
 
         If printerconn Is Nothing Then
 
-            printerconn = DAL.OBJ.EmailSetting.DB.GetEmailReportsettings.GetMessageTypeSettingsFromMe
+            printerconn = If(DAL.OBJ.EmailSetting.DB.GetEmailReportsettings, New DAL.OBJ.EmailSetting).GetMessageTypeSettingsFromMe
             printerconn.NMConnection_Parent = _nmcon
             EmailSettingBindingSource.DataSource = printerconn.GetMessageTypeSettingsFromMe  ' we must change the pk to nothing
 

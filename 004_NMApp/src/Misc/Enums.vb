@@ -16,7 +16,7 @@ Namespace Misc
         ReportMaster = ReportsEmail
         Alert = Messaging
         Nm_MessageTypes = Messaging
-        Ours_from_NM = Messaging
+        Ours_from_NM = ReportsEmail
     End Enum
 
     Public Enum CardInOutStatus
