@@ -38,9 +38,14 @@ Namespace SelbeNorTests
                               d.Controls.Find("tbMessage", True)(0).Text = "device test"
                               Click(d, "barSendmessage")
                               Pump(3000)
+                              ' Queued for the service, the message keeps the e-mail output's connection.
+                              Click(d, "BarAddToCustomMessageque")
                               Click(d, "barExit")
                           End Sub)
                 Assert.Equal(GetType(SelbeNor.frmDeviceTest_2019_04_13), shown)
+                Dim queued = CustomMessage.DB.GetUnfinishedMessages().Single(Function(m) m.DeviceName = "Duty manager")
+                CustomMessage.DB.Delete(queued)
+                Assert.Equal(CInt(c.PrimaryKey), CInt(queued.NMConnection_Parent.PrimaryKey))
                 Dim data = peer.NextMessage(10)
                 Assert.NotNull(data)
                 Assert.Contains("device test", data)

@@ -15,7 +15,7 @@ Namespace _Connections.Targets
         Property SdSend As DAL.OBJ.ServiceDevice Implements NMLogic.LogicServiceFuncs.IOutputConnectionBuild.SdSend
 
         Public Sub New(nmcon As DAL.OBJ.NMConnection)
-
+            _nmcon = nmcon
         End Sub
 
         ''' <summary>
