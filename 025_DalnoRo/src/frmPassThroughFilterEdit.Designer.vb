@@ -212,7 +212,7 @@ Partial Class frmPassThroughFilterEdit
         'HasFilterCheckBox
         '
         Me.HasFilterCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.HasFilterCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.PassThroughFilterBindingSource, "HasFilter", True))
+        Me.HasFilterCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.PassThroughFilterBindingSource, "HasFilter", True))
         Me.HasFilterCheckBox.Location = New System.Drawing.Point(196, 277)
         Me.HasFilterCheckBox.Name = "HasFilterCheckBox"
         Me.HasFilterCheckBox.Size = New System.Drawing.Size(104, 24)
@@ -233,7 +233,7 @@ Partial Class frmPassThroughFilterEdit
         'ShouldPassThroughCheckBox
         '
         Me.ShouldPassThroughCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.ShouldPassThroughCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.PassThroughFilterBindingSource, "ShouldPassThrough", True))
+        Me.ShouldPassThroughCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.PassThroughFilterBindingSource, "ShouldPassThrough", True))
         Me.ShouldPassThroughCheckBox.Location = New System.Drawing.Point(196, 242)
         Me.ShouldPassThroughCheckBox.Name = "ShouldPassThroughCheckBox"
         Me.ShouldPassThroughCheckBox.Size = New System.Drawing.Size(104, 24)
@@ -263,7 +263,7 @@ Partial Class frmPassThroughFilterEdit
         'IsSelbeNorFilterCheckBox
         '
         Me.IsSelbeNorFilterCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.IsSelbeNorFilterCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.PassThroughFilterBindingSource, "IsSelbeNorFilter", True))
+        Me.IsSelbeNorFilterCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.PassThroughFilterBindingSource, "IsSelbeNorFilter", True))
         Me.IsSelbeNorFilterCheckBox.Location = New System.Drawing.Point(196, 92)
         Me.IsSelbeNorFilterCheckBox.Name = "IsSelbeNorFilterCheckBox"
         Me.IsSelbeNorFilterCheckBox.Size = New System.Drawing.Size(104, 24)

@@ -160,7 +160,7 @@ Partial Class frmNeogateSMSSettings
         '
         'IPPortSpinEdit
         '
-        Me.IPPortSpinEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.NeoGateSettingBindingSource, "IPPort", True))
+        Me.IPPortSpinEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.NeoGateSettingBindingSource, "RemotePort", True))
         Me.IPPortSpinEdit.EditValue = New Decimal(New Integer() {0, 0, 0, 0})
         Me.IPPortSpinEdit.Location = New System.Drawing.Point(146, 275)
         Me.IPPortSpinEdit.Name = "IPPortSpinEdit"
@@ -180,7 +180,7 @@ Partial Class frmNeogateSMSSettings
         '
         'ConnectionNameTextEdit
         '
-        Me.ConnectionNameTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.NeoGateSettingBindingSource, "ConnectionName", True))
+        Me.ConnectionNameTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.NeoGateSettingBindingSource, "Name", True))
         Me.ConnectionNameTextEdit.Location = New System.Drawing.Point(146, 25)
         Me.ConnectionNameTextEdit.MenuManager = Me.BarManager1
         Me.ConnectionNameTextEdit.Name = "ConnectionNameTextEdit"

@@ -118,6 +118,7 @@ Public Class frmPagerConnectionEdit
         If pgs.IsValid Then
             DAL.OBJ.NMConnection.DB.SaveObject(nc)
             DAL.OBJ.PagerConSetting.DB.SaveObject(pgs)
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Else
             MsgBox(pgs.sError)

@@ -91,17 +91,17 @@ Public Class frmTestMobileApp
     ''' </summary>
     Private Function IsEnabled(ByRef serr As String) As Boolean
         Dim oo = oobject()
-        If Not oo.Notifyevent?.T Then
+        If oo.Notifyevent Is Nothing Then
             barSendmessage.Enabled = False
             serr = "please choose a notification"
             Return False
         End If
 
-        If Not oo.Zone?.T Then
+        If oo.Zone Is Nothing Then
             serr = "please choose a zone"
             Return False
         End If
-        If Not oo.ServiceDevice?.T Then
+        If oo.ServiceDevice Is Nothing Then
             serr = "please choose a device"
             Return False
         End If

@@ -410,6 +410,8 @@ namespace DevExpress.XtraGrid.Views.Base
         internal void RebuildColumns()
         {
             if (Dgv == null || building) return;
+            // A view with no columns gets one per field once it has a data source, as in the real grid.
+            if (Columns.Count == 0 && OptionsBehavior.AutoPopulateColumns && GridControl?.DataSource != null) PopulateColumns();
             if (!Dgv.IsHandleCreated) { if (!rebuildPending) { rebuildPending = true; Dgv.HandleCreated += (s, e) => { rebuildPending = false; RebuildColumns(); CheckFocusChanged(); }; } return; }
             int keep = Dgv.CurrentCell?.RowIndex ?? -1;
             building = true;
@@ -582,6 +584,8 @@ namespace DevExpress.XtraGrid.Views.Base
                 e.FormattingApplied = true;
             }
             else if (col is DataGridViewImageColumn && !(e.Value is Image)) { e.Value = RepositoryItemImageEdit.ToImage(e.Value); e.FormattingApplied = true; }
+            // A value the lookup does not list (a new row's blank enum) shows empty, as the real lookup does.
+            else if (col is DataGridViewComboBoxColumn cb && !cb.Items.Cast<LookupCell>().Any(i => Equals(i.Value, e.Value))) { e.Value = ""; e.FormattingApplied = true; }
             var app = new AppearanceObject();
             RowStyle?.Invoke(this, new RowStyleEventArgs(e.RowIndex, app));
             RowCellStyle?.Invoke(this, new RowCellStyleEventArgs(e.RowIndex, c, app));

@@ -63,7 +63,7 @@ Namespace LogicServiceFuncs
 
 		Public Overridable Property Notifyevent() As DAL.OBJ.NotifyEvent
 			Set(ByVal value As DAL.OBJ.NotifyEvent)
-				If Not cm?.T Then
+				If cm Is Nothing Then
 					cm = New DAL.OBJ.CurrentMessage()
 				End If
 				cm.NotifyEvent_Parent = value
@@ -76,7 +76,7 @@ Namespace LogicServiceFuncs
 
 		Public Overridable Property Machine_IDString() As String
 			Set(ByVal value As String)
-				If Not cm?.T Then
+				If cm Is Nothing Then
 					cm = New DAL.OBJ.CurrentMessage()
 				End If
 				cm.Machine_IDString = value
@@ -87,7 +87,7 @@ Namespace LogicServiceFuncs
 		End Property
 		Public Overridable Property Zone() As DAL.OBJ.Zone
 			Set(ByVal value As DAL.OBJ.Zone)
-				If Not cm?.T Then
+				If cm Is Nothing Then
 					cm = New DAL.OBJ.CurrentMessage()
 				End If
 				cm.Zone_Parent = value

@@ -5,13 +5,21 @@ Namespace Products
 Public Class PrinterFinder
 
     ''' <summary>
-    ''' Lists Windows printers through the WMI Win32_Printer class. scope.Connect throws when WMI is
-    ''' unavailable.
+    ''' Lists Windows printers through the WMI Win32_Printer class. Where there is no WMI (Mono), the
+    ''' print system's printers are listed by name; other WMI failures still throw from scope.Connect.
     ''' </summary>
     Public Function FindInstalledPrinters() As List(Of NamePort)
         Dim printerList As New List(Of NamePort)
-        Dim scope As New ManagementScope(ManagementPath.DefaultPath)
-        scope.Connect()
+        Dim scope As ManagementScope
+        Try
+            scope = New ManagementScope(ManagementPath.DefaultPath)
+            scope.Connect()
+        Catch ex As NotImplementedException
+            For Each pname As String In Drawing.Printing.PrinterSettings.InstalledPrinters
+                printerList.Add(New NamePort(pname))
+            Next
+            Return printerList
+        End Try
         Dim query As New SelectQuery("SELECT * FROM Win32_Printer")
         Dim searcher As New ManagementObjectSearcher(scope, query)
         Dim printers = searcher.Get

@@ -41,7 +41,10 @@ Public Class MessageItemSv
       End With
       .OrderAscending(prop.PartIndex)
     End With
-    Return GetListFromQuery(m.SqlData)
+    ' The query orders by PartIndex before the joined event name; MessageItem sorts by event, then part.
+    Dim lst As List(Of OBJ.MessageItem) = GetListFromQuery(m.SqlData)
+    lst.Sort()
+    Return lst
   End Function
 
   ''' <summary>

@@ -65,6 +65,23 @@ Namespace SelbeNorTests
             Assert.Equal(CShort(NMApp.MobileApp.MobileEventTypeRules.Coerce(2)), NotifyEvent.DB.GetOneByPk(ne.PrimaryKey).MobileEventType)
         End Sub
 
+        <Fact>
+        Public Sub NotifyEvents_SaveOfAnEventWithoutIdentifierWaitsForTheUsersYes()
+            SiteData.Site()
+            Dim ne = SavedEvent("")
+            Dim f = Open(Of SelbeNor.frmNotifyEvents)()
+            Rows(Of NotifyEvent)(f, "NotifyEventBindingSource").First(Function(x) CInt(x.PrimaryKey) = CInt(ne.PrimaryKey)).NotName = "Renamed"
+            Dim log As New List(Of String)
+
+            Answering(Sub() Click(f, "barSave"), Reply(log, {"No identifier", "No"}, {"cannot action", "No"}))
+            Assert.Contains(log, Function(m) m.StartsWith("No identifier entered"))
+            Assert.False(f.IsDisposed)
+            Assert.NotEqual("Renamed", NotifyEvent.DB.GetOneByPk(ne.PrimaryKey).NotName)
+
+            Answering(Sub() Click(f, "barSave"), Reply(log, {"No identifier", "Yes"}, {"cannot action", "No"}))
+            Assert.Equal("Renamed", NotifyEvent.DB.GetOneByPk(ne.PrimaryKey).NotName)
+        End Sub
+
     End Class
 
 End Namespace
