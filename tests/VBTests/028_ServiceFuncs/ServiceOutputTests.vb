@@ -102,9 +102,18 @@ Namespace ServiceFuncsTests
             Saved(ServiceDevice.DB, sd)
             Dim rep As ServiceFuncs.MobileDiagnostics.MobileDiagReport
             Using pushHttp = ServeAll(pushPort, pushGot), hbHttp = ServeAll(hbPort, hbGot)
-                rep = New ServiceFuncs.MobileDiagnostics.MobileAppDiagnostics().Run(nmcon, sd, New ServiceFuncs.MobileDiagnostics.MobileDiagOptions With {.SendLivePush = False})
+                rep = New ServiceFuncs.MobileDiagnostics.MobileAppDiagnostics().Run(nmcon, sd, New ServiceFuncs.MobileDiagnostics.MobileDiagOptions With {.WaitForReplySeconds = 0})
+            End Using
+            Using sc As New SqlClient.SqlConnection("Server=127.0.0.1," & _db.Port & ";Database=SelbeNor;User Id=sa;Password=sa")
+                sc.Open()
+                Dim cmd As New SqlClient.SqlCommand("DELETE FROM MobileAppMessages WHERE ServiceDevice_ID = @d", sc)
+                cmd.Parameters.AddWithValue("@d", CInt(sd.PrimaryKey))
+                cmd.ExecuteNonQuery()
             End Using
             Dim status = rep.Checks.ToDictionary(Function(c) c.Id, Function(c) c.Status)
+            ' The live test push is built by the service's own payload builder and accepted by the push API.
+            Assert.Equal(ServiceFuncs.MobileDiagnostics.MobileCheckStatus.Pass, status("live.build"))
+            Assert.Equal(ServiceFuncs.MobileDiagnostics.MobileCheckStatus.Pass, status("live.send"))
             Assert.Equal(ServiceFuncs.MobileDiagnostics.MobileCheckStatus.Pass, status("push.endpoint"))
             Assert.Equal(ServiceFuncs.MobileDiagnostics.MobileCheckStatus.Pass, status("hb.endpoint"))
             Assert.Contains("POST /api/PushNotification/SendNotification {}", pushGot)

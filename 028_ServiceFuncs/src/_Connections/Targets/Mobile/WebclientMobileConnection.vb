@@ -498,7 +498,7 @@ Public Class WebclientMobileConnection
         End Function
         Public Overrides Property Notifyevent As DAL.OBJ.NotifyEvent
             Set(value As DAL.OBJ.NotifyEvent)
-                If Not cm?.T Then
+                If cm Is Nothing Then
                     cm = New DAL.OBJ.CurrentMessage
                     Dim c = cm.Colour
                 End If
@@ -510,7 +510,7 @@ Public Class WebclientMobileConnection
         End Property
         Public Overrides Property Machine_IDString As String
             Set(value As String)
-                If Not cm?.T Then
+                If cm Is Nothing Then
                     cm = New DAL.OBJ.CurrentMessage
                 End If
                 cm.Machine_IDString = value
@@ -536,7 +536,7 @@ Public Class WebclientMobileConnection
 
         Public Overrides Property Zone As DAL.OBJ.Zone
             Set(value As DAL.OBJ.Zone)
-                If Not cm?.T Then
+                If cm Is Nothing Then
                     cm = New DAL.OBJ.CurrentMessage
                 End If
                 cm.Zone_Parent = value
@@ -689,7 +689,7 @@ Public Class WebclientMobileConnection
         End Property
         Public Property UserAvailable_Parent As DAL.OBJ.UserAvailable
             Set(value As DAL.OBJ.UserAvailable)
-                If Not cm?.T Then
+                If cm Is Nothing Then
                     cm = New DAL.OBJ.CurrentMessage
                 End If
 
