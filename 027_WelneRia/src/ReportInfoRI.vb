@@ -20,10 +20,11 @@ Public Class ReportInfoRI
     End Sub
 
     ''' <summary>
-    ''' Copies the stored row's settings. RI stays the stored row, so the service saves to it.
+    ''' Copies the stored row's settings and key. RI stays the stored row, so the service saves to it.
     ''' </summary>
     Public Sub New(ri As DAL.OBJ.ReportInfo)
         MyBase.New(ri)
+        PrimaryKey = ri.PrimaryKey
         _ri = ri
         MDFilter = New DAL.MDReportFilter(Me, New DevReports.DevStartEndDates)
     End Sub

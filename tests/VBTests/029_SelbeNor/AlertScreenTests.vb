@@ -49,6 +49,48 @@ Namespace SelbeNorTests
             Assert.Equal(GetType(SelbeNor.frmAlertEdit), shown)
             Assert.Equal(7, CType(Alert.DB.GetOneByPk(birthday.PrimaryKey), Alert).MaxValue)
         End Sub
+        <Theory>
+        <InlineData(NMApp.AlertTypes.NotInSafeQueue, "frmQueueLimitEdit")>
+        <InlineData(NMApp.AlertTypes.PersonsOfInterest, "frmPersonsOfInterest")>
+        <InlineData(NMApp.AlertTypes.TierFIrstCallsNotReadCard, "frmTierFirstCard")>
+        <InlineData(NMApp.AlertTypes.SensorAlarm, "frmSensorAlarm")>
+        <InlineData(NMApp.AlertTypes.TimeatMachine, "frmTimeatMachineAlert")>
+        Public Sub Alerts_EachTypesOwnDialogSavesTheEditedAlert(type As NMApp.AlertTypes, dialog As String)
+            Dim a = SavedAlert("Alert " & SiteData.Tag, type)
+            Dim failed As Exception = Nothing
+            Dim shown = EditInList(a, Sub(d)
+                                          Try
+                                              Rows(Of Alert)(d, "AlertBindingSource").Single().MaxValue = 42
+                                              Click(d, "barSave")
+                                          Catch ex As Exception
+                                              failed = ex
+                                          End Try
+                                          If d.Visible Then d.Close()
+                                      End Sub)
+            Assert.Null(failed)
+            Assert.Equal("SelbeNor." & dialog, shown.FullName)
+            Assert.Equal(42, CType(Alert.DB.GetOneByPk(a.PrimaryKey), Alert).MaxValue)
+        End Sub
+
+        <Fact>
+        Public Sub Alerts_AddGivesTheNewAlertItsOwnAlarmEvent_AndDeleteRemovesIt()
+            Dim f = Open(Of SelbeNor.frmAlertsNew)()
+            Dim before = Rows(Of Alert)(f, "AlertBindingSource").Count
+            Click(f, "BarAdd")
+            Dim added = Rows(Of Alert)(f, "AlertBindingSource")
+            Assert.Equal(before + 1, added.Count)
+            Assert.Equal(NMApp.service.EventTypes.Alarm, added.Last.NotifyEvent_Parent.EventType)
+
+            Dim a = SavedAlert("Old alert " & SiteData.Tag, NMApp.AlertTypes.Birthday)
+            f.Close()
+            f = Open(Of SelbeNor.frmAlertsNew)()
+            Dim gv = Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "GridView1")
+            gv.FocusedRowHandle = Enumerable.Range(0, gv.RowCount).First(Function(i) CInt(CType(gv.GetRow(i), Alert).PrimaryKey) = CInt(a.PrimaryKey))
+            Pump()
+            Answering(Sub() Click(f, "BarDelete"), Sub(d) CalviLioTests.DialogAnswer.Click(d, "Yes"))
+            Assert.Null(Alert.DB.GetOneByPk(a.PrimaryKey))
+            Assert.False(HasRow(f, "AlertBindingSource", a))
+        End Sub
     End Class
 
 End Namespace

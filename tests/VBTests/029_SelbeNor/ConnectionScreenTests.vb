@@ -4,8 +4,9 @@ Imports Xunit
 Namespace SelbeNorTests
 
     ''' <summary>
-    ''' Connections and devices: the connection list opens each connection's own editor, and the
-    ''' diagnostics screen grades each connection by its newest logged activity.
+    ''' Connections and devices: the connection list opens each connection's own editor, toggles and
+    ''' deletes connections, and the diagnostics screen grades each connection by its newest logged
+    ''' activity.
     ''' </summary>
     <Collection("DAL database")>
     Public Class ConnectionScreenTests
@@ -59,6 +60,20 @@ Namespace SelbeNorTests
                           d.Close()
                       End Sub)
             Assert.Equal("SelbeNor." & editor, shown?.FullName)
+        End Sub
+
+        <Fact>
+        Public Sub Connections_EnableTogglesTheSavedFlag_AndDeleteRemovesTheConnection()
+            Dim c = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "toggle " & SiteData.Tag, .Enabled = True})
+            Dim f = Open(Of SelbeNor.frmConnections)()
+            Focus(Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "GridView1"), c.PrimaryKey)
+            ' Like Edit, the toggle asks for an Administrator sign-in first.
+            Answering(Sub() Click(f, "BarEnable"), AddressOf SignIn)
+            Assert.False(NMConnection.DB.GetOneByPk(c.PrimaryKey).Enabled)
+            Assert.Equal("Enable Connection", Ctl(Of DevExpress.XtraBars.BarItem)(f, "BarEnable").Caption)
+
+            Answering(Sub() Click(f, "barDeleteButton"), Sub(d) CalviLioTests.DialogAnswer.Click(d, "Yes"), AddressOf SignIn)
+            Assert.Null(NMConnection.DB.GetOneByPk(c.PrimaryKey))
         End Sub
 
         <Fact>
