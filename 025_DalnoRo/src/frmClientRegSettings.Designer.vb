@@ -164,7 +164,7 @@ Partial Class frmClientRegSettings
         'ShowClientLoginCheckBox
         '
         Me.ShowClientLoginCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.ShowClientLoginCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.ClienRegistryBindingSource, "ShowClientLogin", True))
+        Me.ShowClientLoginCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.ClienRegistryBindingSource, "ShowClientLogin", True))
         Me.ShowClientLoginCheckBox.Location = New System.Drawing.Point(255, 157)
         Me.ShowClientLoginCheckBox.Name = "ShowClientLoginCheckBox"
         Me.ShowClientLoginCheckBox.Size = New System.Drawing.Size(104, 24)
@@ -179,7 +179,7 @@ Partial Class frmClientRegSettings
         'AutoclientScreenCheckBox
         '
         Me.AutoclientScreenCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.AutoclientScreenCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.ClienRegistryBindingSource, "AutoClientScreen", True))
+        Me.AutoclientScreenCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.ClienRegistryBindingSource, "AutoClientScreen", True))
         Me.AutoclientScreenCheckBox.Location = New System.Drawing.Point(255, 288)
         Me.AutoclientScreenCheckBox.Name = "AutoclientScreenCheckBox"
         Me.AutoclientScreenCheckBox.Size = New System.Drawing.Size(104, 24)

@@ -44,6 +44,23 @@ Namespace DalnoRoTests
         End Sub
 
         <Fact>
+        Public Sub LocationSettings_OpenWithTheirChecks_AndSaveTheLocationToTheRegistry()
+            Dim f As New DalnoRo.frmClientRegSettings()
+            f.Show()
+            Try
+                FrontOffice.Pump(300)
+                Dim location = FrontOffice.Field(Of TextBox)(f, "ClientLocationTextBox")
+                ' The field is edited and then left, which writes it to the settings, before the ribbon's Save.
+                location.Text = "Front desk"
+                location.DataBindings(0).WriteValue()
+                FrontOffice.ClickBar(f, "barSave")
+                Assert.Equal("Front desk", New ClientRegistry().ClientLocation)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub PeopleCounts_AdjustCount_SavesTheZonesNewCount()
             Dim z As New Zone With {.ZoneName = "Bar " & Guid.NewGuid.ToString("N").Substring(0, 4)}
             Assert.True(Zone.DB.SaveObject(z))
