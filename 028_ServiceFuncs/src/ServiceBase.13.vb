@@ -57,6 +57,8 @@ Partial Public Class ServiceBase
             If nmcon.ConnectionType = ConnectionType.DBSource Then
                 Dim dbtype = DBSourceConnection.DB.GetDBSourceConnection(nmcon).DBConnectionType
                 Select Case dbtype
+                    Case DBConnectionTypes.Konami_Oracle, DBConnectionTypes.SqlServer
+                        Return New DatabaseMsgSourceCon(nmcon)
                     Case Else
 
                 End Select

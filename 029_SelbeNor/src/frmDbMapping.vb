@@ -109,6 +109,7 @@ Partial Public Class frmDbMapping : Inherits ADebug.DelegateForm
     Private Sub barStart_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barStart.ItemClick
         If Not _con Is Nothing Then
             _con.IsTest = True
+            _con.Open()
             barStart.Enabled = False
             barEnd.Enabled = True
         End If
