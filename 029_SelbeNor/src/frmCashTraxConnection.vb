@@ -30,15 +30,14 @@ Public Class frmCashTraxConnection
 		Me.MTGMJackpotNotifyEvent_ParentLookUpEdit.Properties.DropDownRows = events.Count
 
 		Me._nmcon.Target = NMApp.ConnectionTargets.Server
+		' A zero port falls back to 9995, before the edited copy is built from the connection.
+		If (Me._nmcon.ListeningPort = 0) Then
+			Me._nmcon.ListeningPort = 9995
+		End If
 		Dim ctxr As DAL.OBJ.NMConTraxSettings = DAL.OBJ.NMConTraxSettings.DB._GetParent(Me._nmcon)
 		Dim trxcon As New CalviLio.Connections.Traxconnection(ctxr)
 		Me.TraxconnectionBindingSource.DataSource = trxcon
 		Me.Text = "Edit CashTrax Connection"
-		' A zero port falls back to 9995. This is set only after the binding object has been built
-		' from the settings.
-		If (Me._nmcon.ListeningPort = 0) Then
-			Me._nmcon.ListeningPort = 9995
-		End If
 
 	End Sub
 

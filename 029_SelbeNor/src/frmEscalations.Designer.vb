@@ -269,7 +269,7 @@ Partial Class frmEscalations
         '
         Me.colShouldReserveUser.Caption = "User Target"
         Me.colShouldReserveUser.ColumnEdit = Me.RepositoryItemLookUpEdit5
-        Me.colShouldReserveUser.FieldName = "ShouldReserveUser"
+        Me.colShouldReserveUser.FieldName = "ShouldReserve"
         Me.colShouldReserveUser.Name = "colShouldReserveUser"
         Me.colShouldReserveUser.Visible = True
         Me.colShouldReserveUser.VisibleIndex = 7
@@ -315,7 +315,7 @@ Partial Class frmEscalations
         '
         'colNoUserCalForward
         '
-        Me.colNoUserCalForward.FieldName = "NoUserCalForward"
+        Me.colNoUserCalForward.FieldName = "NoUserCallForward"
         Me.colNoUserCalForward.Name = "colNoUserCalForward"
         Me.colNoUserCalForward.Visible = True
         Me.colNoUserCalForward.VisibleIndex = 10

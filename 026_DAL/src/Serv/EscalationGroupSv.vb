@@ -95,6 +95,8 @@ Public Class EscalationGroupSv
       obj.Escalation_List = lstE
     Else
       lstE = obj.Escalation_List
+      ' A schedule read without its steps (GetAll) has an empty list: its saved steps are read in.
+      If lstE.Count = 0 Then lstE.AddRange(Escalation.DB.GetEscalations(obj))
     End If
 
     ' Sorting has to come before the index-zero check, because that check assumes the lowest level

@@ -436,6 +436,20 @@ Public Class ScheduleCycle
     End Function
 
 
+    ' Bound by the hidden items of the back office's cycle editor (frmEventCycle); not stored.
+    Public ReadOnly Property PeriodDescription As String
+        Get
+            Return EventsDescription
+        End Get
+    End Property
+    Public Property EventPeriod As Integer
+    Public Property NumberofPeriods As Integer
+    Public Property Colour As System.Drawing.Color
+    Public Property TimeofDay As Date
+    Public Property PeriodStart As Integer
+    Public Property DayOfWeek As System.DayOfWeek
+    Public Property CallDefOnClose As Boolean
+
     Public ReadOnly Property EventsDescription() As String
         Get
             If Not _IsMonthly Then
