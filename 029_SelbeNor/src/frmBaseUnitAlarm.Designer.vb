@@ -171,7 +171,7 @@ Me.DataLayoutControl1.Text = "DataLayoutControl1"
 '
 'AlertNameTextEdit
 '
-Me.AlertNameTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.AlertBindingSource, "DisplayName", True))
+Me.AlertNameTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.AlertBindingSource, "AlertName", True))
 Me.AlertNameTextEdit.Location = New System.Drawing.Point(165, 20)
 Me.AlertNameTextEdit.MenuManager = Me.BarManager1
 Me.AlertNameTextEdit.Name = "AlertNameTextEdit"

@@ -196,7 +196,7 @@ Partial Class frmCountMeAlert
         '
         'AlertNameTextEdit
         '
-        Me.AlertNameTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.AlertBindingSource, "DisplayName", True))
+        Me.AlertNameTextEdit.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", Me.AlertBindingSource, "AlertName", True))
         Me.AlertNameTextEdit.Location = New System.Drawing.Point(165, 20)
         Me.AlertNameTextEdit.MenuManager = Me.BarManager1
         Me.AlertNameTextEdit.Name = "AlertNameTextEdit"

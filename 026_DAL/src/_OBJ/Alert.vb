@@ -309,6 +309,18 @@ Public Class Alert
         End Property
 
         ''' <summary>
+        ''' The name the alert editors show and edit: the DisplayName.
+        ''' </summary>
+        Public Property AlertName() As String
+            Get
+                Return DisplayName
+            End Get
+            Set(ByVal Value As String)
+                DisplayName = Value
+            End Set
+        End Property
+
+        ''' <summary>
         ''' The name of the alert's notify event (the DisplayField).
         ''' </summary>
         Public Property NotName() As String

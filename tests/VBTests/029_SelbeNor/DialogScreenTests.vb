@@ -101,14 +101,17 @@ Namespace SelbeNorTests
             Dim gv = Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "GridView1")
             gv.FocusedRowHandle = Enumerable.Range(0, gv.RowCount).First(Function(i) CInt(CType(gv.GetRow(i), Alert).PrimaryKey) = CInt(a.PrimaryKey))
             Pump()
-            Dim shown As String = Nothing
+            Dim shown As String = Nothing, name As String = Nothing
             Answering(Sub() Click(f, "barEdit"),
                       Sub(d)
                           shown = d.GetType.Name
+                          name = CStr(Ctl(Of DevExpress.XtraEditors.TextEdit)(d, "AlertNameTextEdit").EditValue)
                           Enter(d, field, 12D)
                           Click(d, "barSave")
                       End Sub)
             Assert.Equal(editor, shown)
+            ' The editor shows the alert's name.
+            Assert.Equal(editor, name)
             Assert.Equal(12, CInt(CallByName(Alert.DB.GetOneByPk(a.PrimaryKey), prop, CallType.Get)))
         End Sub
 
