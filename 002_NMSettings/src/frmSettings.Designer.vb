@@ -47,6 +47,7 @@ Partial Class frmSettings
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSettings))
         Me.DatabaseTextBox = New System.Windows.Forms.TextBox()
         Me.RegistryBindingSource = New System.Windows.Forms.BindingSource(Me.components)
+        Me.ArchiveDataBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.DSNTextBox = New System.Windows.Forms.TextBox()
         Me.PasswordTextBox = New System.Windows.Forms.TextBox()
         Me.User_IdTextBox = New System.Windows.Forms.TextBox()
@@ -354,6 +355,10 @@ Partial Class frmSettings
         '
         Me.RegistryBindingSource.DataSource = GetType(NMApp.Registry)
         '
+        'ArchiveDataBindingSource
+        '
+        Me.ArchiveDataBindingSource.DataSource = GetType(NMApp.Registry.Archiving)
+        '
         'DSNTextBox
         '
         Me.DSNTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.RegistryBindingSource, "DSN", True))
@@ -495,7 +500,7 @@ Partial Class frmSettings
         'IsMainAppClientCheckBox
         '
         Me.IsMainAppClientCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.IsMainAppClientCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.RegistryBindingSource, "IsMainAppClient", True))
+        Me.IsMainAppClientCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.RegistryBindingSource, "IsMainAppClient", True))
         Me.IsMainAppClientCheckBox.Location = New System.Drawing.Point(239, 380)
         Me.IsMainAppClientCheckBox.Name = "IsMainAppClientCheckBox"
         Me.IsMainAppClientCheckBox.Size = New System.Drawing.Size(104, 24)
@@ -516,7 +521,7 @@ Partial Class frmSettings
         'DebugClientCheckBox
         '
         Me.DebugClientCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.DebugClientCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.RegistryBindingSource, "DebugClient", True))
+        Me.DebugClientCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.RegistryBindingSource, "DebugClient", True))
         Me.DebugClientCheckBox.Location = New System.Drawing.Point(813, 71)
         Me.DebugClientCheckBox.Name = "DebugClientCheckBox"
         Me.DebugClientCheckBox.Size = New System.Drawing.Size(104, 24)
@@ -526,7 +531,7 @@ Partial Class frmSettings
         'DebugServerCheckBox
         '
         Me.DebugServerCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.DebugServerCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.RegistryBindingSource, "DebugServer", True))
+        Me.DebugServerCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.RegistryBindingSource, "DebugServer", True))
         Me.DebugServerCheckBox.Location = New System.Drawing.Point(813, 106)
         Me.DebugServerCheckBox.Name = "DebugServerCheckBox"
         Me.DebugServerCheckBox.Size = New System.Drawing.Size(104, 24)
@@ -536,7 +541,7 @@ Partial Class frmSettings
         'DebugServiceCheckBox
         '
         Me.DebugServiceCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.DebugServiceCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.RegistryBindingSource, "DebugService", True))
+        Me.DebugServiceCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.RegistryBindingSource, "DebugService", True))
         Me.DebugServiceCheckBox.Location = New System.Drawing.Point(813, 146)
         Me.DebugServiceCheckBox.Name = "DebugServiceCheckBox"
         Me.DebugServiceCheckBox.Size = New System.Drawing.Size(104, 24)
@@ -545,7 +550,7 @@ Partial Class frmSettings
         '
         'ArchivePeriodMonthsNumericUpDown
         '
-        Me.ArchivePeriodMonthsNumericUpDown.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.RegistryBindingSource, "ArchiveData.ArchivePeriodMonths", True))
+        Me.ArchivePeriodMonthsNumericUpDown.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.ArchiveDataBindingSource, "ArchivePeriodMonths", True))
         Me.ArchivePeriodMonthsNumericUpDown.Location = New System.Drawing.Point(813, 182)
         Me.ArchivePeriodMonthsNumericUpDown.Name = "ArchivePeriodMonthsNumericUpDown"
         Me.ArchivePeriodMonthsNumericUpDown.Size = New System.Drawing.Size(286, 22)
@@ -553,7 +558,7 @@ Partial Class frmSettings
         '
         'ArchivingDatabaseTextBox
         '
-        Me.ArchivingDatabaseTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.RegistryBindingSource, "ArchiveData.ArchivingDatabase", True))
+        Me.ArchivingDatabaseTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.ArchiveDataBindingSource, "ArchivingDatabase", True))
         Me.ArchivingDatabaseTextBox.Location = New System.Drawing.Point(813, 216)
         Me.ArchivingDatabaseTextBox.Name = "ArchivingDatabaseTextBox"
         Me.ArchivingDatabaseTextBox.Size = New System.Drawing.Size(286, 22)
@@ -561,7 +566,7 @@ Partial Class frmSettings
         '
         'LastArchivedPKNumericUpDown
         '
-        Me.LastArchivedPKNumericUpDown.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.RegistryBindingSource, "ArchiveData.LastArchivedPK", True))
+        Me.LastArchivedPKNumericUpDown.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.ArchiveDataBindingSource, "LastArchivedPK", True))
         Me.LastArchivedPKNumericUpDown.Location = New System.Drawing.Point(813, 252)
         Me.LastArchivedPKNumericUpDown.Maximum = New Decimal(New Integer() {1874919423, 2328306, 0, 0})
         Me.LastArchivedPKNumericUpDown.Name = "LastArchivedPKNumericUpDown"
@@ -664,7 +669,7 @@ Partial Class frmSettings
         'SupendSvcStartIfNoSQLCheckBox
         '
         Me.SupendSvcStartIfNoSQLCheckBox.BackColor = System.Drawing.Color.Transparent
-        Me.SupendSvcStartIfNoSQLCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.RegistryBindingSource, "SupendSvcStartIfNoSQL", True))
+        Me.SupendSvcStartIfNoSQLCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.RegistryBindingSource, "SupendSvcStartIfNoSQL", True))
         Me.SupendSvcStartIfNoSQLCheckBox.Location = New System.Drawing.Point(813, 365)
         Me.SupendSvcStartIfNoSQLCheckBox.Name = "SupendSvcStartIfNoSQLCheckBox"
         Me.SupendSvcStartIfNoSQLCheckBox.Size = New System.Drawing.Size(74, 24)
@@ -705,7 +710,7 @@ Partial Class frmSettings
         '
         'MaXSensorDataSizeNumericUpDown
         '
-        Me.MaXSensorDataSizeNumericUpDown.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.RegistryBindingSource, "ArchiveData.MaxSensorDataSize", True))
+        Me.MaXSensorDataSizeNumericUpDown.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.ArchiveDataBindingSource, "MaxSensorDataSize", True))
         Me.MaXSensorDataSizeNumericUpDown.Location = New System.Drawing.Point(813, 289)
         Me.MaXSensorDataSizeNumericUpDown.Maximum = New Decimal(New Integer() {1215752191, 23, 0, 0})
         Me.MaXSensorDataSizeNumericUpDown.Minimum = New Decimal(New Integer() {200, 0, 0, 0})
@@ -789,6 +794,8 @@ Partial Class frmSettings
     End Sub
 
     Friend WithEvents RegistryBindingSource As BindingSource
+    ' The registry's archive settings (Registry.ArchiveData): Mono binds no "ArchiveData.X" path.
+    Friend WithEvents ArchiveDataBindingSource As BindingSource
     Friend WithEvents DatabaseTextBox As TextBox
     Friend WithEvents DSNTextBox As TextBox
     Friend WithEvents PasswordTextBox As TextBox

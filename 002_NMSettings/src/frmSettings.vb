@@ -70,6 +70,7 @@ Public Class frmSettings
         RegistryBindingSource.DataSource = reg
         reg.ReadAll()
         reg.ArchiveData.ReadAll()
+        ArchiveDataBindingSource.DataSource = reg.ArchiveData
         Dim sErr As String = ""
         Dim sip As ServerChooser.ServerIP
         ' sErr is not checked here, so a failed server list read shows nothing to the user.

@@ -24,12 +24,19 @@ Public Class ServiceControl
       Return _refreshfail
     End Get
   End Property
+  Private _serviceName As String = ""
   Public Property ServiceName() As String
     Get
-      Return _sc.ServiceName
+      Return _serviceName
     End Get
     Set(ByVal value As String)
-      _sc.ServiceName = value
+      _serviceName = value
+      Try
+        _sc.ServiceName = value
+      Catch ex As NotImplementedException
+        ' No service manager here (Mono): the name is kept, and refreshService shows the service
+        ' as not found.
+      End Try
     End Set
   End Property
   Public Property LoggingClass() As IDebugWriter
@@ -73,7 +80,7 @@ Public Class ServiceControl
       _refreshfail = True
       sbStart.Enabled = False
       sbStop.Enabled = False
-      barStatus.Text = _sc.ServiceName & " not found "
+      barStatus.Text = ServiceName & " not found "
     End Try
 
 

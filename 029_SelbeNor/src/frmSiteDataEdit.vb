@@ -9,7 +9,7 @@ Public Class frmSiteDataEdit
         MyBase.New
         ' This call is required by the designer.
         InitializeComponent()
-        DAL.OBJ.SiteData.DB.GetOne()
+        _builder = New EB(DAL.OBJ.SiteData.DB, Me, DAL.OBJ.SiteData.DB.GetOne())
     End Sub
 
     Private Sub frmSiteDataEdit_Load(sender As Object, e As EventArgs) Handles Me.Load

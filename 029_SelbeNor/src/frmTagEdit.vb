@@ -15,6 +15,11 @@ Public Class frmTagEdit
 
         ' Add any initialization after the InitializeComponent() call.
         _OldTagreader = TagReader
+        ' Built here: under Mono the zone editor's bound value arrives (EditValueChanging, which
+        ' updates the sequence lookup) before Load.
+        _eb = New eb(Me)
+        _eb.SetService(DAL.OBJ.TagReader.DB)
+        _eb.BuildEnumLookupandSpins(Of DAL.OBJ.TagReader)(LayoutControlGroup2)
         ' A new reader leaves _OldTagreader as Nothing, so save skips the copy-back.
         If TagReader Is Nothing Then
             TagReader = New DAL.OBJ.TagReader
@@ -36,10 +41,6 @@ Public Class frmTagEdit
         ' Without the close box, the dialog is normally left through Save or Exit, which set
         ' DialogResult.
         ControlBox = False
-        _eb = New eb(Me)
-
-        _eb.SetService(TagReader.DB)
-        _eb.BuildEnumLookupandSpins(Of TagReader)(LayoutControlGroup2)
 
     End Sub
 

@@ -255,6 +255,9 @@ Public Class frmWalkthroughs
                     ' with newOrder.
                     other.StepOrder = current.StepOrder
                     current.StepOrder = newOrder
+                    ' The swapped orders already run without gaps, so ReindexSteps saves neither.
+                    WalkthroughStep.DB.SaveObjectOneProperty(other, WalkthroughStep.Prop.StepOrder)
+                    WalkthroughStep.DB.SaveObjectOneProperty(current, WalkthroughStep.Prop.StepOrder)
 
                     WalkthroughStep.DB.ReindexSteps(stepList)
                     gvSteps.RefreshData()

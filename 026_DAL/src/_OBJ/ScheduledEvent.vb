@@ -274,6 +274,18 @@ Namespace OBJ
             End Set
         End Property
 
+        ' Bound by the hidden items of the back office's scheduled event editor; not stored.
+        Public ReadOnly Property PeriodDescription As String
+            Get
+                Return CycleDescription
+            End Get
+        End Property
+        Public Property EventPeriod As Integer
+        Public Property NumberofPeriods As Integer
+        Public Property TimeofDay As Date
+        Public Property PeriodStart As Integer
+        Public Property DayOfWeek As System.DayOfWeek
+
         ''' <summary>
         ''' This and the forwarding properties below (ImageName, the group parents, Colour,
         ''' NEImage_Child, CallDefOnClose) read a default when NotifyEvent_Parent is Nothing. Their

@@ -126,6 +126,16 @@ Public Class TagReader
         End Set
     End Property
 
+    ' The name the back office's tag reader editor binds the reconnect wait under.
+    Public Property RegularConnectSeconds As Integer
+        Get
+            Return RegularWaitSecs
+        End Get
+        Set(value As Integer)
+            RegularWaitSecs = value
+        End Set
+    End Property
+
     Public Property TimeoutMS As Integer Implements TComSettings.Sock.ITimeoutMS.TimeoutMS
 
     Public Property ReceiveBuffLen As Integer Implements TComSettings.Sock.IReceiveBufflen.ReceiveBuffLen

@@ -47,6 +47,32 @@ Namespace SelbeNorTests
             Assert.Equal(DialogResult.OK, f.DialogResult)
             Assert.Equal(want, ClientSetting.DB.GetSetting().RequireLogOffAuthorisation)
         End Sub
+        <Fact>
+        Public Sub Settings_SaveStoresTheSiteFoldersAndMemberClears()
+            Dim site = SiteData.Site()
+            Dim f = Open(Of SelbeNor.frmSettings)()
+            Dim si = Rows(Of SiteInfo)(f, "SiteInfoBindingSource").Single()
+            si.MemberClearsPerDay = 6
+            Ctl(Of BindingSource)(f, "SiteInfoBindingSource").ResetBindings(False)
+            Click(f, "barSave")
+            Assert.True(f.IsDisposed OrElse Not f.Visible)
+            Dim back = SiteInfo.DB.GetSiteInfo
+            Assert.Equal(6, back.MemberClearsPerDay)
+            Assert.Equal(site.ImagePath, back.ImagePath)
+        End Sub
+        <Theory>
+        <InlineData(GetType(SelbeNor.frmSiteDataEdit))>
+        <InlineData(GetType(SelbeNor.frmSiteDataEdit2))>
+        Public Sub MiscSiteData_SaveStoresTheSingleSiteDataRecord(screen As Type)
+            Dim f = Show(CType(Activator.CreateInstance(screen), Form))
+            Dim sd = Rows(Of DAL.OBJ.SiteData)(f, "SiteDataBindingSource").Single()
+            Dim want = sd.MaxMatchSeconds + 7
+            sd.MaxMatchSeconds = want
+            Ctl(Of BindingSource)(f, "SiteDataBindingSource").ResetBindings(False)
+            Click(f, "BarSave")
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal(want, DAL.OBJ.SiteData.DB.GetOne().MaxMatchSeconds)
+        End Sub
     End Class
 
 End Namespace
