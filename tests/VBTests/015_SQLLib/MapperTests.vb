@@ -8,6 +8,7 @@ Namespace SQLLibTests
     ''' The table-class mapper: which classes it registers, what stops a class from registering, and
     ''' the query text and parameters it builds from joins and conditions.
     ''' </summary>
+    <Collection("DAL database")>
     Public Class MapperTests
 
         ''' <summary>A table class whose XProp names a column it has no property for.</summary>

@@ -6,6 +6,7 @@ Namespace WelneRiaTests
     ''' The rules the report jobs rest on: when a scheduled report is due, and how makers name their
     ''' report and attachments.
     ''' </summary>
+    <Collection("DAL database")>
     Public Class ReportRuleTests
 
         ''' <summary>
