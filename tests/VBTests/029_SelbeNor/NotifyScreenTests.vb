@@ -81,9 +81,14 @@ Namespace SelbeNorTests
 
         <Fact>
         Public Sub PrintItems_AddNumbersTheItemLast_AndDeleteRenumbers()
-            Dim a = Saved(PrintItem.DB, New PrintItem With {.ItemName = "Table" & SiteData.Tag, .ItemIndex = 0})
-            Dim b = Saved(PrintItem.DB, New PrintItem With {.ItemName = "Seat" & SiteData.Tag, .ItemIndex = 1})
+            ' An empty table is first filled with the default items; the test's two come after them.
+            Dim last = PrintItem.DB.GetPrintItems().Select(Function(p) CInt(p.ItemIndex)).DefaultIfEmpty(-1).Max()
+            Dim a = Saved(PrintItem.DB, New PrintItem With {.ItemName = "Table" & SiteData.Tag, .ItemIndex = last + 1})
+            Dim b = Saved(PrintItem.DB, New PrintItem With {.ItemName = "Seat" & SiteData.Tag, .ItemIndex = last + 2})
             Dim f = Open(Of SelbeNor.frmPrintitems)()
+            Dim listed = Rows(Of PrintItem)(f, "PrintItemBindingSource").ToList()
+            Dim highest = listed.Max(Function(p) CInt(p.ItemIndex))
+            Dim bAt = listed.FindIndex(Function(p) CInt(p.PrimaryKey) = CInt(b.PrimaryKey))
             Click(f, "BarAdd")
             Dim added = Rows(Of PrintItem)(f, "PrintItemBindingSource").Last()
             Dim gv = Grid(f)
@@ -92,12 +97,13 @@ Namespace SelbeNorTests
             Pump()
             Try
                 Assert.False(added.IsNew)
-                Assert.Equal(b.ItemIndex + 1, CInt(PrintItem.DB.GetOneByPk(added.PrimaryKey).ItemIndex))
+                Assert.Equal(highest + 1, CInt(PrintItem.DB.GetOneByPk(added.PrimaryKey).ItemIndex))
 
                 gv.FocusedRowHandle = Handle(gv, a.PrimaryKey)
                 Answering(Sub() Click(f, "BarDelete"), Sub(d) CalviLioTests.DialogAnswer.Click(d, "Yes"))
                 Assert.Null(PrintItem.DB.GetOneByPk(a.PrimaryKey))
-                Assert.Equal(b.ItemIndex - 1, CInt(PrintItem.DB.GetOneByPk(b.PrimaryKey).ItemIndex))
+                ' The items are numbered again in list order, so the one after the deleted item moves up.
+                Assert.Equal(bAt - 1, CInt(PrintItem.DB.GetOneByPk(b.PrimaryKey).ItemIndex))
             Finally
                 If Not added.IsNew Then PrintItem.DB.Delete(added)
             End Try
