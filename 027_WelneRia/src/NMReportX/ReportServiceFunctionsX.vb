@@ -63,7 +63,8 @@ Public Class ReportServiceFunctionsX : Inherits ReportServiceFunctions
         Public Overrides Function GetRIRInit(ri As ReportInfo) As IReportInfo
             Select Case ri.ReportType
                 Case Reports.ReportTypes.AttendantResponseTime,
-                     Reports.ReportTypes.MemberVisits
+                     Reports.ReportTypes.MemberVisits,
+                     Reports.ReportTypes.Walkthroughs
                     Dim rir = New ReportInfoRI(ri)
                     ' For these two types, the schedule window comes from the report info and
                     ' RS.Getdate.
@@ -77,7 +78,8 @@ Public Class ReportServiceFunctionsX : Inherits ReportServiceFunctions
 
             Select Case rir.ReportType
                 Case Reports.ReportTypes.AttendantResponseTime,
-                     Reports.ReportTypes.MemberVisits
+                     Reports.ReportTypes.MemberVisits,
+                     Reports.ReportTypes.Walkthroughs
 
                     ' In test mode this returns False with a message and does not call
                     ' LogScheduledEmail.
@@ -96,6 +98,11 @@ Public Class ReportServiceFunctionsX : Inherits ReportServiceFunctions
                         ' here.
                         mvrm.ReportPeriods = rir.SE
                         mvrm.BuildEmailSend(rir.RI.GetEmailusrs, EmailReportLogic.Messaging.NMEmailBuilder.Inst, serr)
+                    ElseIf rir.ReportType = Reports.ReportTypes.Walkthroughs Then
+                        ' The walkthrough report screen schedules these (frmWalkthroughReport).
+                        Dim wrm As New DevReportStuff.ReportMakers.WalkthroughReportMaker()
+                        wrm.ReportPeriods = rir.SE
+                        wrm.BuildEmailSend(rir.RI.GetEmailusrs, EmailReportLogic.Messaging.NMEmailBuilder.Inst, serr)
                     Else
                         Dim mvrm As New MemberVisitReportMaker(rir.RI)
                         mvrm.ReportPeriods = rir.SE

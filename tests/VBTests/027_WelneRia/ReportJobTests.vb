@@ -254,6 +254,36 @@ Namespace WelneRiaTests
         End Sub
 
         ''' <summary>
+        ''' A daily walkthrough report, as its screen schedules it, is mailed by the report service
+        ''' once due, with the runs of its period.
+        ''' </summary>
+        <Fact>
+        Public Sub ReportService_SendsTheDueWalkthroughReportWithThePeriodsRuns()
+            Dim usr = CInt(Exec("INSERT INTO NMUsers (NMUserName, FirstName, LastName, Email) VALUES ('wal', 'Wal', 'Kerr', 'floor@example.com')"))
+            Exec("INSERT INTO WalkthroughRuns (RunName, StartedAt, RunStatus) VALUES ('Closing round', @p0, 0)", New Date(2024, 3, 1, 22, 0, 0))
+            Exec("INSERT INTO WalkthroughRuns (RunName, StartedAt, RunStatus) VALUES ('Older round', @p0, 0)", New Date(2024, 2, 27, 22, 0, 0))
+            Dim ri = CInt(Exec("INSERT INTO ReportInfos (ReportType, ReportPeriod, ReportName, TimeofDay, LastReportDate, ReservedBool) VALUES (@p0, @p1, 'Walkthroughs', @p2, @p3, 0)",
+                               CInt(NMApp.Reports.ReportTypes.Walkthroughs), CInt(DateInterval.Day), New Date(1900, 1, 1, 6, 0, 0), New Date(2024, 2, 29, 6, 0, 0)))
+            Exec("INSERT INTO ReportInfoUsers (NMUser_ID, ReportInfo_ID) VALUES (@p0, @p1)", usr, ri)
+            Dim clock As New DateGetter With {.Value = New Date(2024, 3, 1, 7, 0, 0)}
+            Dim svc As New WelneRia.NMReportX.ReportServiceFunctionsX With {.DateGetter = clock}
+            Dim data As String
+            Try
+                svc.ConnectFunctions()
+                Threading.Thread.Sleep(3000)
+                clock.Value = New Date(2024, 3, 2, 7, 0, 0)
+                data = _peer.NextMessage()
+            Finally
+                svc.StopMe()
+            End Try
+            Assert.NotNull(data)
+            Dim name As String = ""
+            Dim csv = SmtpPeer.Attachment(data, "Walkthroughs_2024_03_01_06_00_00.csv", name)
+            Assert.Contains("Closing round", csv)
+            Assert.DoesNotContain("Older round", csv)
+        End Sub
+
+        ''' <summary>
         ''' The Call Details report e-mailed from its screen: its CSV in the default layout (header,
         ''' blank line, one line per finalised call of the period).
         ''' </summary>
