@@ -85,7 +85,14 @@ namespace DevExpress.XtraGrid
         public void RefreshDataSource() => MainView?.RefreshData();
         public void BeginUpdate() => Grid.SuspendLayout();
         public void EndUpdate() { Grid.ResumeLayout(); MainView?.RefreshData(); }
-        public void ForceInitialize() => MainView?.Bind();
+        public void ForceInitialize() { Initialized = true; MainView?.Bind(); }
+        /// <summary>As in the real grid, the view starts (and reports its focused row) once shown, after the form's Load, unless forced.</summary>
+        internal bool Initialized;
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            if (!Initialized) BeginInvoke((Action)(() => { if (IsDisposed || Initialized) return; Initialized = true; MainView?.CheckFocusChanged(); }));
+        }
         public void BeginInit() { }
         public void EndInit() { }
         /// <summary>Plain CSV-like export of the visible cells.</summary>
@@ -305,6 +312,7 @@ namespace DevExpress.XtraGrid.Views.Base
         internal virtual void Attach(DataGridView dgv) { Dgv = dgv; }
         internal virtual void Detach() { Dgv = null; }
         internal virtual void Bind() { }
+        internal virtual void CheckFocusChanged() { }
         public virtual void RefreshData() { }
         public void Invalidate() => Dgv?.Invalidate();
         public bool Focus() => Dgv?.Focus() ?? false;
@@ -343,7 +351,7 @@ namespace DevExpress.XtraGrid.Views.Base
     /// <summary>A view with columns over the data source rows.</summary>
     public class ColumnView : BaseView
     {
-        IList list; bool building; int lastFocused = GridControl.InvalidRowHandle;
+        IList list; bool building; int lastFocused = GridControl.InvalidRowHandle; BindingSource hooked;
         public ColumnView() { Columns = new GridColumnCollection(this); OptionsBehavior.changed = ApplyOptions; OptionsView.changed = ApplyOptions; OptionsSelection.changed = ApplyOptions; }
         public GridColumnCollection Columns { get; }
         public ViewAppearances Appearance { get; } = new ViewAppearances();
@@ -381,6 +389,9 @@ namespace DevExpress.XtraGrid.Views.Base
             if (Dgv == null || GridControl == null) return;
             var ds = GridControl.DataSource;
             list = ListHelper.GetList(ds, GridControl.DataMember);
+            // Mono's grid rebuilds its rows on the metadata change of a new list before its currency manager brings a
+            // position beyond that list back (deleting the focused last row then throws): bring it back first.
+            if (ds is BindingSource b && b != hooked) { hooked = b; var cm = b.CurrencyManager; cm.MetaDataChanged += (s, e) => { if (cm.Position >= cm.Count) cm.Refresh(); }; }
             if (Columns.Count == 0 && OptionsBehavior.AutoPopulateColumns && ds != null) PopulateColumns();
             building = true;
             try { Dgv.DataSource = null; Dgv.DataMember = ""; Dgv.DataSource = ds is BindingSource || ds is IListSource ? ds : list; if (ds is System.Data.DataSet) Dgv.DataMember = GridControl.DataMember; }
@@ -504,6 +515,7 @@ namespace DevExpress.XtraGrid.Views.Base
             set
             {
                 if (Dgv == null || value < 0 || value >= Dgv.Rows.Count) return;
+                if (GridControl != null) GridControl.Initialized = true;
                 int ci = Dgv.CurrentCell?.ColumnIndex ?? FirstVisibleColumnIndex();
                 if (ci < 0) return;
                 try { Dgv.CurrentCell = Dgv.Rows[value].Cells[ci]; Dgv.ClearSelection(); Dgv.Rows[value].Selected = true; } catch (InvalidOperationException) { }
@@ -518,9 +530,9 @@ namespace DevExpress.XtraGrid.Views.Base
             set { int ci = DgvColumnOf(value); if (ci >= 0 && Dgv.CurrentCell != null) Dgv.CurrentCell = Dgv.Rows[Dgv.CurrentCell.RowIndex].Cells[ci]; }
         }
 
-        void CheckFocusChanged()
+        internal override void CheckFocusChanged()
         {
-            if (building) return;
+            if (building || GridControl?.Initialized == false) return;
             int now = FocusedRowHandle;
             if (now == lastFocused) return;
             int prev = lastFocused; lastFocused = now;

@@ -76,8 +76,6 @@ Namespace SelbeNorTests
                          Assert.True(ScheduledEvent.DB.SaveObject(s))
                          Return s
                      End Function
-            ' The one deleted is not the last row: Mono's grid fails rebinding a list that lost its
-            ' focused last row.
             Dim fresh = mk("F" & SiteData.Tag)
             Dim used = mk("H" & SiteData.Tag)
             Saved(MessageData.DB, New MessageData With {.Time_Received = Now, .NotifyEvent_ID = CInt(used.NotifyEvent_Parent.PrimaryKey), .MemberName = "history"})

@@ -101,6 +101,19 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub UserGroups_DeletingTheFocusedLastRowRemovesIt()
+            SiteData.Site()
+            Saved(UserGroup.DB, New UserGroup With {.DisplayName = "A" & SiteData.Tag})
+            Dim ug = Saved(UserGroup.DB, New UserGroup With {.DisplayName = "Zz" & SiteData.Tag})
+            Dim f = Open(Of SelbeNor.frmUserGroups)()
+            Focus(f.GV, ug)
+            Assert.Equal(f.GV.RowCount - 1, f.GV.FocusedRowHandle)
+            Answering(Sub() Click(f, "BarDelete"), Sub(d) CalviLioTests.DialogAnswer.Click(d, "Yes"))
+            Assert.Null(UserGroup.DB.GetOneByPk(ug.PrimaryKey))
+            Assert.DoesNotContain(Rows(Of UserGroup)(f, "UserGroupBindingSource"), Function(x) CInt(x.PrimaryKey) = CInt(ug.PrimaryKey))
+        End Sub
+
+        <Fact>
         Public Sub UserPagingOptions_SaveStoresTheSingleRecord()
             Dim f = Open(Of SelbeNor.frmUserPageOptions)()
             Dim o = Rows(Of UserPageOption)(f, "UserpageOptionsBindingSource").Single()

@@ -22,10 +22,6 @@ Namespace SelbeNorTests
             Dim gv = Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "gvWalkthroughs")
             gv.FocusedRowHandle = Enumerable.Range(0, gv.RowCount).First(Function(i) CInt(CType(gv.GetRow(i), Walkthrough).PrimaryKey) = CInt(wt.PrimaryKey))
             Pump()
-            ' What the grid's focus change hands the form (the stand-in grid leaves the step list
-            ' of the row focused at load unshown).
-            f.UpdateButtons(CType(gv.GetRow(gv.FocusedRowHandle), Walkthrough), True)
-            Pump()
             Return f
         End Function
 
