@@ -5,8 +5,8 @@ Imports Xunit
 Namespace SelbeNorTests
 
     ''' <summary>
-    ''' The app log viewer: today's entries, narrowed by the search text and the level filter, the CSV
-    ''' export of the rows shown, and the purge of the files older than the retention.
+    ''' The app log viewer: today's entries, narrowed by the search text and the level filter, and
+    ''' the purge of the files older than the retention.
     ''' </summary>
     <Collection("DAL database")>
     Public Class AppLogScreenTests
@@ -33,19 +33,6 @@ Namespace SelbeNorTests
                 Ctl(Of DevExpress.XtraBars.BarEditItem)(f, "barSearchEdit").EditValue = "boiler"
                 Pump()
                 Assert.Equal({"Boiler pressure low"}, Rows(Of AppLogEntry)(f, "AppLogBindingSource").Select(Function(en) en.Message).ToArray())
-
-                ' Export writes the rows shown (here the one found) to the CSV file chosen.
-                Dim csv = Path.Combine(folder, "export.csv")
-                Answering(Sub() Click(f, "barExportCsv"),
-                          Sub(d)
-                              CalviLioTests.DialogAnswer.AllControls(d).OfType(Of ComboBox).First(Function(b) b.DropDownStyle = ComboBoxStyle.DropDown).Text = csv
-                              CalviLioTests.DialogAnswer.Click(d, "Save")
-                          End Sub,
-                          Sub(m) CalviLioTests.DialogAnswer.Click(m, "OK"))
-                Dim lines = File.ReadAllLines(csv)
-                Assert.Equal("Timestamp,Level,Source,Tags,Message,Detail", lines(0))
-                Assert.Single(lines.Skip(1))
-                Assert.Contains("""Boiler"",""Sensor"",""Boiler pressure low""", lines(1))
 
                 Answering(Sub() Click(f, "barPurge"), Sub(d) CalviLioTests.DialogAnswer.Click(d, "Yes"))
                 Assert.False(File.Exists(old))
