@@ -22,6 +22,7 @@ Namespace _Connections.Sources
         Private ReadOnly _dbs As DBSourceConnection
         Private _isConnected As Boolean
         Private _idColumn As String
+        Private _isProcedure As Boolean?
 
         Public Sub New(nmcon As NMConnection)
             _nmcon = nmcon
@@ -68,7 +69,8 @@ Namespace _Connections.Sources
                         If IsStoredProcedure(con) Then
                             cmd.CommandText = "EXEC " & _dbs.ViewSPName & " @LastUploadId"
                         Else
-                            cmd.CommandText = "SELECT * FROM " & _dbs.ViewSPName & " WHERE " & GetIdColumn(con) & " > " & If(TypeOf con Is OdbcConnection, "?", "@LastUploadId") & " ORDER BY " & GetIdColumn(con)
+                            Dim idColumn = GetIdColumn(con)
+                            cmd.CommandText = "SELECT * FROM " & _dbs.ViewSPName & " WHERE " & idColumn & " > " & If(TypeOf con Is OdbcConnection, "?", "@LastUploadId") & " ORDER BY " & idColumn
                         End If
                         cmd.Parameters.Add(p)
                         Using da = If(TypeOf con Is OdbcConnection, CType(New OdbcDataAdapter(CType(cmd, OdbcCommand)), DbDataAdapter), New SqlDataAdapter(CType(cmd, SqlCommand)))
@@ -103,12 +105,16 @@ Namespace _Connections.Sources
             Return New SqlConnection(sb.ConnectionString)
         End Function
 
+        ''' <summary> Asked of the database once, as GetIdColumn reads the column once. </summary>
         Private Function IsStoredProcedure(con As DbConnection) As Boolean
             If TypeOf con Is OdbcConnection Then Return False
-            Using cmd As New SqlCommand("SELECT COUNT(*) FROM INFORMATION_SCHEMA.ROUTINES WHERE ROUTINE_NAME = @n", CType(con, SqlConnection))
-                cmd.Parameters.AddWithValue("@n", _dbs.ViewSPName.Split("."c).Last().Trim("["c, "]"c))
-                Return CInt(cmd.ExecuteScalar()) > 0
-            End Using
+            If Not _isProcedure.HasValue Then
+                Using cmd As New SqlCommand("SELECT COUNT(*) FROM INFORMATION_SCHEMA.ROUTINES WHERE ROUTINE_NAME = @n", CType(con, SqlConnection))
+                    cmd.Parameters.AddWithValue("@n", _dbs.ViewSPName.Split("."c).Last().Trim("["c, "]"c))
+                    _isProcedure = CInt(cmd.ExecuteScalar()) > 0
+                End Using
+            End If
+            Return _isProcedure.Value
         End Function
 
         ''' <summary> The view's first column, read once from an empty result. </summary>
