@@ -24,14 +24,6 @@ Namespace ServiceFuncsTests
             _db = db
         End Sub
 
-        Private Shared Function FreePort() As Integer
-            Dim l As New TcpListener(IPAddress.Loopback, 0)
-            l.Start()
-            Dim p = CType(l.LocalEndpoint, IPEndPoint).Port
-            l.Stop()
-            Return p
-        End Function
-
         Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional secs As Integer = 10)
             Dim until = Now.AddSeconds(secs)
             While Not cond() AndAlso Now < until
@@ -87,7 +79,7 @@ Namespace ServiceFuncsTests
 
         <Fact>
         Public Sub TcpServerInputSplitsWhatAPeerSendsIntoMessagesForTheService()
-            Dim port = FreePort()
+            Dim port = TestSockSettings.FreePort()
             Dim nmcon As New NMConnection With {.DeviceName = "tcp input", .ConnectionType = ConnectionType.IP_Connection_Server, .IPAddress = "127.0.0.1", .ListeningPort = port}
             nmcon.Splitter_Parent = New Splitter With {.SplitterType = Splitters.End_Char_Splitter, .SingleEndChar = True, .EndCharAscValue = 13}
             Saved(NMConnection.DB, nmcon)
@@ -177,7 +169,7 @@ Namespace ServiceFuncsTests
 
         <Fact>
         Public Sub Net2SourceAcknowledgesEachReadAndPassesOnItsDoorEvents()
-            Dim port = FreePort()
+            Dim port = TestSockSettings.FreePort()
             Dim nmcon As New NMConnection With {.DeviceName = "net2", .ConnectionType = ConnectionType.Net2, .IPAddress = "127.0.0.1", .ListeningPort = port}
             Saved(NMConnection.DB, nmcon)
             Dim con = ServiceFuncs.ServiceBase.MsgConnectionSourceHandler.GetnewConnection(nmcon)
@@ -258,7 +250,7 @@ Namespace ServiceFuncsTests
         Public Sub OutputsAfterAnSmsGatewayThatIsDownStillOpen()
             RemoveOtherOutputs()
             Dim sms = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "neogate down", .Target = ConnectionTargets.SMS_Output, .IPAddress = "127.0.0.1",
-                .RemotePort = FreePort(), .TimeOutMS = 500, .RetryConnectwaitSecs = 1, .Enabled = True})
+                .RemotePort = TestSockSettings.FreePort(), .TimeOutMS = 500, .RetryConnectwaitSecs = 1, .Enabled = True})
             Saved(NeoGateSetting.DB, New NeoGateSetting With {.NMConnection_Parent = sms, .UserId = "smsuser", .Password = "smspw", .SMSPortNo = 2})
             Dim l As New TcpListener(IPAddress.Loopback, 0)
             l.Start()
@@ -374,7 +366,7 @@ Namespace ServiceFuncsTests
             Saved(MessageItem.DB, New MessageItem With {.MessageItemName = MessageParts.MessageItemParts.Machine_Id, .PartIndex = 1})
             Saved(MessageItem.DB, New MessageItem With {.MessageItemName = MessageParts.MessageItemParts.Zone_Name, .PartIndex = 2})
             ServiceFuncs.MessageBuilder.Inst.Initrefresh(Nothing)
-            Dim port = FreePort()
+            Dim port = TestSockSettings.FreePort()
             Dim body As String = Nothing
             Dim auth As String = Nothing
             Using http As New HttpListener
@@ -408,7 +400,7 @@ Namespace ServiceFuncsTests
 
         <Fact>
         Public Sub IServOutputPostsTheJobAndResendsOneTheServerDidNotConfirm()
-            Dim port = FreePort()
+            Dim port = TestSockSettings.FreePort()
             Dim bodies As New Concurrent.ConcurrentQueue(Of String)
             Using http As New HttpListener
                 http.Prefixes.Add("http://127.0.0.1:" & port & "/")
@@ -449,7 +441,7 @@ Namespace ServiceFuncsTests
 
         <Fact>
         Public Sub MobilePushPostsTheAlertWithTheKeyOfItsSavedMessageRow()
-            Dim port = FreePort()
+            Dim port = TestSockSettings.FreePort()
             Dim bodies As New Concurrent.ConcurrentQueue(Of String)
             Using http As New HttpListener
                 http.Prefixes.Add("http://127.0.0.1:" & port & "/api/PushNotification/SendNotification/")

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Net
-Imports System.Net.Sockets
 Imports System.Text
 Imports DAL.OBJ
 Imports NMApp
@@ -92,7 +91,7 @@ Namespace ServiceFuncsTests
 
         <Fact>
         Public Sub MobileAppDiagnosticsProbesThePushAndHeartbeatServersWithTheDevicesRoster()
-            Dim pushPort = FreePort(), hbPort = FreePort()
+            Dim pushPort = TestSockSettings.FreePort(), hbPort = TestSockSettings.FreePort()
             Dim pushGot As New Concurrent.ConcurrentQueue(Of String), hbGot As New Concurrent.ConcurrentQueue(Of String)
             Dim token = "tok-" & New String("c"c, 40)
             Dim nmcon As New NMConnection With {.DeviceName = "diag push", .Target = ConnectionTargets.MobileApp, .IPAddress = "127.0.0.1",
@@ -143,7 +142,7 @@ Namespace ServiceFuncsTests
         <Fact>
         Public Sub HeartbeatPostsTheSignedInAttendantsMobileDeviceToTheHeartbeatApi()
             ServiceConnectionTests.RemoveOtherOutputs()
-            Dim hbPort = FreePort()
+            Dim hbPort = TestSockSettings.FreePort()
             Dim hbGot As New Concurrent.ConcurrentQueue(Of String)
             Dim token = "hb-" & New String("d"c, 40)
             Dim nmcon = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "hb push", .Target = ConnectionTargets.MobileApp, .IPAddress = "127.0.0.1",
@@ -215,14 +214,6 @@ Namespace ServiceFuncsTests
                 Assert.Equal(0, mailbox.Waiting)
             End Using
         End Sub
-
-        Private Shared Function FreePort() As Integer
-            Dim l As New TcpListener(IPAddress.Loopback, 0)
-            l.Start()
-            Dim p = CType(l.LocalEndpoint, IPEndPoint).Port
-            l.Stop()
-            Return p
-        End Function
 
     End Class
 End Namespace

@@ -1,5 +1,4 @@
 Imports System.Net
-Imports System.Net.Sockets
 Imports DAL.OBJ
 Imports Xunit
 
@@ -13,13 +12,6 @@ Namespace SelbeNorTests
     <Collection("DAL database")>
     Public Class MobileScreenTests
         Inherits MzScreenTestBase
-
-        Private Shared Function FreePort() As Integer
-            Dim l As New TcpListener(IPAddress.Loopback, 0)
-            l.Start()
-            FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
-            l.Stop()
-        End Function
 
         Private Function MobileConnection(port As Integer) As NMConnection
             Return Saved(NMConnection.DB, New NMConnection With {.DeviceName = "Push " & SiteData.Tag, .Target = NMApp.ConnectionTargets.MobileApp,
@@ -68,7 +60,7 @@ Namespace SelbeNorTests
 
         <Fact>
         Public Sub MobileApps_DiagnoseChecksTheDevicesConnection_AndAppliesAFixOnlyOnYes()
-            Dim con = MobileConnection(FreePort())
+            Dim con = MobileConnection(TestSockSettings.FreePort())
             con.Enabled = False
             NMConnection.DB.SaveObject(con)
             Dim d = AppDevice("Diag", con)
@@ -96,7 +88,7 @@ Namespace SelbeNorTests
 
         <Fact>
         Public Sub TestMobileApp_AsksForANotificationFirst_ThenPostsTheTestCall()
-            Dim port = FreePort()
+            Dim port = TestSockSettings.FreePort()
             Dim con = MobileConnection(port)
             Dim d = AppDevice("Test", con)
             Dim z = Saved(Zone.DB, New Zone With {.DisplayName = "Z" & SiteData.Tag})
