@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports DAL.OBJ
 Imports Xunit
 
@@ -12,19 +11,6 @@ Namespace SelbeNorTests
     <Collection("DAL database")>
     Public Class ReportPrintTests
         Inherits ScreenTestBase
-
-        ''' <summary>Runs SQL on the test database (the sensor service writes these rows; DAL only reads them).</summary>
-        Private Shared Sub Exec(sql As String, ParamArray values As Object())
-            Dim reg = NMApp.Registry.Inst
-            Using cn As New SqlConnection("Data Source=" & reg.ServerName & ";Initial Catalog=" & reg.Database & ";User ID=sa;Password=sa"),
-                  cmd As New SqlCommand(sql, cn)
-                cn.Open()
-                For i = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Sub
 
         ''' <summary>
         ''' Runs print; in the preview it opens, clicks the send button of the user mailed (answering

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports DAL.OBJ
 Imports Xunit
 
@@ -12,19 +11,6 @@ Namespace SelbeNorTests
     <Collection("DAL database")>
     Public Class ReportScreenTests
         Inherits ScreenTestBase
-
-        ''' <summary>Runs SQL on the test database (the service writes these tables; DAL only reads them).</summary>
-        Private Shared Sub Exec(sql As String, ParamArray values As Object())
-            Dim reg = NMApp.Registry.Inst
-            Using cn As New SqlConnection("Data Source=" & reg.ServerName & ";Initial Catalog=" & reg.Database & ";User ID=sa;Password=sa"),
-                  cmd As New SqlCommand(sql, cn)
-                cn.Open()
-                For i = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, values(i))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Sub
 
         Private Shared Function Preview(print As Action) As Form
             Dim shown As Form = Nothing

@@ -65,6 +65,19 @@ Namespace SelbeNorTests
             Pump()
         End Sub
 
+        ''' <summary>Runs SQL on the test database, for tables the services write and DAL only reads.</summary>
+        Protected Shared Sub Exec(sql As String, ParamArray values As Object())
+            Dim reg = NMApp.Registry.Inst
+            Using cn As New SqlClient.SqlConnection("Data Source=" & reg.ServerName & ";Initial Catalog=" & reg.Database & ";User ID=sa;Password=sa"),
+                  cmd As New SqlClient.SqlCommand(sql, cn)
+                cn.Open()
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Sub
+
         ''' <summary>The rows bound to the form's binding source.</summary>
         Protected Shared Function Rows(Of T)(form As Object, bindingSource As String) As List(Of T)
             Dim ds = Ctl(Of BindingSource)(form, bindingSource).DataSource
