@@ -5,7 +5,7 @@ Imports System.Net.Sockets
 Namespace ServiceFuncsTests
 
     ''' <summary>
-    ''' A mail server for the service's POP3 source: Debian's dovecot-pop3d on a free 127.0.0.1 port,
+    ''' A mail server for the POP3 tests (service source, connection test form): Debian's dovecot-pop3d on a free 127.0.0.1 port,
     ''' as the 033 POP3 tests start it, with user alice (password secret) and the given mails waiting.
     ''' </summary>
     Friend Class MailboxPeer
