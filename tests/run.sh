@@ -10,8 +10,13 @@ runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2
 passed=0; failed=0; log=$(mktemp)
 for dll in tests/*/bin/Debug/net48/*Tests.dll; do
   [ "$(basename "$dll" .dll)" = "$(basename "$(dirname "$(dirname "$(dirname "$(dirname "$dll")")")")")" ] || continue
-  timeout 1800 xvfb-run -a mono "$runner" "$dll" -noshadow > "$log" 2>&1; cat "$log"
+  timeout 1800 xvfb-run -a mono "$runner" "$dll" -noshadow -verbose > "$log" 2>&1; grep -vE "\[(STARTING|FINISHED)\]" "$log"
   line=$(grep -E "Total: [0-9]+" "$log" | tail -1)
+  # Mono may crash unloading the test domain after every test has finished, losing the summary:
+  # the run is then counted from its own per-test lines.
+  if [ -z "$line" ] && grep -qE "^ +Finished: " "$log"; then
+    line="Total: $(grep -c "\[FINISHED\]" "$log"), Errors: 0, Failed: $(grep -c "\[FAIL\]" "$log"), Skipped: $(grep -c "\[SKIP\]" "$log"),"
+  fi
   t=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); e=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
   f=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); s=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
   [ -n "$line" ] || { t=0; e=1; f=0; s=0; }
