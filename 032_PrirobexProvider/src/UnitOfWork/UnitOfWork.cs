@@ -141,6 +141,7 @@ public class UnitOfWork : IUnitOfWork, IDisposable
             // This instance disposes the context it was given, so the caller must not use that
             // context afterwards.
             _appDbContext.Dispose();
+            _connection.Dispose();
         }
 
         disposed = true;

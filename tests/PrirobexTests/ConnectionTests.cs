@@ -1,0 +1,34 @@
+using System.Net;
+using System.Net.NetworkInformation;
+using Microsoft.Data.SqlClient;
+using Xunit;
+
+namespace PrirobexTests
+{
+    /// <summary>Each request's unit of work gives its database connection back when the request ends.</summary>
+    [Collection("Api")]
+    public class ConnectionTests
+    {
+        private readonly ApiFixture _api;
+
+        public ConnectionTests(ApiFixture api)
+        {
+            _api = api;
+        }
+
+        [Fact]
+        public async Task RequestsInARow_LeaveNoConnectionOpen()
+        {
+            _api.Insert("INSERT INTO NotifyEvents (NotName) VALUES ('Pool')");
+
+            for (var i = 0; i < 20; i++)
+                Assert.Equal(HttpStatusCode.OK, (await _api.Client.GetAsync("/api/Call/GetNotifyEvents")).StatusCode);
+
+            // The pool reuses what each request gave back: no more connections than one request holds at once.
+            var port = int.Parse(new SqlConnectionStringBuilder(_api.ConnectionString).DataSource.Split(',')[1]);
+            var open = IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpConnections()
+                .Count(c => c.RemoteEndPoint.Port == port && c.State == TcpState.Established);
+            Assert.InRange(open, 1, 2);
+        }
+    }
+}
