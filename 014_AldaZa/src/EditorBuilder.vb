@@ -576,7 +576,7 @@ Public Class EditorBuilder
         Dim displayobj = TryCast(obj, IDisplayFieldObject)
         If Not displayobj Is Nothing Then
             Dim ld As New ListData
-            ld.ValueMember = "PrimaryKey"
+            ld.ValueMember = ""
             ld.DisplayMember = displayobj.DisplayField
             If Not _service Is Nothing Then
                 ld.Lst = Me.GetListofIname(sproperty)
