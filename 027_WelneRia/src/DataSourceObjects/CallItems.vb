@@ -96,23 +96,25 @@ Namespace DataSourceObjects
         Public Property IntValue As Long? Implements INumberGrouping.IntValue
         Public ReadOnly Property CSValue(ByVal sprop As String, ByVal index As Integer) As String Implements ICSVString.CSValue
             Get
-                ' Both branches report the running totals, not the averages. Any sprop other than
-                ' "Dispatch Time" gives the pre-dispatch figures.
+                ' Both branches report the averages. Any sprop other than "Dispatch Time" gives
+                ' the pre-dispatch figures.
+                Dim avgDispatch As TimeSpan = Me.AvgDispatchTime - ALTEVIA.Dates.Standard.EMPTYDATE
+                Dim avgPredispatch As TimeSpan = Me.AvgPreDispatchTime - ALTEVIA.Dates.Standard.EMPTYDATE
                 If index = 0 Then
                     If sprop = "Dispatch Time" Then
-                        ' Whole minutes plus the leftover seconds: a total of 125 s gives "2 Min 5
+                        ' Whole minutes plus the leftover seconds: an average of 125 s gives "2 Min 5
                         ' s".
-                        Return Math.Truncate(Me._totalDispatchTime.TotalMinutes) & " Min " & Me._totalDispatchTime.Seconds & " s"
+                        Return Math.Truncate(avgDispatch.TotalMinutes) & " Min " & avgDispatch.Seconds & " s"
                     Else
-                        Return Math.Truncate(Me._totalPredispatchTime.TotalMinutes) & " Min " & Me._totalPredispatchTime.Seconds & " s"
+                        Return Math.Truncate(avgPredispatch.TotalMinutes) & " Min " & avgPredispatch.Seconds & " s"
                     End If
 
                 Else
                     If sprop = "Dispatch Time" Then
                         ' Decimal minutes to two places: 125 s gives 2.08.
-                        Return Math.Round(Me._totalDispatchTime.TotalMinutes, 2)
+                        Return Math.Round(avgDispatch.TotalMinutes, 2)
                     Else
-                        Return Math.Round(Me._totalPredispatchTime.TotalMinutes, 2)
+                        Return Math.Round(avgPredispatch.TotalMinutes, 2)
                     End If
 
                 End If

@@ -47,7 +47,7 @@ Namespace WelneRiaTests
         End Sub
 
         ''' <summary>
-        ''' Two rows, pre-dispatch and dispatch time, with each grouping's totals: as minutes and
+        ''' Two rows, pre-dispatch and dispatch time, with each grouping's averages: as minutes and
         ''' seconds, then as minutes.
         ''' </summary>
         <Fact>
@@ -56,8 +56,8 @@ Namespace WelneRiaTests
             Dim item As New WelneRia.DataSourceObjects.CallAverageItems(c1, New WelneRia.DataSourceObjects.TimeDiffVal(c1, New Date(2024, 3, 1), DAL.OBJ.MessageData.PropertyGrouping.HourofDay)) With {.CallGrouping = "10"}
             item.AddNew(CallAt(New Date(2024, 3, 1, 10, 30, 0), 5, ""))
             Dim csv = New WelneRia.CallPercentageCSVBuilder(Report(NMApp.Reports.ReportTypes.AverageCallChart), New List(Of WelneRia.DataSourceObjects.CallAverageItems) From {item}).GetCSVString()
-            Assert.EndsWith(",10" & vbCrLf & "Pre Dispatch Time,2 Min 0 s" & vbCrLf & "Dispatch Time,8 Min 0 s" & vbCrLf & vbCrLf & vbCrLf &
-                            ",10" & vbCrLf & "Pre Dispatch Time,2" & vbCrLf & "Dispatch Time,8" & vbCrLf, csv)
+            Assert.EndsWith(",10" & vbCrLf & "Pre Dispatch Time,1 Min 0 s" & vbCrLf & "Dispatch Time,4 Min 0 s" & vbCrLf & vbCrLf & vbCrLf &
+                            ",10" & vbCrLf & "Pre Dispatch Time,1" & vbCrLf & "Dispatch Time,4" & vbCrLf, csv)
         End Sub
 
         <Fact>
