@@ -725,7 +725,7 @@ Namespace DataSourceObjects
             Return False
 
         End Function
-        Public ReadOnly Property MemberID As String
+        Public ReadOnly Property MemberId As String
             Get
                 Return Me.md.MemberId
             End Get

@@ -45,6 +45,13 @@ Namespace SelbeNorTests
             Assert.Contains("Pre Dispatch Time,2 Min 0 s" & vbCrLf & "Dispatch Time,5 Min 0 s" & vbCrLf, csv)
             Assert.Contains("Pre Dispatch Time,2" & vbCrLf & "Dispatch Time,5" & vbCrLf, csv)
         End Sub
+
+        <Fact>
+        Public Sub ProductReport_CsvListsEachCallsMemberAndProduct()
+            Dim csv = PrintedCsv(NMApp.Reports.ReportTypes.ProductReport)
+            Assert.Contains(",Ann,M1,Chips,", csv)
+            Assert.Contains(",Ann,M2,Chips,", csv)
+        End Sub
     End Class
 
 End Namespace
