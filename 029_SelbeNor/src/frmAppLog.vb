@@ -230,6 +230,7 @@ Public Class frmAppLog
         ' Values below 1 are not saved; the spin editor itself allows 1 to 3650.
         If Integer.TryParse(CStr(If(barRetentionEdit.EditValue, 14)), days) AndAlso days >= 1 Then
             Registry.Inst.AppLogRetentionDays = days
+            Registry.Inst.SaveOne(NameOf(Registry.Inst.AppLogRetentionDays))
         End If
     End Sub
 
