@@ -17,7 +17,7 @@ Public Class CustomerSv
 
     Protected Overrides Sub AddToGetAll(sqldata As SQLLib.SqlObject.JoinInfo)
         With sqldata
-            .InnerJoin(prop.MemberGroup_Parent)
+            .OuterJoin(prop.MemberGroup_Parent)
         End With
     End Sub
     Public Function SampleFunction() As List(Of OBJ.Customer)

@@ -22,6 +22,21 @@ Namespace SelbeNorTests
                 NMApp.Registry.Inst.SaveOne("AppLogRetentionDays")
             End Try
         End Sub
+
+        <Fact>
+        Public Sub Customers_MemberWithoutTierIsListed()
+            Dim id = "T" & SiteData.Tag
+            Dim f = Open(Of SelbeNor.frmCustomers)()
+            Answering(Sub() Click(f, "BarAdd"),
+                      Sub(d)
+                          CalendarScreenTests.Enter(d, "MemberIdTextEdit", id)
+                          CalendarScreenTests.Enter(d, "LastNameTextEdit", "Ng")
+                          Click(d, "BarSave")
+                      End Sub)
+            Dim shown = Rows(Of DAL.OBJ.Customer)(Open(Of SelbeNor.frmCustomers)(), "CustomerBindingSource").SingleOrDefault(Function(r) r.MemberId = id)
+            Exec("DELETE FROM Customers WHERE MemberId = @p0", id)
+            Assert.NotNull(shown)
+        End Sub
     End Class
 
 End Namespace
