@@ -225,7 +225,7 @@ Public Class frmScheduledEvents
                 css.EventImage = imageData
                 FS.Close()
                 ' Each pick is saved at once, without waiting for the edit form.
-                DAL.OBJ.ScheduledEvent.DB.SaveObject(css)
+                DAL.OBJ.ScheduledEvent.DB.SaveParentsandEvent(css)
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try

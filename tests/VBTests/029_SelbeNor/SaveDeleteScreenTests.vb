@@ -37,6 +37,33 @@ Namespace SelbeNorTests
             Exec("DELETE FROM Customers WHERE MemberId = @p0", id)
             Assert.NotNull(shown)
         End Sub
+
+        <Fact>
+        Public Sub ScheduledEvents_PickedImageIsThereAfterReopening()
+            SiteData.Site()
+            Dim mk = Function(name As String)
+                         Dim n = New DAL.OBJ.NotifyEvent With {.NotName = name, .Identifier = name}
+                         Assert.True(DAL.OBJ.NotifyEvent.DB.SaveObject(n))
+                         Dim s = New DAL.OBJ.ScheduledEvent With {.NotifyEvent_Parent = n, .Cycle = NMApp.service.EventCycle.Daily}
+                         Assert.True(DAL.OBJ.ScheduledEvent.DB.SaveObject(s))
+                         Return s
+                     End Function
+            mk("A" & SiteData.Tag)
+            Dim se = mk("P" & SiteData.Tag)
+            Dim handle = Function(g As DevExpress.XtraGrid.Views.Grid.GridView) Enumerable.Range(0, g.RowCount).First(Function(i) CInt(CType(g.GetRow(i), DAL.OBJ.ScheduledEvent).PrimaryKey) = CInt(se.PrimaryKey))
+            Dim f = Open(Of SelbeNor.frmScheduledEvents)()
+            f.GV.FocusedRowHandle = handle(f.GV)
+            Pump()
+            ' The grid's in-place editor of the Image column: the stand-in's grid makes a plain text editor for it.
+            Using ed As New DevExpress.XtraEditors.ImageComboBoxEdit
+                ed.Properties.Assign(Ctl(Of DevExpress.XtraEditors.Repository.RepositoryItem)(f, "RepositoryItemImageComboBox1"))
+                ed.EditValue = "blank.png"
+            End Using
+            Dim again = Open(Of SelbeNor.frmScheduledEvents)().GV
+            Dim back = CType(again.GetRow(handle(again)), DAL.OBJ.ScheduledEvent)
+            Assert.Equal("blank.png", back.ImageName)
+            Assert.NotEmpty(back.EventImage)
+        End Sub
     End Class
 
 End Namespace
