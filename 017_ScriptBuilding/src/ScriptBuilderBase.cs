@@ -377,6 +377,7 @@ namespace ScriptBuilding
                else
                {
                   m = new DAL.OBJ.MsgScript();
+                  _lstMsg.Add(m);
                }
 
                m.CodeLine = sline;

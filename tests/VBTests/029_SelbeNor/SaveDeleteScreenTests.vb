@@ -64,6 +64,21 @@ Namespace SelbeNorTests
             Assert.Equal("blank.png", back.ImageName)
             Assert.NotEmpty(back.EventImage)
         End Sub
+
+        <Fact>
+        Public Sub Scripting_SecondSaveKeepsOnlyItsLines()
+            Exec("DELETE FROM MsgScripts")
+            Dim f = Open(Of SelbeNor.frmScripting)()
+            Dim save = Sub(code As String)
+                           Ctl(Of TextBox)(f, "tbCode").Text = code
+                           Answering(Sub() Click(f, "barSave"), Sub(d) CalviLioTests.DialogAnswer.Click(d, "OK"))
+                       End Sub
+            save("Dim a = 1" & vbCrLf & "Dim b = 2")
+            save("Dim c = 3")
+            Dim lines = DAL.OBJ.MsgScript.DB.GetAll().Select(Function(m) m.CodeLine).ToArray()
+            Exec("DELETE FROM MsgScripts")
+            Assert.Equal({"Dim c = 3"}, lines)
+        End Sub
     End Class
 
 End Namespace
