@@ -163,6 +163,11 @@ Public Class frmEmailReports
                 Return list
             End Get
         End Property
+        ' The base adds the new row to GetList's copy only, so the list is read again to show it.
+        Protected Overrides Sub ShowAdd()
+            MyBase.ShowAdd()
+            RefreshDatasource()
+        End Sub
         Protected Overrides Sub ShowEdit()
             ' When edit checks are configured, a failed login aborts before the editor opens.
             If Enabling.ShouldCheckUser(EditEnabling.EditCheckType.CheckOnEdit) Then

@@ -79,6 +79,27 @@ Namespace SelbeNorTests
             Exec("DELETE FROM MsgScripts")
             Assert.Equal({"Dim c = 3"}, lines)
         End Sub
+
+        <Fact>
+        Public Sub EmailReports_AddedReportShowsAtOnce()
+            Saved(DAL.OBJ.ReportInfo.DB, New DAL.OBJ.ReportInfo With {.ReportName = "First " & SiteData.Tag(), .ReportType = NMApp.Reports.ReportTypes.CancelReport,
+                                                                      .ReportPeriod = DateInterval.Day, .TimeofDay = New Date(1900, 1, 1, 6, 0, 0)})
+            Dim name = "Added " & SiteData.Tag()
+            Dim f = Open(Of SelbeNor.frmEmailReports)()
+            Answering(Sub() Click(f, "BarAdd"),
+                      Sub(d)
+                          Dim r = Rows(Of DAL.OBJ.ReportInfo)(d, "ReportInfoBindingSource").Single()
+                          r.ReportName = name
+                          r.ReportType = NMApp.Reports.ReportTypes.CancelReport
+                          CalendarScreenTests.Enter(d, "ReportPeriodLookUpEdit", DevReportSettings.ReportPeriods.Daily)
+                          Click(d, "BarSave")
+                      End Sub)
+            Dim shown = Rows(Of DAL.OBJ.ReportInfo)(f, "ReportInfoBindingSource").Where(Function(r) r.ReportName = name).ToList()
+            For Each r In DAL.OBJ.ReportInfo.DB.GetReportInfosandParents(Of WelneRia.OverrideObjects.RILogic)().Where(Function(x) x.ReportName = name)
+                DAL.OBJ.ReportInfo.DB.Delete(r)
+            Next
+            Assert.Single(shown)
+        End Sub
     End Class
 
 End Namespace
