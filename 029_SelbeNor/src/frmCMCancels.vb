@@ -57,10 +57,6 @@ Public Class frmCMCancels
         End If
     End Sub
 
-    Private Sub BarDelete_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarDelete.ItemClick
-        NMConfirm.Delete()
-    End Sub
-
 
     Private Class GVBulder
         Inherits AldaZa.Redesign.Grid.GridViewBuilder(Of CMCancel)
@@ -91,10 +87,11 @@ Public Class frmCMCancels
         End Function
 
         ''' <summary>
-        ''' Deleting needs a management-level login first. If that check fails, a refusal reading
+        ''' Delete asks first (a "No" refuses), then needs a management-level login. If that check fails, a refusal reading
         ''' "Access not allowed" is returned and the service's own delete check is never reached.
         ''' </summary>
         Public Overrides Function AllowDelete(ByVal obj As CMCancel) As DORMERIX.Utilities.AllowDBDelete
+            If Not NMConfirm.Delete() Then Return New DORMERIX.Utilities.AllowDBDelete("Not deleted")
             Dim frm As Form = TryCast(Me._IGridForm, Form)
             Dim retal = UserStatController.Inst.CheckUserLogin(NMApp.AccessLevels.Management, frm)
             If retal.ret Then

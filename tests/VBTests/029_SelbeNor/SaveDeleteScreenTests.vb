@@ -100,6 +100,21 @@ Namespace SelbeNorTests
             Next
             Assert.Single(shown)
         End Sub
+
+        <Fact>
+        Public Sub CMCancels_NoToTheDeleteQuestionKeepsTheRow()
+            Dim keep = Saved(DAL.OBJ.CMCancel.DB, New DAL.OBJ.CMCancel With {.SName = "Keep " & SiteData.Tag, .CancelType = DAL.OBJ.CMCancel.CancelTypes.All_Machines})
+            Saved(DAL.OBJ.CMCancel.DB, New DAL.OBJ.CMCancel With {.SName = "Other " & SiteData.Tag, .CancelType = DAL.OBJ.CMCancel.CancelTypes.All_Machines})
+            Dim f = Open(Of SelbeNor.frmCMCancels)()
+            Dim gv = Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "GridView1")
+            gv.FocusedRowHandle = Enumerable.Range(0, gv.RowCount).First(Function(i) CInt(CType(gv.GetRow(i), DAL.OBJ.CMCancel).PrimaryKey) = CInt(keep.PrimaryKey))
+            Pump()
+            Answering(Sub() Click(f, "BarDelete"),
+                      Sub(d) CalviLioTests.DialogAnswer.Click(d, "No"),
+                      Sub(d) If d.Controls.Find("UsernameTextBox", True).Any Then SignIn(d) Else CalviLioTests.DialogAnswer.Click(d, "OK"))
+            Assert.NotNull(DAL.OBJ.CMCancel.DB.GetOneByPk(keep.PrimaryKey))
+            Assert.True(HasRow(f, "CMCancelBindingSource", keep))
+        End Sub
     End Class
 
 End Namespace
