@@ -115,6 +115,25 @@ Namespace SelbeNorTests
             Assert.NotNull(DAL.OBJ.CMCancel.DB.GetOneByPk(keep.PrimaryKey))
             Assert.True(HasRow(f, "CMCancelBindingSource", keep))
         End Sub
+
+        <Fact>
+        Public Sub CMCancels_JustAddedRowEditedTwiceStaysOneRow()
+            Saved(DAL.OBJ.CMCancel.DB, New DAL.OBJ.CMCancel With {.SName = "Other " & SiteData.Tag, .CancelType = DAL.OBJ.CMCancel.CancelTypes.All_Machines})
+            Dim name = "Cancel " & SiteData.Tag
+            Dim f = Open(Of SelbeNor.frmCMCancels)()
+            Click(f, "BarAdd")
+            For Each n In {name, name & " renamed"}
+                Click(f, "BarEdit")
+                Dim d = Show(Application.OpenForms.OfType(Of SelbeNor.frmCMCancelEdit).Single)
+                CalendarScreenTests.Enter(d, "SNameTextEdit", n)
+                Click(d, "BarSave")
+            Next
+            Dim stored = CType(DAL.OBJ.CMCancel.DB.GetAll(), IEnumerable).Cast(Of DAL.OBJ.CMCancel).Where(Function(c) c.SName.StartsWith(name)).ToList()
+            For Each c In stored
+                DAL.OBJ.CMCancel.DB.Delete(c)
+            Next
+            Assert.Equal({name & " renamed"}, stored.Select(Function(c) c.SName).ToArray())
+        End Sub
     End Class
 
 End Namespace

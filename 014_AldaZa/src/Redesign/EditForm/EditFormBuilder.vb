@@ -65,15 +65,14 @@ Public Class EditFormBuilder(Of t As {New, IDbCloneable, GPI.IIsValid, GPI.IPK})
         _frm.BindingSource.EndEdit()
         Dim Dest As t = EditObject
         If Dest.IsValid Then
-            ' Edited values are copied back onto the caller's instance, but the object passed to
-            ' SaveObject is the bound copy.
-            If Not _Oldobj Is Nothing Then Dest.DBCopymeToTarget(_Oldobj)
             Dim nobjServ As Serv.IService(Of t) = TryCast(listbuider, Serv.IService(Of t))
             ' When the list source is not an IService(Of t), nothing is saved and the dialog still
             ' closes with OK.
             If Not nobjServ Is Nothing Then
                 nobjServ.SaveObject(Dest)
             End If
+            ' The saved copy, with the key an insert gave it, is copied back onto the caller's instance.
+            If Not _Oldobj Is Nothing Then Dest.DBCopymeToTarget(_Oldobj)
             _frm.Frm.DialogResult = DialogResult.OK
             _frm.Frm.Close()
 
