@@ -237,8 +237,8 @@ Public Class frmEscalationGroupsandChildren
         End Get
     End Property
     Public Function GetDatasourcedev() As System.Collections.IList
-        ' Steps start empty. Rows come from UpdateButtons when a schedule becomes current.
-        Return New List(Of DAL.OBJ.Escalation)
+        ' The current schedule's own steps (the list UpdateButtons binds), or none without a schedule.
+        Return If(_lffEscalationGroup.GetCurrent?.Escalation_List, New List(Of DAL.OBJ.Escalation))
     End Function
     Private Function GetDatasourceEscal() As System.Collections.IList
         Return GetDatasourcedev()

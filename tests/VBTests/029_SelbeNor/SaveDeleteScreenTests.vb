@@ -134,6 +134,32 @@ Namespace SelbeNorTests
             Next
             Assert.Equal({name & " renamed"}, stored.Select(Function(c) c.SName).ToArray())
         End Sub
+
+        <Fact>
+        Public Sub Escalations_DeletingStepOneRenumbersTheRestFromOne()
+            Dim g = Saved(DAL.OBJ.EscalationGroup.DB, New DAL.OBJ.EscalationGroup With {.GroupName = "Steps " & SiteData.Tag})
+            For i = 1 To 3
+                Assert.True(DAL.OBJ.Escalation.DB.SaveObject(New DAL.OBJ.Escalation With {.EscalationGroup_Parent = g, .EscalationLevel = CShort(i), .EscName = "S" & i, .EscalationType = NMApp.EscalationType.Same_Zone}))
+            Next
+            Dim f = Open(Of SelbeNor.frmEscalationGroupsandChildren)()
+            Dim focus = Sub(gv As DevExpress.XtraGrid.Views.Grid.GridView, match As Func(Of Object, Boolean))
+                            Dim h = Enumerable.Range(0, gv.RowCount).First(Function(i) match(gv.GetRow(i)))
+                            gv.FocusedRowHandle = If(h = 0, 1, 0)
+                            Pump()
+                            gv.FocusedRowHandle = h
+                            Pump()
+                        End Sub
+            focus(Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "gvSchedules"), Function(r) CInt(CType(r, DAL.OBJ.EscalationGroup).PrimaryKey) = CInt(g.PrimaryKey))
+            focus(Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "gvEscalation"), Function(r) CType(r, DAL.OBJ.Escalation).EscName = "S1")
+            Answering(Sub() Click(f, "barDeleteEscalation"),
+                      Sub(d) CalviLioTests.DialogAnswer.Click(d, "Yes"),
+                      AddressOf SignIn)
+            Dim steps = DAL.OBJ.Escalation.DB.GetEscalations(g)
+            For Each s In steps
+                DAL.OBJ.Escalation.DB.Delete(s)
+            Next
+            Assert.Equal({"1 S2", "2 S3"}, steps.Where(Function(s) s.EscName IsNot Nothing AndAlso s.EscName.StartsWith("S")).Select(Function(s) s.EscalationLevel & " " & s.EscName).OrderBy(Function(x) x).ToArray())
+        End Sub
     End Class
 
 End Namespace
