@@ -503,6 +503,7 @@ namespace DevExpress.XtraGrid.Views.Base
 
         public object GetRow(int rowHandle)
         {
+            if (rowHandle == GridControl.NewItemRowHandle) return newRow;
             if (Dgv != null && rowHandle >= 0 && rowHandle < Dgv.Rows.Count) return Dgv.Rows[rowHandle].DataBoundItem;
             if (Dgv == null && list != null && rowHandle >= 0 && rowHandle < list.Count) return list[rowHandle];
             return null;
@@ -676,6 +677,8 @@ namespace DevExpress.XtraGrid.Views.Base
             else if (list != null && !list.IsReadOnly && !list.IsFixedSize) list.Remove(row);
             RefreshData();
         }
+        /// <summary>The row AddNewRow added last: the real grid gives it for NewItemRowHandle.</summary>
+        object newRow;
         /// <summary>Adds a row through the data source's AddNew and raises InitNewRow.</summary>
         public void AddNewRow()
         {
@@ -687,6 +690,7 @@ namespace DevExpress.XtraGrid.Views.Base
             int h = RowCount - 1;
             if (added != null) for (int i = 0; i < RowCount; i++) if (Equals(GetRow(i), added)) h = i;
             FocusedRowHandle = h;
+            newRow = added;
             InitNewRow?.Invoke(this, new InitNewRowEventArgs(h));
         }
         public bool PostEditor() { Dgv?.EndEdit(); return true; }
