@@ -52,7 +52,6 @@ Public Class frmImportVariables
         If CalviLio.NMConfirm.Delete() Then
             Dim ugm As UserGroupMatch = GridView1.GetRow(GridView1.FocusedRowHandle)
             If ugm IsNot Nothing Then
-                getlist.Remove(ugm)
                 UserGroupMatchBindingSource.Remove(ugm)
             End If
         End If

@@ -23,6 +23,20 @@ Namespace SelbeNorTests
             EscalationGroup.DB.Delete(added)
         End Sub
 
+        <Fact>
+        Public Sub ImportVariables_DeletedGroupMatch_IsGoneAfterSave()
+            Dim ff As New Importer.FixedFieldData
+            ff.UGMatchList.Add(New Importer.UserGroupMatch With {.GroupIdentifier = "KEEP"})
+            ff.UGMatchList.Add(New Importer.UserGroupMatch With {.GroupIdentifier = "DROP"})
+            Importer.Inst.AllData.FF = ff
+            Dim d = Show(New SelbeNor.frmImportVariables(Importer.Inst.AllData.FF))
+            Dim gv = Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(d, "GridView1")
+            gv.FocusedRowHandle = 1
+            Answering(Sub() Click(d, "barDelete"), Sub(m) CalviLioTests.DialogAnswer.Click(m, "Yes"))
+            Click(d, "BarSave")
+            Assert.Equal({"KEEP"}, Importer.Inst.AllData.FF.UGMatchList.Select(Function(m) m.GroupIdentifier).ToArray)
+        End Sub
+
     End Class
 
 End Namespace
