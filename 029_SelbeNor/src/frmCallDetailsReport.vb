@@ -105,7 +105,11 @@ Public Class frmCallDetailsReport
                 csvMessage = vbCrLf & "CSV:      " & csvPath
             End If
 
-            Process.Start(reportPath)
+            ' Opening the file is best-effort, as in the e-mail test: Mono with no program for .txt files can't, and the summary still shows.
+            Try
+                Process.Start(reportPath)
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
             DevExpress.XtraEditors.XtraMessageBox.Show(result.Summary & vbCrLf & vbCrLf &
                 "Saved to: " & reportPath & csvMessage, "Call Data Audit")
         End If

@@ -48,15 +48,18 @@ Namespace SelbeNorTests
             se.ReportEnd = day.AddDays(1)
             Dim before = IO.Directory.GetFiles(IO.Path.GetTempPath(), "CallDataAudit_*.txt")
             Dim audit = Ctl(Of DevExpress.XtraBars.BarManager)(f, "BarManager1").Items.Cast(Of DevExpress.XtraBars.BarItem).Last(Function(i) i.Caption = "Data Audit")
-            ' The audit opens its file with the program registered for .txt files, which Mono
-            ' here cannot do (Process.Start of a document: "Access denied"); the file is written first.
-            Dim opened = Record.Exception(Sub() audit.PerformClick())
-            Assert.True(opened Is Nothing OrElse TypeOf opened Is ComponentModel.Win32Exception, opened?.ToString)
+            ' The audit opens its file where it can (not under Mono here) and shows its summary.
+            Dim said As String = Nothing
+            Answering(Sub() audit.PerformClick(), Sub(d)
+                                                      said = CStr(d.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(d))
+                                                      CalviLioTests.DialogAnswer.Click(d, "OK")
+                                                  End Sub)
             Dim written = IO.Directory.GetFiles(IO.Path.GetTempPath(), "CallDataAudit_*.txt").Except(before).Single
             Dim text = IO.File.ReadAllText(written)
             IO.File.Delete(written)
             IO.File.Delete(IO.Path.ChangeExtension(written, ".csv"))
             Assert.Contains("Calls: 1 ", text)
+            Assert.Contains("Saved to: " & written, said)
             Assert.Contains("Received:   2031-03-04 09:00:00", text)
             Assert.Contains("Outcome: SERVED", text)
         End Sub
