@@ -213,6 +213,7 @@ Partial Public Class ServiceBase
       If Not sev.SetMsgmachineId(cm) AndAlso sev.Zone <> "" Then
         cm.Machine_IDString = sev.Zone
       End If
+      cm.ZPObject = _MessageHandler._parent._MessageDecoder.ZpObjectGetter.GetZPObject(cm.Machine_IDString)
       cm.Time_Received = Now
       AddMessageSpawn(cm)
     End Sub

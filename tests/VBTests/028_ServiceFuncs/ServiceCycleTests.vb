@@ -1,0 +1,171 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
+Imports DAL.OBJ
+Imports NMApp
+Imports ServiceFuncs
+Imports Xunit
+
+Namespace ServiceFuncsTests
+
+    ''' <summary>
+    ''' Calls the service makes by itself or from other inputs (calendar events, CashTrax alerts, events
+    ''' with no escalation group), through Init's steps after the licence check and the worker cycle's
+    ''' steps, with a 127.0.0.1 listener as the pager.
+    ''' </summary>
+    <Collection("DAL database")>
+    Public Class ServiceCycleTests
+        Inherits DALTests.SavedRowsRemoved
+        Private ReadOnly _db As DALTests.DalDbFixture
+        Public Sub New(db As DALTests.DalDbFixture)
+            _db = db
+        End Sub
+
+        ''' <summary> ServiceBase with the steps Init and WorkerFunction run after the licence check. </summary>
+        Private Class ServiceAfterLicence
+            Inherits ServiceBase
+            Public Sub InitAfterLicence()
+                _MessageDecoder.Init(Writer)
+                MsgHandler.Writer = Writer
+                UsersHandler.onstartup()
+                UsersHandler.Refresh(True)
+                _NCTargetFinder.Init(Writer)
+                MsgHandler.Init()
+                _MessageDecoder.Refresh()
+                _NCTargetFinder.OpenAll()
+            End Sub
+            Public Sub Cycle(ParamArray msgs() As String)
+                Dim que As New ServiceBase.PKStringDRQue
+                For Each m In msgs
+                    que.AddMessage(m, InputPk)
+                Next
+                Dim lst As New List(Of ServiceBase.PKStringDRQue.PKStringDR)
+                que.GetMessages(lst, 10)
+                MsgHandler.HandleNewStringMessages(lst)
+                MsgHandler.HandlemessageUdates()
+                UsersHandler.AddUsersAvailable(False)
+                UsersHandler.UpdateFromLoginstatus()
+                UsersHandler.HandleOnMainThread()
+                UsersHandler.StatusChangeH.HandleLogOuts()
+                MsgHandler.CreateScheduledEventsandAlerts()
+                MsgHandler.UpdateCurrentMessages2()
+                _NCTargetFinder.SendAllHeartBeatsIfTimeUP(Now)
+                _NCTargetFinder.HandleExtraStuffonMainThread()
+            End Sub
+            Public InputPk As Integer
+            Public Sub CloseOutputs()
+                _NCTargetFinder.CloseAll()
+            End Sub
+        End Class
+
+        Private Function SavedCalls(machine As Integer) As List(Of Integer)
+            Dim res As New List(Of Integer)
+            Using sc As New SqlClient.SqlConnection("Server=127.0.0.1," & _db.Port & ";Database=SelbeNor;User Id=sa;Password=sa")
+                sc.Open()
+                Dim cmd As New SqlClient.SqlCommand("SELECT NotifyEvent_ID FROM CurrentMessages WHERE Machine_ID = @m", sc)
+                cmd.Parameters.AddWithValue("@m", machine)
+                Using r = cmd.ExecuteReader()
+                    While r.Read()
+                        res.Add(CInt(r(0)))
+                    End While
+                End Using
+            End Using
+            Return res
+        End Function
+
+        Private Shared Function WaitFor(cond As Func(Of Boolean), Optional secs As Integer = 10) As Boolean
+            Dim until = Now.AddSeconds(secs)
+            While Not cond() AndAlso Now < until
+                Threading.Thread.Sleep(50)
+            End While
+            Return cond()
+        End Function
+
+        ''' <summary>
+        ''' A machine in a zone, an escalation group paging the zone's attendant of a group, a TCP
+        ''' input whose map reads "machine,event,", and the attendant signed in with a pager on pagerPort.
+        ''' </summary>
+        Private Function SaveSite(machine As Integer, ident As String, pagerPort As Integer, events As Func(Of EscalationGroup, IEnumerable(Of NotifyEvent))) As NMConnection
+            Dim z = Saved(Zone.DB, New Zone With {.DisplayName = "Cycle zone " & ident, .ZoneNumber = 83, .Venue_Parent = Saved(Venue.DB, New Venue With {.DisplayName = "Cycle venue " & ident})})
+            Saved(NMMachine.DB, New NMMachine With {.MachineIdentifier = CStr(machine), .Machine_ID = machine, .Zone_Parent = z})
+            Dim ug = Saved(UserGroup.DB, New UserGroup With {.DisplayName = "Cycle hosts " & ident})
+            Dim eg = Saved(EscalationGroup.DB, New EscalationGroup With {.GroupName = "Cycle steps " & ident})
+            Saved(Escalation.DB, New Escalation With {.EscalationGroup_Parent = eg, .EscalationLevel = 0, .UserGroup_Parent = ug,
+                .EscalationType = EscalationType.Same_Zone, .UserTargetType = UserTargetType.Attendant})
+            Dim nes = events(eg).ToList
+            nes.Add(Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cycle tcp " & ident, .Identifier = ident, .EventType = NMApp.service.EventTypes.Server, .EscalationGroup_Parent = eg}))
+
+            Dim incon = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "cycle input " & ident, .ConnectionType = ConnectionType.IP_Connection_Server, .IPAddress = "127.0.0.1", .ListeningPort = 1,
+                .Splitter_Parent = New Splitter With {.SplitterType = Splitters.End_Char_Splitter, .SingleEndChar = True, .EndCharAscValue = 13}})
+            Dim root As New MapItem("cycle input " & ident) With {.NMConnection_Parent = incon, .DelimitedFixed = NMApp.MessageParts.MSGStructure.Delimited,
+                .Delimiter = NMApp.MessageParts.Delimiters.Comma, .Expectedlength = 3}
+            root.AddItem("machine", 0, -1, NMApp.MessageParts.MessagePartNames.MachineId)
+            root.AddItem("event", 1, -1, NMApp.MessageParts.MessagePartNames.NotificationType)
+            root.Save()
+
+            ServiceConnectionTests.RemoveOtherOutputs()
+            Dim outcon = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "cycle pager tx", .Target = ConnectionTargets.Pager, .ConnectionType = ConnectionType.IP_Connection_Client,
+                .IPAddress = "127.0.0.1", .RemotePort = pagerPort, .Enabled = True})
+            Dim sd = Saved(ServiceDevice.DB, New ServiceDevice With {.DeviceName = "cycle pager", .DeviceAddress = "0083", .DeviceType = DeviceTypes.Pager, .NMConnection_Parent = outcon})
+            Dim u = Saved(NMUser.DB, New NMUser With {.Name = "cycle" & ident})
+            Saved(NMUserUGroup.DB, New NMUserUGroup With {.NMUser_Parent = u, .UserGroup_Parent = ug})
+            Dim serr = ""
+            NMLogic.DataBaseSaver.ClientSaver.Inst.SaveAsLoginPending(u, New UserAvailUpdate With {.Devices = CStr(sd.PrimaryKey),
+                .Zones = CStr(z.PrimaryKey), .NotifyEvents = String.Join(",", nes.Select(Function(n) CStr(n.PrimaryKey)))}, serr)
+            Return incon
+        End Function
+
+        ''' <summary> What the pager transmitter received within a few seconds. </summary>
+        Private Shared Function Pages(peer As TcpClient, count As Integer) As String
+            Dim got = ""
+            peer.ReceiveTimeout = 3000
+            Dim buf(1023) As Byte
+            Try
+                While got.Split({"0083,"}, StringSplitOptions.None).Length <= count
+                    Dim n = peer.GetStream().Read(buf, 0, buf.Length)
+                    If n = 0 Then Exit While
+                    got &= Encoding.ASCII.GetString(buf, 0, n)
+                End While
+            Catch ex As IO.IOException
+            End Try
+            Return got
+        End Function
+
+        <Fact>
+        Public Sub TwoDueCalendarEventsArePagedAndALaterTcpMessageStillBecomesACall()
+            Dim pagerPeer As New TcpListener(IPAddress.Loopback, 0)
+            pagerPeer.Start()
+            Dim cal As New List(Of ScheduledEvent)
+            Dim incon = SaveSite(8301, "CE", CType(pagerPeer.LocalEndpoint, IPEndPoint).Port,
+                Function(eg)
+                    ' Saved as the calendar screen saves them: a new notify event with the group, no zone.
+                    For Each n In {"Cycle cal A", "Cycle cal B"}
+                        Dim sev As New ScheduledEvent With {.NotifyEvent_Parent = New NotifyEvent, .Cycle = NMApp.service.EventCycle.FreeSchedule,
+                            .FirstEvent = Now.AddSeconds(-5), .SMachineID = "8301"}
+                        sev.NotName = n
+                        sev.EscalationGroup_Parent = eg
+                        ScheduledEvent.DB.SaveParentsandEvent(sev)
+                        cal.Add(sev)
+                    Next
+                    Return cal.Select(Function(s) s.NotifyEvent_Parent)
+                End Function)
+            Dim sb As New ServiceAfterLicence With {.InputPk = incon.PrimaryKey}
+            sb.InitAfterLicence()
+            Try
+                Using peer = pagerPeer.AcceptTcpClient()
+                    sb.Cycle()
+                    sb.Cycle()
+                    Assert.Equal(cal.Select(Function(s) CInt(s.NotifyEvent_Parent.PrimaryKey)).OrderBy(Function(x) x), SavedCalls(8301).OrderBy(Function(x) x))
+                    Dim paged = Pages(peer, 2)
+                    Assert.Equal(3, paged.Split({"0083,"}, StringSplitOptions.None).Length)
+                    sb.Cycle("8301,CE," & vbCr)
+                    Assert.Equal(3, SavedCalls(8301).Count)
+                End Using
+            Finally
+                sb.CloseOutputs()
+                pagerPeer.Stop()
+            End Try
+        End Sub
+
+    End Class
+End Namespace
