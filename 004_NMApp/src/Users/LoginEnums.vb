@@ -33,7 +33,7 @@ Namespace Users
         LogOff = Logout_Pending
         Logging_Out = Logout_Pending
         NMUserLogout = Logout_Pending
-        LoggedOut = Logged_Out
+        LoggedOut = Logout_Pending
         LoggedOff = Logged_Out
         LoggedoutByUser = Logged_Out
         LogOutacknowledged = Logged_Out

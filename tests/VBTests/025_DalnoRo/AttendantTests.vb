@@ -48,7 +48,7 @@ Namespace DalnoRoTests
             Dim u = LoggedIn()
             Dim seen = FrontOffice.Answer(Sub() Run("LogOut", u), Sub(f) FrontOffice.Login(f, _supervisor))
             Assert.Single(seen)
-            Assert.Equal(CInt(LoginStatus.Logged_Out), CInt(Status(u)("LoginStatus")))
+            Assert.Equal(CInt(LoginStatus.Logout_Pending), CInt(Status(u)("LoginStatus")))
         End Sub
 
         <Fact>

@@ -23,7 +23,7 @@ Namespace ServiceFuncsTests
         End Sub
 
         ''' <summary> ServiceBase with the steps Init and WorkerFunction run after the licence check. </summary>
-        Private Class ServiceAfterLicence
+        Friend Class ServiceAfterLicence
             Inherits ServiceBase
             Public Sub InitAfterLicence()
                 _MessageDecoder.Init(Writer)
