@@ -1,7 +1,7 @@
 Imports SQLLib
 Namespace OBJ
 ''' <summary>
-''' Pager connection settings. Each option is stored as a Short and exposed read-only as its
+''' Pager connection settings. Each option is stored as a Short and exposed as its
 ''' NMApp.Pager enum.
 ''' </summary>
 Public Class PagerConSetting
@@ -46,43 +46,61 @@ Public Class PagerConSetting
     End Property
     ''' <summary>
     ''' CType does no range check. A stored Short with no matching enum member comes back as an
-    ''' undefined enum value, not an error. Only the protected Short fields can change these values.
+    ''' undefined enum value, not an error.
     ''' </summary>
     Protected _Polarity As Short
-    Public Overridable ReadOnly Property Polarity() As NMApp.Pager.Polarity
+    Public Overridable Property Polarity() As NMApp.Pager.Polarity
         Get
             Return CType(_Polarity, NMApp.Pager.Polarity)
         End Get
+        Set(ByVal value As NMApp.Pager.Polarity)
+            _Polarity = value
+        End Set
     End Property
     Protected _Baud As Short
-    Public Overridable ReadOnly Property Baud() As NMApp.Pager.Baud
+    Public Overridable Property Baud() As NMApp.Pager.Baud
         Get
             Return CType(_Baud, NMApp.Pager.Baud)
         End Get
+        Set(ByVal value As NMApp.Pager.Baud)
+            _Baud = value
+        End Set
     End Property
     Protected _AlphaNumeric As Short
-    Public Overridable ReadOnly Property AlphaNumeric() As NMApp.Pager.IsAlpha
+    Public Overridable Property AlphaNumeric() As NMApp.Pager.IsAlpha
         Get
             Return CType(_AlphaNumeric, NMApp.Pager.IsAlpha)
         End Get
+        Set(ByVal value As NMApp.Pager.IsAlpha)
+            _AlphaNumeric = value
+        End Set
     End Property
     Protected _Tone As Short
-    Public Overridable ReadOnly Property Tone() As NMApp.Pager.Tone
+    Public Overridable Property Tone() As NMApp.Pager.Tone
         Get
             Return CType(_Tone, NMApp.Pager.Tone)
         End Get
+        Set(ByVal value As NMApp.Pager.Tone)
+            _Tone = value
+        End Set
     End Property
     Protected _Language As Short
-    Public Overridable ReadOnly Property Language() As NMApp.Pager.Language
+    Public Overridable Property Language() As NMApp.Pager.Language
         Get
             Return CType(_Language, NMApp.Pager.Language)
         End Get
+        Set(ByVal value As NMApp.Pager.Language)
+            _Language = value
+        End Set
     End Property
     Protected _ControlBit As Short
-    Public Overridable ReadOnly Property ControlBit() As NMApp.Pager.control
+    Public Overridable Property ControlBit() As NMApp.Pager.control
         Get
             Return CType(_ControlBit, NMApp.Pager.control)
         End Get
+        Set(ByVal value As NMApp.Pager.control)
+            _ControlBit = value
+        End Set
     End Property
     ''' <summary>
     ''' Assigning the connection here does not change its type or flags.
