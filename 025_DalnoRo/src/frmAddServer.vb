@@ -39,7 +39,7 @@ Public Class frmAddServer
                 ' previous value is put back below on every path.
                 oReg.ServerName = oServerIP.ConnectString
 
-                If DAL.OBJ.NMUser.DB.TestConnection(sErr) Then
+                If DAL.OBJ.NMUser.DB.TestConnection(oReg, sErr) Then
                     ServerChooser.Inst.AddServer(aServerIPList, oServerIP, sErr)
                     ' AddServer reports failure only through sErr.
                     If sErr = "" Then
