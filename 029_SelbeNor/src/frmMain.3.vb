@@ -699,6 +699,10 @@ Partial Public Class frmMain
 
     End Sub
 
+    Private Sub barCountmeDevice_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barCountmeDevice.ItemClick
+        Openchild(Of frmCountmeDeviceRpt)()
+    End Sub
+
     Private Sub BarButtonItem4_ItemClick_1(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarCountmeEvents.ItemClick
         Openchild(Of CountMeCommon.frmCountMeEvents)()
     End Sub
