@@ -131,7 +131,9 @@ namespace DevExpress.XtraGrid.Columns
         public int Width { get => width; set { width = value; Changed(); } }
         public string ToolTip { get; set; }
         public object Tag { get; set; }
-        public RepositoryItem ColumnEdit { get => edit; set { edit = value; Changed(); } }
+        // A lookup's items are copied into the column when it is built, so it is built again when the form fills the lookup later (in Load).
+        public RepositoryItem ColumnEdit { get => edit; set { if (edit is RepositoryItemLookUpEditBase) edit.PropertiesChanged -= EditChanged; edit = value; if (value is RepositoryItemLookUpEditBase) value.PropertiesChanged += EditChanged; Changed(); } }
+        void EditChanged(object sender, EventArgs e) => Changed();
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
         public OptionsColumn OptionsColumn { get; } = new OptionsColumn();
         public OptionsColumnFilter OptionsFilter { get; } = new OptionsColumnFilter();

@@ -23,6 +23,21 @@ Namespace SelbeNorTests
             EscalationGroup.DB.Delete(added)
         End Sub
 
+        ''' <summary>The texts a grid column's drop-down offers.</summary>
+        Private Shared Function Offered(form As Object, grid As String, column As String) As List(Of String)
+            Dim dgv = CType(Ctl(Of Control)(form, grid).Controls(0), DataGridView)
+            Return CType(dgv.Columns(column), DataGridViewComboBoxColumn).Items.Cast(Of Object).Select(Function(i) CStr(i.Text)).ToList
+        End Function
+
+        <Fact>
+        Public Sub GridLookupColumns_OfferTheAlertTypesAndTheZones()
+            Dim f = Open(Of SelbeNor.frmAlertsNew)()
+            Dim lookup = Ctl(Of DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit)(f, "RepositoryItemLookUpEdit2")
+            Assert.Equal(CType(lookup.DataSource, BindingSource).Count, Offered(f, "GridControl1", "colAlertType").Count)
+            Dim z = SiteData.NewZone()
+            Assert.Contains(z.DisplayName, Offered(Open(Of SelbeNor.frmMachines)(), "GridControl1", "colZone_Parent"))
+        End Sub
+
         <Fact>
         Public Sub ImportVariables_DeletedGroupMatch_IsGoneAfterSave()
             Dim ff As New Importer.FixedFieldData
