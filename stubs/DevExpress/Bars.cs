@@ -99,13 +99,16 @@ namespace DevExpress.XtraBars
         public void PerformClick(BarItemLink link) => OnClick(link);
         protected internal virtual void OnClick(BarItemLink link)
         {
-            if (CausesValidation) PushFocusedEditor(Manager?.Form ?? Form.ActiveForm);
+            PushFocusedEditor(Manager?.Form ?? Shown.Select(t => t.Owner?.FindForm()).FirstOrDefault(f => f != null) ?? Form.ActiveForm);
             var e = new ItemClickEventArgs(this, link);
             ItemPress?.Invoke(this, e);
             ItemClick?.Invoke(this, e);
             Manager?.RaiseItemClick(this, e);
         }
-        /// <summary>As a validating click does: the focused editor's bound value reaches its record before ItemClick.</summary>
+        /// <summary>
+        /// The focused editor's bound value reaches its record before ItemClick, as on .NET, where the handler's
+        /// BindingSource.EndEdit pulls it (Mono's does not) and a validating item validates it.
+        /// </summary>
         static void PushFocusedEditor(Control form)
         {
             var c = form;
