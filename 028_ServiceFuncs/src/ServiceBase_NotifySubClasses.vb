@@ -145,10 +145,10 @@ Partial Public Class ServiceBase
 
             Public Overloads Overrides Function OnReceiveBytes(ba As BawithSoc) As BawithSoc
 
-                Dim lportindex As Integer = ba.IndexOf(ETX)
+                Dim lportindex As Integer = Array.IndexOf(ba.Buff, ETX, 1)
                 _lastBas.Append(ba)
 
-                ' A frame is handled in one piece only when the first ETX of this packet is the
+                ' A frame is handled in one piece only when the first ETX after the packet's type byte is the
                 ' last byte of the accumulated buffer. For example, with an empty buffer and a 10
                 ' byte packet, ETX must be at index 9.
                 If lportindex = _lastBas.Length - 1 Then

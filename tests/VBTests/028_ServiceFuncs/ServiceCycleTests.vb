@@ -167,5 +167,34 @@ Namespace ServiceFuncsTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub TwoCashTraxAmlAlertFramesBecomeTwoCalls()
+            Dim pagerPeer As New TcpListener(IPAddress.Loopback, 0)
+            pagerPeer.Start()
+            Dim incon = SaveSite(8401, "AM", CType(pagerPeer.LocalEndpoint, IPEndPoint).Port,
+                Function(eg) {Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cycle AML", .Identifier = "10001", .EventType = NMApp.service.EventTypes.Server, .EscalationGroup_Parent = eg})})
+            Dim trax = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "cycle trax", .ConnectionType = ConnectionType.CashTraxInterface, .IPAddress = "127.0.0.1",
+                .ListeningPort = TestSockSettings.FreePort()})
+            Dim sb As New ServiceAfterLicence
+            sb.InitAfterLicence()
+            Dim src = ServiceBase.MsgConnectionSourceHandler.GetnewConnection(trax, sb)
+            Assert.True(src.Open())
+            Try
+                Using c As New TcpClient("127.0.0.1", trax.ListeningPort)
+                    For i = 1 To 2
+                        ' One frame: the type byte (AML alert, 3), the alert's JSON, ETX.
+                        Dim b = Encoding.ASCII.GetBytes(ChrW(3) & "{""MachineId"":""8401"",""AlertSeverity"":""Caution"",""AML_Message_Id"":" & i & "}" & ChrW(3))
+                        c.GetStream().Write(b, 0, b.Length)
+                        Dim n = i
+                        Assert.True(WaitFor(Function() SavedCalls(8401).Count = n))
+                    Next
+                End Using
+            Finally
+                src.Close()
+                sb.CloseOutputs()
+                pagerPeer.Stop()
+            End Try
+        End Sub
+
     End Class
 End Namespace
