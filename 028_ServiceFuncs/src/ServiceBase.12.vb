@@ -475,6 +475,7 @@ Partial Public Class ServiceBase
         Else
           egParent = New DAL.OBJ.EscalationGroup()
           ne.EscalationGroup_Parent = egParent
+          dictne(CInt(ne.PrimaryKey)) = egParent
           egParent.PrimaryKey = tempPk
           tempPk += 1
           egParent.GroupName = "Unknown Escalation"

@@ -196,5 +196,31 @@ Namespace ServiceFuncsTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub CallOnAnEventWithNoEscalationGroupLeavesTheCycleToPageALaterCall()
+            Dim pagerPeer As New TcpListener(IPAddress.Loopback, 0)
+            pagerPeer.Start()
+            Dim noGroup As NotifyEvent = Nothing
+            Dim incon = SaveSite(8501, "EG", CType(pagerPeer.LocalEndpoint, IPEndPoint).Port,
+                Function(eg)
+                    noGroup = Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cycle no group", .Identifier = "NG", .EventType = NMApp.service.EventTypes.Server})
+                    Return {noGroup}
+                End Function)
+            Dim sb As New ServiceAfterLicence With {.InputPk = incon.PrimaryKey}
+            sb.InitAfterLicence()
+            Try
+                Using peer = pagerPeer.AcceptTcpClient()
+                    sb.Cycle("8501,NG," & vbCr)
+                    Assert.Equal("Unknown Escalation", sb.MsgHandler.GetCurrentList().Single(Function(m) m.Machine_ID = 8501).EscalationGroup_Parent.GroupName)
+                    sb.Cycle("8501,EG," & vbCr)
+                    Assert.Equal(2, SavedCalls(8501).Count)
+                    Assert.Equal(2, Pages(peer, 1).Split({"0083,"}, StringSplitOptions.None).Length)
+                End Using
+            Finally
+                sb.CloseOutputs()
+                pagerPeer.Stop()
+            End Try
+        End Sub
+
     End Class
 End Namespace
