@@ -4,7 +4,8 @@ Imports NMLogic.LogicServiceFuncs
 Namespace _Connections
     ''' <summary>
     ''' Picks the transport of a connection record: a TCP client that reconnects, a TCP server on
-    ''' ListeningPort, or the serial port of its CPSetting. Nothing for any other connection type.
+    ''' ListeningPort (also a tag reader's, whose readers connect to the IP address and listening
+    ''' port its editor saves), or the serial port of its CPSetting. Nothing for any other type.
     ''' </summary>
     Public Class ConnectionChooser
 
@@ -13,7 +14,7 @@ Namespace _Connections
             Select Case nmcon.ConnectionType
                 Case ConnectionType.IP_Connection_Client, ConnectionType.Connect_To_Each_Device
                     Return New ClientSocketWithRegularReconnectandLog(nmcon)
-                Case ConnectionType.IP_Connection_Server
+                Case ConnectionType.IP_Connection_Server, ConnectionType.TagReader
                     Return New ServerSocketWithLog(nmcon)
                 Case ConnectionType.Comm_Port
                     If nmcon.CPSetting_Parent Is Nothing Then Return Nothing
