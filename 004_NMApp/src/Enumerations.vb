@@ -385,6 +385,9 @@ Public Enum DeviceTypePOS
 End Enum
 
 Public Enum DeviceTypes
+    ' Under Mono the line order decides which name a value's ToString gives: Controller stands
+    ' first so that each value keeps its name.
+    Controller = 24
     Pager = 1
     Dect = 3
     IM_Device = 4
@@ -397,7 +400,7 @@ Public Enum DeviceTypes
     PagerRadio = Pager
     Phone = Dect
     DectPhone = Dect
-    Handset = Dect
+    Handset = MobileApp
     IM = IM_Device
     Mobile = MobileApp
     MobileDevices = MobileApp
@@ -409,7 +412,6 @@ Public Enum DeviceTypes
     ServiceMagDevice = 21
     ServiceTagDevice = 22
     ServiceCardDevice = 23
-    Controller = 24
     Modules = 25
     Display = 26
     Mic = 27
