@@ -357,6 +357,7 @@ Partial Public Class ServiceBase
                         ' A missing message makes the condition false and is skipped; the response
                         ' is still saved.
                         If cm?.T Then
+                            cm.Cancelling_Mam = mam
                             cm.SetToBedeleted(Misc.CancelSources.ConFirmation)
 
                         End If

@@ -86,5 +86,26 @@ Namespace ServiceFuncsTests
                 sb.CloseOutputs()
             End Try
         End Sub
+
+        <Fact>
+        Public Sub StepOneClosedWithThePhonesPlainClose_RaisesStepTwo()
+            ServiceConnectionTests.RemoveOtherOutputs()
+            Dim phone As ServiceDevice = Nothing
+            SaveWalk(8311, "WT2", phone)
+            Dim sb As New ServiceMessageFlowTests.ServiceAfterLicence
+            sb.InitAfterLicence()
+            Try
+                sb.Cycle(_none)
+                Dim step1 = LiveCall(sb, 8311)
+                Saved(MobileAppMessage.DB, New MobileAppMessage With {.CurrentMessage_ID = step1.PrimaryKey, .Status = AppStatusTypes.CloseCall,
+                    .ServiceDevice_ID = CInt(phone.PrimaryKey)})
+                sb.Cycle(_none)
+                sb.Cycle(_none)
+                Assert.Null(LiveCall(sb, 8311))
+                Assert.NotNull(LiveCall(sb, 8312))
+            Finally
+                sb.CloseOutputs()
+            End Try
+        End Sub
     End Class
 End Namespace
