@@ -134,7 +134,7 @@ Namespace service
         Calender = Calendar
         OneOff = Calendar
         [Specific] = Calendar
-        FreeSchedule = 6
+        FreeSchedule = Calendar
         Hourly = 7
     End Enum
 

@@ -15,7 +15,7 @@ Namespace ServiceFuncsTests
     ''' </summary>
     <Collection("DAL database")>
     Public Class ServiceCycleTests
-        Inherits DALTests.SavedRowsRemoved
+        Inherits SelbeNorTests.ScreenTestBase
         Private ReadOnly _db As DALTests.DalDbFixture
         Public Sub New(db As DALTests.DalDbFixture)
             _db = db
@@ -24,6 +24,10 @@ Namespace ServiceFuncsTests
         ''' <summary> ServiceBase with the steps Init and WorkerFunction run after the licence check. </summary>
         Private Class ServiceAfterLicence
             Inherits ServiceBase
+            Implements CR.General.IDateGetter
+            Public Function GetDate() As Date Implements CR.General.IDateGetter.GetDate
+                Return Now.AddMinutes(1)
+            End Function
             Public Sub InitAfterLicence()
                 _MessageDecoder.Init(Writer)
                 MsgHandler.Writer = Writer
@@ -85,14 +89,14 @@ Namespace ServiceFuncsTests
         ''' A machine in a zone, an escalation group paging the zone's attendant of a group, a TCP
         ''' input whose map reads "machine,event,", and the attendant signed in with a pager on pagerPort.
         ''' </summary>
-        Private Function SaveSite(machine As Integer, ident As String, pagerPort As Integer, events As Func(Of EscalationGroup, IEnumerable(Of NotifyEvent))) As NMConnection
+        Private Function SaveSite(machine As Integer, ident As String, pagerPort As Integer, events As Func(Of EscalationGroup, Zone, IEnumerable(Of NotifyEvent))) As NMConnection
             Dim z = Saved(Zone.DB, New Zone With {.DisplayName = "Cycle zone " & ident, .ZoneNumber = 83, .Venue_Parent = Saved(Venue.DB, New Venue With {.DisplayName = "Cycle venue " & ident})})
             Saved(NMMachine.DB, New NMMachine With {.MachineIdentifier = CStr(machine), .Machine_ID = machine, .Zone_Parent = z})
             Dim ug = Saved(UserGroup.DB, New UserGroup With {.DisplayName = "Cycle hosts " & ident})
             Dim eg = Saved(EscalationGroup.DB, New EscalationGroup With {.GroupName = "Cycle steps " & ident})
             Saved(Escalation.DB, New Escalation With {.EscalationGroup_Parent = eg, .EscalationLevel = 0, .UserGroup_Parent = ug,
                 .EscalationType = EscalationType.Same_Zone, .UserTargetType = UserTargetType.Attendant})
-            Dim nes = events(eg).ToList
+            Dim nes = events(eg, z).ToList
             nes.Add(Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cycle tcp " & ident, .Identifier = ident, .EventType = NMApp.service.EventTypes.Server, .EscalationGroup_Parent = eg}))
 
             Dim incon = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "cycle input " & ident, .ConnectionType = ConnectionType.IP_Connection_Server, .IPAddress = "127.0.0.1", .ListeningPort = 1,
@@ -137,29 +141,33 @@ Namespace ServiceFuncsTests
             pagerPeer.Start()
             Dim cal As New List(Of ScheduledEvent)
             Dim incon = SaveSite(8301, "CE", CType(pagerPeer.LocalEndpoint, IPEndPoint).Port,
-                Function(eg)
-                    ' Saved as the calendar screen saves them: a new notify event with the group, no zone.
+                Function(eg, z)
+                    ' Added as the calendar screen's Add adds them (frmCalendarEdit), due in 20 s.
+                    Dim ng = Saved(NotifyGroup.DB, New NotifyGroup With {.GroupName = "Cycle shows"})
                     For Each n In {"Cycle cal A", "Cycle cal B"}
-                        Dim sev As New ScheduledEvent With {.NotifyEvent_Parent = New NotifyEvent, .Cycle = NMApp.service.EventCycle.FreeSchedule,
-                            .FirstEvent = Now.AddSeconds(-5), .SMachineID = "8301"}
-                        sev.NotName = n
-                        sev.EscalationGroup_Parent = eg
-                        ScheduledEvent.DB.SaveParentsandEvent(sev)
-                        cal.Add(sev)
+                        Dim d = Show(New SelbeNor.frmCalendarEdit(Nothing))
+                        SelbeNorTests.CalendarScreenTests.Enter(d, "NotNameTextEdit", n)
+                        SelbeNorTests.CalendarScreenTests.Enter(d, "FirstEventDateEdit", Now.AddSeconds(20))
+                        SelbeNorTests.CalendarScreenTests.Enter(d, "Zone_ParentTextEdit", z)
+                        SelbeNorTests.CalendarScreenTests.Enter(d, "EscalationGroup_ParentTextEdit", eg)
+                        SelbeNorTests.CalendarScreenTests.Enter(d, "NotifyGroup_ParentTextEdit", ng)
+                        Click(d, "barSave")
+                        cal.Add(d.ScheduledEvent)
                     Next
                     Return cal.Select(Function(s) s.NotifyEvent_Parent)
                 End Function)
+            ' The service's clock reads a minute on, when the events are due.
             Dim sb As New ServiceAfterLicence With {.InputPk = incon.PrimaryKey}
+            sb.DateGetter = sb
             sb.InitAfterLicence()
             Try
                 Using peer = pagerPeer.AcceptTcpClient()
                     sb.Cycle()
                     sb.Cycle()
-                    Assert.Equal(cal.Select(Function(s) CInt(s.NotifyEvent_Parent.PrimaryKey)).OrderBy(Function(x) x), SavedCalls(8301).OrderBy(Function(x) x))
-                    Dim paged = Pages(peer, 2)
-                    Assert.Equal(3, paged.Split({"0083,"}, StringSplitOptions.None).Length)
+                    Assert.Equal(3, Pages(peer, 2).Split({"0083,"}, StringSplitOptions.None).Length)
+                    Assert.All(cal, Sub(s) Assert.True(ScheduledEvent.DB.GetOneByPk(s.PrimaryKey).IsCompleted))
                     sb.Cycle("8301,CE," & vbCr)
-                    Assert.Equal(3, SavedCalls(8301).Count)
+                    Assert.Single(SavedCalls(8301))
                 End Using
             Finally
                 sb.CloseOutputs()
@@ -172,7 +180,7 @@ Namespace ServiceFuncsTests
             Dim pagerPeer As New TcpListener(IPAddress.Loopback, 0)
             pagerPeer.Start()
             Dim incon = SaveSite(8401, "AM", CType(pagerPeer.LocalEndpoint, IPEndPoint).Port,
-                Function(eg) {Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cycle AML", .Identifier = "10001", .EventType = NMApp.service.EventTypes.Server, .EscalationGroup_Parent = eg})})
+                Function(eg, z) {Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cycle AML", .Identifier = "10001", .EventType = NMApp.service.EventTypes.Server, .EscalationGroup_Parent = eg})})
             Dim trax = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "cycle trax", .ConnectionType = ConnectionType.CashTraxInterface, .IPAddress = "127.0.0.1",
                 .ListeningPort = TestSockSettings.FreePort()})
             Dim sb As New ServiceAfterLicence
@@ -202,7 +210,7 @@ Namespace ServiceFuncsTests
             pagerPeer.Start()
             Dim noGroup As NotifyEvent = Nothing
             Dim incon = SaveSite(8501, "EG", CType(pagerPeer.LocalEndpoint, IPEndPoint).Port,
-                Function(eg)
+                Function(eg, z)
                     noGroup = Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cycle no group", .Identifier = "NG", .EventType = NMApp.service.EventTypes.Server})
                     Return {noGroup}
                 End Function)
