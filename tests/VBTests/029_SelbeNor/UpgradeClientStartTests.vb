@@ -41,6 +41,13 @@ Namespace SelbeNorTests
                             End Using
                         End If
                     Loop
+                    ' Closing the login shuts its file client down, which ends the program (AfterFinalShutdown):
+                    ' the test stops the client's send thread and socket itself and closes the window without it.
+                    Dim fld = GetType(SelbeNor.frmServerLogin).GetField("_fileClientParent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                    Dim cp = CType(fld.GetValue(login), ParentApps.ClientParent)
+                    cp.StopClientsendThread()
+                    cp.FileClient.CloseSocket()
+                    fld.SetValue(login, Nothing)
                     login.Close()
                 End Using
             Finally
