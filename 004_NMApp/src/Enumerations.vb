@@ -130,7 +130,7 @@ Public Enum SupervisorAlevel
 End Enum
 
 ''' <summary>
-''' Values run 1 to 30 without gaps; a name set equal to another member is another name of that type.
+''' Values run 1 to 30, with no name for 23; a name set equal to another member is another name of that type.
 ''' </summary>
 Public Enum AlertTypes
     Maximum_Time_In_Zone = 1
@@ -192,7 +192,7 @@ Public Enum AlertTypes
     SmokeSensorStatus_NotifyEvent = 20
     PIRSensor_NotifyEvent = 21
     CardInOut = 22
-    GroupCount = 23
+    GroupCount = Queued_Count_Warning
     Member_Alert = 24
     Custom_Alert = 25
     External_Alert = 26

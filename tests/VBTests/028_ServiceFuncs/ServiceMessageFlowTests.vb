@@ -102,7 +102,7 @@ Namespace ServiceFuncsTests
         ''' A machine in a zone, an event whose escalation goes to the zone's attendants of a group, and
         ''' the input: a TCP server source whose map reads "machine,event," (the splitter keeps the end character).
         ''' </summary>
-        Private Function SaveSiteAndInput(machine As Integer, ident As String, ByRef z As Zone, ByRef ne As NotifyEvent, ByRef ug As UserGroup) As NMConnection
+        Friend Function SaveSiteAndInput(machine As Integer, ident As String, ByRef z As Zone, ByRef ne As NotifyEvent, ByRef ug As UserGroup) As NMConnection
             Dim v = Saved(Venue.DB, New Venue With {.DisplayName = "Flow venue " & ident})
             z = Saved(Zone.DB, New Zone With {.DisplayName = "Flow zone " & ident, .ZoneNumber = 81, .Venue_Parent = v})
             Saved(NMMachine.DB, New NMMachine With {.MachineIdentifier = CStr(machine), .Machine_ID = machine, .Zone_Parent = z})
