@@ -130,7 +130,7 @@ Public Enum SupervisorAlevel
 End Enum
 
 ''' <summary>
-''' Values run 1 to 30, with no name for 23; a name set equal to another member is another name of that type.
+''' Values run 1 to 30, with no name for 22 and 23; a name set equal to another member is another name of that type.
 ''' </summary>
 Public Enum AlertTypes
     Maximum_Time_In_Zone = 1
@@ -191,7 +191,7 @@ Public Enum AlertTypes
     Sensor_No_Data = 19
     SmokeSensorStatus_NotifyEvent = 20
     PIRSensor_NotifyEvent = 21
-    CardInOut = 22
+    CardInOut = MaxTimeAtMachines
     GroupCount = Queued_Count_Warning
     Member_Alert = 24
     Custom_Alert = 25

@@ -68,6 +68,17 @@ Namespace SelbeNorTests
                     sb.Cycle(lst)
                 End Sub))
         End Sub
+
+        <Fact>
+        Public Sub CardTimeAlertSavedInItsDialog_FiresForAMemberCardedInPastItsMinutes()
+            Assert.True(AlertRaised(8411, "CT",
+                Function(z) SavedInDialog(NMApp.AlertTypes.TimeatMachine, z, Sub(al) al.MaxTimeatMachine = 5),
+                Sub(sb, incon)
+                    ' The member carded in at the zone's machine ten minutes ago, recorded as the service records a card-in.
+                    CardMovement.CreateNewcardInSave(Now.AddMinutes(-10), New CurrentMessage With {.Memberid = "M8411", .Machine_IDString = "8411"})
+                    Saved(CardMovement.DB, CardMovement.DB.GetLastmvtByMemberid("M8411"))
+                End Sub))
+        End Sub
     End Class
 
 End Namespace
