@@ -35,7 +35,7 @@ Namespace Notifications
         None = NotSet
         NETDPlayerApp = Other
         CashTraxWeb = CashTrax
-        ClientApp = 3
+        ClientApp = Other
         NotificationMobile = 4
     End Enum
 
