@@ -283,8 +283,8 @@ Public Enum ConnectionTargets
     Custom = IPOutput
     OutbutConn = IPOutput
     NmWeb = WebOutput
-    Pop3 = 14
-    POP3Server = Pop3
+    Pop3 = Notification_Source
+    POP3Server = 14
     EmailFil = Pop3
     ToVendo = Pop3
     Database = 15
