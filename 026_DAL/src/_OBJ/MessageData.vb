@@ -66,12 +66,18 @@ Public Class MessageData
     ''' HourofDayString, TierString and ZoneString. Sequence has none in this class.
     ''' </summary>
     Public Enum PropertyGrouping
-        HourofDay
+        ' hours24, weekdays and month (names 008 GroupingControl uses) sit beside their values, so
+        ' the later names follow Sequence and Mono's ToString still gives HourofDay, DayofWeek and
+        ' Monthly, whose ...String properties the reports look up.
+        hours24 = 0
+        HourofDay = 0
         DayofWeek
+        weekdays = DayofWeek
         DayOfMonth
         [Date]
         Weekly
         Monthly
+        month = Monthly
         Attendant
         Notification_Type
         Tier
@@ -80,9 +86,6 @@ Public Class MessageData
         Machine_ID
         Sequence
         ' Names the report controls (008 GroupingControl, DateControl) use.
-        weekdays = DayofWeek
-        hours24 = HourofDay
-        month = Monthly
         none
         callingcardno
         areacode
