@@ -41,13 +41,13 @@ Namespace SelbeNorTests
                             End Using
                         End If
                     Loop
-                    ' Closing the login shuts its file client down, which ends the program (AfterFinalShutdown):
-                    ' the test stops the client's send thread and socket itself and closes the window without it.
-                    Dim fld = GetType(SelbeNor.frmServerLogin).GetField("_fileClientParent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                    Dim cp = CType(fld.GetValue(login), ParentApps.ClientParent)
-                    cp.StopClientsendThread()
-                    cp.FileClient.CloseSocket()
-                    fld.SetValue(login, Nothing)
+                    ' The file client's last shutdown step ends the program (the login's AfterFinalShutdown), and
+                    ' its shutdown-event wait would take that step when the test run unloads: the client is
+                    ' handed a parent that ends nothing, and its shutdown event is set, as the upgrader sets it.
+                    Const flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                    Dim cp = GetType(SelbeNor.frmServerLogin).GetField("_fileClientParent", flags).GetValue(login)
+                    GetType(ParentApps.ClientParent).GetField("_Parent", flags).SetValue(cp, New EndsNothing)
+                    Events.SetEventWaitHandle("SelbeNor")
                     login.Close()
                 End Using
             Finally
@@ -57,6 +57,19 @@ Namespace SelbeNorTests
             Assert.Contains(_fx.Upgrade.Requests, Function(r) r.StartsWith("Are_Files_Ready SelbeNor"))
             Assert.Contains("Client_FilesNotReady SelbeNor", heard)
         End Sub
+
+        Private Class EndsNothing
+            Implements FileClient.IGrandParent
+            Public ReadOnly Property IsUpgraderApp As Boolean Implements FileClient.IGrandParent.IsUpgraderApp
+            Public ReadOnly Property ApplicationName As String = "SelbeNor" Implements FileClient.IGrandParent.ApplicationName
+            Public ReadOnly Property ServiceName As String = "" Implements FileClient.IGrandParent.ServiceName
+            Public Sub Shutdown(wasfromBelow As Boolean) Implements FileClient.IGrandParent.Shutdown
+            End Sub
+            Public Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long) Implements FileClient.IGrandParent.AfterFileDataReceived
+            End Sub
+            Public Sub AfterFinalShutdown() Implements FileClient.IGrandParent.AfterFinalShutdown
+            End Sub
+        End Class
     End Class
 
 End Namespace
