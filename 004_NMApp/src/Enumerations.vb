@@ -288,7 +288,7 @@ Public Enum ConnectionTargets
     EmailFil = Pop3
     ToVendo = Pop3
     Database = 15
-    Configuration = 16
+    Configuration = Notification_Source
     [Interface] = 17
     ' The IServ editor saves its connections under these names, with the IServ protocol; the
     ' service builds them as Dect outputs (NotifyConnectionTargetFinder.GetNewConnection).

@@ -1,7 +1,6 @@
 Imports System.Net.Sockets
 Imports DAL.OBJ
 Imports NMApp
-Imports NMLogic.LogicServiceFuncs
 Imports ServiceFuncs
 Imports Xunit
 
@@ -9,8 +8,8 @@ Namespace ServiceFuncsTests
 
     ''' <summary>
     ''' A tag reader input whose address and port are saved through the back office's tag reader
-    ''' editor: the service's source for it takes the reads sent to that port, and each becomes a
-    ''' call (Init's and the worker cycle's steps after the licence check).
+    ''' editor: the service's Init loads it among its sources and ConnectFunctions opens it, and
+    ''' each read sent to that port becomes a call in the worker cycle (steps after the licence check).
     ''' </summary>
     <Collection("DAL database")>
     Public Class TagReaderInputTests
@@ -23,30 +22,14 @@ Namespace ServiceFuncsTests
                 MsgHandler.Writer = Writer
                 UsersHandler.onstartup()
                 UsersHandler.Refresh(True)
+                _conSourceHandler.Init()
                 MsgHandler.Init()
                 _MessageDecoder.Refresh()
+                _conSourceHandler.OpenAll()
             End Sub
-        End Class
-
-        ''' <summary> Queues what the input hands the service, as ServiceBase.AddMessages does. </summary>
-        Private Class InputQueue
-            Implements IServiceFunctions
-            Public ReadOnly Que As New ServiceBase.PKStringDRQue
-            Public Sub AddMessages(lst As List(Of String), con As IMessageSourceCon) Implements IServiceFunctions.AddMessages
-                For Each m In lst
-                    Que.AddMessage(m, con.NM_Connection_Parent.PrimaryKey)
-                Next
-            End Sub
-            Public Sub AddMessage(msg As String, con As IMessageSourceCon) Implements IServiceFunctions.AddMessage
-            End Sub
-            Public Sub AddDataRow(dr As DataRow, con As IMessageSourceCon) Implements IServiceFunctions.AddDataRow
-            End Sub
-            Public Property Filter As IFilter Implements IServiceFunctions.Filter
-            Public Sub OnListChange() Implements IServiceFunctions.OnListChange
-            End Sub
-            Public Sub StartupComplete() Implements IServiceFunctions.StartupComplete
-            End Sub
-            Public Sub AfterFileDataReceived(filename As String, currenttotal As Long, totalsize As Long) Implements IServiceFunctions.AfterFileDataReceived
+            ''' <summary> The worker cycle's first steps: the service's queued input (GetMessages), then the new calls. </summary>
+            Public Sub Cycle()
+                MsgHandler.HandleNewStringMessages(GetType(ServiceBase).GetMethod("GetMessages", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Me, Nothing))
             End Sub
         End Class
 
@@ -75,31 +58,18 @@ Namespace ServiceFuncsTests
             Click(f, "BarSave")
 
             Dim sb As New ServiceAfterLicence
-            Dim input As New InputQueue
-            ' The source is built from the saved row as the service's Init reads its sources (splitter
-            ' joined), under the target the editor saved it with.
-            Dim row = NMConnection.DB.GetNMConnections(ConnectionTargets.Configuration).Single(Function(n) CInt(n.PrimaryKey) = CInt(con.PrimaryKey))
-            Dim src = ServiceBase.MsgConnectionSourceHandler.GetnewConnection(row)
-            src.ServiceFuncs = input
             sb.InitAfterLicence()
-            src.Open()
             Try
                 Using c As New TcpClient("127.0.0.1", port)
                     For Each read In {"8301,TG," & vbCr, "8302,TG," & vbCr}
                         c.GetStream().Write(Text.Encoding.ASCII.GetBytes(read), 0, read.Length)
-                        Threading.Thread.Sleep(200)
+                        Threading.Thread.Sleep(500)
+                        sb.Cycle()
                     Next
-                    Dim until = Now.AddSeconds(10)
-                    While input.Que.Count < 2 AndAlso Now < until
-                        Threading.Thread.Sleep(50)
-                    End While
                 End Using
-                Dim lst As New List(Of ServiceBase.PKStringDRQue.PKStringDR)
-                input.Que.GetMessages(lst, 10)
-                sb.MsgHandler.HandleNewStringMessages(lst)
                 Assert.Equal({8301, 8302}, sb.MsgHandler.GetCurrentList().Select(Function(m) m.Machine_ID).Where(Function(m) m > 8300).OrderBy(Function(m) m).ToArray())
             Finally
-                src.Close()
+                sb.ConnectionHandler.CloseAll()
                 Exec("DELETE FROM CurrentMessages WHERE Machine_ID IN (8301, 8302)")
             End Try
         End Sub
