@@ -129,6 +129,11 @@ Namespace _Connections.Targets
             MyBase.New(nmcon)
         End Sub
 
+        Public Overrides Sub BuildConGetSettings(nmcon As NMConnection)
+            MyBase.BuildConGetSettings(nmcon)
+            nmcon.PagerConSetting_Parent = PagerConSetting.DB.GetPagerConSetting(nmcon)
+        End Sub
+
         Public Shared Function BuildPageLine(address As String, msg As String, ps As PagerConSetting) As String
             Dim codes As String = "0,0,0,0"
             If ps IsNot Nothing Then
