@@ -41,6 +41,8 @@ Namespace SelbeNorTests
             Next
 
             Dim rules = CMENotification.DB.GetwithParents().Where(Function(c) names.Contains(c.NotName)).ToList
+            ' The rules and their events go before the groups they name (which Saved removes), or the Notifications screen lists them groupless.
+            rules.ForEach(Sub(r) Assert.True(CMENotification.DB.Delete(r) And NotifyEvent.DB.Delete(r.NotifyEvent_Parent)))
             Assert.Equal(2, rules.Count)
             Assert.All(rules, Sub(r) Assert.Equal({CInt(ng.PrimaryKey), CInt(eg.PrimaryKey)}, {CInt(r.NotifyGroup_Parent.PrimaryKey), CInt(r.EscalationGroup_Parent.PrimaryKey)}))
         End Sub
