@@ -20,7 +20,8 @@ Public Class frmSplitterMap
         SpltStringBindingSource.DataSource = New List(Of SpltString)
         LoadSplitters()
 
-        Dim lcon = NMConnection.DB.GetNMConnections(NMApp.ConnectionTargets.Source)
+        ' Only sources with a splitter to test (a POP3 source, ConnectionTargets.Pop3, has none).
+        Dim lcon = NMConnection.DB.GetNMConnections(NMApp.ConnectionTargets.Source).Where(Function(c) c.Splitter_Parent IsNot Nothing).ToList
 
         ReLookUpBuilder.CreateFromlist(reconnection, lcon, NMConnection.Prop.DeviceName.ToString)
         ' Setting this fires barConnection_EditValueChanged, which builds _connection and picks

@@ -223,6 +223,8 @@ Namespace SelbeNorTests
 
         <Fact>
         Public Sub SplitterTesting_SplitsWhatTheLiveSourceReceives()
+            ' A POP3 source (a source with no splitter) saved first, as the back office's POP3 editor saves it.
+            Saved(NMConnection.DB, New NMLogic.Emails.Pop3.Settings With {.Name = "Mail " & SiteData.Tag}.NMConnection)
             Dim port As Integer
             Dim con = PipeSource(port)
             Dim f = Open(Of SelbeNor.frmSplitterMap)()
