@@ -22,6 +22,7 @@ Namespace CommonFormsTests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             _mail.Dispose()
+            For Each c In DbHandler.Inst.GetPop3Connections() : DAL.OBJ.NMConnection.DB.Delete(c.NMConnection) : Next
         End Sub
 
         Private Shared Function Bar(f As frmConnectionTest, name As String) As BarItem

@@ -32,7 +32,9 @@ Namespace CommonFormsTests
                                                                              Return True
                                                                          End Function)
             End Using
-            Assert.Equal(2, DAL.OBJ.MapItem.DB.GetHeirachyMapItemsforConnection(sett.NMConnection).Count)
+            Dim items = DAL.OBJ.MapItem.DB.GetHeirachyMapItemsforConnection(sett.NMConnection).Count
+            DAL.OBJ.MapItem.DB.DeletefromConnection(sett.NMConnection) : DAL.OBJ.NMConnection.DB.Delete(sett.NMConnection)
+            Assert.Equal(2, items)
             ' The message service forwards mail by the maps the save writes to its file.
             Assert.Equal(2, MsgDecoding.Pop3MappingSerialiser.Inst.Deserialise().Where(Function(m) m.NMConnection_ID = sett.NMConnection.PrimaryKey).Count())
         End Sub
