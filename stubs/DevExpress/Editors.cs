@@ -62,8 +62,12 @@ namespace DevExpress.XtraEditors
             Size = new Size(100, 20);
             inner = CreateInner();
             if (inner != null) { inner.Dock = DockStyle.Fill; Controls.Add(inner); HookInner(inner); }
-            DataBindings.CollectionChanged += (s, e) => { if (e.Action == CollectionChangeAction.Add && e.Element is Binding b) b.Parse += ParseNull; };
+            DataBindings.CollectionChanged += (s, e) => { if (e.Action == CollectionChangeAction.Add && e.Element is Binding b) { b.Parse += ParseNull; b.Format += FormatNull; } };
         }
+
+        /// <summary>Mono pushes a null (or DBNull) value into EditValue as DBNull, which a handler's cast to the bound type refuses; .NET pushes null.</summary>
+        bool nullPushed;
+        void FormatNull(object s, ConvertEventArgs e) => nullPushed = (e.Value == null || e.Value is DBNull) && e.DesiredType == typeof(object);
 
         /// <summary>Mono parses an empty value as DBNull, which a String property refuses; .NET hands such a property null.</summary>
         static void ParseNull(object s, ConvertEventArgs e)
@@ -123,6 +127,7 @@ namespace DevExpress.XtraEditors
             get => editValue;
             set
             {
+                if (nullPushed) { nullPushed = false; if (value is DBNull) value = null; }
                 if (ListHelper.SameValue(editValue, value) && (editValue == null) == (value == null)) return;
                 if (syncing) { editValue = value; return; }
                 if (Properties.IsLoading) { editValue = value; SyncToInner(); return; }

@@ -39,6 +39,28 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub TagReaders_AddOpensTheNewReaderWithoutAZone_AndSavesItInTheChosenZone()
+            Dim z = SiteData.NewZone()
+            Dim c = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "Tags" & SiteData.Tag, .ConnectionType = NMApp.ConnectionType.TagInterface, .IPAddress = "127.0.0.1"})
+            Dim f = Show(New SelbeNor.frmTagReaders(c))
+            Dim name = "Gate" & SiteData.Tag
+            Answering(Sub() Click(f, "BarAdd"),
+                      Sub(d)
+                          Dim bs = Ctl(Of BindingSource)(d, "tagereaderBindingSource")
+                          Dim tr = CType(bs.DataSource, TagReader)
+                          tr.Name = name
+                          tr.IPAddress = "127.0.0.1"
+                          tr.RemotePort = 4001
+                          tr.Zone_Parent = z
+                          bs.ResetBindings(False)
+                          Click(d, "barEdit")
+                      End Sub)
+            Dim added = TagReader.DB.GetZoneSequencesandZones().Single(Function(r) r.Name = name)
+            Assert.Equal(CInt(z.PrimaryKey), CInt(added.Zone_Parent.PrimaryKey))
+            TagReader.DB.Delete(added)
+        End Sub
+
+        <Fact>
         Public Sub ImportVariables_DeletedGroupMatch_IsGoneAfterSave()
             Dim ff As New Importer.FixedFieldData
             ff.UGMatchList.Add(New Importer.UserGroupMatch With {.GroupIdentifier = "KEEP"})
