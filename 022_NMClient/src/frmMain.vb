@@ -219,6 +219,7 @@ Public Class frmMain
 
         Dim frm As Form = New ClientLogin(NMApp.AccessLevels.NMClient)
         frm.ShowDialog()
+        frm.Dispose()
         If frm.DialogResult = System.Windows.Forms.DialogResult.OK Then
             Me.Openchild(Of DalnoRo.frmClientRegSettings)(Nothing, True)
         End If
@@ -232,6 +233,7 @@ Public Class frmMain
 
         Dim frm As Form = New ClientLogin(NMApp.AccessLevels.AddLocations)
         frm.ShowDialog()
+        frm.Dispose()
         If frm.DialogResult = System.Windows.Forms.DialogResult.OK Then
             Return True
         Else
@@ -289,6 +291,7 @@ Public Class frmMain
 
         Dim frm As Form = New ClientLogin(NMApp.AccessLevels.NMClient)
         frm.ShowDialog()
+        frm.Dispose()
         If frm.DialogResult = System.Windows.Forms.DialogResult.OK Then
             Me.Openchild(Of frmErrorLog)(Nothing, False)
         End If

@@ -156,6 +156,7 @@ Public Class frmMappingSplit
             If frm.DialogResult = Windows.Forms.DialogResult.OK Then
                 DbMappControl1.SaveToMapFile(frm.FileName)
             End If
+            frm.Dispose()
         End If
 
     End Sub

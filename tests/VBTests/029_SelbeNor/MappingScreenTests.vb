@@ -142,6 +142,7 @@ Namespace SelbeNorTests
             Try
                 Dim f = OpenOn(con)
                 ' The file-name dialog will not save under no name.
+                Dim named As Form = Nothing
                 Answering(Sub() Click(f, "BarSaveToFile"),
                           Sub(d)
                               Ctl(Of Control)(d, "txtFileName").Text = ""
@@ -149,8 +150,10 @@ Namespace SelbeNorTests
                               Assert.False(d.IsDisposed)
                               Ctl(Of Control)(d, "txtFileName").Text = name
                               Click(d, "BarSave")
+                              named = d
                           End Sub)
                 Assert.True(IO.File.Exists(file))
+                Assert.True(named.IsDisposed)
                 ' Saving under a name in use asks before replacing the file; Cancel keeps the dialog open.
                 Dim asked As String = Nothing
                 Answering(Sub() Click(f, "BarSaveToFile"),
