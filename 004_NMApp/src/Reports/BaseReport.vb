@@ -17,79 +17,82 @@ Namespace Reports
     End Interface
 
     ''' <summary>
-    ''' Values run 0 to 39 without gaps; Average_Call_Times is 1 here but 9 in AlertTypes. A name set equal
-    ''' to another member is another name of that report.
+    ''' Values run 0 to 39 (29 and 30 unused); Average_Call_Times is 1 here but 9 in AlertTypes. A name set
+    ''' equal to another member is another name of that report. Names stand in value order, each first name
+    ''' where Mono's ToString finds it, so titles and file names read Average_Call_Times, Products, ...
     ''' </summary>
     Public Enum ReportTypes
-        Average_Call_Times = 1
-        Call_Counts = 2
-        Escalation_Counts = 3
-        Call_Percentages = 4
-        Closed_Calls = 5
-        Attendant_Events = 6
-        Products = 7
-        Sensor = 8
-        CountMeZone = 9
-        CountMe_Device = 10
-        Close_Call_Data = 11
-        Call_Details = 12
-        Attendant_Response_Times = 13
-        MemberVisits = 14
         Ignored = 0
         CallTimes = Average_Call_Times
         AverageCallChart = Average_Call_Times
         AverageTimes = Average_Call_Times
+        Average_Call_Times = 1
         Average_Call_Handling_Time = Average_Call_Times
         CallCounts = Call_Counts
+        Call_Counts = 2
         CallCount = Call_Counts
         CallVolume = Call_Counts
+        Escalation_Counts = 3
         Escalations = Escalation_Counts
         EscalatedCallCount = Escalation_Counts
         Escalation_Report = Escalation_Counts
         EscalationGrphics = Escalation_Counts
         EscalationStats = Escalation_Counts
+        Call_Percentages = 4
         CallPercentages = Call_Percentages
         CallPercentageChart = Call_Percentages
         CallPercent = Call_Percentages
         Percentage_of_Calls = Call_Percentages
         Cancels = Closed_Calls
+        Closed_Calls = 5
         CancelledCalls = Closed_Calls
         CallCancel = Closed_Calls
         Cancelled_Calls = Closed_Calls
         CancelReport = Closed_Calls
         ReportAppEvent = Attendant_Events
+        Attendant_Events = 6
         AttendantEvents = Attendant_Events
         ApplicationEvent = Attendant_Events
         Attendant_Event_Report = Attendant_Events
         ActivityTimeline = Attendant_Events
         ProductReport = Products
+        Products = 7
         MyProductReport = Products
         CallProduct = Products
         Product_Sold = Products
+        EXPORTED_ENERGY_FIELD = Products
+        RateReport = Products
+        Sensor = 8
         SensorTimeline = Sensor
         SensorReport = Sensor
         SensorReportNew = Sensor
         CmeSitesinZones = CountMeZone
         CounterReport = CountMeZone
+        CountMeZone = 9
         CountmeReportsingle = CountMeZone
         CountMeReportNew = CountMeZone
         CountMeReport = CountMeZone
         CMeData = CountMeZone
         CountmeData = CountMeZone
+        CountMe_Device = 10
         countMeDevice = CountMe_Device
         DeviceReport = CountMe_Device
         CmeDeviceReport = CountMe_Device
         CMDReportNew = CountMe_Device
         eventlevelstyle = Close_Call_Data
+        Close_Call_Data = 11
         CallDetailsReport = Call_Details
         MsgDetailsReport = Call_Details
+        Call_Details = 12
         CalibReportDetail = Call_Details
         AttendantReports = Attendant_Response_Times
+        Attendant_Response_Times = 13
         AttendantResponseTime = Attendant_Response_Times
         NmAttendantperformance = Attendant_Response_Times
         ActivityReports = MemberVisits
         RIvsitors = MemberVisits
         MemberActivity = MemberVisits
+        MemberVisits = 14
         Walkthroughs = 15
         CModuleReport = 16
         CellReport = 17
@@ -104,8 +107,6 @@ Namespace Reports
         AudioRecording = 26
         STAT_PLANT = 27
         LOAD_DISTRIBUTION = 28
-        EXPORTED_ENERGY_FIELD = 29
-        RateReport = 30
         CallPercentageWeek = 31
         NotesTab = 32
         RepeatAlarms = 33

@@ -101,7 +101,7 @@ Namespace SelbeNorTests
                     Assert.NotNull(data)
                     Assert.Contains("eng@venue.example", data)
                     Dim name As String = ""
-                    For Each csv In {shown, SmtpPeer.Attachment(data, "SensorReport", name)}
+                    For Each csv In {shown, SmtpPeer.Attachment(data, "Sensor_", name)}
                         Assert.Contains(ana.SensorName & ",02/05/2032 10:00:00,4.5", csv)
                         Assert.DoesNotContain(other.SensorName & ",", csv)
                         Assert.DoesNotContain("7.75", csv)
