@@ -298,7 +298,7 @@ Public Enum ConnectionTargets
     CountMe = 20
     CME = CountMe
     FakeDevice = 21
-    PollmeUDP = 22
+    PollmeUDP = Notification_Source
     Socket = 23
     ECS = 24
     OutPutProtocol = 25

@@ -7,7 +7,8 @@ Namespace ServiceFuncsTests
 
     ''' <summary>
     ''' A POP3 source saved with the back office's POP3 editor (frmPopServerConnection) is one of the
-    ''' message sources the service's Init loads and its worker loop polls: a mail becomes a call.
+    ''' message sources the service's Init loads and its worker loop polls: a mail becomes a call. So
+    ''' are the tag reader and PollMe sources that frmConnections' editors save.
     ''' </summary>
     <Collection("DAL database")>
     Public Class Pop3SourceTests
@@ -69,6 +70,26 @@ Namespace ServiceFuncsTests
                     NMConnection.DB.Delete(sett.NMConnection)
                 End Try
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub TagReaderAndPollMeSourcesEditedInTheBackOffice_AreLoadedByTheService()
+            Dim tag = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "door tags", .Target = ConnectionTargets.Source, .ConnectionType = ConnectionType.TagReader, .IPAddress = "127.0.0.1"})
+            Dim poll = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "pollme", .Target = ConnectionTargets.Source, .ConnectionType = ConnectionType.PollMe, .ListeningPort = TestSockSettings.FreePort()})
+            For Each f As Windows.Forms.Form In {New SelbeNor.frmTagReaderConnection(tag), New SelbeNor.frmPollmeConnection(poll)}
+                Using f
+                    f.Show()
+                    CType(f.GetType().GetProperty("BarSave", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase).GetValue(f), DevExpress.XtraBars.BarItem).PerformClick()
+                End Using
+            Next
+            Dim sb As New ServiceWithSources
+            sb.ConnectionHandler.Init()
+            Try
+                Assert.NotNull(sb.ConnectionHandler.GetConnectionPK(CInt(tag.PrimaryKey)))
+                Assert.NotNull(sb.ConnectionHandler.GetConnectionPK(CInt(poll.PrimaryKey)))
+            Finally
+                sb.CloseSources()
+            End Try
         End Sub
     End Class
 End Namespace
