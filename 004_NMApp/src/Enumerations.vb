@@ -204,34 +204,35 @@ End Enum
 
 ''' <summary>
 ''' Not_On_Break is 0; StatusChanges.Status gives the break states different numbers, 14, 16 and
-''' 17.
+''' 17. Names stand in value order, each first name where Mono's ToString finds it (Manage Users'
+''' break column).
 ''' </summary>
 Public Enum BreakStatus
-    Not_On_Break = 0
-    Break_Pending = 1
-    Break_Start_Acknowledged = 2
-    Start_Break_Reallocate_Call = 3
-    Break_Cancel_Pending = 4
     NotSet = Not_On_Break
     None = Not_On_Break
+    Not_On_Break = 0
     NoBreak = Not_On_Break
     no_Break = Not_On_Break
+    Break_Pending = 1
     Pending = Break_Pending
     breakpending = Break_Pending
     SendBreakStart = Break_Pending
+    Auto = Break_Pending
     AckBreakStart = Break_Start_Acknowledged
     Acknowledged = Break_Start_Acknowledged
+    Break_Start_Acknowledged = 2
     breakstart = Break_Start_Acknowledged
     OnBreak = Break_Start_Acknowledged
     AppliedReallocate = Start_Break_Reallocate_Call
     ReallocationPending = Start_Break_Reallocate_Call
     reallocatepending = Start_Break_Reallocate_Call
+    Start_Break_Reallocate_Call = 3
+    ShouldNotBeOnBreak = Start_Break_Reallocate_Call
     BreakCancelled = Break_Cancel_Pending
+    Break_Cancel_Pending = 4
     Returning_from_Break = Break_Cancel_Pending
     DENY_BREAK = 5
-    Auto = 6
     NotReturnedFromBreak = 7
-    ShouldNotBeOnBreak = NotReturnedFromBreak
 End Enum
 
 ''' <summary>
