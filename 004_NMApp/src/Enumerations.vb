@@ -237,24 +237,18 @@ End Enum
 
 ''' <summary>
 ''' Shared names mostly keep one value across enums, but Dect is 6 here, 3 in DeviceTypes and 8
-''' in NotificationTarget.
+''' in NotificationTarget. The IServ editor saves its connections as IServInterface or
+''' PuronMobileDevice, with the IServ protocol; the service builds them as Dect outputs
+''' (NotifyConnectionTargetFinder.GetNewConnection). MacIODoorDevice, ComboDevice, NotifyDevice,
+''' CommUpdate and Display are the service's notify targets (NMConnection.DB.GetNotifyTargets)
+''' beside Pager and Dect, as the connection editors save them. Names stand in value order, each
+''' first name where Mono's ToString finds it.
 ''' </summary>
 Public Enum ConnectionTargets
-    Not_Set = 0
-    Pager = 1
-    Notification_Source = 2
-    Pass_Through_Target = 4
-    SMS_Output = 5
-    Dect = 6
-    Printer = 8
-    Email = 11
-    ClientUpdater = 12
-    MobileApp = 13
-    Sensor = 35
-    IPOutput = 39
-    WebOutput = 40
     None = Not_Set
+    Not_Set = 0
     NotInitialized = Not_Set
+    Pager = 1
     ccPager = Pager
     PagerAll = Pager
     Server = Notification_Source
@@ -263,54 +257,61 @@ Public Enum ConnectionTargets
     MsgSession = Notification_Source
     MapItem = Notification_Source
     ConnectionFromServer = Notification_Source
+    Pop3 = Notification_Source
+    EmailFil = Pop3
+    ToVendo = Pop3
+    Configuration = Notification_Source
+    PollmeUDP = Notification_Source
+    Notification_Source = 2
     PassThrough = Pass_Through_Target
+    Pass_Through_Target = 4
     PassthroughTarget = Pass_Through_Target
+    SMS_Output = 5
     SMS = SMS_Output
     SMSConnectionTarget = SMS_Output
     SmsGateway = SMS_Output
+    MacIODoorDevice = SMS_Output
+    Dect = 6
+    IServInterface = Dect
+    PuronMobileDevice = Dect
     ProdPrinter = Printer
     PRODUCTION_REQUEST = Printer
+    Printer = 8
     SMTP_EMAIL = Email
+    Email = 11
     EMAIL_SERVER = Email
+    ComboDevice = Email
+    ClientUpdater = 12
     Mobile = MobileApp
     MobileDevices = MobileApp
     MobileWebclient = MobileApp
+    MobileApp = 13
     WebServices_MobileApps = MobileApp
     ClientApp = MobileApp
     MobileGateway = MobileApp
-    Sensors = Sensor
-    Analog = Sensor
-    SensorBaseUnit = Sensor
-    Custom = IPOutput
-    OutbutConn = IPOutput
-    NmWeb = WebOutput
-    Pop3 = Notification_Source
+    NotifyDevice = MobileApp
     POP3Server = 14
-    EmailFil = Pop3
-    ToVendo = Pop3
     Database = 15
-    Configuration = Notification_Source
     [Interface] = 17
-    ' The IServ editor saves its connections under these names, with the IServ protocol; the
-    ' service builds them as Dect outputs (NotifyConnectionTargetFinder.GetNewConnection).
-    IServInterface = Dect
-    PuronMobileDevice = Dect
     CoasterNET = 19
-    CountMe = 20
     CME = CountMe
+    CountMe = 20
     FakeDevice = 21
-    PollmeUDP = Notification_Source
     Socket = 23
     ECS = 24
     OutPutProtocol = 25
     both = 26
-    ' The service's notify targets (NMConnection.DB.GetNotifyTargets) beside Pager and Dect, as the
-    ' connection editors save them.
-    MacIODoorDevice = SMS_Output
-    ComboDevice = Email
-    NotifyDevice = MobileApp
-    CommUpdate = WebOutput
+    Sensors = Sensor
+    Analog = Sensor
+    SensorBaseUnit = Sensor
+    Sensor = 35
+    Custom = IPOutput
+    IPOutput = 39
+    OutbutConn = IPOutput
     Display = IPOutput
+    WebOutput = 40
+    NmWeb = WebOutput
+    CommUpdate = WebOutput
     SQL_WebPage = 41
     FileGeneration = 42
     File_Records_ = 43
