@@ -18,7 +18,12 @@ Namespace SelbeNorTests
             added.NotName = name
             added.Identifier = name
             added.NotifyGroup_Parent = g
-            Click(f, "barSave")
+            ' Events other tests left without an identifier or a handset action are saved as they are.
+            Dim reply As Action(Of Form) = Sub(d)
+                                               Dim t = CStr(d.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(d))
+                                               CalviLioTests.DialogAnswer.Click(d, If(t Is Nothing, "OK", If(t.Contains("No identifier"), "Yes", If(t.Contains("cannot action"), "No", "OK"))))
+                                           End Sub
+            Answering(Sub() Click(f, "barSave"), reply, reply, reply)
             Dim listed = Rows(Of NotifyEvent)(Open(Of SelbeNor.frmNotifyEvents)(), "NotifyEventBindingSource").SingleOrDefault(Function(x) x.NotName = name)
             NotifyEvent.DB.Delete(NotifyEvent.DB.Getall.Single(Function(x) x.NotName = name))
             Assert.NotNull(listed)
