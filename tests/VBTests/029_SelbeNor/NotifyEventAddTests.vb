@@ -12,6 +12,7 @@ Namespace SelbeNorTests
         Public Sub NotifyEvents_AnAddedEventIsListedAgain()
             Dim name = "Added" & SiteData.Tag
             Dim g = Saved(NotifyGroup.DB, New NotifyGroup With {.GroupName = "G" & name})
+            NotifyEventsTests.GroupLooseEvents()
             Dim f = Open(Of SelbeNor.frmNotifyEvents)()
             Click(f, "BarAdd")
             Dim added = Rows(Of NotifyEvent)(f, "NotifyEventBindingSource").Last()

@@ -13,6 +13,18 @@ Namespace SelbeNorTests
     Public Class NotifyEventsTests
         Inherits ScreenTestBase
 
+        ''' <summary>
+        ''' The screen lists every event the program saves (ApplicationType Other) and its Save asks a
+        ''' group of each, so the events other tests saved without one (or with one since deleted) get a group first.
+        ''' </summary>
+        Friend Shared Sub GroupLooseEvents()
+            Exec("INSERT INTO NotifyGroups (GroupName) VALUES ('Site events'); UPDATE NotifyEvents SET NotifyGroup_ID = (SELECT MAX(NotifyGroup_ID) FROM NotifyGroups) WHERE NotifyGroup_ID IS NULL OR NotifyGroup_ID NOT IN (SELECT NotifyGroup_ID FROM NotifyGroups)")
+        End Sub
+
+        Public Sub New()
+            GroupLooseEvents()
+        End Sub
+
         ''' <summary>Answers each message box by the first rule whose text it contains (else OK), logging its text.</summary>
         Private Shared Function Reply(log As List(Of String), ParamArray rules As String()()) As Action(Of Form)()
             Dim a As Action(Of Form) = Sub(d)
