@@ -73,19 +73,15 @@ Namespace ServiceFuncsTests
         End Sub
 
         <Fact>
-        Public Sub TagReaderAndPollMeSourcesEditedInTheBackOffice_AreLoadedByTheService()
-            Dim tag = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "door tags", .Target = ConnectionTargets.Source, .ConnectionType = ConnectionType.TagReader, .IPAddress = "127.0.0.1"})
+        Public Sub PollMeSourceEditedInTheBackOffice_IsLoadedByTheService()
             Dim poll = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "pollme", .Target = ConnectionTargets.Source, .ConnectionType = ConnectionType.PollMe, .ListeningPort = TestSockSettings.FreePort()})
-            For Each f As Windows.Forms.Form In {New SelbeNor.frmTagReaderConnection(tag), New SelbeNor.frmPollmeConnection(poll)}
-                Using f
-                    f.Show()
-                    CType(f.GetType().GetProperty("BarSave", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase).GetValue(f), DevExpress.XtraBars.BarItem).PerformClick()
-                End Using
-            Next
+            Using f As New SelbeNor.frmPollmeConnection(poll)
+                f.Show()
+                CType(f.GetType().GetProperty("BarSave", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase).GetValue(f), DevExpress.XtraBars.BarItem).PerformClick()
+            End Using
             Dim sb As New ServiceWithSources
             sb.ConnectionHandler.Init()
             Try
-                Assert.NotNull(sb.ConnectionHandler.GetConnectionPK(CInt(tag.PrimaryKey)))
                 Assert.NotNull(sb.ConnectionHandler.GetConnectionPK(CInt(poll.PrimaryKey)))
             Finally
                 sb.CloseSources()

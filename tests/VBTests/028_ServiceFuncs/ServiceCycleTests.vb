@@ -21,45 +21,23 @@ Namespace ServiceFuncsTests
             _db = db
         End Sub
 
-        ''' <summary> ServiceBase with the steps Init and WorkerFunction run after the licence check. </summary>
+        ''' <summary> The service after its licence check, its clock a minute ahead, each cycle fed from the input's queue. </summary>
         Private Class ServiceAfterLicence
-            Inherits ServiceBase
+            Inherits ServiceMessageFlowTests.ServiceAfterLicence
             Implements CR.General.IDateGetter
             Public Function GetDate() As Date Implements CR.General.IDateGetter.GetDate
                 Return Now.AddMinutes(1)
             End Function
-            Public Sub InitAfterLicence()
-                _MessageDecoder.Init(Writer)
-                MsgHandler.Writer = Writer
-                UsersHandler.onstartup()
-                UsersHandler.Refresh(True)
-                _NCTargetFinder.Init(Writer)
-                MsgHandler.Init()
-                _MessageDecoder.Refresh()
-                _NCTargetFinder.OpenAll()
-            End Sub
-            Public Sub Cycle(ParamArray msgs() As String)
+            Public Overloads Sub Cycle(ParamArray msgs() As String)
                 Dim que As New ServiceBase.PKStringDRQue
                 For Each m In msgs
                     que.AddMessage(m, InputPk)
                 Next
                 Dim lst As New List(Of ServiceBase.PKStringDRQue.PKStringDR)
                 que.GetMessages(lst, 10)
-                MsgHandler.HandleNewStringMessages(lst)
-                MsgHandler.HandlemessageUdates()
-                UsersHandler.AddUsersAvailable(False)
-                UsersHandler.UpdateFromLoginstatus()
-                UsersHandler.HandleOnMainThread()
-                UsersHandler.StatusChangeH.HandleLogOuts()
-                MsgHandler.CreateScheduledEventsandAlerts()
-                MsgHandler.UpdateCurrentMessages2()
-                _NCTargetFinder.SendAllHeartBeatsIfTimeUP(Now)
-                _NCTargetFinder.HandleExtraStuffonMainThread()
+                Cycle(lst)
             End Sub
             Public InputPk As Integer
-            Public Sub CloseOutputs()
-                _NCTargetFinder.CloseAll()
-            End Sub
         End Class
 
         Private Function SavedCalls(machine As Integer) As List(Of Integer)
