@@ -31,10 +31,12 @@ Public Class frmServiceLog
         If File.Exists(_spath) Then
 
             Dim Reader As New StreamReader(filename)
+            lblog.BeginUpdate()
             While Not Reader.EndOfStream
                 Dim str As String = Reader.ReadLine()
                 lblog.Items.Add(str)
             End While
+            lblog.EndUpdate()
             Reader.Close()
         Else
             lblog.Items.Add("File does not exist")
