@@ -22,17 +22,7 @@ Namespace ServiceFuncsTests
             l.Start()
             Dim c = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "coded pager tx", .Target = ConnectionTargets.Pager, .ConnectionType = ConnectionType.IP_Connection_Client,
                 .IPAddress = "127.0.0.1", .RemotePort = CType(l.LocalEndpoint, IPEndPoint).Port, .Enabled = True, .CPSetting_Parent = Saved(CPSetting.DB, New CPSetting)})
-            Dim f = New SelbeNor.frmPagerConnectionEdit
-            f.SetObject(c)
-            Show(f)
-            For Each ev In {("BaudLookUpEdit", CObj(NMApp.Pager.Baud.BPS_2400)), ("ToneLookUpEdit", NMApp.Pager.Tone.TONE_C),
-                            ("AlphaNumericLookUpEdit", NMApp.Pager.IsAlpha.IS_ALPHA), ("PolarityLookUpEdit", NMApp.Pager.Polarity.RF_NORMAL)}
-                Dim ed = Ctl(Of DevExpress.XtraEditors.BaseEdit)(f, ev.Item1)
-                ed.EditValue = ev.Item2
-                ed.DataBindings(0).WriteValue()
-            Next
-            Click(f, "BarSave")
-            Dim ps = PagerConSetting.DB.GetPagerConSetting(c)
+            Dim ps = SaveCodesInPagerEditor(c)
 
             ' A machine in a zone whose event escalates to the zone's attendants of a group; one signs in with a pager.
             Dim z = Saved(Zone.DB, New Zone With {.DisplayName = "Coded zone", .ZoneNumber = 84, .Venue_Parent = Saved(Venue.DB, New Venue With {.DisplayName = "Coded venue"})})

@@ -21,17 +21,7 @@ Namespace SelbeNorTests
             ' A second pager transmitter on the site, so the Pagers screen offers a choice of connection.
             Saved(PagerConSetting.DB, New PagerConSetting With {.NMConnection_Parent = pager("pg other", 1)})
             Dim c = pager("pg coded", CType(l.LocalEndpoint, Net.IPEndPoint).Port)
-            Dim f As New SelbeNor.frmPagerConnectionEdit
-            f.SetObject(c)
-            Show(f)
-            For Each ev In {("BaudLookUpEdit", CObj(NMApp.Pager.Baud.BPS_2400)), ("ToneLookUpEdit", NMApp.Pager.Tone.TONE_C),
-                            ("AlphaNumericLookUpEdit", NMApp.Pager.IsAlpha.IS_ALPHA), ("PolarityLookUpEdit", NMApp.Pager.Polarity.RF_NORMAL)}
-                Dim ed = Ctl(Of DevExpress.XtraEditors.BaseEdit)(f, ev.Item1)
-                ed.EditValue = ev.Item2
-                ed.DataBindings(0).WriteValue()
-            Next
-            Click(f, "BarSave")
-            Dim ps = PagerConSetting.DB.GetPagerConSetting(c)
+            Dim ps = SaveCodesInPagerEditor(c)
             Dim sent As String = Nothing
             Try
                 Dim dev = Saved(ServiceDevice.DB, New ServiceDevice With {.DeviceName = "P" & SiteData.Tag, .DeviceAddress = "21", .DeviceType = NMApp.DeviceTypes.Pager, .NMConnection_Parent = c})

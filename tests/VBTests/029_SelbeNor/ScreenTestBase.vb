@@ -65,6 +65,21 @@ Namespace SelbeNorTests
             Pump()
         End Sub
 
+        ''' <summary>Sets pager codes 2,2,1,0 (baud, tone, alphanumeric, polarity) in frmPagerConnectionEdit for c, saves, and reads the setting back.</summary>
+        Protected Function SaveCodesInPagerEditor(c As DAL.OBJ.NMConnection) As DAL.OBJ.PagerConSetting
+            Dim f As New SelbeNor.frmPagerConnectionEdit
+            f.SetObject(c)
+            Show(f)
+            For Each ev In {("BaudLookUpEdit", CObj(NMApp.Pager.Baud.BPS_2400)), ("ToneLookUpEdit", NMApp.Pager.Tone.TONE_C),
+                            ("AlphaNumericLookUpEdit", NMApp.Pager.IsAlpha.IS_ALPHA), ("PolarityLookUpEdit", NMApp.Pager.Polarity.RF_NORMAL)}
+                Dim ed = Ctl(Of DevExpress.XtraEditors.BaseEdit)(f, ev.Item1)
+                ed.EditValue = ev.Item2
+                ed.DataBindings(0).WriteValue()
+            Next
+            Click(f, "BarSave")
+            Return DAL.OBJ.PagerConSetting.DB.GetPagerConSetting(c)
+        End Function
+
         ''' <summary>Runs SQL on the test database, for tables the services write and DAL only reads.</summary>
         Protected Shared Sub Exec(sql As String, ParamArray values As Object())
             Dim reg = NMApp.Registry.Inst
