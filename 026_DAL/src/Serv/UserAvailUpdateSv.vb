@@ -118,7 +118,7 @@ Public Class UserAvailUpdateSv
         Dim items As List(Of OBJ.UserAvailUpdate)
         Dim uau2 As New OBJ.UserAvailUpdate
         With uau2.SqlData
-            .Where(prop.LoginStatus, NMApp.Users.LoginStatus.LoginPending)
+            .Where(prop.LoginStatus, NMApp.Users.LoginStatus.Pending_Update)
             AddLoggedDevicesandusers(.GetMe)
         End With
         items = GetListFromQuery(uau2.SqlData)
@@ -208,7 +208,7 @@ Public Class UserAvailUpdateSv
     Public Function GetLoggedinandPending() As List(Of OBJ.UserAvailUpdate)
         Dim sts As New List(Of Integer)
         sts.Add(NMApp.Users.LoginStatus.LoggedIn)
-        sts.Add(NMApp.Users.LoginStatus.LoginPending)
+        sts.Add(NMApp.Users.LoginStatus.Pending_Update)
         Dim items As List(Of OBJ.UserAvailUpdate)
         Dim uau2 As New OBJ.UserAvailUpdate
         With uau2.SqlData
