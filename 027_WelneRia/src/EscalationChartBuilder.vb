@@ -16,15 +16,15 @@ Public Class EscalationChartBuilder
         chart.SeriesTemplate.LabelsVisibility = DevExpress.Utils.DefaultBoolean.True
     End Sub
     ''' <summary>
-    ''' One series per top escalation level, with a bar per call grouping valued by CallCount. Bound
-    ''' items must expose these property names.
+    ''' One series per top escalation level (Series), with a bar per call grouping (Argument) valued
+    ''' by its count (value). Bound items must expose these property names.
     ''' </summary>
     Protected Overrides ReadOnly Property GetSeriesData As SeriesData
         Get
             Dim sd = New SeriesData()
-            sd.SeriesDataMember = "TopEscalationNameLevel"
-            sd.ArgumentDataMember = "CallGrouping"
-            sd.ValueDataMembersSerializable = "CallCount"
+            sd.SeriesDataMember = "Series"
+            sd.ArgumentDataMember = "Argument"
+            sd.ValueDataMembersSerializable = "value"
             sd.view = SideBySideStackedBarSeriesView1
             Return sd
         End Get

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports DAL.OBJ
 Imports Xunit
 
@@ -11,13 +10,6 @@ Namespace SelbeNorTests
     <Collection("DAL database")>
     Public Class EscalationScreenTests
         Inherits ScreenTestBase
-
-        ''' <summary>Answers a file dialog (its own modal form under Mono) with a path.</summary>
-        Private Shared Sub ChooseFile(dlg As FileDialog, path As String)
-            Const flags = BindingFlags.Instance Or BindingFlags.NonPublic
-            CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = path
-            CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
-        End Sub
 
         Private Shared Sub Focus(Of T As GPI.IPK)(gv As DevExpress.XtraGrid.Views.Grid.GridView, row As T)
             Dim h = Enumerable.Range(0, gv.RowCount).First(Function(i) TypeOf gv.GetRow(i) Is T AndAlso CInt(CType(gv.GetRow(i), T).PrimaryKey) = CInt(row.PrimaryKey))

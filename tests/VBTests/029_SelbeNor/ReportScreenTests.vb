@@ -43,6 +43,37 @@ Namespace SelbeNorTests
             Assert.DoesNotContain("2031 10:00:00,9", csv)
         End Sub
 
+        ''' <summary>
+        ''' Save CSV in the Count Me preview writes a one-day-each report's CSV; a summary period
+        ''' (the default) has no CSV, so nothing is asked for or written.
+        ''' </summary>
+        <Theory>
+        <InlineData(NMApp.Reports.CmeReportperiods.OneDayeach, True)>
+        <InlineData(NMApp.Reports.CmeReportperiods.weekends, False)>
+        Public Sub CountMeReport_SaveCsvWritesOnlyAOneDayEachReportsCsv(period As NMApp.Reports.CmeReportperiods, writes As Boolean)
+            Dim f = Open(Of SelbeNor.frmCountMeReport)()
+            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "luPeriod").EditValue = period
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "cme_" & SiteData.Tag & ".csv")
+            Dim preview As Form = Nothing, failed As Exception = Nothing
+            Answering(Sub() Click(f, "BarPrint"),
+                      Sub(d)
+                          preview = d
+                          d.BeginInvoke(Sub()
+                                            Try
+                                                Click(d, "barprintcsv")
+                                            Catch ex As Exception
+                                                failed = ex
+                                            End Try
+                                            d.Close()
+                                        End Sub)
+                      End Sub,
+                      Sub(s) ChooseFile(Ctl(Of FileDialog)(preview, "SaveFileDialog1"), file))
+            Dim written = IO.File.Exists(file)
+            IO.File.Delete(file)
+            Assert.Null(failed)
+            Assert.Equal(writes, written)
+        End Sub
+
         <Fact>
         Public Sub AttendantResponseReport_PrintShowsTheAttendantsCallsOfThePeriod()
             Dim usr = Saved(NMUser.DB, New NMUser With {.NMUserName = "att" & SiteData.Tag, .Password = "pw", .AccessLevel = NMApp.AccessLevels.Standard_Read_Only})

@@ -135,6 +135,13 @@ Namespace SelbeNorTests
             End Try
         End Sub
 
+        ''' <summary>Answers a file dialog (its own modal form under Mono) with a path.</summary>
+        Protected Shared Sub ChooseFile(dlg As FileDialog, path As String)
+            Const flags = BindingFlags.Instance Or BindingFlags.NonPublic
+            CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = path
+            CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+        End Sub
+
         ''' <summary>Answers a login dialog with the signed-in SuperUser.</summary>
         Protected Shared Sub SignIn(d As Form)
             d.Controls.Find("UsernameTextBox", True)(0).Text = _user.NMUserName
