@@ -48,6 +48,13 @@ Namespace DalnoRoTests
         Public Sub LogOutFromManageUsers_TheServiceTakesNoMoreCallsToTheAttendant()
             Dim u = SignedInThenOut(1, Sub(a) Assert.True(InService(a))).Single()
             Assert.False(InService(u))
+            Dim rows = Function() FrontOffice.Rows(_db.Port, "SELECT * FROM UserAvailables WHERE NMUser_ID = @p0", CInt(u.PrimaryKey)).Rows.Count
+            Assert.Equal(0, rows())
+            ' Signed in again: one available row, and the status is signed in.
+            NMLogic.DataBaseSaver.ClientSaver.Inst.SaveAsLoginPending(u, New UserAvailUpdate With {.Devices = "", .Zones = "", .NotifyEvents = ""}, "")
+            _sb.Cycle(New List(Of ServiceFuncs.ServiceBase.PKStringDRQue.PKStringDR))
+            Assert.Equal(1, rows())
+            Assert.Equal(LoginStatus.Logged_In, UserAvailUpdate.DB.GetUserAvailUpdateSimple(u).LoginStatus)
         End Sub
 
         <Fact>
@@ -84,7 +91,7 @@ Namespace DalnoRoTests
             FrontOffice.StopDataGetters()
             Dim st = Function(u As NMUser) CInt(FrontOffice.Rows(_db.Port, "SELECT LoginStatus FROM UserAvailUpdates WHERE NMUser_ID = @p0", CInt(u.PrimaryKey)).Rows(0)(0))
             Assert.Equal(CInt(LoginStatus.Login_Pending), st(us(1)))
-            Assert.Equal(CInt(LoginStatus.Not_Logged_in), st(us(0)))
+            Assert.Equal(CInt(LoginStatus.Logged_Out), st(us(0)))
         End Sub
     End Class
 

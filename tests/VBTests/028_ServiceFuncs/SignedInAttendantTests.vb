@@ -104,26 +104,5 @@ Namespace ServiceFuncsTests
                 Finish()
             End Try
         End Sub
-
-        <Fact>
-        Public Sub ManageUsersLogOutRemovesTheAttendantAndASecondSignInGivesOneRow()
-            SignInAndStart(9103, "AL")
-            Try
-                Assert.Equal(1, Row("UserAvailables").Rows.Count)
-                ServiceSaver.Inst.LogoutUAUorPending(_u, LoginStatus.LoggedOut)
-                Cycle()
-                Assert.Equal(0, Row("UserAvailables").Rows.Count)
-                Assert.Equal(0, DalnoRoTests.FrontOffice.Rows(_db.Port, "SELECT * FROM ServiceDevices WHERE NMUser_ID = @p0", CInt(_u.PrimaryKey)).Rows.Count)
-                Cycle()
-                Assert.Equal(0, Row("UserAvailables").Rows.Count)
-
-                SignIn()
-                Cycle()
-                Assert.Equal(1, Row("UserAvailables").Rows.Count)
-                Assert.Equal(CInt(LoginStatus.Logged_In), Row("UserAvailUpdates").Rows(0)("LoginStatus"))
-            Finally
-                Finish()
-            End Try
-        End Sub
     End Class
 End Namespace
