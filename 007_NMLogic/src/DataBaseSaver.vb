@@ -368,8 +368,9 @@ Public Class DataBaseSaver
         Public Sub SaveUAFromLoginstatus(status As LoginStatus, ua As UserAvailable, uau As UserAvailUpdate,
                                          UacmList As List(Of UserAvailCM)) Implements IUserSaver.SaveUAFromLoginstatus
             Dim sta = status
-            ' The status decides which fields are written. NotificationChanged, LoginPending,
-            ' LoginFailed, AttandantAvaibleFalse and any status not listed write nothing.
+            ' The status decides which fields are written. NotificationChanged shares the first
+            ' case's value; LoginPending, LoginFailed, AttandantAvaibleFalse and any status not
+            ' listed write nothing.
             Select Case sta
                 Case LoginStatus.AttendantNotFound, LoginStatus.Usersync, LoginStatus.ScheduledLogin
                     UserAvailable.DB.SaveObjectTwoProperties(ua, uaprop.NotifyEvents, uauprop.NotifyGroups)
