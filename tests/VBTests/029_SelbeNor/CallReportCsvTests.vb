@@ -27,11 +27,7 @@ Namespace SelbeNorTests
                 se.ReportStart = New Date(2033, 7, 5)
                 se.ReportEnd = New Date(2033, 7, 6)
                 Ctl(Of MiveRix.EnumGroupBox)(Ctl(Of Object)(f, "GroupingControl1"), "egbOtherGrouping").EditValue = DAL.OBJ.MessageData.PropertyGrouping.Zone
-                Dim shown As Form = Nothing
-                Answering(Sub() Click(f, "BarPrint"), Sub(d)
-                                                          shown = d
-                                                          d.Close()
-                                                      End Sub)
+                Dim shown = Preview(Sub() Click(f, "BarPrint"))
                 Return CStr(Ctl(Of Object)(shown, "_csvb").GetCSVString())
             Finally
                 Exec("DELETE FROM MessageDatas WHERE Time_Received >= @p0 AND Time_Received < @p1", New Date(2033, 7, 5), New Date(2033, 7, 6))

@@ -28,11 +28,7 @@ Namespace SelbeNorTests
                     Dim se = Ctl(Of NMControls.DateControl)(f, "DateControl1").GetSET
                     se.ReportStart = New Date(2033, 1, 5)
                     se.ReportEnd = New Date(2033, 1, 6)
-                    Dim shown As Form = Nothing
-                    Answering(Sub() Click(f, "BarPrint"), Sub(d)
-                                                              shown = d
-                                                              d.Close()
-                                                          End Sub)
+                    Dim shown = Preview(Sub() Click(f, "BarPrint"))
                     Assert.True(TypeOf shown Is WelneRia.frmPrintPreview, rt.ToString() & " printed no preview")
                     f.Close()
                 Next
@@ -60,11 +56,7 @@ Namespace SelbeNorTests
                 Dim se = Ctl(Of NMControls.DateControl)(f, "DateControl1").GetSET
                 se.ReportStart = New Date(2033, 1, 7)
                 se.ReportEnd = New Date(2033, 1, 8)
-                Dim d As Form = Nothing
-                Answering(Sub() Click(f, "BarPrint"), Sub(p)
-                                                          d = p
-                                                          p.Close()
-                                                      End Sub)
+                Dim d = Preview(Sub() Click(f, "BarPrint"))
                 Dim csv = CStr(Ctl(Of Object)(d, "_csvb").GetCSVString()).Replace(vbCr, "")
                 Dim chart = Ctl(Of DevExpress.XtraCharts.ChartControl)(d, "_printableObject").Text.Replace(vbCr, "")
                 For Each lvl In {(eg.GroupName & " Level 0", 1, 0), (eg.GroupName & " Lvl1", 0, 1), ("No Escalation", 0, 1)}

@@ -33,11 +33,7 @@ Namespace SelbeNorTests
                     Dim se = Ctl(Of NMControls.DateControl)(f, "DateControl1").GetSET
                     se.ReportStart = New Date(2033, 8, 1)
                     se.ReportEnd = New Date(2033, 8, 2)
-                    Dim shown As Form = Nothing
-                    Answering(Sub() Click(f, "BarPrint"), Sub(d)
-                                                              shown = d
-                                                              d.Close()
-                                                          End Sub)
+                    Dim shown = Preview(Sub() Click(f, "BarPrint"))
                     Dim csv = CStr(Ctl(Of Object)(shown, "_csvb").GetCSVString())
                     Assert.Contains(z.DisplayName & "," & devs(1).DeviceName & ",01/08/2033 00:00:00,6,2", csv)
                     Assert.DoesNotContain(devs(0).DeviceName, csv)

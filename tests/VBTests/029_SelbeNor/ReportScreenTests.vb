@@ -12,15 +12,6 @@ Namespace SelbeNorTests
     Public Class ReportScreenTests
         Inherits ScreenTestBase
 
-        Private Shared Function Preview(print As Action) As Form
-            Dim shown As Form = Nothing
-            Answering(print, Sub(d)
-                                 shown = d
-                                 d.Close()
-                             End Sub)
-            Return shown
-        End Function
-
         <Fact>
         Public Sub CountMeReport_PrintShowsTheChosenZonesCountsInThePeriod()
             Dim z = SiteData.NewZone()

@@ -135,6 +135,16 @@ Namespace SelbeNorTests
             End Try
         End Sub
 
+        ''' <summary>The preview that print opens, closed once shown.</summary>
+        Protected Shared Function Preview(print As Action) As Form
+            Dim shown As Form = Nothing
+            Answering(print, Sub(d)
+                                 shown = d
+                                 d.Close()
+                             End Sub)
+            Return shown
+        End Function
+
         ''' <summary>Answers a file dialog (its own modal form under Mono) with a path.</summary>
         Protected Shared Sub ChooseFile(dlg As FileDialog, path As String)
             Const flags = BindingFlags.Instance Or BindingFlags.NonPublic
