@@ -21,6 +21,7 @@ Namespace ServiceFuncsTests
         Private _z As Zone, _ne As NotifyEvent, _u As NMUser, _sd As ServiceDevice
         Private _sb As ServiceMessageFlowTests.ServiceAfterLicence
         Private _pagerPeer As TcpListener, _peer As TcpClient
+        Private _site As ServiceMessageFlowTests
 
         Public Sub New(db As DALTests.DalDbFixture)
             _db = db
@@ -30,7 +31,8 @@ Namespace ServiceFuncsTests
         Private Sub SignInAndStart(machine As Integer, ident As String)
             ServiceConnectionTests.RemoveOtherOutputs()
             Dim ug As UserGroup = Nothing
-            Call New ServiceMessageFlowTests(_db).SaveSiteAndInput(machine, ident, _z, _ne, ug)
+            _site = New ServiceMessageFlowTests(_db)
+            _site.SaveSiteAndInput(machine, ident, _z, _ne, ug)
             _pagerPeer = New TcpListener(IPAddress.Loopback, 0)
             _pagerPeer.Start()
             Dim outcon = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "att pager tx " & ident, .Target = ConnectionTargets.Pager, .ConnectionType = ConnectionType.IP_Connection_Client,
@@ -69,6 +71,7 @@ Namespace ServiceFuncsTests
             _pagerPeer.Stop()
             UserAvailable.DB.Delete(UserAvailable.DB.GetUAFromNM(_u))
             UserAvailUpdate.DB.Delete(UserAvailUpdate.DB.GetUserAvailUpdateSimple(_u))
+            _site.Dispose()
         End Sub
 
         <Fact>
