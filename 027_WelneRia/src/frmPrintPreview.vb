@@ -77,8 +77,8 @@ Partial Public Class frmPrintPreview
 
     Private Sub barprintcsv_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barprintcsv.ItemClick
         Dim fname As String
-        ' Without a report maker, the file name is built from the report info, or stays empty with no
-        ' CSV builder (a summary people-count report). An empty name skips the save dialog.
+        ' Without a report maker, the file name is built from the report info, or stays empty when
+        ' the CSV builder came back as Nothing after an exception. An empty name skips the save dialog.
         If _rMaker IsNot Nothing Then
             fname = GetDevReportcsvFileName()
         ElseIf _csvb IsNot Nothing Then

@@ -186,8 +186,8 @@ Public Class CountmeDataMaker
     End Function
 
     ''' <summary>
-    ''' Only OneDayeach produces a CSV builder. Summary periods and any exception return Nothing, so
-    ''' callers must handle Nothing.
+    ''' OneDayeach rows go to CountMeCSVBuilder, summary periods' rows to CountmeDeviceCSVBuilder.
+    ''' Any exception returns Nothing, so callers must handle Nothing.
     ''' </summary>
     Protected Overrides Function GetCSVBuilder(si As CountmeReportInfo, Datalst As IList, lstTitles As List(Of String)) As Messaging.CSVAttachmentCreator.ICSVCreator
         Dim csvb As Messaging.CSVAttachmentCreator.ICSVCreator = Nothing
@@ -200,10 +200,8 @@ Public Class CountmeDataMaker
             Else
                 Dim lst = TryCast(Datalst, List(Of CmeDeviceRpt.CmePeriodSummary))
                 If lst IsNot Nothing Then
-
-
+                    csvb = New CmeDeviceRpt.CountmeDeviceCSVBuilder(lst, lstTitles)
                 End If
-                csvb = Nothing
             End If
         Catch ex As Exception
 

@@ -35,15 +35,21 @@ Namespace SelbeNorTests
         End Sub
 
         ''' <summary>
-        ''' Save CSV in the Count Me preview writes a one-day-each report's CSV; a summary period
-        ''' (the default) has no CSV, so nothing is asked for or written.
+        ''' Save CSV in the Count Me preview of a summary period (Daily) writes the chosen zone's
+        ''' period rows: one per day, with that day's entries and exits.
         ''' </summary>
-        <Theory>
-        <InlineData(NMApp.Reports.CmeReportperiods.OneDayeach, True)>
-        <InlineData(NMApp.Reports.CmeReportperiods.weekends, False)>
-        Public Sub CountMeReport_SaveCsvWritesOnlyAOneDayEachReportsCsv(period As NMApp.Reports.CmeReportperiods, writes As Boolean)
+        <Fact>
+        Public Sub CountMeReport_SaveCsvOfASummaryPeriodWritesTheZonesPeriodRows()
+            Dim z = SiteData.NewZone()
+            For Each c In {(New Date(2031, 3, 1, 10, 0, 0), 5), (New Date(2031, 3, 1, 14, 0, 0), 2), (New Date(2031, 3, 2, 10, 0, 0), 9)}
+                Exec("INSERT INTO CMeZoneDatas (Zone_ID, currentdate, CurrentCount, ChangeType, innum, outnum) VALUES (@p0, @p1, @p2, 0, @p2, 1)", CInt(z.PrimaryKey), c.Item1, c.Item2)
+            Next
             Dim f = Open(Of SelbeNor.frmCountMeReport)()
-            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "luPeriod").EditValue = period
+            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "LUZones").EditValue = Rows(Of Zone)(f, "ZoneBindingSource").Single(Function(r) CInt(r.PrimaryKey) = CInt(z.PrimaryKey))
+            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "luPeriod").EditValue = NMApp.Reports.CmeReportperiods.Daily
+            Dim se = Ctl(Of NMControls.DateControl)(f, "DateControl1").GetSET
+            se.ReportStart = New Date(2031, 3, 1)
+            se.ReportEnd = New Date(2031, 3, 3)
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "cme_" & SiteData.Tag & ".csv")
             Dim preview As Form = Nothing, failed As Exception = Nothing
             Answering(Sub() Click(f, "BarPrint"),
@@ -59,10 +65,12 @@ Namespace SelbeNorTests
                                         End Sub)
                       End Sub,
                       Sub(s) ChooseFile(Ctl(Of FileDialog)(preview, "SaveFileDialog1"), file))
-            Dim written = IO.File.Exists(file)
+            Exec("DELETE FROM CMeZoneDatas WHERE Zone_ID = @p0", CInt(z.PrimaryKey))
+            Dim csv = If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
             IO.File.Delete(file)
             Assert.Null(failed)
-            Assert.Equal(writes, written)
+            Assert.Contains(z.DisplayName & ",01/03/2031 00:00:00,7,2", csv)
+            Assert.Contains(z.DisplayName & ",02/03/2031 00:00:00,9,1", csv)
         End Sub
 
         <Fact>
