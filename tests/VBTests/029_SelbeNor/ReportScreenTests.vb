@@ -12,6 +12,17 @@ Namespace SelbeNorTests
     Public Class ReportScreenTests
         Inherits ScreenTestBase
 
+        ''' <summary>Opens the Count Me report on one zone and period, from 1 March 2031 to the end given.</summary>
+        Private Function OpenCountMeReport(z As Zone, period As NMApp.Reports.CmeReportperiods, [end] As Date) As Form
+            Dim f = Open(Of SelbeNor.frmCountMeReport)()
+            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "LUZones").EditValue = Rows(Of Zone)(f, "ZoneBindingSource").Single(Function(r) CInt(r.PrimaryKey) = CInt(z.PrimaryKey))
+            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "luPeriod").EditValue = period
+            Dim se = Ctl(Of NMControls.DateControl)(f, "DateControl1").GetSET
+            se.ReportStart = New Date(2031, 3, 1)
+            se.ReportEnd = [end]
+            Return f
+        End Function
+
         <Fact>
         Public Sub CountMeReport_PrintShowsTheChosenZonesCountsInThePeriod()
             Dim z = SiteData.NewZone()
@@ -19,12 +30,7 @@ Namespace SelbeNorTests
             For Each c In {(z, New Date(2031, 3, 1, 10, 0, 0), 5), (other, New Date(2031, 3, 1, 10, 0, 0), 8), (z, New Date(2031, 4, 9, 10, 0, 0), 9)}
                 Exec("INSERT INTO CMeZoneDatas (Zone_ID, currentdate, CurrentCount, ChangeType, innum, outnum) VALUES (@p0, @p1, @p2, 0, @p2, 0)", CInt(c.Item1.PrimaryKey), c.Item2, c.Item3)
             Next
-            Dim f = Open(Of SelbeNor.frmCountMeReport)()
-            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "LUZones").EditValue = Rows(Of Zone)(f, "ZoneBindingSource").Single(Function(r) CInt(r.PrimaryKey) = CInt(z.PrimaryKey))
-            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "luPeriod").EditValue = NMApp.Reports.CmeReportperiods.OneDayeach
-            Dim se = Ctl(Of NMControls.DateControl)(f, "DateControl1").GetSET
-            se.ReportStart = New Date(2031, 3, 1)
-            se.ReportEnd = New Date(2031, 3, 2)
+            Dim f = OpenCountMeReport(z, NMApp.Reports.CmeReportperiods.OneDayeach, New Date(2031, 3, 2))
 
             Dim d = Preview(Sub() Click(f, "BarPrint"))
             Exec("DELETE FROM CMeZoneDatas WHERE Zone_ID IN (@p0, @p1)", CInt(z.PrimaryKey), CInt(other.PrimaryKey))
@@ -44,12 +50,7 @@ Namespace SelbeNorTests
             For Each c In {(New Date(2031, 3, 1, 10, 0, 0), 5), (New Date(2031, 3, 1, 14, 0, 0), 2), (New Date(2031, 3, 2, 10, 0, 0), 9)}
                 Exec("INSERT INTO CMeZoneDatas (Zone_ID, currentdate, CurrentCount, ChangeType, innum, outnum) VALUES (@p0, @p1, @p2, 0, @p2, 1)", CInt(z.PrimaryKey), c.Item1, c.Item2)
             Next
-            Dim f = Open(Of SelbeNor.frmCountMeReport)()
-            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "LUZones").EditValue = Rows(Of Zone)(f, "ZoneBindingSource").Single(Function(r) CInt(r.PrimaryKey) = CInt(z.PrimaryKey))
-            Ctl(Of DevExpress.XtraEditors.LookUpEdit)(f, "luPeriod").EditValue = NMApp.Reports.CmeReportperiods.Daily
-            Dim se = Ctl(Of NMControls.DateControl)(f, "DateControl1").GetSET
-            se.ReportStart = New Date(2031, 3, 1)
-            se.ReportEnd = New Date(2031, 3, 3)
+            Dim f = OpenCountMeReport(z, NMApp.Reports.CmeReportperiods.Daily, New Date(2031, 3, 3))
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "cme_" & SiteData.Tag & ".csv")
             Dim preview As Form = Nothing, failed As Exception = Nothing
             Answering(Sub() Click(f, "BarPrint"),
