@@ -151,16 +151,16 @@ namespace ControlPos
             foreach (t act in lst)
             {
                 i = (Int32)Math.Round((double)(x * rect.Width) / w + rect.X);
-                act.Location = new Point();
-                if (x == y - 1)
+                act.Location = new Point(i, y);
+                if (x == w - 1)
                 {
                     y = (Int32)Math.Round(y + (double)rect.Height / h);
+                    x = 0;
                 }
                 else
                 {
                     x++;
                 }
-                act.Location = new Point(i, y);
             }
             return new Size(i + sz.Width, y + sz.Height);
         }
