@@ -35,15 +35,14 @@ namespace ControlPos
             switch (stype)
             {
                 case SplitType.Horizontal:
-                    // Horizontal keeps cutting strips of width*perc until the right edge is
-                    // passed; the last strip may overhang Rect, and a perc that rounds to 0 never
-                    // ends.
+                    // Horizontal keeps cutting strips of width*perc (at least one pixel) until the
+                    // right edge is reached; the last strip is clipped to Rect.
                     while (p1 < Rect.Right)
                     {
-                        p2 = p2 + (Int32)Math.Round(Rect.Width * perc);
+                        p2 = Math.Min(Rect.Right, p2 + Math.Max(1, (Int32)Math.Round(Rect.Width * perc)));
 
                         AddIrect(new Rectangle(p1, Rect.Y, p2 - p1, Rect.Height),lst);
-                        p1 = p1 + (Int32)Math.Round(Rect.Width * perc);
+                        p1 = p2;
                     }
                     break;
                 case SplitType.Vertical:
