@@ -57,6 +57,8 @@ namespace ScriptBuilding
 
 
         private List<lAssembly> _lstAssembly;
+        private string _cachedCode;
+        private CompilerResults _cachedResults;
 
         protected ScriptBuilderBase()
         {
@@ -69,6 +71,7 @@ namespace ScriptBuilding
         public virtual void Init()
         {
             _lstAssembly.Clear();
+            _cachedResults = null;
             AddAssemblies();
         }
 
@@ -94,6 +97,7 @@ namespace ScriptBuilding
         {
             lAssembly a = new lAssembly(str, Rootnamespace);
             _lstAssembly.Add(a);
+            _cachedResults = null;
         }
 
         public abstract string FunctionSecondPart
@@ -257,7 +261,7 @@ namespace ScriptBuilding
         }
 
         /// <summary>
-        /// Recompiles the script on every call; nothing is cached between runs.
+        /// Recompiles the script only when the code or the assembly list changed since the last run.
         /// </summary>
         public object RunCode(string excode, object[] objArr)
         {
@@ -265,7 +269,19 @@ namespace ScriptBuilding
             string vbcode = GetCode(excode);
             string serr = "";
             CompilerResults oCompiled = null;
-            oCompiled = lCompileCode(vbcode, ref serr);
+            if (_cachedResults != null && string.Equals(_cachedCode, vbcode, StringComparison.Ordinal))
+            {
+                oCompiled = _cachedResults;
+            }
+            else
+            {
+                oCompiled = lCompileCode(vbcode, ref serr);
+                if (oCompiled != null)
+                {
+                    _cachedCode = vbcode;
+                    _cachedResults = oCompiled;
+                }
+            }
             object objInstance = null;
 
 
@@ -425,6 +441,7 @@ namespace ScriptBuilding
                 DAL.OBJ.MsgScript m = _lstMsg[i];
                 DAL.OBJ.MsgScript.DB.Delete(m);
             }
+            _lstMsg.RemoveRange(index, _lstMsg.Count - index);
         }
 
 

@@ -101,6 +101,11 @@ namespace CSTests.ScriptBuildingTests
             sb.Init();
             Assert.Equal("Dim d = 4\r\n", sb.Code);
             Assert.Single(DAL.OBJ.MsgScript.DB.GetAll());
+            sb.SaveCode("Dim e = 5\r\nDim f = 6\r\nDim g = 7");
+            sb.SaveCode("Dim h = 8");
+            sb.SaveCode("Dim i = 9\r\nDim j = 10");
+            sb.Init();
+            Assert.Equal("Dim i = 9\r\nDim j = 10\r\n", sb.Code);
         }
     }
 }
