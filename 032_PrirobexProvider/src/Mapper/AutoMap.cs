@@ -4,18 +4,17 @@ namespace Prirobex.Provider.Mapper
 {
     static public class AutoMap
     {
-        private static IMapper _mapper;
         /// <summary>
-        /// Builds a new mapper configuration on every call and keeps it in a static field.
-        /// Concurrent calls therefore share and overwrite _mapper.
+        /// Builds a new mapper configuration on every call and keeps it in a local variable.
+        /// Concurrent calls therefore each use their own mapper.
         /// </summary>
         static public TDest Mapping<TSource, TDest>(TSource Mapper)
         {
-            _mapper = new MapperConfiguration(config =>
+            IMapper mapper = new MapperConfiguration(config =>
             {
                 config.CreateMap<TSource, TDest>();
             }).CreateMapper();
-            return _mapper.Map<TSource, TDest>(Mapper);
+            return mapper.Map<TSource, TDest>(Mapper);
         }
 
     }
