@@ -699,7 +699,7 @@ Partial Public Class ServiceBase
       DF.DebugWrite("Walkthrough '" & rs.Definition.WalkName & "' completed all " & rs.Steps.Count.ToString() & " steps")
     End Sub
 
-    ' RunState: ServiceBase.12.vb.
+    ' RunState: ServiceBase.ScheduleAndEscalation.vb.
 
   End Class
 #End Region 'Class WalkthroughHandler
