@@ -3,7 +3,7 @@ Imports Xunit
 Namespace SelbeNorTests
 
     ''' <summary>
-    ''' Saves and deletes of back office screens (issue 29), each through its screen as the ribbon
+    ''' Saves and deletes of back office screens, each through its screen as the ribbon
     ''' opens it.
     ''' </summary>
     <Collection("DAL database")>
