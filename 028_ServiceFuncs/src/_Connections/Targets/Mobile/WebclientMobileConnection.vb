@@ -320,7 +320,7 @@ Public Class WebclientMobileConnection
         Inherits NMLogic.LogicServiceFuncs.OutputObject
         Public mam As DAL.OBJ.MobileAppMessage
         Public Property url As String = ""
-        Private Class Bajason
+        Private Class BaJson
             Inherits CR.Bytes.ByteAppender
             Friend Sub AppendProperty(propname As String, value As Object, Optional withcomas As Boolean = True)
                 If withcomas Then Append(",")
@@ -357,7 +357,7 @@ Public Class WebclientMobileConnection
         Public Function BuildRequest() As String
             ' Ensures the message record exists before its key is read below.
             If mam Is Nothing Then mam = BuildmobileappMessage()
-            Dim bj As New Bajason
+            Dim bj As New BaJson
             bj.Append("{")
             bj.Append(Chr(34) & "serviceDeviceID" & Chr(34))
             bj.Append(":" & DeviceId)
