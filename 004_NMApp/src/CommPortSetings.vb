@@ -37,11 +37,11 @@ Public Class CommPortSetings
 
     Public Property DataBits As Integer = 8 Implements ICommPortSettings.DataBits
 
-    Public Property Handshake As CPHandshake = 0 Implements ICommPortSettings.Handshake
+    Public Property Handshake As CPHandshake = CPHandshake.None Implements ICommPortSettings.Handshake
 
-    Public Property Parity As CPParity = 0 Implements ICommPortSettings.Parity
+    Public Property Parity As CPParity = CPParity.None Implements ICommPortSettings.Parity
 
-    Public Property StopBits As CPStopBits = 1 Implements ICommPortSettings.StopBits
+    Public Property StopBits As CPStopBits = CPStopBits.One Implements ICommPortSettings.StopBits
 
     Public Sub CopySettingstoMe(settings As ICommPortSettings)
         ' Stored before the Nothing check, so passing Nothing clears the child and the next

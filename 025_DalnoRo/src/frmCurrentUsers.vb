@@ -234,7 +234,7 @@ Partial Public Class frmCurrentUsers
         End Get
     End Property
 
-    Public Property infotype As CustInfoType = 1 Implements frmCurrentMessage.PopUpMenuHandler.IUserPopForm.infotype
+    Public Property infotype As CustInfoType = CustInfoType.User Implements frmCurrentMessage.PopUpMenuHandler.IUserPopForm.infotype
 
 #Region "new style"
     Public ReadOnly Property Myaction As System.Action(Of Object) Implements IClientForm.Myaction

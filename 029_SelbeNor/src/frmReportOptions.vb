@@ -127,11 +127,11 @@ Public Class frmReportOptions
         Dim list As New List(Of CancelSources)
         For Each v As Object In System.[Enum].GetValues(GetType(CancelSources))
             Dim cs As CancelSources = CType(v, CancelSources)
-            If cs <> 0 Then list.Add(cs)
+            If cs <> CancelSources.Unknown Then list.Add(cs)
         Next
         ' The zero value is appended after every other member, so it always sits at the bottom of
         ' the list. GetValues returns the other members sorted by value.
-        list.Add(CType(0, CancelSources))
+        list.Add(CancelSources.Unknown)
         Return list
     End Function
 

@@ -42,7 +42,7 @@ Public Class Alert
     ''' </summary>
     Public Property SMachineID As String = ""
 
-    Public Property CustomNo As NMApp.Misc.AlertCustomNumbers = 0
+    Public Property CustomNo As NMApp.Misc.AlertCustomNumbers = NMApp.Misc.AlertCustomNumbers.NoCustomField
 
 
     'MaxTimeatMachine = ReservedInt1
@@ -80,7 +80,7 @@ Public Class Alert
 
 
 
-    Protected _AlertType As NMApp.AlertTypes = 1
+    Protected _AlertType As NMApp.AlertTypes = NMApp.AlertTypes.Maximum_Time_In_Zone
     Protected _MaxValue As Integer
 
 

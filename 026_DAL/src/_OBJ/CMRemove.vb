@@ -39,7 +39,7 @@ Public Class CMRemove
     ''' <summary>
     ''' Starts at the enum's zero value until set.
     ''' </summary>
-    Public Property CancelSource As CancelSources = 0
+    Public Property CancelSource As CancelSources = CancelSources.Unknown
     Public Property CancellingUser_ID As Int32
 
 

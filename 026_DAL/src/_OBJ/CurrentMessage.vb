@@ -126,7 +126,7 @@ Namespace OBJ
         End Property
 
         Public Property CustomerFirstCard_ID As Integer = 0
-        Public Property EscalationDelayed As EscalationDelay = 0
+        Public Property EscalationDelayed As EscalationDelay = EscalationDelay.Not_Delayed
         <MaxLength(70, ErrorMessage:="Reason should be no longer than 70 charaters")>
         Public Property ParkReason As String = ""
         Public Property TimeParked As Date = EMPTYDATE
@@ -2429,7 +2429,7 @@ Namespace OBJ
         End Sub
 
         Public MessageAdded As Boolean
-        Friend CancelSource As Misc.CancelSources = 0
+        Friend CancelSource As Misc.CancelSources = Misc.CancelSources.Unknown
 
         ''' <summary>
         ''' New call introduced into the system: add it to the queue, write its

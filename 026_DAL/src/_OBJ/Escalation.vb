@@ -131,7 +131,7 @@ Partial Public Class Escalation
         End Set
     End Property
 
-    Private _UserTargetType As UserTargetType = 2
+    Private _UserTargetType As UserTargetType = UserTargetType.First_Available
     Property UserTargetType() As UserTargetType
         Get
             ' Cancel and repeat calls have a fixed target. The stored value is kept but ignored
@@ -153,7 +153,7 @@ Partial Public Class Escalation
         End Get
     End Property
 
-    Private _StartTimeType As EscalationStartTime = 1
+    Private _StartTimeType As EscalationStartTime = EscalationStartTime.On_Receipt
     Property StartTimeType() As EscalationStartTime
         Get
             ' A default escalation always counts from receipt, whatever start type is stored.
@@ -167,7 +167,7 @@ Partial Public Class Escalation
         End Set
     End Property
 
-    Private _EndTimeType As EscalationStopTime = 1
+    Private _EndTimeType As EscalationStopTime = EscalationStopTime.On_Dispatch
     Property EndTimeType() As EscalationStopTime
         Get
             Return _EndTimeType

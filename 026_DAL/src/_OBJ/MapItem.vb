@@ -110,7 +110,7 @@ Public Class MapItem
                 _ItemIndex = value
             End Set
         End Property
-        Private _CanEdit As Editibility = 0
+        Private _CanEdit As Editibility = Editibility.AllowEditandDelete
         Public Property CanEdit As Editibility
             Get
                 Return _CanEdit
@@ -119,7 +119,7 @@ Public Class MapItem
                 _CanEdit = Value
             End Set
         End Property
-        Protected _Delimiter As Delimiters = -1
+        Protected _Delimiter As Delimiters = Delimiters.NotDelimited
         Public Overridable Property Delimiter As Delimiters
             Get
                 Return _Delimiter
@@ -129,7 +129,7 @@ Public Class MapItem
                 OnValueChanged("Delimiter")
             End Set
         End Property
-        Protected _DelimitedFixed As MSGStructure = 1
+        Protected _DelimitedFixed As MSGStructure = MSGStructure.FixedLen
         Public Overridable Property DelimitedFixed As MSGStructure
             Get
                 Return _DelimitedFixed
@@ -193,7 +193,7 @@ Public Class MapItem
 
             End Set
         End Property
-        Protected _TrimStartChar As TrimCharacters = 0
+        Protected _TrimStartChar As TrimCharacters = TrimCharacters.None
         Public Overridable Property TrimStartChar As TrimCharacters
             Get
                 Return _TrimStartChar
@@ -204,7 +204,7 @@ Public Class MapItem
 
             End Set
         End Property
-        Protected _TrimEndChar As TrimCharacters = 0
+        Protected _TrimEndChar As TrimCharacters = TrimCharacters.None
         Public Overridable Property TrimEndChar As TrimCharacters
             Get
                 Return _TrimEndChar
@@ -214,7 +214,7 @@ Public Class MapItem
                 OnValueChanged("TrimEndChar")
             End Set
         End Property
-        Protected _NMPartName As MessagePartNames = 0
+        Protected _NMPartName As MessagePartNames = MessagePartNames.Not_Mapped
         Public Overridable Property NMPartName As MessagePartNames
             Get
                 Return _NMPartName
@@ -223,7 +223,7 @@ Public Class MapItem
                 _NMPartName = Value
             End Set
         End Property
-        Protected _Orientation As Orientation = 0
+        Protected _Orientation As Orientation = Orientation.FromStart
         Public Overridable Property Orientation As Orientation
             Get
                 If _MapItem_Parent Is Nothing Then

@@ -115,7 +115,7 @@ Public Class MessageData
 #End Region
 
 #Region " Class Properties "
-    Public Property CancelSource As CancelSources = 0
+    Public Property CancelSource As CancelSources = CancelSources.Unknown
     Public Property TimeAcknowleged As Date = #1/1/1900#
     Public Property ParkReason As String = ""
     Public Property TimeParked As Date = GPI.Dates.Standard.EMPTYDATE

@@ -117,7 +117,7 @@ Namespace OBJ
         End Class
         Public Property SMachineID As String = ""
 
-        Public Property EventType As ScheduledEventType = 0
+        Public Property EventType As ScheduledEventType = ScheduledEventType.Standard
 
         Public Property NFCTags As String = ""
 

@@ -81,7 +81,7 @@ Public Class SensorBaseUnit
     ''' </summary>
     Public Property DataTimeOutSecs As Integer = 180
 
-    Public Property ConnectionStatus As SensorConnectionStatus = 0
+    Public Property ConnectionStatus As SensorConnectionStatus = SensorConnectionStatus.Closed
 
     ''' <summary>
     ''' This can not be currently set from the DB - only internally

@@ -50,7 +50,7 @@ Public Class WalkthroughRun
     Protected _RunName As String = ""
     Protected _StartedAt As Date = EMPTYDATE
     Protected _FinishedAt As Date = EMPTYDATE
-    Protected _RunStatus As WalkthroughRunStatus = 0
+    Protected _RunStatus As WalkthroughRunStatus = WalkthroughRunStatus.InProgress
     Protected _NMUser_Parent As NMUser
     ''' <summary>
     ''' These counts are set by callers. Nothing in this class derives them from the step list.

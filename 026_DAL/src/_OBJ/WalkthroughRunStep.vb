@@ -59,8 +59,8 @@ Public Class WalkthroughRunStep
     Protected _NFCTagId As String = ""
     Protected _RaisedAt As Date = EMPTYDATE
     Protected _ClosedAt As Date = EMPTYDATE
-    Protected _StepOutcome As WalkthroughStepOutcome = 0
-    Protected _CancelSource As CancelSources = 0
+    Protected _StepOutcome As WalkthroughStepOutcome = WalkthroughStepOutcome.Pending
+    Protected _CancelSource As CancelSources = CancelSources.Unknown
     Protected _ClosedTagId As String = ""
     Protected _ClosingComment As String = ""
     ''' <summary>

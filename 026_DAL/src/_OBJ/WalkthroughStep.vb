@@ -51,7 +51,7 @@ Public Class WalkthroughStep
     ''' New steps get a five minute timeout.
     ''' </summary>
     Protected _TimeoutMinutes As Short = 5
-    Protected _CommentRequirement As WalkthroughCommentRequirement = 0
+    Protected _CommentRequirement As WalkthroughCommentRequirement = WalkthroughCommentRequirement.NoComment
 
 #End Region 'Class variables And objects
 

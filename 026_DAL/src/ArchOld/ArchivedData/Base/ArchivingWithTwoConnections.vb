@@ -511,7 +511,7 @@ Namespace ArchOld.ArchivedData.Base
         ''' The single lowest primary key record, or Nothing when the table is empty. Conindex
         ''' defaults to 0, the NM database.
         ''' </summary>
-        Public Function GetFirst(Optional tableName As String = "", Optional Conindex As Connections = 0) As t
+        Public Function GetFirst(Optional tableName As String = "", Optional Conindex As Connections = Connections.NMCON) As t
             Dim mdd As New t
             If tableName <> "" Then
                 mdd.settablename(tableName)
@@ -533,7 +533,7 @@ Namespace ArchOld.ArchivedData.Base
         ''' The single highest primary key record, or Nothing when the table is empty. Conindex
         ''' defaults to 0, the NM database.
         ''' </summary>
-        Public Function GetLast(Optional tableName As String = "", Optional Conindex As Connections = 0) As t
+        Public Function GetLast(Optional tableName As String = "", Optional Conindex As Connections = Connections.NMCON) As t
             Dim mdd As New t
             If tableName <> "" Then
                 mdd.settablename(tableName)

@@ -136,7 +136,7 @@ Namespace ArchOld.Objects.SqlDirect
 		Public Property CancelSource As NMApp.Misc.CancelSources
 
 			Get
-				Return CInt(GetPropertyValue(CType(0, NMApp.Misc.CancelSources), Prop.CancelSource))
+				Return CInt(GetPropertyValue(NMApp.Misc.CancelSources.Unknown, Prop.CancelSource))
 			End Get
 			Set(value As NMApp.Misc.CancelSources)
 				SetValue(value, Prop.CancelSource)
