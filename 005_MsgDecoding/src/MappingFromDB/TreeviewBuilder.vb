@@ -219,7 +219,7 @@ Public Class TreeviewBuilder
             newMI.MapItem_Parent.AddInsertItem(newMI, -1)
         End If
 
-        newMI.AddNodes(CType(Me, MapItem.INodeAdder), -1)
+        newMI.AddNodes(Me, -1)
 
     End Sub
     Public ReadOnly Property DummyParent As MapItem
