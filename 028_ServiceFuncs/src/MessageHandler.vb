@@ -47,7 +47,7 @@ Partial Class ServiceBase
                 End Sub
 
                 Protected Overridable Function isacknowledged(ans As AnaSensor) As Boolean
-                    Return ans.AcknowledgedState = 2
+                    Return ans.AcknowledgedState = NMApp.Sensors.AcknowlegedState.Acknowledged
                 End Function
 
                 Friend Overridable Sub ResetIfnotack(ans As AnaSensor)
@@ -96,7 +96,7 @@ Partial Class ServiceBase
                 End Function
 
                 Protected Overrides Function isacknowledged(ans As AnaSensor) As Boolean
-                    Return ans.BatteryAckState = 2
+                    Return ans.BatteryAckState = NMApp.Sensors.AcknowlegedState.Acknowledged
                 End Function
 
                 Public Overrides Sub SetNotAcknowledged(ans As AnaSensor)

@@ -36,9 +36,9 @@ Public Class frmDataBaseConnection
 
     Private Sub setivisbles()
         Select Case DBSourceConnection.DBConnectionType
-            ' Connection type 1 uses no server or database, so those editors are hidden while
-            ' their items keep their place.
-            Case 1
+            ' A Konami Oracle connection uses no server or database, so those editors are hidden
+            ' while their items keep their place.
+            Case NMApp.DBConnectionTypes.Konami_Oracle
                 Me.ItemForDBName.ContentVisible = False
                 Me.ItemForServerName.ContentVisible = False
             Case Else

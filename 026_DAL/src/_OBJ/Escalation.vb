@@ -246,7 +246,7 @@ Partial Public Class Escalation
         esc._EscalationType = EscalationType.Repeat_Call
         esc._UserTargetType = UserTargetType.call_operator
         esc._UserGroup_Parent = UserGroup.DB.GetAttendantGroup
-        esc._ShouldReserve = 0
+        esc._ShouldReserve = ShouldReserve.Do_Not_Reserve
         esc._DefaultEscalation = False
         esc._StartTimeType = EscalationStartTime.On_notify_complete
         esc._EndTimeType = EscalationStopTime.ON_Acknowledged
@@ -265,7 +265,7 @@ Partial Public Class Escalation
         esc._EscalationType = EscalationType.Cancel_notify_call
         esc._UserTargetType = UserTargetType.call_cancelnotifytarget
         esc._UserGroup_Parent = Nothing
-        esc._ShouldReserve = 0
+        esc._ShouldReserve = ShouldReserve.Do_Not_Reserve
         esc._DefaultEscalation = False
         esc._StartTimeType = EscalationStartTime.On_received
         esc._EndTimeType = EscalationStopTime.ON_Acknowledged
