@@ -45,8 +45,8 @@ Public Class frmManageUsers
         If nmu Is Nothing Then Return
         If nmu.IsLoggedIn Then Return
 
-        Dim aaa As UserStatControllerBase.RetAlevel = frmManageUsers.UserAuthorised(EventType.Log_In_User, nmu:=Nothing, parent:=frmparent)
-        If aaa.ret = False Then
+        Dim uaua As UserStatControllerBase.RetAlevel = frmManageUsers.UserAuthorised(EventType.Log_In_User, nmu:=Nothing, parent:=frmparent)
+        If uaua.ret = False Then
             Return
         End If
 
@@ -56,9 +56,9 @@ Public Class frmManageUsers
         ' the call does nothing. It shares the builder that Load initialises through NgNuBuilder.
         Dim shower As IShowFromMDI = If(TryCast(frmparent.MdiParent, IShowFromMDI), frmCurrentMessage.IShowFromMDI)
         If shower IsNot Nothing Then
-            Dim fff As FrmWizardTest = shower.Openchild(Of FrmWizardTest)(Nothing, True)
-            fff.setUser(nmu, _NgNuilder)
-            fff.Loadpanels()
+            Dim wizard As FrmWizardTest = shower.Openchild(Of FrmWizardTest)(Nothing, True)
+            wizard.setUser(nmu, _NgNuilder)
+            wizard.Loadpanels()
 
         End If
 
@@ -95,13 +95,13 @@ Public Class frmManageUsers
         End If
         If nmu.UserAvailUpdate_Child Is Nothing Then Return
 
-        Dim uuu As UserAvailUpdate = nmu.UserAvailUpdate_Child
-        Dim frmts As New frmNotificationChange2(uuu)
+        Dim availUpdate As UserAvailUpdate = nmu.UserAvailUpdate_Child
+        Dim frmts As New frmNotificationChange2(availUpdate)
         If frmts.ShowDialog = DialogResult.OK Then
             ' Saved with the login status it already has, so changing notifications does not alter
             ' the status.
-            DataBaseSaver.ClientSaver.Inst.SaveUaNotificationChange(uuu, uuu.LoginStatus)
-            AppEventManager.Inst.CreateNonBreakEvent(nmu, NMApp.Reports.AppEvents.ChangeselbeNor, uuu)
+            DataBaseSaver.ClientSaver.Inst.SaveUaNotificationChange(availUpdate, availUpdate.LoginStatus)
+            AppEventManager.Inst.CreateNonBreakEvent(nmu, NMApp.Reports.AppEvents.ChangeselbeNor, availUpdate)
             bNeedsRefresh = True
         End If
 

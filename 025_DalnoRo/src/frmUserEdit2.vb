@@ -140,26 +140,26 @@ Public Class frmUserEdit2
     End Property
     Public Sub UpdateUsergroups(_nmuOld As NMUser, ByRef serr As String)
       Dim _nmu = Me
-      Dim llikt As List(Of Integer) = _nmu.UserGroupPKs.GetCSVIntList
+      Dim groupPks As List(Of Integer) = _nmu.UserGroupPKs.GetCSVIntList
       ' Same rules as Save: notifications need at least one group, and serr is set before anything
       ' is changed.
-      If _nmu.HandlesNotifications AndAlso (llikt.Count = 0) Then
+      If _nmu.HandlesNotifications AndAlso (groupPks.Count = 0) Then
         serr = "Please choose at least one user group"
         Return
       End If
       If _nmuOld IsNot Nothing Then
 
-        Dim lolikt As List(Of Integer) = _nmuOld.UserGroupPKs.GetCSVIntList
-        For Each i In lolikt
-          If Not llikt.Contains(i) Then
+        Dim oldGroupPks As List(Of Integer) = _nmuOld.UserGroupPKs.GetCSVIntList
+        For Each i In oldGroupPks
+          If Not groupPks.Contains(i) Then
             Dim sdr = UserGroup.DB.GetOneByPk(i)
             If sdr IsNot Nothing Then
               NMUserUGroup.DB.DeleteFromParents(sdr, _nmuOld)
             End If
           End If
         Next
-        For Each k In llikt
-          If Not lolikt.Contains(k) Then
+        For Each k In groupPks
+          If Not oldGroupPks.Contains(k) Then
             Dim newsdr As New NMUserUGroup
             newsdr.NMUser_Parent = _nmu
             newsdr.UserGroup_Parent = UserGroup.DB.GetOneByPk(k)
@@ -169,7 +169,7 @@ Public Class frmUserEdit2
         Dim gug = _nmuOld.UserGroups
 
       Else
-        For Each k In llikt
+        For Each k In groupPks
           Dim newsdr As New NMUserUGroup
           newsdr.NMUser_Parent = _nmu
           newsdr.UserGroup_Parent = UserGroup.DB.GetOneByPk(k)

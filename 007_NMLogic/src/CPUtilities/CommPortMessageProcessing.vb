@@ -57,9 +57,9 @@ Public Class MSGAdderBase : Implements NMCommport.IMessageAdder
         ' intact.
         Dim str As String = System.Text.Encoding.ASCII.GetString(buff)
         msgsplit.AddString(str)
-        For Each xxx As String In msgsplit.RemoveMessages
+        For Each message As String In msgsplit.RemoveMessages
 
-            HM.HandleMessage(xxx)
+            HM.HandleMessage(message)
         Next
     End Sub
 
