@@ -139,11 +139,10 @@ Public Class frmUserEdit2
       End Get
     End Property
     Public Sub UpdateUsergroups(_nmuOld As NMUser, ByRef serr As String)
-      Dim _nmu = Me
-      Dim groupPks As List(Of Integer) = _nmu.UserGroupPKs.GetCSVIntList
+      Dim groupPks As List(Of Integer) = Me.UserGroupPKs.GetCSVIntList
       ' Same rules as Save: notifications need at least one group, and serr is set before anything
       ' is changed.
-      If _nmu.HandlesNotifications AndAlso (groupPks.Count = 0) Then
+      If Me.HandlesNotifications AndAlso (groupPks.Count = 0) Then
         serr = "Please choose at least one user group"
         Return
       End If
@@ -161,7 +160,7 @@ Public Class frmUserEdit2
         For Each k In groupPks
           If Not oldGroupPks.Contains(k) Then
             Dim newsdr As New NMUserUGroup
-            newsdr.NMUser_Parent = _nmu
+            newsdr.NMUser_Parent = Me
             newsdr.UserGroup_Parent = UserGroup.DB.GetOneByPk(k)
             NMUserUGroup.DB.SaveObject(newsdr)
           End If
@@ -171,7 +170,7 @@ Public Class frmUserEdit2
       Else
         For Each k In groupPks
           Dim newsdr As New NMUserUGroup
-          newsdr.NMUser_Parent = _nmu
+          newsdr.NMUser_Parent = Me
           newsdr.UserGroup_Parent = UserGroup.DB.GetOneByPk(k)
           NMUserUGroup.DB.SaveObject(newsdr)
         Next
