@@ -743,7 +743,7 @@ Public MustInherit Class Bpobject
         Sub New(prop As String, sourcecol As String, targetecol As String)
             MyBase.New(prop, sourcecol, targetecol)
         End Sub
-        Protected _ddd As New Dictionary(Of Object, IDictionary)
+        Protected _childrenByParentKey As New Dictionary(Of Object, IDictionary)
 
         Protected _LinkedparentProp As ParentProp
         ''' <summary>
@@ -851,12 +851,12 @@ Public MustInherit Class Bpobject
             Dim pk As Object = Createdbpparent.PrimaryKey
             Dim CreatedPropobject As Bpobject = Nothing
             If proKey IsNot Nothing Then
-                If _ddd.ContainsKey(pk) Then
-                    If _ddd.Item(pk).Contains(proKey) Then
-                        CreatedPropobject = CType(_ddd.Item(pk).Item(proKey), Bpobject)
+                If _childrenByParentKey.ContainsKey(pk) Then
+                    If _childrenByParentKey.Item(pk).Contains(proKey) Then
+                        CreatedPropobject = CType(_childrenByParentKey.Item(pk).Item(proKey), Bpobject)
                     Else
                         CreatedPropobject = CType(Createdbpparent.CreatePropertyObject(_prop, PD.PropertyType), Bpobject)
-                        _ddd.Item(pk).Add(proKey, CreatedPropobject)
+                        _childrenByParentKey.Item(pk).Add(proKey, CreatedPropobject)
                         AddNewPropObjectDictOrList(CreatedPropobject, Createdbpparent)
 
                         SetOtherStuff(Drow, Createdbpparent, bph, CreatedPropobject)
@@ -866,8 +866,8 @@ Public MustInherit Class Bpobject
                     'add first one
                     CreatedPropobject = CType(Createdbpparent.CreatePropertyObject(_prop, PD.PropertyType), Bpobject)
                     Dim tdict = GetNewDict()
-                    _ddd.Add(pk, New Dictionary(Of Object, Bpobject))
-                    _ddd.Item(pk).Add(proKey, CreatedPropobject)
+                    _childrenByParentKey.Add(pk, New Dictionary(Of Object, Bpobject))
+                    _childrenByParentKey.Item(pk).Add(proKey, CreatedPropobject)
 
                     SetNewPropertyDictOrList(CreatedPropobject, Createdbpparent, tdict, proKey)
 
@@ -879,7 +879,7 @@ Public MustInherit Class Bpobject
             End If
 
             If Drow.Table.Rows(Drow.Table.Rows.Count - 1) Is Drow Then
-                Dim dictr = _ddd
+                Dim dictr = _childrenByParentKey
             End If
 
             Return CreatedPropobject
