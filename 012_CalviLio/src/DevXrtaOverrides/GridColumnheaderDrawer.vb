@@ -5,7 +5,7 @@ Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.Utils.Drawing
 
-Namespace DevXrtaOverrides
+Namespace DevXtraOverrides
 ''' <summary>
 ''' Paints every header of the given view as a filled ellipse with a centred white caption,
 ''' replacing the default header drawing.
