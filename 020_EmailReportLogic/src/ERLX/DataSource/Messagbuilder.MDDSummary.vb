@@ -6,7 +6,7 @@ Imports EmailReportLogic.ERLXExtensionMethods
 Namespace ERLX.DataSource
 Partial Public Class Messagbuilder
 
-#Region "15.15 Move the MDD Summary Class to the Message Datasource"
+#Region "MDD Summary"
   ''' <summary>
   ''' Do not change the name of this variable, it is used in the Levels telerik Template Grouped by Message creator
   ''' </summary>
