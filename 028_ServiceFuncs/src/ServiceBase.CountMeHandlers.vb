@@ -558,7 +558,7 @@ Partial Public Class ServiceBase
             Private Class LastSend
                 Private cmepk As Integer
                 Private ft As Date = ALTEVIA.Dates.Standard.EMPTYDATE
-                Friend LastDeadbandState As NMApp.Sensors.CountMe.DeadBandState = 0
+                Friend LastDeadbandState As NMApp.Sensors.CountMe.DeadBandState = NMApp.Sensors.CountMe.DeadBandState.NoDeadband
                 Private _promptcount As Integer
                 Private _al As DAL.OBJ.Alert
                 Private _CmeWithSC As CmewithStateChange
