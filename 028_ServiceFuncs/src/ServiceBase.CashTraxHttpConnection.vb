@@ -196,10 +196,10 @@ Partial Public Class ServiceBase
                 DebugBase.Current?.WriteEX(preamble, ex)
             End Sub
 
-            Public Overrides Async Function SendJsonString(jasonstr As String, venueid As String) As Task
+            Public Overrides Async Function SendJsonString(jsonstr As String, venueid As String) As Task
 
                 Dim cntype = ""
-                Dim content As StringContent = GetStingcontent(jasonstr, cntype)
+                Dim content As StringContent = GetStingcontent(jsonstr, cntype)
 
                 Await RunPost2(content, cntype, GetUrl(venueid))
 

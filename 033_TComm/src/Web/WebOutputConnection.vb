@@ -62,11 +62,11 @@ Public Class WebOutputConnection
     ''' <summary>
     ''' Create an StringContent and run post of data
     ''' </summary>
-    ''' <param name="jasonstr"></param>
+    ''' <param name="jsonstr"></param>
     ''' <returns></returns>
-    Public Overridable Async Function PostJsonString(jasonstr As String) As Task(Of Boolean)
+    Public Overridable Async Function PostJsonString(jsonstr As String) As Task(Of Boolean)
         Dim cntype = ""
-        Dim content = GetStingcontent(jasonstr, cntype)
+        Dim content = GetStingcontent(jsonstr, cntype)
         Return Await RunPost(content, cntype, _ConSettings.URL)
     End Function
     Protected Overridable Async Function RunPost(content As System.Net.Http.HttpContent, encodingType As String, url As String) As Task(Of Boolean)
