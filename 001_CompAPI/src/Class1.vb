@@ -10,13 +10,13 @@ Module CommandExtensions
 
     ''' <summary>
     ''' Builds a readable SQL string by replacing every occurrence of each parameter name with its
-    ''' value text, in the order the parameters were added. The command itself is not changed.
+    ''' value text, longest parameter names first. The command itself is not changed.
     ''' </summary>
     <System.Runtime.CompilerServices.Extension>
     Public Function GetsqlRaw(cmd As SqlCommand) As String
         Dim sqlWithArgs As String = cmd.CommandText
         Dim i As Integer = -1
-        For Each parameter As SqlParameter In cmd.Parameters
+        For Each parameter As SqlParameter In cmd.Parameters.Cast(Of SqlParameter)().OrderByDescending(Function(p) p.ParameterName.Length)
             sqlWithArgs = sqlWithArgs.Replace(parameter.ParameterName, GetValuestring(parameter))
         Next
 
@@ -426,13 +426,13 @@ Public Class NMFunctions
         ''' <summary>
         ''' Decides whether an entrance event gets a notification. For "Stranger Detected" only the
         ''' SaveUnknowns setting counts and no duplicate check is made. For other groups the
-        ''' notification is suppressed when an earlier event has the same camera and person_id and a
-        ''' VisitTime inside the ignore window.
+        ''' notification is suppressed when an earlier event has the same person_id (and the same
+        ''' camera when ResendIfDifferentCamera is set) and a VisitTime inside the ignore window.
         ''' </summary>
         Private Shared Function ShouldCreatMessage(fr As Database.FacialRec.FREvent, ByRef serr As String, bwastest As Boolean) As Boolean
             Dim stdata = ThissiteData
             If fr.Groups = "Stranger Detected" Then ' only save if true otherwise never
-                If stdata.SaveUnknowns Then
+                If stdata IsNot Nothing AndAlso stdata.SaveUnknowns Then
                     Return True
                 Else
                     Return False
@@ -440,7 +440,6 @@ Public Class NMFunctions
             End If
             'find  same persoonid
             Dim lfr As New Database.ListBuilders.FrEventBuilder.Wherebuilder
-            lfr.AddColValue("FRCamera_ID", fr.FRCamera_ID)
             lfr.AddColValue("person_id", fr.person_id)
             Dim brestric = False
 
