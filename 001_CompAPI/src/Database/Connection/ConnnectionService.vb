@@ -44,10 +44,10 @@ Namespace Database.Connection
 			End If
 			cs = cs & ";Integrated Security=False"
 
-			If cd.UserId.Length > 0 Then
+			If Not String.IsNullOrEmpty(cd.UserId) Then
 				cs = cs & ";User ID=" & cd.UserId
 			End If
-			If cd.Password.Length > 0 Then
+			If Not String.IsNullOrEmpty(cd.Password) Then
 				cs = cs & ";Password=" & cd.Password
 			End If
 			Return cs
