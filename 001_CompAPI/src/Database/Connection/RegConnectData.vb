@@ -108,7 +108,9 @@ Namespace Database.Connection
 			Catch ex As Exception
 				key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(RegPath, False)
 			End Try
-			Return key.GetValue(keyname)
+			Using key
+				Return key.GetValue(keyname)
+			End Using
 		End Function
 
 		''' <summary>
@@ -116,9 +118,9 @@ Namespace Database.Connection
 		''' value name is the caller's property name unless keyname is given.
 		''' </summary>
 		Public Sub Write(obj As Object, <CallerMemberName> Optional keyname As String = Nothing)
-			Dim key As Microsoft.Win32.RegistryKey
-			key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(RegPath)
-			key.SetValue(keyname, obj)
+			Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(RegPath)
+				key.SetValue(keyname, obj)
+			End Using
 		End Sub
 
 		Public Overridable Property Database As String Implements IDBConnect.Database
@@ -190,6 +192,7 @@ Namespace Database.Connection
 				reg.HTTPImagePath = Me.HTTPImagePath
 				reg.FacialRecHTTPImagePath = FacialRecHTTPImagePath
 				reg.FacialRecImagePath = FacialRecImagePath
+				If Me.ComplianceLogPath IsNot Nothing Then reg.ComplianceLogPath = Me.ComplianceLogPath
 			End Sub
 		End Class
 		''' <summary>
@@ -206,6 +209,7 @@ Namespace Database.Connection
 			dat.HTTPImagePath = HTTPImagePath
 			dat.FacialRecHTTPImagePath = FacialRecHTTPImagePath
 			dat.FacialRecImagePath = FacialRecImagePath
+			dat.ComplianceLogPath = Me.ComplianceLogPath
 			Return dat
 		End Function
 	End Class
