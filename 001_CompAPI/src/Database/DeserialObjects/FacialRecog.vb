@@ -31,7 +31,7 @@ Namespace Database.DeserialObjects
 			Dim cnt As Integer
 			' Categories are joined in list order with commas, for example "staff,vip". cnt keeps
 			' a comma off the first item.
-			For Each grp As Group In Me.data?.groups
+			For Each grp As Group In If(Me.data?.groups, New List(Of Group))
 				If cnt = 0 Then
 					fnot.Categories = grp.category
 				Else
@@ -52,7 +52,7 @@ Namespace Database.DeserialObjects
 			fEvent.VisitTime = Me.data.visitor.iso_time
 			fEvent.PersonName = Me.data?.person?.name.SetMaxLen(300)
 			Dim cnt As Integer
-			For Each grp As Group In Me.data?.groups
+			For Each grp As Group In If(Me.data?.groups, New List(Of Group))
 				If cnt = 0 Then
 					fEvent.Groups = grp.category
 				Else
