@@ -32,6 +32,11 @@ Friend Class BehaviourBuilder
                         _dict.Add(beh.ID, beh)
                     End If
                 Next
+                If sErr <> "" Then
+                    Dim d = _dict
+                    _dict = Nothing
+                    Return d
+                End If
             End If
             Return _dict
         End Get
