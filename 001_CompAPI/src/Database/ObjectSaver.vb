@@ -33,7 +33,7 @@ Namespace Database
                 Try
                     Dim fi As New IO.FileInfo(ImageLocation)
                     If fi.Exists Then
-                        Dim rff As Bitmap = New Bitmap(fi.FullName)
+                        Using rff As Bitmap = New Bitmap(fi.FullName)
                         Using newms As New IO.MemoryStream
                             Select Case LCase(fi.Extension)
                                 Case ".bmp"
@@ -45,6 +45,7 @@ Namespace Database
                             End Select
                             serr = ""
                             Return newms.ToArray
+                        End Using
                         End Using
                     Else
                         serr = "File Not Found at " & ImageLocation
@@ -93,7 +94,7 @@ Namespace Database
                 Try
                     Dim iFmt As Imaging.ImageFormat = Imaging.ImageFormat.Png
                     Using ms As New MemoryStream(photo)
-                        Dim bm As New Bitmap(ms)
+                        Using bm As New Bitmap(ms)
                         Select Case LCase(photofiletype)
                             Case "bmp"
                                 iFmt = Imaging.ImageFormat.Bmp
@@ -103,6 +104,7 @@ Namespace Database
                                 iFmt = Imaging.ImageFormat.Png
                         End Select
                         bm.Save(fi.FullName, iFmt)
+                        End Using
                     End Using
                 Catch ex As Exception
                     serr = ex.Message
