@@ -522,7 +522,7 @@ Partial Class frmSettings
         '
         Me.DebugClientCheckBox.BackColor = System.Drawing.Color.Transparent
         Me.DebugClientCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.RegistryBindingSource, "DebugClient", True))
-        Me.DebugClientCheckBox.Location = New System.Drawing.Point(813, 71)
+        Me.DebugClientCheckBox.Location = New System.Drawing.Point(813, 106)
         Me.DebugClientCheckBox.Name = "DebugClientCheckBox"
         Me.DebugClientCheckBox.Size = New System.Drawing.Size(104, 24)
         Me.DebugClientCheckBox.TabIndex = 26
@@ -532,7 +532,7 @@ Partial Class frmSettings
         '
         Me.DebugServerCheckBox.BackColor = System.Drawing.Color.Transparent
         Me.DebugServerCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.RegistryBindingSource, "DebugServer", True))
-        Me.DebugServerCheckBox.Location = New System.Drawing.Point(813, 106)
+        Me.DebugServerCheckBox.Location = New System.Drawing.Point(813, 71)
         Me.DebugServerCheckBox.Name = "DebugServerCheckBox"
         Me.DebugServerCheckBox.Size = New System.Drawing.Size(104, 24)
         Me.DebugServerCheckBox.TabIndex = 27
