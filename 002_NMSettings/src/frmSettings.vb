@@ -73,8 +73,12 @@ Public Class frmSettings
         ArchiveDataBindingSource.DataSource = reg.ArchiveData
         Dim sErr As String = ""
         Dim sip As ServerChooser.ServerIP
-        ' sErr is not checked here, so a failed server list read shows nothing to the user.
-        ServerChooser_ServerIPBindingSource.DataSource = ServerChooser.Inst.GetServerList(sErr, sip)
+        ' A failed server list read that leaves no server is reported to the user through sErr.
+        Dim servers = ServerChooser.Inst.GetServerList(sErr, sip)
+        ServerChooser_ServerIPBindingSource.DataSource = servers
+        If sErr <> "" AndAlso servers.Count = 0 Then
+            MsgBox(sErr)
+        End If
 
 
         SiteInfoBindingSource.DataSource = DAL.OBJ.SiteInfo.DB.GetSiteInfo
@@ -159,8 +163,7 @@ Public Class frmSettings
     End Sub
 
     Private Sub barLogfile_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barLogfile.ItemClick
-        Dim reg As New NMApp.Registry
-        RegistryBindingSource.DataSource = reg
+        Dim reg As NMApp.Registry = CType(RegistryBindingSource.DataSource, NMApp.Registry)
         Dim sPath As String = reg.LogFilePath
         If sPath <> "" Then
             FolderBrowserDialog1.SelectedPath = sPath
