@@ -107,6 +107,14 @@ Public Class EnumCheckGroup
             ' existing boxes are re-laid out and keep their ticks.
             If lstctl.Count = 0 Or build = True Then
 
+                For Each oldchk As CheckBox In lstctl
+                    If oldchk IsNot _chkAll Then
+                        RemoveHandler oldchk.CheckedChanged, AddressOf chk_CheckedChanged
+                        Dim oldFont As Font = oldchk.Font
+                        oldchk.Dispose()
+                        ReleaseFont(oldFont)
+                    End If
+                Next
                 lstctl.Clear()
                 GroupBox1.Controls.Clear()
 
@@ -176,23 +184,34 @@ Public Class EnumCheckGroup
         If vcount > rect.Height / (Me.Font.Size + 6) Then
             Dim newsize As Single = rect.Height / vcount - 6.5
             For Each c In GroupBox1.Controls
+                Dim oldFont As Font = c.Font
                 ' Bold is chosen by text, so an option captioned "Select All" is also bold.
                 If c.Text = "Select All" Then
                     c.Font = New Font(Me.Font.Name, newsize, FontStyle.Bold, Me.Font.Unit)
                 Else
                     c.Font = New Font(Me.Font.Name, newsize, FontStyle.Regular, Me.Font.Unit)
                 End If
+                ReleaseFont(oldFont)
             Next
         Else
             For Each c In GroupBox1.Controls
+                Dim oldFont As Font = c.Font
                 If c.Text = "Select All" Then
                     c.Font = New Font(Me.Font.Name, Me.Font.Size, FontStyle.Bold, Me.Font.Unit)
                 Else
                     c.Font = New Font(Me.Font.Name, Me.Font.Size, FontStyle.Regular, Me.Font.Unit)
                 End If
+                ReleaseFont(oldFont)
             Next
         End If
 
+    End Sub
+
+    Private Sub ReleaseFont(fnt As Font)
+        ' A box without its own font reports the inherited one, which is not ours to release.
+        If fnt IsNot Nothing AndAlso fnt IsNot GroupBox1.Font AndAlso fnt IsNot Me.Font Then
+            fnt.Dispose()
+        End If
     End Sub
 
 #Region "Selection Handlers"
