@@ -19,6 +19,7 @@ Public Class EnumCheckGroupWithDrag
 
         Private Sub CBwithIndex_DragDrop(sender As Object, e As DragEventArgs) Handles Me.DragDrop
             Dim otherone As CBwithIndex = CType(e.Data.GetData(GetType(CBwithIndex)), CBwithIndex)
+            If otherone Is Nothing Then Return
 
             UpdateMeandSource(otherone)
 
@@ -46,7 +47,7 @@ Public Class EnumCheckGroupWithDrag
         End Sub
 
         Private Sub CBwithIndex_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
-            If e.X > Me.Location.X + 15 Then
+            If e.X > 15 Then
                 Me.DoDragDrop(Me, DragDropEffects.Copy)
             End If
         End Sub
