@@ -215,7 +215,7 @@ Public Class CustomInfo
 
     Public Overridable Sub InitFromFromExistingSerialisedData()
 
-        UserFont = Font
+        UserFont = New FontInfo With {.FontName = Font.FontName, .fstyle = Font.fstyle, .fsize = Font.fsize, .gunit = Font.gunit}
     End Sub
 
     Public Sub serialise()
@@ -265,7 +265,9 @@ Public Class CustomData
         With td
             ' Rebuilt from a new Drawing.Font, so the target gets its own FontInfo instead of
             ' sharing the source's.
-            td.Font = New CustomInfo.FontInfo(Font.GetFont)
+            Using srcFont As Drawing.Font = Font.GetFont
+                td.Font = New CustomInfo.FontInfo(srcFont)
+            End Using
             .ColumnHeadercolour = New CustomInfo.ColourWrapper(ColumnHeadercolour.Argb)
             .IsNew = IsNew
             .Name = Name
