@@ -361,6 +361,7 @@ Public Class ObjectNames
         Select Case stype.Name
             Case "Zone" : Return "Zones"
             Case "ZoneSequence" : Return "Machine Series"
+            Case "CustomerFirstCard" : Return "Persons of Interest"
             ' This adds "s" to the friendly name, so Venue becomes "Venues".
             Case Else : Return ObjectNames.GetName(stype) & "s"
         End Select
@@ -503,6 +504,10 @@ Public Class NamePort
 
         Return False
 
+    End Function
+
+    Public Overrides Function GetHashCode() As Integer
+        Return If(_Printername, String.Empty).GetHashCode()
     End Function
 
     Public Property AllProperties As List(Of Object)
