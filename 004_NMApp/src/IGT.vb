@@ -12,9 +12,9 @@ Public Class IGT
     End Enum
     ''' <summary>
     ''' Digits are collected from the first digit onward, and non-digits after it are skipped. For
-    ''' example, "A9x02" gives 902, Card_Removed. A string with no digits makes CInt("") throw
-    ''' outside the Try. Any integer converts to MachineActions, so unknown codes come back as raw
-    ''' numbers rather than Invalid_Action.
+    ''' example, "A9x02" gives 902, Card_Removed. A string with no digits, or digits that do not
+    ''' fit an Integer, gives Invalid_Action. Codes not defined in MachineActions also give
+    ''' Invalid_Action.
     ''' </summary>
     Public Shared Function GetMachineAction(ByVal str As String) As MachineActions
         Dim isnum As Boolean
@@ -40,9 +40,14 @@ Public Class IGT
                 End If
             End If
         Next
-        actionval = CInt(numstr)
+        If Not Integer.TryParse(numstr, actionval) Then
+            Return MachineActions.Invalid_Action
+        End If
 
         Try
+            If Not [Enum].IsDefined(GetType(MachineActions), actionval) Then
+                Return MachineActions.Invalid_Action
+            End If
             Dim actionenum As MachineActions = CType(actionval, MachineActions)
             Return actionenum
         Catch ex As Exception
