@@ -25,7 +25,7 @@ Public Class NmSerialser
     End Property
     ''' <summary>
     ''' The file sits in SerialDataPath, and a form name is added as a prefix, so "Main" and
-    ''' "grid.xml" give "Main_grid.xml". The folder is created and any old file deleted. Exceptions
+    ''' "grid.xml" give "Main_grid.xml". The folder is created and any old file replaced once the new one is written. Exceptions
     ''' are caught and not rethrown, so callers get no sign of failure.
     ''' </summary>
     Public Shared Sub Serialise(obj As Object, filename As String, Optional frmName As String = "")
@@ -42,12 +42,17 @@ Public Class NmSerialser
             Dim f As New FileInfo(path)
             f.Directory.Create()
             Dim xs As New XmlSerializer(obj.GetType())
-            If File.Exists(path) Then File.Delete(path)
+            Dim tmp = f.FullName & ".tmp"
 
-            Using sw As TextWriter = New StreamWriter(f.FullName)
+            Using sw As TextWriter = New StreamWriter(tmp)
 
                 xs.Serialize(sw, obj)
             End Using
+            If File.Exists(f.FullName) Then
+                File.Replace(tmp, f.FullName, Nothing)
+            Else
+                File.Move(tmp, f.FullName)
+            End If
         Catch ex As Exception
             Dim s = ex.Message
         End Try
