@@ -63,8 +63,10 @@ Public Class DeviceHelper
                 bisFound = True
                 GetConnectionTarget = ConnectionTargets.MobileApp
             Case DeviceTypes.IPOutput
+                bisFound = True
                 GetConnectionTarget = ConnectionTargets.IPOutput
             Case DeviceTypes.WebOutput
+                bisFound = True
                 GetConnectionTarget = ConnectionTargets.WebOutput
         End Select
     End Function
