@@ -249,8 +249,8 @@ Namespace Decoding
                 For Each mi As MapItem In mapitems
                     ' Each map item receives the message base returned by the previous one.
                     mb = mi.UpdateMessageBase(dr, ph, mb)
-                    mb.MapItem = mi
                     If mb IsNot Nothing Then
+                        mb.MapItem = mi
                         Dim fm As OBJ.CurrentMessage = DecodeMessageBase(mb, mi.ItemIndex)
                         If fm IsNot Nothing Then
                             ' Time_Received is local time from Now.
