@@ -45,7 +45,7 @@ Public Class TradiesMap
                 miTypeNum.DelimitedFixed = MSGStructure.Tokenized
                 miTypeNum.AddItem("TypeId", 0, 3, MessagePartNames.notificationtype, Editibility.None)
                 miTypeNum.AddItem("TypeName", 3, -1, , Editibility.None).TrimStartChar = TrimCharacters.Space
-                .AddItem("Value", 4, -1, , Editibility.None)
+                .AddItem("Value", 1, -1, , Editibility.None)
             End With
             res.Add(miparent)
         End If
