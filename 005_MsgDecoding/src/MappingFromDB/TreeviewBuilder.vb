@@ -36,6 +36,7 @@ Public Class TreeviewBuilder
     Private Sub LoadfromDBEnum(Of t)(nmcon As NMConnection)
         Dim miCon As New MapItem
         miCon.MapItem_Parent = MIDummyParent
+        MIDummyParent.AddItemSimple(miCon)
         miCon.NMConnection_Parent = nmcon
         miCon.GeneralPartName = nmcon.DeviceName
         Dim newnodeC = _tv.Nodes.Add(miCon.GeneralPartName)
