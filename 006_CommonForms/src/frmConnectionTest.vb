@@ -204,6 +204,7 @@ Public Class frmConnectionTest
                 f.Size = Me.Size
                 f.StartPosition = FormStartPosition.CenterParent
                 f.ShowDialog(Me)
+                f.Dispose()
             End If
 
         End If
@@ -231,10 +232,11 @@ Public Class frmConnectionTest
     End Sub
 
     ''' <summary>
-    ''' Only the connection chosen in the lookup is closed on shutdown.
+    ''' Every connection the handler holds is closed on shutdown.
     ''' </summary>
     Protected Overrides Sub ShutdownFuncs(ByVal ar As System.IAsyncResult)
-        Dim sett As NMLogic.Emails.Pop3.Settings = CType(barChooseCon.EditValue, NMLogic.Emails.Pop3.Settings)
-        Pop3ConHandler.Inst.Close(sett)
+        For Each sett As NMLogic.Emails.Pop3.Settings In Pop3ConHandler.Inst.SettingsList
+            Pop3ConHandler.Inst.Close(sett)
+        Next
     End Sub
 End Class
