@@ -42,6 +42,7 @@ Public Class frmOneOffMessage
         ' An empty stored file name skips decoding and leaves both grids empty.
         If _sfile <> "" Then
             Dim fp As New StreamReader(_sfile)
+            Try
 
             _decoder = New Decoding.DecoderBase(False)
             _decoder.Init(NMApp.Debugging.MessageServiceDebugger.This)
@@ -74,6 +75,9 @@ Public Class frmOneOffMessage
                     fp = Nothing
                 End If
             End If
+            Finally
+                If fp IsNot Nothing Then fp.Close()
+            End Try
             _decoder.AllowScripting = True
         End If
         StringWrapperBindingSource.DataSource = stringwrapper
