@@ -112,6 +112,7 @@ Public Class ByteBuilder : Inherits CR.Bytes.ByteAppender
             Else
                 '//If not found reset and looking from 0 element//
                 If countup < Me._buff.Length Then
+                    j = j - countup
                     countup = 0
                 End If
             End If
