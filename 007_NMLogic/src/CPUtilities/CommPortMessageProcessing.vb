@@ -45,8 +45,8 @@ Public Class MSGAdderBase : Implements NMCommport.IMessageAdder
     End Function
 
     Public Function QuickCheck(buff() As Byte, bytesread As Integer) As NMCommport.MessageStatus Implements NMCommport.IMessageAdder.QuickCheck
-        ' Checks the byte at index bytesread, so buff must be longer than bytesread.
-        If buff(bytesread) = 3 Then
+        ' Checks the last byte read.
+        If bytesread > 0 AndAlso buff(bytesread - 1) = 3 Then
             Return NMCommport.MessageStatus.NotQuick
         End If
         Return NMCommport.MessageStatus.NotComplete
@@ -55,7 +55,7 @@ Public Class MSGAdderBase : Implements NMCommport.IMessageAdder
     Public Sub AddMessage(buff() As Byte, bytesread As Int32) Implements NMCommport.IMessageAdder.AddMessage
         ' Encoding.ASCII turns bytes above 127 into '?', so such bytes do not reach the handler
         ' intact.
-        Dim str As String = System.Text.Encoding.ASCII.GetString(buff)
+        Dim str As String = System.Text.Encoding.ASCII.GetString(buff, 0, bytesread)
         msgsplit.AddString(str)
         For Each message As String In msgsplit.RemoveMessages
 
@@ -94,7 +94,7 @@ Public Class SimplCommPortSplitter : Implements NMApp.NMCommunication.IMessageSp
     End Sub
 
     ''' <summary>
-    ''' Each piece ends with ETX. Text after the last ETX is not returned.
+    ''' Each piece ends with ETX, except text after the last ETX, which is returned as a final piece.
     ''' </summary>
     Protected Overridable Function SplitByETX(ByVal msg As String) As List(Of String)
         Dim ar As New List(Of String)
@@ -108,6 +108,9 @@ Public Class SimplCommPortSplitter : Implements NMApp.NMCommunication.IMessageSp
                 currentStr = ""
             End If
         Next
+        If currentStr <> "" Then
+            ar.Add(currentStr)
+        End If
         Return ar
     End Function
 
@@ -117,8 +120,7 @@ Public Class SimplCommPortSplitter : Implements NMApp.NMCommunication.IMessageSp
         Dim lst As List(Of String) = SplitByETX(CurrentMessage)
         Dim retList As New List(Of String)
         If lst.Count > 0 Then
-            ' Once any ETX is seen the buffer is emptied, so a partial frame after the last ETX is
-            ' not kept.
+            ' The buffer is emptied here; a partial frame after the last ETX is put back below.
             CurrentMessage = String.Empty
         Else
             'lst.Count = 0
