@@ -12,6 +12,7 @@ Public Class CodeStringRefs
     Public Sub New(ByVal CodeString As String)
         lstRef.Add("system.dll")
         lstRef.Add("system.data.dll")
+        Me.CodeString = CodeString
 
     End Sub
 
