@@ -13,7 +13,7 @@ Public Class CurrentMessageGetter2
     Private Shared _inst As CurrentMessageGetter2
     Private _TH As Thread
     Private _interval As Int32 = 700
-    Private _Shutdown As Boolean = False
+    Private _Shutdown As Boolean = True
 
     Public Property CustomMapper As DAL.Decoding.CustomMapper
 
@@ -31,10 +31,12 @@ Public Class CurrentMessageGetter2
 
     ''' <summary>
     ''' The form is registered first. The worker is started only when _Shutdown is True, that is
-    ''' after stopMe, and only then are the interval and the user dictionary reloaded.
+    ''' on first use or after stopMe, and only then are the interval and the user dictionary reloaded.
     ''' </summary>
     Public Sub AddFilterandStart(interval As Int32, filter As IFilterdel)
-        lstFilter.Add(New filterholder(filter))
+        SyncLock lstFilter
+            lstFilter.Add(New filterholder(filter))
+        End SyncLock
         AddHandler filter.Form.Closed, AddressOf _frm_Closed
         If _Shutdown Then
             _interval = interval
@@ -53,28 +55,31 @@ Public Class CurrentMessageGetter2
     Private Sub _frm_Closed(sender As Object, e As EventArgs)
         Dim fitem As filterholder = Nothing
 
-        For Each fitem In lstFilter
-            If fitem.filter.Form Is sender Then
-                Exit For
+        SyncLock lstFilter
+            For Each fitem In lstFilter
+                If fitem.filter.Form Is sender Then
+                    Exit For
+                End If
+            Next
+            If fitem IsNot Nothing Then
+                lstFilter.Remove(fitem)
             End If
-        Next
-        If fitem IsNot Nothing Then
-            lstFilter.Remove(fitem)
-        End If
+        End SyncLock
     End Sub
 
 
     ''' <summary>
-    ''' _dictUsers and CustomMapper must be set before this runs. Messages whose user id is not in
-    ''' the dictionary keep their current NMUser_Target.
+    ''' CustomMapper must be set before this runs. Messages whose user id is not in the loaded
+    ''' dictionary, or when no dictionary is loaded, keep their current NMUser_Target.
     ''' </summary>
     Public Function GetMessages() As List(Of DAL.OBJ.CurrentMessage)
         Dim lst As List(Of DAL.OBJ.CurrentMessage) = DAL.OBJ.CurrentMessage.DB.NewcurrentMessagesforClientScreen
+        Dim users As Dictionary(Of Int32, DAL.OBJ.NMUser) = _dictUsers
 
 
         For Each cm As DAL.OBJ.CurrentMessage In lst
-            If _dictUsers.ContainsKey(cm.UserTarget_ID) Then
-                cm.NMUser_Target = _dictUsers(cm.UserTarget_ID)
+            If users IsNot Nothing AndAlso users.ContainsKey(cm.UserTarget_ID) Then
+                cm.NMUser_Target = users(cm.UserTarget_ID)
             End If
         Next
 
@@ -98,11 +103,12 @@ Public Class CurrentMessageGetter2
     ''' </summary>
     Public Function GetMessagesFilter(fd As IFilterdel) As List(Of DAL.OBJ.CurrentMessage)
         Dim lst As List(Of DAL.OBJ.CurrentMessage) = DAL.OBJ.CurrentMessage.DB.NewcurrentMessagesforClientScreen
+        Dim users As Dictionary(Of Int32, DAL.OBJ.NMUser) = _dictUsers
 
 
         For Each cm As DAL.OBJ.CurrentMessage In lst
-            If _dictUsers.ContainsKey(cm.UserTarget_ID) Then
-                cm.NMUser_Target = _dictUsers(cm.UserTarget_ID)
+            If users IsNot Nothing AndAlso users.ContainsKey(cm.UserTarget_ID) Then
+                cm.NMUser_Target = users(cm.UserTarget_ID)
             End If
         Next
 
@@ -120,16 +126,20 @@ Public Class CurrentMessageGetter2
         Dim lst As List(Of DAL.OBJ.CurrentMessage)
         While _Shutdown = False
             lst = GetMessages()
+            Dim fhs As filterholder()
+            SyncLock lstFilter
+                fhs = lstFilter.ToArray()
+            End SyncLock
 
             ' A changed list goes to each form after its zone and notify filtering. An unchanged
             ' poll sends Nothing, so RunSub must treat Nothing as no change.
             If DAL.OBJ.CurrentMessage.AreListsDifferent(_oldlist, lst) Then
-                For Each fh As filterholder In lstFilter
+                For Each fh As filterholder In fhs
                     Dim plst As List(Of DAL.OBJ.CurrentMessage) = fh.FilterBypks(lst)
                     fh.del.Runme(plst)
                 Next
             Else
-                For Each fh As filterholder In lstFilter
+                For Each fh As filterholder In fhs
                     fh.del.Runme(Nothing)
                 Next
             End If
@@ -185,6 +195,7 @@ Public Class CurrentMessageGetter2
         Private _lastRefreh As Date = GPI.Dates.Standard.EMPTYDATE
 
         Public Sub InitRefreshifTime()
+            SyncLock _dict
             ' Reloads only when more than five minutes have passed since the last load.
             If Now > _lastRefreh + New TimeSpan(0, 5, 0) Then
                 _dict.Clear()
@@ -198,13 +209,16 @@ Public Class CurrentMessageGetter2
                 Next
                 _lastRefreh = Now
             End If
+            End SyncLock
 
         End Sub
 
         Public Sub UpdateCurrentMessage(cm As DAL.OBJ.CurrentMessage)
-            If _dict.ContainsKey(cm.Product_ID) Then
-                cm.Product_Parent = _dict(cm.Product_ID)
-            End If
+            SyncLock _dict
+                If _dict.ContainsKey(cm.Product_ID) Then
+                    cm.Product_Parent = _dict(cm.Product_ID)
+                End If
+            End SyncLock
         End Sub
 
     End Class
