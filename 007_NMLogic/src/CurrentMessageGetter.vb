@@ -66,6 +66,7 @@ Public Class CurrentMessageGetter
     ''' </summary>
     Public Sub Start(ByVal interval As Integer, delh As GPI.Utilities.IActionRunner, pklist As List(Of Integer), UserTargetVisible As Boolean)
         _Shutdown = False
+        _ZonePKLIst = pklist
         del = New DORMERIX.Utilities.Actionsider(delh)
         _interval = interval
         _dict = Nothing
@@ -152,12 +153,13 @@ Public Class CurrentMessageGetter
 
         ' _Shutdown is checked once per pass, so after stopMe the thread can still finish a fetch
         ' and a sleep of up to _interval milliseconds.
-        While Not _Shutdown
+        While Not _Shutdown AndAlso Thread.CurrentThread Is _TH
             cmdiff = New MessagesDiff()
             cmdiff.CurrentList = GetMessages()
             cmdiff.AreDifferent = DAL.OBJ.CurrentMessage.AreListsDifferent(_oldlist, cmdiff.CurrentList)
             ' _oldlist is replaced only after the callback, so each pass is compared with the list
             ' delivered on the pass before.
+            If Thread.CurrentThread IsNot _TH Then Exit While
             del.ActionSub(cmdiff)
             _oldlist = cmdiff.CurrentList
             Thread.Sleep(_interval)
