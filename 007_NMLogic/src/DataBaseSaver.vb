@@ -373,7 +373,7 @@ Public Class DataBaseSaver
             ' listed write nothing.
             Select Case sta
                 Case LoginStatus.AttendantNotFound, LoginStatus.Usersync, LoginStatus.ScheduledLogin
-                    UserAvailable.DB.SaveObjectTwoProperties(ua, uaprop.NotifyEvents, uauprop.NotifyGroups)
+                    UserAvailable.DB.SaveObjectTwoProperties(ua, uaprop.NotifyEvents, uaprop.NotifyGroups)
                     UserAvailUpdate.DB.SaveObjectOneProperty(uau, UserAvailUpdate.Prop.LoginStatus)
                 Case LoginStatus.ZoneChanged, LoginStatus.ConnectionLost
                     UserAvailable.DB.SaveObjectOneProperty(ua, uaprop.Zones)
