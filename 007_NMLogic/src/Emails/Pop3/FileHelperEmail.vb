@@ -44,6 +44,12 @@ Namespace Emails.Pop3
         ''' </summary>
         Public Sub Init(logger As DebugSettings.IDebugWriter)
 
+            If _lstsett IsNot Nothing Then
+                For Each oldsett In _lstsett
+                    Close(oldsett)
+                Next
+            End If
+
             _dict.Clear()
 
             _lstsett = DbHandler.Inst.GetPop3Connections
@@ -81,6 +87,7 @@ Namespace Emails.Pop3
         Public Function Connect(sett As Settings) As Boolean
             If _dict.ContainsKey(sett.NMConnection.PrimaryKey) Then
                 Connect(_dict(sett.NMConnection.PrimaryKey))
+                Return _dict(sett.NMConnection.PrimaryKey).IsConnected
             End If
 
             Return False
@@ -201,8 +208,8 @@ Namespace Emails.Pop3
 
                     Next
 
-                    pp.Disconnect()
                 End If
+                pp.Disconnect()
             End If
         End Sub
 
