@@ -22,7 +22,7 @@ Public Class NIRAEXProtocol
     Public Shared Location As New LocationLength(1, 8)
     Public Shared Function_Code As New LocationLength(9, 1)
     Public Shared Dispath As New LocationLength(10, 1)
-    Public Shared TierRanking As New LocationLength(11, 2)
+    Public Shared TierRanking As New LocationLength(11, 1)
     Public Shared MessageLength As New LocationLength(12, 2)
 
 
