@@ -16,8 +16,8 @@ Public Class ActivityCreator
 
     ''' <summary>
     ''' Reverses getDisplayMessage. "&lt;CR&gt;" and "&lt;LF&gt;" become a carriage return and a
-    ''' line feed, and any other closed tag is dropped. Example: "A&lt;CR&gt;B&lt;X&gt;C" gives "A",
-    ''' CR, "BC".
+    ''' line feed, and any other bracketed text is kept as it is. Example: "A&lt;CR&gt;B&lt;X&gt;C" gives "A",
+    ''' CR, "B&lt;X&gt;C".
     ''' </summary>
     Public Function DecodeDisplayMessage(ByVal strin As String) As String
         Dim szCharbuff As String = ""
@@ -26,6 +26,10 @@ Public Class ActivityCreator
         For i = 0 To strin.Length - 1
             Select Case strin.Chars(i)
                 Case "<"
+                    If (bReadingtag) Then
+                        resStr += szCharbuff
+                        szCharbuff = ""
+                    End If
                     szCharbuff += strin.Chars(i)
                     bReadingtag = True
                 Case ">"
@@ -35,6 +39,8 @@ Public Class ActivityCreator
                         resStr += vbCr
                     ElseIf (szCharbuff = "<LF>") Then
                         resStr += vbLf
+                    Else
+                        resStr += szCharbuff
                     End If
                     szCharbuff = ""
                 Case Else
