@@ -122,6 +122,7 @@ Namespace LogicServiceFuncs
 			If _GamingCon.IsConnectedandRunning Then
 				_GamingCon.Close()
 			End If
+			Return True
 		End Function
 
 
@@ -171,7 +172,7 @@ Namespace LogicServiceFuncs
 
 		Public Overridable Function HandleMessage(Buffer() As Byte, bytesread As Integer) As Byte() Implements IOldMessageHandler.HandleMessage
 			' ASCII decoding turns each byte above 127 into '?'.
-			Dim str = System.Text.Encoding.ASCII.GetString(Buffer)
+			Dim str = System.Text.Encoding.ASCII.GetString(Buffer, 0, bytesread)
 			If _LogIPRead Then
 				DebugBase.Current?.DebugWrite(str)
 			End If
