@@ -42,7 +42,8 @@ Namespace LogicServiceFuncs.Splitters
 
 			Dim l As New List(Of String)
 			If tmplist.Count > 0 Then
-				CurrentMessage = String.Empty
+				CurrentMessage = CurrentMessage.Substring(String.Concat(tmplist).Length)
+				If Not CurrentMessage.StartsWith(_si.SplitStartString) Then CurrentMessage = String.Empty
 			Else
 				' With no cut, the buffer is kept only when it begins with SplitStartString,
 				' otherwise dropped.
@@ -63,7 +64,7 @@ Namespace LogicServiceFuncs.Splitters
 						' Only the last piece may stay unfinished and is carried to the next call;
 						' earlier unfinished pieces are discarded.
 						If themincnt = tmplist.Count - 1 Then
-							CurrentMessage = s
+							CurrentMessage = s & CurrentMessage
 						Else
 							DebugBase.Current?.DebugWrite("string discarded " & s)
 						End If
