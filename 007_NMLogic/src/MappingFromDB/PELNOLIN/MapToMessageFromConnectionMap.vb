@@ -119,7 +119,7 @@ Public Class TradiesMap
                     .AddItem("TypeId", 0, 3, MessageParts.MessagePartNames.Functioncodedispatch, MessageParts.Editibility.Readonly)
                     .AddItem("TypeName", 3, MessageParts.MapDisplayLengths.length, MessageParts.MessagePartNames.None, MessageParts.Editibility.Readonly).TrimStartChar = MessageParts.TrimCharacters.trimspace
                 End With
-                .AddItem("Value", 4, MessageParts.MapDisplayLengths.length, MessageParts.MessagePartNames.None, MessageParts.Editibility.Readonly)
+                .AddItem("Value", 1, MessageParts.MapDisplayLengths.length, MessageParts.MessagePartNames.None, MessageParts.Editibility.Readonly)
             End With
             MapItem_lst.Add(pparent) 'add the top item
         End If
