@@ -120,15 +120,15 @@ Public Class DirectPrinter
     Public Property SendToHardware As Boolean Implements DAL.OBJ.CurrentMessage.IPrinter.SendToHardware
 
     Public Sub Close() Implements DAL.OBJ.CurrentMessage.IPrinter.Close
-        Try
-            ' The first socket that throws stops the loop, so later sockets are not closed. The
-            ' dictionary is still cleared.
-            For Each obj In _dict.Values
+        ' A socket that throws is logged and the loop goes on to close the rest. The
+        ' dictionary is then cleared.
+        For Each obj In _dict.Values
+            Try
                 obj.Close()
-            Next
-        Catch ex As Exception
-
-        End Try
+            Catch ex As Exception
+                ADebug.DebugBase.Current?.DebugWrite(ex.ToString())
+            End Try
+        Next
 
         ' After this every message is dropped until InitRefresh loads the connections again.
         _dict.Clear()
