@@ -21,8 +21,8 @@ Public Class PrinterFinder
             Return printerList
         End Try
         Dim query As New SelectQuery("SELECT * FROM Win32_Printer")
-        Dim searcher As New ManagementObjectSearcher(scope, query)
-        Dim printers = searcher.Get
+        Using searcher As New ManagementObjectSearcher(scope, query)
+        Using printers = searcher.Get
         Dim np As NamePort
         Dim propNames As New List(Of String)
         Dim propObjects As New List(Of Object)
@@ -53,6 +53,8 @@ Public Class PrinterFinder
             End If
             printerList.Add(np)
         Next
+        End Using
+        End Using
 
         Return printerList
     End Function
@@ -81,9 +83,9 @@ Public Class PrinterFinder
                 Case System.Net.Sockets.AddressFamily.InterNetwork
                     If Address.Length > 6 And Address.Contains(".") Then
                         Dim parts = Address.Split("."c)
-                        ' AndAlso binds looser than And, so parts(0) to parts(3) are read only
+                        ' AndAlso short-circuits, so parts(0) to parts(3) are read only
                         ' when there are exactly four.
-                        If parts.Length = 4 AndAlso parts(0).Length > 0 And parts(1).Length > 0 And parts(2).Length > 0 And parts(3).Length > 0 Then
+                        If parts.Length = 4 AndAlso parts(0).Length > 0 AndAlso parts(1).Length > 0 AndAlso parts(2).Length > 0 AndAlso parts(3).Length > 0 Then
                             Return True
                         End If
                     End If
