@@ -114,9 +114,9 @@ Public Class PrinterTanslate
 
         Dim wid As Byte = (width - 1)
         ' Width must be 1 or more, because 0 makes width - 1 negative and the assignment throws
-        ' OverflowException. Height is not reduced, so height 1, width 2 gives 16 + 1 = 17. A
-        ' height above 15 overflows the byte.
-        Dim chraracter As Byte = ((height * 16) + wid) 'bit pushing
+        ' OverflowException. Height is reduced the same way, so height 2, width 2 gives 16 + 1 = 17. A
+        ' height above 16 overflows the byte.
+        Dim chraracter As Byte = (((height - 1) * 16) + wid) 'bit pushing
         Return BB(PrinterTanslate.GS, PrinterTanslate.EXCLAMATION, chraracter)
 
     End Function
