@@ -20,7 +20,7 @@ Namespace Products
         Private syncExportQue As Queue
         Private _delayms As Integer
         ''' <summary>
-        ''' This one Thread object is reused; Start only calls Start on it when it is not alive.
+        ''' Start replaces this Thread object with a new one and starts it only when it is not alive.
         ''' </summary>
         Private _th As Thread = New Thread(AddressOf WorkerThread)
         ''' <summary>
@@ -316,11 +316,13 @@ Namespace Products
             _mshutdown = False
             If _Are Is Nothing Then
                 If Not _th.IsAlive Then
+                    _th = New Thread(AddressOf WorkerThread)
                     _th.Start()
                 End If
             Else
                 If _Are.WaitOne(0) Then
                     If Not _th.IsAlive Then
+                        _th = New Thread(AddressOf WorkerThread)
                         _th.Start()
                     End If
                 End If
@@ -391,7 +393,7 @@ Namespace Products
                                     Exit While
                                 End If
                             End If
-                        ElseIf _mshutdown Then
+                        Else
                             Exit While
                         End If
                         System.Threading.Thread.Sleep(50)
@@ -409,6 +411,8 @@ Namespace Products
                 ADebug.DebugBase.Current?.DebugWrite("print queue Thread aborted by user")
 
             Catch ex2 As Exception
+                _mshutdown = True
+                ADebug.DebugBase.Current?.DebugWrite("print queue Thread error " & ex2.ToString())
             Finally
                 ' Releases Shutdown's wait and lets a later Start launch a new worker.
                 _Are.Set()
