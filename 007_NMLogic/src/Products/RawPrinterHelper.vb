@@ -71,7 +71,7 @@ Public Class RawPrinterHelper
         Dim bSuccess As Boolean
         If OpenPrint(szPrinterName) Then
             bSuccess = WritePrinter(hPrinter, pBytes, Bytes.Length, dwCount)
-            MsgBox(dwCount)
+            System.Diagnostics.Debug.WriteLine(dwCount)
             ClosePrint()
         End If
         Marshal.FreeHGlobal(pBytes)
@@ -98,15 +98,19 @@ Public Class RawPrinterHelper
             If OpenPrinter(szPrinterName.Normalize(), hPrinter, IntPtr.Zero) Then ' handle to printer object
             ' Start a document. (level 1 means the document information includes a pointer to a string
             ' that names the output file and a pointer to a string that specifies the data format.)
-            PrinterOpen = True
             If StartDocPrinter(hPrinter, 1, di) Then
                 ' Start a page.
                 If StartPagePrinter(hPrinter) Then
 
                     PrinterOpen = True
+                Else
+                    EndDocPrinter(hPrinter)
                 End If
 
                 'cant close the printer after page completed
+            End If
+            If Not PrinterOpen Then
+                ClosePrinter(hPrinter)
             End If
         End If
         Return PrinterOpen
