@@ -90,6 +90,10 @@ Public Class nmConSocket
 
         If _sock.Connect Then
             Dim bs = BuildMessage(cm)
+            If bs Is Nothing Then
+                _sock.Close()
+                Return False
+            End If
             _sock.SendBuff(New ByteAppender(bs), False)
 
             _sock.Close()
@@ -110,11 +114,12 @@ Public Class nmConSocket
         Dim bh As New ByteHelper
         Dim s As String = ""
         Try
-            ' If building fails, s stays empty, but the control bytes below are still sent.
+            ' If building fails, nothing is returned and nothing is sent.
             s &= PrintBuilder.Inst.BuildPrintData(cm)
 
         Catch ex As Exception
             DebugBase.Current?.WriteEX("", ex)
+            Return Nothing
 
         End Try
 
@@ -154,10 +159,11 @@ Public Class nmConSocket
     End Sub
 
     Private _lastConStatus As ActionResult = ActionResult.OK
+    Private _conStatusSaved As Boolean = False
     Friend Sub SetConnectionStatus()
-        ' Saves only on a change. Because _lastConStatus starts as OK, a first status of OK is
-        ' never saved.
-        If _lastConStatus <> _nmcon.ConnectionStatus Then
+        ' Saves on the first call and after that only on a change.
+        If Not _conStatusSaved OrElse _lastConStatus <> _nmcon.ConnectionStatus Then
+            _conStatusSaved = True
             _lastConStatus = _nmcon.ConnectionStatus
             DAL.OBJ.NMConnection.DB.SaveObjectOneProperty(_nmcon, DAL.OBJ.NMConnection.Prop.ConnectionStatus)
         End If
