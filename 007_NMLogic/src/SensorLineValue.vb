@@ -28,9 +28,10 @@ Public Class SensorLineValue
 		Dim ss As String
 		' Groups must come in StateIndex order A, H, B, K. Each change of leading letter moves
 		' only one step and resets the position counter, and the loop stops after K. An empty
-		' field throws on ss(0).
+		' field is skipped.
 		For i As Integer = 3 To stra.Length - 1
 			ss = stra(i)
+			If ss.Length = 0 Then Continue For
 			If Not ss(0) = checkstring.ToString Then
 				checkstring += 1
 				c = 0
