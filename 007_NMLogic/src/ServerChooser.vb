@@ -37,11 +37,12 @@ Public Class ServerChooser
         End If
         Dim defaultserver As ServerIP
         defaultserver = Nothing
-        ' When several entries are flagged, the last one is the one written to reg.ServerName
+        ' When several entries are flagged, the first one is the one written to reg.ServerName
         ' here.
         For Each sip In lst
             If sip.IsDefault Then
                 defaultserver = sip
+                Exit For
             End If
         Next
         ' An empty list leaves reg.ServerName unchanged but still overwrites the file with an
@@ -188,7 +189,7 @@ Public Class ServerChooser
         Next
         If Not defaultfound Then
             If lst.Count > 0 Then
-                reg.SQLServiceName = lst.Item(0).ConnectString
+                reg.ServerName = lst.Item(0).ConnectString
                 sret = lst.Item(0).ConnectString
             End If
         End If
@@ -316,7 +317,7 @@ Public Class ServerChooser
         ''' <summary>
         ''' Returns Nothing when the file is missing or cannot be read.
         ''' </summary>
-        Public Shared Function DeSerailizeFromFile(Of t)(path As String, serr As String) As t
+        Public Shared Function DeSerailizeFromFile(Of t)(path As String, ByRef serr As String) As t
             Dim obj As t
             Try
                 If File.Exists(path) Then
