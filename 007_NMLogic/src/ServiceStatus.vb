@@ -18,7 +18,9 @@ Public Class ServiceStatus
                     Return "The Message Service is not Running"
             End Select
         Catch ex As Exception
-
+            Return "The Message Service is not Running"
+        Finally
+            ss.Dispose()
         End Try
 
 
