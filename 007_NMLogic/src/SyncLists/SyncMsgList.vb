@@ -46,6 +46,7 @@ Public Class SyncMsgList
             Try
                 ' When several items qualify, the last one in list order is sent this cycle. The
                 ' others wait for later cycles.
+                SyncLock _lst.SyncRoot
                 For Each qu As QueObject In _lst
                     If _dict.ContainsKey(qu.address) Then
                         qu.Previousobj = _dict(qu.address)
@@ -56,6 +57,7 @@ Public Class SyncMsgList
                         QuoToAct = qu
                     End If
                 Next
+                End SyncLock
             Finally
 
             End Try
@@ -90,8 +92,8 @@ Public Class SyncMsgList
         ARe.Set()
     End Sub
     Friend Sub Close()
-        m_shutdown = True
         ARe.Reset()
+        m_shutdown = True
         ' Run checks m_shutdown at least every 200 ms plus send time. The thread is aborted only
         ' if it has not exited within 5 seconds.
         If Not ARe.WaitOne(5000) Then
