@@ -331,6 +331,7 @@ Public Class Importer
         Dim c As Integer
         Dim i As Integer = 0
         Dim nUMBulder As New NUMBulder(_AllFieldData, Me)
+        Try
         Do Until sr.EndOfStream
             line = sr.ReadLine
 
@@ -345,9 +346,9 @@ Public Class Importer
             nUMBulder.Savenmu()
             i = i + 1
         Loop
-
-
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
         Send(nUMBulder.SavedCount & " Records added")
 
     End Sub
