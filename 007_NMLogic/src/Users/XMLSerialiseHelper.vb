@@ -20,7 +20,7 @@ Public Class XMLSerialiseHelper
             Using writer As New FileStream(path, FileMode.Create)
                 x.Serialize(writer, obj)
             End Using
-        Catch ex As System.Runtime.Serialization.SerializationException
+        Catch ex As Exception
             serr = ex.Message
 
         End Try
