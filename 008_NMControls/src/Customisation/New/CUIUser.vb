@@ -67,7 +67,7 @@ Public Class CUIUser
 
     Public Sub SetAllCustomItems(frm As IClientForm, bshouldrestore As Boolean)
         ' Does nothing when a parent is set that does not show the user view.
-        If Me.Parent Is Nothing OrElse Me.Parent.ViewUsers = True Then
+        If frm.userview1 IsNot Nothing AndAlso (Me.Parent Is Nothing OrElse Me.Parent.ViewUsers = True) Then
             frm.userview1.Init()
             Me.SetgridFonts(frm)
             frm.userview1.ColumnHeaderColour = Me.ColumnHeadercolour.GetColour
