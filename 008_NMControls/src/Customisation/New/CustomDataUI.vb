@@ -159,6 +159,7 @@ Public MustInherit Class CustomDataUI
         Dim s As String = JoinedCustInfo.GetFileName(frm)
         Dim serr As String = ""
         JoinedCustInfo.lSerialise(Me.GetBaseClone, s, serr)
+        If Not String.IsNullOrEmpty(serr) Then Throw New System.IO.IOException(serr)
         Me.SaveViewLayout(frm)
     End Sub
 
