@@ -301,6 +301,9 @@ Namespace Customisation.New
             Dim s As String = ""
             lSerialise(Me.GetBaseClone, filename, s)
             SaveViewLayout(frm)
+            If s <> "" Then
+                Throw New InvalidOperationException("Could not save settings to " & filename & ": " & s)
+            End If
            
         End Sub
         Public Overridable Sub Deserialise(defaultstring As String, ByRef serr As String)
