@@ -509,6 +509,7 @@ Public Class DbMappControl
         Dim cm As OBJ.CurrentMessage
         Dim msg As String
         Dim lst As New List(Of OBJ.CurrentMessage)
+        Try
         While Not sr.EndOfStream
 
             msg = sr.ReadLine
@@ -521,7 +522,9 @@ Public Class DbMappControl
             End If
 
         End While
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         Return lst
 
