@@ -22,10 +22,11 @@ Partial Class Form1
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.ComboBoxEdit1 = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.DataLayoutControl1 = New DevExpress.XtraDataLayout.DataLayoutControl()
         Me.CanEditTextEdit = New DevExpress.XtraEditors.TextEdit()
-        Me.MapItemBindingSource = New System.Windows.Forms.BindingSource()
+        Me.MapItemBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.DelimiterTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.DelimitedFixedTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.ExpectedlengthSpinEdit = New DevExpress.XtraEditors.SpinEdit()
@@ -78,7 +79,7 @@ Partial Class Form1
         Me.ItemForTag = New DevExpress.XtraLayout.LayoutControlItem()
         Me.ItemForIsValid = New DevExpress.XtraLayout.LayoutControlItem()
         Me.ItemForError = New DevExpress.XtraLayout.LayoutControlItem()
-        Me.BarManager1 = New DevExpress.XtraBars.BarManager()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.Bar1 = New DevExpress.XtraBars.Bar()
         Me.Bar2 = New DevExpress.XtraBars.Bar()
         Me.Bar3 = New DevExpress.XtraBars.Bar()
