@@ -17,6 +17,7 @@ Public Class GridColumnheaderDrawer
             Return _brush.Color
         End Get
         Set(ByVal value As Drawing.Color)
+            _brush.Dispose()
             _brush = New System.Drawing.SolidBrush(value)
         End Set
     End Property
@@ -53,6 +54,7 @@ Public Class GridColumnheaderDrawer
         Else
             e.Appearance.DrawString(e.Cache, e.Column.FieldName, e.Info.CaptionRect, sf)
         End If
+        sf.Dispose()
         e.Graphics.ResetClip()
         ' Stops the grid drawing its default header over this one.
         e.Handled = True
