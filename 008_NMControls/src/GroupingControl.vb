@@ -21,9 +21,9 @@ Partial Public Class GroupingControl
         End Property
         Public Function Shoulreload(rt As NMApp.Reports.ReportTypes) As Boolean
             If bWasCallperc And rt = NMApp.Reports.ReportTypes.CallPercentageWeek Then
-                Return True
+                Return False
             ElseIf Not bWasCallperc And Not rt = NMApp.Reports.ReportTypes.CallPercentageWeek Then
-                Return True
+                Return False
             Else
                 Return True
             End If
@@ -178,6 +178,6 @@ Partial Public Class GroupingControl
     End Sub
 
     Private Sub chkShowDetails_CheckedChanged(sender As Object, e As EventArgs) Handles _chkShowDetails.CheckedChanged
-        If Me.egbProductgrouping.EditValue = "" Then _chkShowDetails.Checked = True
+        If bWasProdLoaded AndAlso Me.egbProductgrouping.EditValue = "" Then _chkShowDetails.Checked = True
     End Sub
 End Class
