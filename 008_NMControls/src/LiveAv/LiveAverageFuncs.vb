@@ -96,6 +96,7 @@ Namespace LiveAv
       ' inside the gap between the second digit's end at X+112 and the third digit's start at
       ' X+126.
       g.DrawString(":", Font, brush, _totalNumRect, sf)
+      p.Dispose()
 
     End Sub
 
@@ -108,7 +109,9 @@ Namespace LiveAv
       ' rectangles.
       g.DrawString(_parent.MainTitle, _parent.MainTitleFont, brush, _TitleCommentRect, sf)
 
-      g.DrawString(DisplayPeriod, _parent.SubTextFont, New SolidBrush(_parent.SubTextColor), _SubtextRect, sf)
+      Using subBrush As New SolidBrush(_parent.SubTextColor)
+        g.DrawString(DisplayPeriod, _parent.SubTextFont, subBrush, _SubtextRect, sf)
+      End Using
 
 
     End Sub
@@ -128,7 +131,7 @@ Namespace LiveAv
           Dim bm = New Bitmap(bounds.Width, bounds.Height)
 
           g = Graphics.FromImage(bm)
-          g.FillRectangle(New SolidBrush(Color.White), bounds)
+          g.FillRectangle(Brushes.White, bounds)
 
           DrawLeftCenter(g, brush)
 
@@ -136,8 +139,11 @@ Namespace LiveAv
           DrawRight(g, brush)
 
           bm.Save("LiveAverage.bmp")
+          g.Dispose()
+          bm.Dispose()
         End If
       End If
+      brush.Dispose()
 
     End Sub
 
