@@ -43,17 +43,21 @@ Partial Public Class LiveAverage
             Drawbackground(t)
             DrawCenter(t)
             bm.Save("LiveAverage.bmp")
+            t.Dispose()
+            bm.Dispose()
         End If
 
     End Sub
     Private Sub Drawbackground(ByVal g As Graphics)
         Dim rect As Rectangle = ClientRectangle
         ' The gradient runs from top to bottom, BackColorStart to BackColorEnd.
+        If rect.Height <= 0 Then Exit Sub
         Dim lg As New System.Drawing.Drawing2D.LinearGradientBrush( _
                     New Point(0, 0),
                     New Point(0, rect.Height),
                 _BackColorStart, _BackColorEnd)
         g.FillRectangle(lg, rect)
+        lg.Dispose()
     End Sub
 
     ''' <summary>
@@ -111,6 +115,8 @@ Partial Public Class LiveAverage
         ' The colon is centred on the left edge of the right half, which is the middle of the
         ' control.
         g.DrawString(":", Me.Font, sb, New Point(Me.rightRect.X + 1, cpRight.Y - v - 3), sf)
+        sb.Dispose()
+        pen.Dispose()
     End Sub
 
     Private Sub LiveAverage_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.BackColorChanged
@@ -143,6 +149,7 @@ Partial Public Class LiveAverage
         g.Clear(Color.AntiqueWhite)
         Drawbackground(g)
         DrawCenter(g)
+        g.Dispose()
 
     End Sub
     ''' <summary>
