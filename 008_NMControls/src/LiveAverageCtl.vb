@@ -54,7 +54,7 @@ Public Class RepositoryItemLiveAverageCtl
         End Get
         Set(ByVal value As LiveAverageFuncs)
             _laf = value
-            _laf.Parent = Me
+            If _laf IsNot Nothing Then _laf.Parent = Me
         End Set
     End Property
 
@@ -103,9 +103,9 @@ Public Class RepositoryItemLiveAverageCtl
             ' the other.
             MainTitleFont = source._MainTitleFont
             _SubTextFont = source._SubTextFont
-            ' This dereferences Parent, which was just copied from the source, so the source
-            ' item must already have a Parent or this line throws.
-            Parent._LiveAverageFuncs = LAF
+            ' This dereferences Parent, which was just copied from the source, so it is skipped
+            ' when the source item has no Parent.
+            If Parent IsNot Nothing Then Parent._LiveAverageFuncs = LAF
         Finally
             EndUpdate()
         End Try
