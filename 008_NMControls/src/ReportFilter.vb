@@ -50,6 +50,7 @@ Public Class ReportFilter
     End Sub
     Protected Overrides Sub OnLoad(e As EventArgs)
         Positionfilters()
+        MyBase.OnLoad(e)
 
     End Sub
     Friend Enum FilterTypes
