@@ -56,6 +56,7 @@ Public Class SerialSettings
 
         InitializeComponent()
         _Setting = New NMApp.CommPortSetings
+        CommPortSetingsBindingSource.DataSource = _Setting
         Dim db As New editBuilder
         db.BuildEnumLookupandSpins(Of NMApp.CommPortSetings)(LayoutControlGroup2)
     End Sub
