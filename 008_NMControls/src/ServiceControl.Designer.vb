@@ -22,8 +22,9 @@ Partial Class ServiceControl
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.barStatus = New System.Windows.Forms.Label()
-        Me.BarManager1 = New DevExpress.XtraBars.BarManager()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.Bar1 = New DevExpress.XtraBars.Bar()
         Me.sbStart = New DevExpress.XtraBars.BarButtonItem()
         Me.sbStop = New DevExpress.XtraBars.BarButtonItem()
