@@ -74,7 +74,11 @@ Public Class ServiceControl
 
     Private Sub sbStop_ItemClick(sender As Object, e As ItemClickEventArgs) Handles sbStop.ItemClick
         If Not _refreshfail Then
-            _sc.Stop()
+            Try
+                _sc.Stop()
+            Catch ex As Exception
+                barStatus.Text = ex.Message
+            End Try
         End If
     End Sub
 End Class
