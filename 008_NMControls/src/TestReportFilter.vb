@@ -128,9 +128,9 @@ Public Class TestReportFilter
         Next
 
         Me._CLBNe = New listBoxOnly(Of NotifyEvent)(clbNotiifyEvent, NelList)
-        ' No filter is passed, so all groups start checked; Loadme then adjusts the check box from
-        ' the saved selection.
-        Me._CLBNG = New CheckandlistBox(Of NotifyGroup)(clbNotGroups, chkNG, NotifyGroupList)
+        ' The saved group filter is passed, so an empty or missing one leaves all groups checked;
+        ' Loadme then adjusts the check box from the saved selection.
+        Me._CLBNG = New CheckandlistBox(Of NotifyGroup)(clbNotGroups, chkNG, NotifyGroupList, ri?.NotGroupInts)
         Me._clbMG = New CheckandlistBox(Of MemberGroup)(clbMemberGroups, chlAllmemberGroups, MemberGroupList, ri?.TierInts)
 
         For Each ngr As NotifyGroup In NotifyGroupList
