@@ -143,7 +143,7 @@ Public Class UserAvailableView
         Public Shared Sub SetIcons(rpg As RibbonControl)
 
             For Each item As BarItem In rpg.Items
-                Dim _etype As UserAvailableView.EventType
+                Dim _etype As UserAvailableView.EventType = 0
                 Dim img As System.Drawing.Image
                 If item.Tag IsNot Nothing Then
                     If IsNumeric(item.Tag) Then
@@ -467,11 +467,12 @@ Public Class UserAvailableView
                 ' Columns without a caption, such as UserGroups or IMStatus, show their field name
                 ' instead.
                 If e.Column.Caption <> "" Then
-                    e.Graphics.DrawString(e.Column.Caption, gv.Appearance.HeaderPanel.Font, New SolidBrush(System.Drawing.Color.White), e.Bounds, sf)
+                    e.Graphics.DrawString(e.Column.Caption, gv.Appearance.HeaderPanel.Font, Brushes.White, e.Bounds, sf)
                 Else
-                    e.Graphics.DrawString(e.Column.FieldName, gv.Appearance.HeaderPanel.Font, New SolidBrush(System.Drawing.Color.White), e.Bounds, sf)
+                    e.Graphics.DrawString(e.Column.FieldName, gv.Appearance.HeaderPanel.Font, Brushes.White, e.Bounds, sf)
                 End If
             End If
+            sf.Dispose()
 
             e.Graphics.ResetClip()
 
