@@ -147,7 +147,7 @@ Public Class FancyCrypt
 
         Dim idx As Integer
         Dim rbtencryptkey As Integer = buff(enckey.RandomizeBytePos)
-        idx = GetreversBT(buff(enckey.LengthStringPos) - counter, rbtencryptkey)
+        idx = GetreversBT(CByte(((buff(enckey.LengthStringPos) - counter) Mod 256 + 256) Mod 256), rbtencryptkey)
 
         Dim ar(idx - 1) As Byte
         For ii = 0 To idx - 1
@@ -196,7 +196,7 @@ Public Class FancyCrypt
                 If _encryptionkey <> "" Then
                     Return EncStartPos Mod 50 + 50 + 256
                 End If
-                Return 270
+                Return EncStartPos Mod 50 + 50 + 256
             End Get
         End Property
     End Class
