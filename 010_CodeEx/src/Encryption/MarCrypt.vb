@@ -624,6 +624,11 @@ Public Class MarCrypt
 
     Public Shared Function EncryptAsString(str As String, ByRef serr As String, Optional cryptkey As String = "") As String
         Dim buff = EncryptAsByte(str, serr, cryptkey)
+        ' A filler byte that would make a character a lone UTF-16 surrogate is moved below &H80,
+        ' so the text converts back to the same bytes. Stored bytes are ASCII and never match.
+        For i = 1 To buff.Length - 1 Step 2
+            If buff(i) >= &HD8 AndAlso buff(i) <= &HDF Then buff(i) = buff(i) And &H7F
+        Next
         Return convertTostring(buff)
     End Function
 
@@ -653,12 +658,13 @@ Public Class MarCrypt
             End If
             Return dstr
         Catch ex As Exception
-
+            serr = ex.Message
+            Return Nothing
         End Try
     End Function
 
     Public Shared Function DecryptasString(str As String, ByRef serr As String, Optional cryptkey As String = "") As String
-        Dim buff = System.Text.Encoding.ASCII.GetBytes(str)
+        Dim buff = convertToBytes(str)
         Return DecryptasString(buff, serr, cryptkey)
     End Function
 
