@@ -27,7 +27,7 @@ Public Class Images
     Public Shared Function GetImageTypeFromFileName(spath As String) As Imaging.ImageFormat
         Dim imgf As New IO.FileInfo(spath)
 
-        Select Case imgf.Extension
+        Select Case imgf.Extension.ToLowerInvariant()
 
             Case ".jpeg", ".jpg"
                 Return ImageFormat.Jpeg
