@@ -78,7 +78,9 @@ Namespace Reg
                 rk = Registry.LocalMachine.OpenSubKey(RegPath, False)
             End Try
 
-            Return rk.GetValue(KeyName)
+            Using rk
+                Return rk.GetValue(KeyName)
+            End Using
         End Function
 
         ''' <summary>
@@ -97,9 +99,7 @@ Namespace Reg
         ''' </summary>
         Protected Sub Writetoreg(ByVal KeyName As String, ByVal Value As Object)
 
-            Dim rk As RegistryKey
-
-            rk = Registry.LocalMachine.CreateSubKey(RegPath)
+            Using rk As RegistryKey = Registry.LocalMachine.CreateSubKey(RegPath)
             If Value IsNot Nothing Then
                 If Value.GetType Is GetType(Byte()) Then
                     rk.SetValue(KeyName, Value)
@@ -113,6 +113,7 @@ Namespace Reg
             Else
                 rk.SetValue(KeyName, "")
             End If
+            End Using
         End Sub
 
 
@@ -161,7 +162,7 @@ Namespace Reg
                         End If
                     Else
                         'we have not read anything from reg - preesrve loaded value
-                        val = tdw.GetValue(sprop, Me)
+                        val = ovalue
                     End If
                     Return val
                 End If
@@ -359,7 +360,7 @@ Namespace Reg
         ''' </summary>
         Private Function GetDecyptval(ByVal KeyName As String) As String
             Try
-                Dim bytes = CType(Registry.LocalMachine.CreateSubKey(RegPath).GetValue(KeyName), Byte())
+                Dim bytes = CType(ReadFromReg(KeyName), Byte())
                 If bytes IsNot Nothing Then
                     Return MarCrypt.DecryptasString(bytes, "", "")
                 End If
@@ -393,7 +394,9 @@ Namespace Reg
                 rk = Registry.LocalMachine.OpenSubKey(RegPath, False)
             End Try
 
-            Return rk.GetValue(KeyName)
+            Using rk
+                Return rk.GetValue(KeyName)
+            End Using
         End Function
 
         ''' <summary>
@@ -543,7 +546,9 @@ Namespace Reg
         Protected Sub WriteEncrypted(ByVal Value As String, <CallerMemberName> Optional prop As String = Nothing)
             If ShouldWrite Then
                 Dim bytes = MarCrypt.EncryptAsByte(Value, "", "")
-                Registry.LocalMachine.CreateSubKey(RegPath).SetValue(prop, bytes)
+                Using rk = Registry.LocalMachine.CreateSubKey(RegPath)
+                    rk.SetValue(prop, bytes)
+                End Using
             Else
                 SetEncryptedObject(prop, Value)
             End If
@@ -553,11 +558,11 @@ Namespace Reg
         ''' Stored as text. GetLongDate must use the same format for the value to round-trip.
         ''' </summary>
         Protected Sub WriteLongDate(ByVal Value As Date, <CallerMemberName> Optional prop As String = Nothing)
-            Write(Format(Value, GPI.Dates.Standard.AusLongDate), prop)
+            Write(Value.ToString(GPI.Dates.Standard.AusLongDate, CultureInfo.InvariantCulture), prop)
         End Sub
 
         Protected Sub WriteShortDate(ByVal Value As Date, <CallerMemberName> Optional prop As String = Nothing)
-            Write(Format(Value, GPI.Dates.Standard.AusShortDate), prop)
+            Write(Value.ToString(GPI.Dates.Standard.AusShortDate, CultureInfo.InvariantCulture), prop)
         End Sub
 
         ''' <summary>
@@ -566,7 +571,9 @@ Namespace Reg
         ''' </summary>
         Protected Sub Write(ByVal Value As Object, <CallerMemberName> Optional prop As String = Nothing)
             If ShouldWrite Then
-                Registry.LocalMachine.CreateSubKey(RegPath).SetValue(prop, Value)
+                Using rk = Registry.LocalMachine.CreateSubKey(RegPath)
+                    rk.SetValue(prop, Value)
+                End Using
             Else
                 If dictObj.ContainsKey(prop) Then
                     dictObj(prop) = Value
@@ -597,16 +604,17 @@ Namespace Reg
             Dim oval As Object
             Dim tdw = Discover.GetWrapper(Me.GetType)
             Dim skey As String
+            Using rk = Registry.LocalMachine.CreateSubKey(RegPath)
             For Each skey In dictObj.Keys
                 oval = dictObj(skey)
                 If oval IsNot Nothing Then
-                    Registry.LocalMachine.CreateSubKey(RegPath).SetValue(skey, oval)
+                    rk.SetValue(skey, oval)
                 Else
                     oval = tdw.GetValue(skey, Me)
                     If oval IsNot Nothing Then
-                        Registry.LocalMachine.CreateSubKey(RegPath).SetValue(skey, oval)
+                        rk.SetValue(skey, oval)
                     Else
-                        Registry.LocalMachine.CreateSubKey(RegPath).SetValue(skey, "")
+                        rk.SetValue(skey, "")
                     End If
                 End If
             Next
@@ -618,11 +626,12 @@ Namespace Reg
                 ' decrypt the result.
                 Dim bytes = MarCrypt.EncryptAsByte(sval, userstring, "")
                 If bytes IsNot Nothing Then
-                    Registry.LocalMachine.CreateSubKey(RegPath).SetValue(sekey, bytes)
+                    rk.SetValue(sekey, bytes)
                 Else
-                    Registry.LocalMachine.CreateSubKey(RegPath).SetValue(sekey, "")
+                    rk.SetValue(sekey, "")
                 End If
             Next
+            End Using
         End Sub
     End Class
 
