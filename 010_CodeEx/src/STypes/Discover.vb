@@ -37,10 +37,11 @@ Namespace STypes
 
 
         ''' <summary>
-        ''' An unknown name gives a Nothing descriptor, and this throws instead of returning False.
+        ''' An unknown name gives a Nothing descriptor, and this returns False.
         ''' </summary>
         Public Shared Function IsPropertyType(Of t, c)(ByVal sprop As String) As Boolean
             Dim pdesc = System.ComponentModel.TypeDescriptor.GetProperties(GetType(t))(sprop)
+            If pdesc Is Nothing Then Return False
 
             If pdesc.PropertyType Is GetType(c) Then Return True
             Return False
@@ -76,24 +77,24 @@ Namespace STypes
         End Function
 
         ''' <summary>
-        ''' The numeric defaults are boxed Integer 0 whatever type is requested. Unlisted types,
+        ''' The numeric defaults are a boxed zero of the requested type. Unlisted types,
         ''' including Long and Date, give Nothing.
         ''' </summary>
         Public Shared Function GetDefaultValue(ByVal stype As Type) As Object
             If stype Is GetType(Integer) Then
                 Return 0
             ElseIf stype Is GetType(Int16) Then
-                Return 0
+                Return CShort(0)
             ElseIf stype Is GetType(String) Then
                 Return ""
             ElseIf stype Is GetType(Boolean) Then
                 Return False
             ElseIf stype Is GetType(Double) Then
-                Return 0
+                Return 0.0R
             ElseIf stype Is GetType(Single) Then
-                Return 0
+                Return 0.0F
             ElseIf stype Is GetType(Byte) Then
-                Return 0
+                Return CByte(0)
             Else
                 Return Nothing
             End If
