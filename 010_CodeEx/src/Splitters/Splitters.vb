@@ -79,12 +79,12 @@ Namespace Splitters
                 If piEndIndex > -1 Then
                     PiStartIndex = psbstr.IndexOf(_startChars)
                     If PiStartIndex > -1 Then
-                        Dim nba = _ba.RemoveStart1(piEndIndex + 1)
+                        Dim nba = _ba.RemoveStart1(piEndIndex + _EndChars.Length)
                         If nba.Length >= _minlength Then
                             ols.Add(nba)
                         End If
                     Else
-                        _ba.RemoveStart1(piEndIndex + 1)
+                        _ba.RemoveStart1(piEndIndex + _EndChars.Length)
                     End If
 
                 Else
