@@ -22,7 +22,8 @@ Partial Class frmCountMeEventEdit
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.BarManager1 = New DevExpress.XtraBars.BarManager()
+        Me.components = New System.ComponentModel.Container()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.Bar1 = New DevExpress.XtraBars.Bar()
         Me.barSave = New DevExpress.XtraBars.BarButtonItem()
         Me.BarExit = New DevExpress.XtraBars.BarButtonItem()
@@ -34,7 +35,7 @@ Partial Class frmCountMeEventEdit
         Me.barDelete = New DevExpress.XtraBars.BarButtonItem()
         Me.DataLayoutControl1 = New DevExpress.XtraDataLayout.DataLayoutControl()
         Me.UseCMShiftTimesCheckEdit = New DevExpress.XtraEditors.CheckEdit()
-        Me.CMENotificationBindingSource = New System.Windows.Forms.BindingSource()
+        Me.CMENotificationBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.NotNameTextEdit = New DevExpress.XtraEditors.TextEdit()
         Me.EndTimeDateEdit = New DevExpress.XtraEditors.TimeEdit()
         Me.StartTimeDateEdit = New DevExpress.XtraEditors.TimeEdit()
@@ -42,7 +43,7 @@ Partial Class frmCountMeEventEdit
         Me.EscalationGroup_ParentTextEdit = New DevExpress.XtraEditors.LookUpEdit()
         Me.FrequencyMinutesTextEdit = New DevExpress.XtraEditors.SpinEdit()
         Me.ZonePKsTextEdit = New DevExpress.XtraEditors.CheckedComboBoxEdit()
-        Me.ZoneBindingSource = New System.Windows.Forms.BindingSource()
+        Me.ZoneBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.LayoutControlGroup1 = New DevExpress.XtraLayout.LayoutControlGroup()
         Me.LayoutControlGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
         Me.ItemForEscalationGroup_Parent = New DevExpress.XtraLayout.LayoutControlItem()
