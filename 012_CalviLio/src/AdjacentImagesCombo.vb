@@ -66,13 +66,17 @@ Public Class ImageFromDirectoryBase
 			lst.Sort(New fisorter())
 			For Each finr In lst
 				Try
-					Dim FS As New IO.FileStream(finr.FullName, IO.FileMode.Open)
+					Using FS As New IO.FileStream(finr.FullName, IO.FileMode.Open)
 					FS.Seek(0, IO.SeekOrigin.Begin)
-					Dim imgadd As Image = Image.FromStream(FS)
+					Dim imgadd As Image
+					Using src As Image = Image.FromStream(FS)
+						imgadd = New Bitmap(src)
+					End Using
 					Dim indx As Integer = ImageCollection1.Images.Add(imgadd)
 					' The file name becomes the image key that AddItem looks up by index.
 					ImageCollection1.Images.InnerImages(indx).Name = finr.Name
 					FS.Close()
+					End Using
 				Catch ex As Exception
 					MsgBox(ex.Message)
 				End Try
