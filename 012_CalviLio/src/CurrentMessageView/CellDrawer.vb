@@ -98,9 +98,10 @@ Public Class CellDrawer
 
     Private Sub Drawborder(e As RowCellCustomDrawEventArgs)
         If e.Column.VisibleIndex = 0 AndAlso e.RowHandle = gv.FocusedRowHandle Then
-            Dim p As New Pen(Color.Black)
-            p.Width = 3.0F
-            e.Cache.DrawRectangle(p, e.Bounds)
+            Using p As New Pen(Color.Black)
+                p.Width = 3.0F
+                e.Cache.DrawRectangle(p, e.Bounds)
+            End Using
         End If
     End Sub
 
