@@ -26,6 +26,7 @@ Public Class GridColumnheaderDrawer
             Return _brush.Color
         End Get
         Set(ByVal Value As Color)
+            _brush.Dispose()
             _brush = New SolidBrush(Value)
         End Set
     End Property
@@ -61,6 +62,7 @@ Public Class GridColumnheaderDrawer
         Else
             e.Appearance.DrawString(e.Cache, e.Column.FieldName, e.Info.CaptionRect, format)
         End If
+        format.Dispose()
         ' Resetting the clip keeps later drawing on this Graphics from being confined to the
         ' header.
         e.Graphics.ResetClip()
