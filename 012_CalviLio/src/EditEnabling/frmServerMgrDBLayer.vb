@@ -5,7 +5,7 @@ Namespace EditEnabling
         OnDelete = 1
         OnAdd = 2
         OnEdit = 3
-        OnAcknowledge = 3
+        OnAcknowledge = 6
         CheckOnEdit = OnEdit
         Show = 4
         NeedsCurrent = 5
