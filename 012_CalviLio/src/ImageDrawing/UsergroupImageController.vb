@@ -90,12 +90,13 @@ Public Class UsergroupImageController
         ''' later drawing is not limited to this cell.
         ''' </summary>
         Public Shared Sub DrawCenteredString(e As RowCellCustomDrawEventArgs, stext As String)
-            Dim format As StringFormat = New StringFormat()
+            Using format As StringFormat = New StringFormat()
             format.Alignment = StringAlignment.Center
             format.LineAlignment = StringAlignment.Center
             e.Graphics.SetClip(e.Bounds)
-            e.Graphics.DrawString(stext, e.Appearance.Font, New SolidBrush(Color.Black), e.Bounds, format)
+            e.Graphics.DrawString(stext, e.Appearance.Font, Brushes.Black, e.Bounds, format)
             e.Graphics.ResetClip()
+            End Using
         End Sub
         ''' <summary>
         ''' Only rows that implement IUsericonNames and columns accepted by ShouldDraw are painted;
@@ -106,7 +107,9 @@ Public Class UsergroupImageController
             Dim totImwidth As Integer
             If (ua IsNot Nothing) Then
                 If ShouldDraw(e.Column.FieldName) Then
-                    e.Graphics.FillRectangle(New SolidBrush(ua.Colour), e.Bounds)
+                    Using br As New SolidBrush(ua.Colour)
+                        e.Graphics.FillRectangle(br, e.Bounds)
+                    End Using
                     ' totImwidth starts at 0 and GetImages adds each image width to it.
                     Dim lstimg = GetImages(ua, e.Column.FieldName, totImwidth)
                     If iscentered Then
