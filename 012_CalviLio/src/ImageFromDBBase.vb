@@ -35,7 +35,9 @@ Public Class ImageFromDBBase
                 If Not byta Is Nothing Then
                     _ms = New MemoryStream(byta)
                     _ms.Seek(0, SeekOrigin.Begin)
-                    _img = Image.FromStream(_ms)
+                    Using tmp As Image = Image.FromStream(_ms)
+                        _img = New Bitmap(tmp)
+                    End Using
                     Dim ix As Integer = ImageCollection1.Images.Add(_img)
                     ' Names the image just added, using the index that Add returned.
                     ImageCollection1.Images.InnerImages(ix).Name = iel.ImageName
