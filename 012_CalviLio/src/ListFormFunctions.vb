@@ -155,7 +155,6 @@ Public Class ListFormFuncBase(Of t As {IDbCloneable, IPK, IIsValid, New})
         Dim s As String = String.Empty
         If obj IsNot Nothing Then
             EnableButton(BarDelete)
-            BarDelete.Enabled = True
             Dim idname = TryCast(obj, IDisplayFieldObject)
             If idname IsNot Nothing Then
                 s = idname.DisplayName
@@ -181,14 +180,14 @@ Public Class ListFormFuncBase(Of t As {IDbCloneable, IPK, IIsValid, New})
 
 
     ''' <summary>
-    ''' The focused row handle is used directly as the list index. A negative handle leaves the list
+    ''' The focused row handle is mapped to its data source index. A negative handle leaves the list
     ''' unchanged.
     ''' </summary>
     Public Overridable Sub SetCurrent(obj As t)
         Dim lst As IList = ifrm.BS.DataSource
 
         Dim ffr As Integer = gv.FocusedRowHandle
-        If ffr >= 0 Then lst(ffr) = obj
+        If ffr >= 0 Then lst(gv.GetDataSourceRowIndex(ffr)) = obj
     End Sub
 
     ''' <summary>
@@ -418,11 +417,11 @@ Public Class ListFormFunctions(Of t As {IDbCloneable, IPK, IIsValid, New}, e As 
 
 
     ''' <summary>
-    ''' Delete and edit are enabled exactly when a row object is focused.
+    ''' Edit is enabled exactly when a row object is focused; Delete is left to the base handler's
+    ''' access check.
     ''' </summary>
     Private Sub gv_FocusedRowChanged(sender As Object, ByVal args As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles gv.FocusedRowChanged
         Dim lst As t = DirectCast(gv.GetRow(args.FocusedRowHandle), t)
-        If BarDelete IsNot Nothing Then BarDelete.Enabled = (lst IsNot Nothing)
         If BarEdit IsNot Nothing Then BarEdit.Enabled = (lst IsNot Nothing)
         ifrm.UpdateButtons(lst, True)
 
@@ -478,7 +477,7 @@ Public Class ListFormFunctions(Of t As {IDbCloneable, IPK, IIsValid, New}, e As 
     End Sub
 
     ''' <summary>
-    ''' This path replaces the base OnAddClick, so the OnAdd login check does not run here.
+    ''' This path replaces the base OnAddClick; the OnAdd login check runs in OnAddClick before it.
     ''' </summary>
     Protected Overridable Sub ShowAdd()
         Dim ef = CType(Activator.CreateInstance(GetType(e)), e)
@@ -499,6 +498,7 @@ Public Class ListFormFunctions(Of t As {IDbCloneable, IPK, IIsValid, New}, e As 
     End Sub
 
     Protected Overrides Sub OnAddClick()
+        If Not CheckEnableing(EditEnabling.EditCheckType.OnAdd) Then Exit Sub
         ShowAdd()
     End Sub
 
