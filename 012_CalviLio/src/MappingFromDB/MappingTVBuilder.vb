@@ -205,7 +205,7 @@ Public Class MappingTVBuilder
             parentNode = New MapNode
             parentNode.AddMeasTopLevelNode(newmi, _tv, MIDummyParent, nmcon)
         Else
-            node.AddNewLowerNode(newmi)
+            parentNode.AddNewLowerNode(newmi)
             Return
         End If
 
