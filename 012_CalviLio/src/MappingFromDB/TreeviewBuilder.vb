@@ -41,6 +41,7 @@ Public Class TreeviewBuilder
         Dim MapItem As New MapItem
 
         MapItem.MapItem_Parent = MIDummyParent
+        MIDummyParent.AddItemSimple(MapItem)
 
 
         MapItem.NMConnection_Parent = nmcon
