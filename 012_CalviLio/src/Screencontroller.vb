@@ -38,7 +38,7 @@ Public Class Screencontroller
         ' Example: two screens and a count of 1 give count 2 and screen index 1; further forms
         ' stay on index 1. With one screen every form opens on it.
         _currentcount = Math.Min(_currentcount + 1, sp.Count)
-        _dict.Add(frm.Name, frm)
+        _dict.Add(GetType(t).Name, frm)
         Dim s = sp(_currentcount - 1)
         frm.WindowState = FormWindowState.Maximized
         frm.StartPosition = FormStartPosition.Manual
