@@ -106,9 +106,9 @@ Public Class ASControl
     End Sub
 
     Private Function GetAlarmColour() As String
-        ' The checks run in priority order and the first match wins. Any ErrorShort value other
-        ' than ShortCircuit gives orange before the alarm state is looked at.
-        If _ans.ErrorShort <> SensorError.ShortCircuit Then Return ORANGEHEX
+        ' The checks run in priority order and the first match wins. An ErrorShort value
+        ' of ShortCircuit gives orange before the alarm state is looked at.
+        If _ans.ErrorShort = SensorError.ShortCircuit Then Return ORANGEHEX
 
         ' A sensor whose battery and current levels are both zero shows orange whatever its alarm
         ' state.
@@ -415,13 +415,16 @@ Public Class ASControl
     Public Sub DrawBorder(ByVal vis As Boolean)
         _BorderVis = vis
         ' This needs Contextparent and its ParentForm to be set.
-        Dim g As Graphics = System.Drawing.Graphics.FromHwnd(Contextparent.ParentForm.Handle)
-        Dim rc As New Rectangle(_Location.X - 1, _Location.Y, Gaugesize.Width + 1, Gaugesize.Height + 1)
-        If vis Then
-            g.DrawRectangle(Pens.Black, rc)
-        Else
-            g.DrawRectangle(New System.Drawing.Pen(Contextparent.ParentForm.BackColor), rc)
-        End If
+        Using g As Graphics = System.Drawing.Graphics.FromHwnd(Contextparent.ParentForm.Handle)
+            Dim rc As New Rectangle(_Location.X - 1, _Location.Y, Gaugesize.Width + 1, Gaugesize.Height + 1)
+            If vis Then
+                g.DrawRectangle(Pens.Black, rc)
+            Else
+                Using p As New System.Drawing.Pen(Contextparent.ParentForm.BackColor)
+                    g.DrawRectangle(p, rc)
+                End Using
+            End If
+        End Using
     End Sub
 
 
@@ -456,6 +459,7 @@ Public Class ASControl
     Public Sub SetLocation(ByVal pt As Point) Implements IControl(Of AnaSensor).SetLocation
         ' The border is erased at the old position before _Location changes. Otherwise a stale
         ' frame would remain there.
+        Dim wasVis As Boolean = _BorderVis
         DrawBorder(False)
         _Location = pt
 
@@ -470,7 +474,7 @@ Public Class ASControl
         ' The remembered visibility is redrawn at the new position. The DrawBorder(False) call
         ' above also set _BorderVis to False, so after it only the value saved before that call
         ' survives if it is read first.
-        DrawBorder(_BorderVis)
+        DrawBorder(wasVis)
 
 
     End Sub
