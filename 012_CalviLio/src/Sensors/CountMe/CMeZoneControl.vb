@@ -286,6 +286,7 @@ Public Class CMeZoneControl
     Public Overrides Sub DrawBorder(g As System.Drawing.Graphics, Optional forceBorderdraw As Boolean = False, Optional vis As Boolean = False)
         ' ToggleAcknowledgeState passes Nothing, so the border is then drawn straight onto the
         ' parent form.
+        Dim ownsG As Boolean = (g Is Nothing)
         If g Is Nothing Then
             g = Graphics.FromHwnd(ParentForm.Handle)
         End If
@@ -321,8 +322,12 @@ Public Class CMeZoneControl
         Else
             ' When not selected, the same rectangle is drawn in the form's back colour, which
             ' paints over a border drawn earlier.
-            g.DrawRectangle(New Pen(ParentForm.BackColor), New Rectangle(_rect.X - 8, _rect.Y, _rect.Width - offset, _rect.Height))
+            Using bp As New Pen(ParentForm.BackColor)
+                g.DrawRectangle(bp, New Rectangle(_rect.X - 8, _rect.Y, _rect.Width - offset, _rect.Height))
+            End Using
         End If
+        If pn IsNot Pens.Black Then pn.Dispose()
+        If ownsG Then g.Dispose()
 
     End Sub
 
