@@ -44,6 +44,8 @@ Public Class cIControlbase : Implements ILocationSize
     Protected _rect As Rectangle
 
     Private _ParentForm As Form
+    Private _nameFont As Font
+    Private _valueFont As Font
     Protected _IsSelected As Boolean
 
     Public Overridable Sub SetRect(rect As Rectangle) Implements ILocationSize.SetRect
@@ -121,10 +123,16 @@ Public Class cIControlbase : Implements ILocationSize
         lblName.Size = New Size(rect.Width * 4 / 6, fntsize * 1.8)
         ' The value label sits two font sizes below the top, just under the name label.
         lbValue.Location = New Point(rect.X + 1, rect.Location.Y + (fntsize * 2))
-        lblName.Appearance.Font = New Font("Tahoma", fntsize, FontStyle.Bold)
+        Dim oldNameFont = _nameFont
+        _nameFont = New Font("Tahoma", fntsize, FontStyle.Bold)
+        lblName.Appearance.Font = _nameFont
+        If oldNameFont IsNot Nothing Then oldNameFont.Dispose()
 
         lbValue.Size = New Size(rect.Width * 4 / 6, fntsize * 1.8)
-        lbValue.Appearance.Font = New Font("Arial", fntsize, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
+        Dim oldValueFont = _valueFont
+        _valueFont = New Font("Arial", fntsize, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
+        lbValue.Appearance.Font = _valueFont
+        If oldValueFont IsNot Nothing Then oldValueFont.Dispose()
 
         ' With font size 10 this is 18 + 18 + 6 + 20, which makes 62.
         LABEL_AREA_HEIGHT = lbValue.Size.Height + lblName.Size.Height + fntsize * 0.6 + 20
@@ -202,6 +210,7 @@ Public Class cIControlbase : Implements ILocationSize
     End Property
 
     Public Overridable Sub DrawBorder(g As Graphics, Optional forceBorderdraw As Boolean = False, Optional vis As Boolean = False)
+        Dim ownsG As Boolean = g Is Nothing
         ' ParentForm must be set when no Graphics is passed, or this line fails.
         If g Is Nothing Then g = Graphics.FromHwnd(ParentForm.Handle)
 
@@ -219,8 +228,11 @@ Public Class cIControlbase : Implements ILocationSize
         If drE Then
             g.DrawRectangle(Pens.Black, New Rectangle(_rect.X - 8, _rect.Y, _rect.Width - borderAreaAddOn, _rect.Height))
         Else
-            g.DrawRectangle(New Pen(ParentForm.BackColor), New Rectangle(_rect.X - 8, _rect.Y, _rect.Width - borderAreaAddOn, _rect.Height))
+            Using p As New Pen(ParentForm.BackColor)
+                g.DrawRectangle(p, New Rectangle(_rect.X - 8, _rect.Y, _rect.Width - borderAreaAddOn, _rect.Height))
+            End Using
         End If
+        If ownsG Then g.Dispose()
     End Sub
     Protected Sub raisemouseClick(e As MouseEventArgs)
         RaiseEvent MouseClick(Me, e)
