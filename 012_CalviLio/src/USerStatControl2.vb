@@ -152,13 +152,16 @@ Public MustInherit Class UserStatControllerBase
     Public Function CheckUserLogin1(ByVal alevel As AccessLevels) As Boolean
         Dim lgf As ILoginForm = GetLoginForm(alevel)
 
+        Try
+            lgf.Form.ShowDialog()
 
-        lgf.Form.ShowDialog()
-
-        If lgf.Form.DialogResult = DialogResult.OK Then
-            Return True
-        End If
-        Return False
+            If lgf.Form.DialogResult = DialogResult.OK Then
+                Return True
+            End If
+            Return False
+        Finally
+            lgf.Form.Dispose()
+        End Try
     End Function
     Public Shared Function Getloglevelrequired(ByVal nmu As NMUser) As AccessLevels
         Select Case nmu.AccessLevel
@@ -189,28 +192,36 @@ Public MustInherit Class UserStatControllerBase
 
     Public Function CheckUserLogin(ByVal alevel As AccessLevels, ByVal frmparent As Form) As RetAlevel
         Dim lgf As ILoginForm = GetLoginForm(alevel)
-        If Not frmparent Is Nothing Then
-            lgf.Form.StartPosition = FormStartPosition.CenterParent
-            lgf.Form.ShowDialog(frmparent)
-        Else
-            lgf.Form.ShowDialog()
-        End If
-        If lgf.Form.DialogResult = DialogResult.OK Then
-            Return New RetAlevel(True, lgf.UserChosen.AccessLevel)
-        End If
-        Return New RetAlevel(False)
+        Try
+            If Not frmparent Is Nothing Then
+                lgf.Form.StartPosition = FormStartPosition.CenterParent
+                lgf.Form.ShowDialog(frmparent)
+            Else
+                lgf.Form.ShowDialog()
+            End If
+            If lgf.Form.DialogResult = DialogResult.OK Then
+                Return New RetAlevel(True, lgf.UserChosen.AccessLevel)
+            End If
+            Return New RetAlevel(False)
+        Finally
+            lgf.Form.Dispose()
+        End Try
 
     End Function
     Public Function CheckUserLogin(ByVal alevel As AccessLevels, ByRef user As DAL.OBJ.NMUser) As Boolean
         Dim lgf As ILoginForm = GetLoginForm(alevel)
 
-        lgf.Form.ShowDialog()
+        Try
+            lgf.Form.ShowDialog()
 
-        If lgf.Form.DialogResult = DialogResult.OK Then
-            user = lgf.UserChosen
-            Return True
-        End If
-        Return False
+            If lgf.Form.DialogResult = DialogResult.OK Then
+                user = lgf.UserChosen
+                Return True
+            End If
+            Return False
+        Finally
+            lgf.Form.Dispose()
+        End Try
     End Function
 #End Region
 
