@@ -70,14 +70,13 @@ Namespace UserView
             Dim tmplist = New List(Of String)
             Dim pos = NMApp.DeviceHelper.GetStringPos(sd.DeviceType)
             Dim cnt = 0
-            ' Missing trailing entries are padded with empty strings, and the key goes in at index
-            ' pos ahead of the entry that held that index. For example, with "5,,7", three
-            ' positions, pos 1 and key 9, the result is "5,9,,7".
+            ' Missing trailing entries are padded with empty strings, and the key replaces the
+            ' entry at index pos. For example, with "5,,7", three positions, pos 1 and key 9,
+            ' the result is "5,9,7".
             For cnt = 0 To NMApp.DeviceHelper.GetTopDeviceNum - 1
                 If pos = cnt Then
                     tmplist.Add(CStr(sd.PrimaryKey))
-                End If
-                If tmp.Count > cnt Then
+                ElseIf tmp.Count > cnt Then
                     tmplist.Add(tmp(cnt))
                 Else
                     tmplist.Add("")
@@ -146,7 +145,7 @@ Namespace UserView
             ' matches, or Nothing.
             For Each ua In uas
                 tmp = ua.Devices.Split(","c)
-                If tmp.Count > pos And pos > 0 Then
+                If tmp.Count > pos And pos > -1 Then
                     If tmp(pos) <> "" AndAlso IsNumeric(tmp(pos)) Then
                         If CInt(tmp(pos)) = sd.PrimaryKey Then
                             Return ua.NMUser_Parent
@@ -224,6 +223,7 @@ Namespace UserView
         Private _ar As New System.Threading.AutoResetEvent(True)
 
         Private _UserList As New List(Of DAL.OBJ.UserAvailable)
+        Private ReadOnly _listLock As New Object
 #End Region
         Public Interface IUserFilter
             Function FilterUsers(lst As List(Of DAL.OBJ.UserAvailable)) As List(Of DAL.OBJ.UserAvailable)
@@ -244,7 +244,7 @@ Namespace UserView
         End Enum
         Private Function RunListAction(Action As ListAction, Optional filter As IUserFilter = Nothing, Optional cm As DAL.OBJ.CurrentMessage = Nothing, Optional updatetype As NMApp.Messaging.CurrentMessageUpdateType = Nothing) As List(Of DAL.OBJ.UserAvailable)
             ' Every action holds this lock, so list loads, filtering and stopping never overlap.
-            SyncLock _UserList
+            SyncLock _listLock
                 Select Case Action
                     Case ListAction.UpdateList
                         ' RefreshLocal calls Initusers, which re-enters RunListAction. SyncLock is
