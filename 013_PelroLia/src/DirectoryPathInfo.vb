@@ -69,6 +69,7 @@ Public Class DirectoryPathInfo
                         Return New FileInfo(p)
                     Else
                         serr = " apptoshutdownblank"
+                        Return Nothing
                     End If
 
                 End If
@@ -148,7 +149,7 @@ Public Class DirectoryPathInfo
     ''' <summary>
     ''' Reading this property has side effects when the registry value is blank. It creates the
     ''' default folder, stores the default in the registry and writes a settings file holding a
-    ''' fresh DirectoryPathInfo.
+    ''' fresh DirectoryPathInfo when no settings file exists there.
     ''' </summary>
     Public Shared Property UpgraderSettingsPath As String
 
@@ -181,7 +182,7 @@ Public Class DirectoryPathInfo
         Dim di As New DirectoryPathInfo
         Dim FI As FileInfo = New FileInfo("UpgraderDirectorySettings.xml").Combine(DEFAULTPATH)
         _ser.Path = FI.FullName
-        _ser.Serialise(di)
+        If Not FI.Exists Then _ser.Serialise(di)
 
     End Sub
     ''' <summary>
@@ -409,8 +410,7 @@ Public Class DirectoryPathInfo
         _ser.Path = FI.FullName
         Dim di As DirectoryPathInfo = _ser.Deserialise(Of DirectoryPathInfo)()
         If di Is Nothing Then
-            If IsUpgradeStartup Then di = New DirectoryPathInfo
-            Throw New ArgumentNullException("cannot find DirectoryPathInfo")
+            If IsUpgradeStartup Then di = New DirectoryPathInfo Else Throw New ArgumentNullException("cannot find DirectoryPathInfo")
 
         End If
         di.SetOnlyOneMaxToactasClient()
@@ -490,6 +490,7 @@ Public Class DirectoryPathInfo
         Sub New(dir As String, FileWithVersionName As String)
             FileDirectory = dir
             Me.FileWithVersionName = FileWithVersionName
+            Extensions = New List(Of String)
         End Sub
 
         Private _ExclusionList As New List(Of String)
@@ -497,8 +498,9 @@ Public Class DirectoryPathInfo
         Private _Extensions As New List(Of String)
         ''' <summary>
         ''' The field starts as an empty list, and the defaults are added only when the setter
-        ''' receives an empty list. An object whose Extensions was never set therefore matches no
-        ''' files. The list passed in is changed in place, and setting Nothing throws on Count.
+        ''' receives an empty list. The constructor taking a folder sets the defaults; an object made
+        ''' without it whose Extensions was never set therefore matches no files. The list passed in
+        ''' is changed in place, and setting Nothing throws on Count.
         ''' </summary>
         Public Property Extensions As List(Of String)
             Get
