@@ -32,6 +32,7 @@ Public Class Events
                 Return ev
             Else
                 UpgradeDebugger.This.DebugWrite("not created " & evName)
+                ev.Close()
                 Return Nothing
             End If
         Catch ex As Exception
@@ -48,6 +49,7 @@ Public Class Events
             Dim ev As EventWaitHandle = EventWaitHandle.OpenExisting(evName)
             If ev IsNot Nothing Then
                 ev.Set()
+                ev.Close()
                 MsgBox("ev was set")
                 Return True
             End If
@@ -67,6 +69,7 @@ Public Class Events
             If ev IsNot Nothing Then
                 UpgradeDebugger.This.DebugWrite("ev was not nothing")
                 ev.Set()
+                ev.Close()
                 UpgradeDebugger.This.DebugWrite("ev was set")
                 Thread.Sleep(3000)
                 Return True
