@@ -208,6 +208,8 @@ Public Class FileClient
 
                 Case MSGTypes.Upgrade_Files_Not_Ready
                     Return EventTypes.Upgrade_Files_Not_Ready
+                Case MSGTypes.No_Files_Available
+                    Return EventTypes.No_Files_Available
                 Case Else
                     Return EventTypes.Not_Set
 
@@ -337,6 +339,7 @@ Public Class FileClient
                 Catch ex As Exception
                     bstartprev = True
                     UpgradeDebugger.This.WriteEX("", ex)
+                    Me.RevertToPrevious()
                     Return
                 End Try
             Else
@@ -421,7 +424,7 @@ Public Class FileClient
                     ElseIf Bcc = -1 Then
 
                         UpgradeDebugger.This.DebugWrite("File Check Bcc In pd exception " & pd.ByteCheck & " <> " & Bcc)
-                        Dim pb = ProtocolBuilder.BuildFileReceivedOK(pd.FileName, pd.Application)
+                        Dim pb = ProtocolBuilder.BuildFileUploadFail(pd.FileName, pd.Application)
                         Me.logreply(pb)
                         Return pb
                     Else
