@@ -210,7 +210,11 @@ Public Class CheckedListBoxFromStringProp(Of T As {New, IPK})
         Return objlist(index)
     End Function
     Protected Function GetDataSource() As List(Of T)
-        Return bs.DataSource
+        Dim lst As List(Of T) = TryCast(bs.DataSource, List(Of T))
+        If lst Is Nothing AndAlso bs.DataSource IsNot Nothing Then
+            lst = New List(Of T)(DirectCast(bs.DataSource, IEnumerable(Of T)))
+        End If
+        Return lst
     End Function
 
     ''' <summary>
