@@ -221,6 +221,7 @@ Public Class DevdateControl
         ' Every link must be a BarButtonItemLink, or the cast in the loop fails.
         For Each dBtnLink As BarButtonItemLink In BarPeriodTimes.ItemLinks
             Dim bbi As BarButtonItem = dBtnLink.Item
+            RemoveHandler bbi.ItemClick, AddressOf bbiPeriod_ItemClick
             AddHandler bbi.ItemClick, AddressOf bbiPeriod_ItemClick
         Next
     End Sub
@@ -275,10 +276,11 @@ Public Class DevdateControl
         Dim bbtn As BarButtonItem = e.Item
         _BarStartDay.Caption = bbtn.Caption
         Dim [SET] As DevStartEndDates = StartEndTimesBindingSource.DataSource
-        ' Tag holds the StartDatetime set in LoadStartingDays2. Only the start moves; ReportEnd is
-        ' kept.
+        ' Tag holds the StartDatetime set in LoadStartingDays2. The end follows the start by the
+        ' item's period.
         Dim sd As StartDatetime = bbtn.Tag
         [SET].ReportStart = sd.Datevalue
+        [SET].AddIntervaltoStart(sd.Period, 1)
         SetFromcaptionSEDfromDI(sd.Period)
     End Sub
     '------------------------------------------------------------------
