@@ -39,8 +39,10 @@ Namespace GridUtilities
 				Sum2 = 0
 			End Sub
 			Friend Sub Incvalues(ByVal view As GridView, ByVal e As DevExpress.Data.CustomSummaryEventArgs) Implements ISummaryCalcer.Incvalues
-				Sum1 += view.GetRowCellValue(e.RowHandle, view.Columns(col1))
-				Sum2 += view.GetRowCellValue(e.RowHandle, view.Columns(col2))
+				Dim v1 As Object = view.GetRowCellValue(e.RowHandle, view.Columns(col1))
+				Dim v2 As Object = view.GetRowCellValue(e.RowHandle, view.Columns(col2))
+				If v1 IsNot Nothing AndAlso Not IsDBNull(v1) Then Sum1 += Convert.ToDouble(v1)
+				If v2 IsNot Nothing AndAlso Not IsDBNull(v2) Then Sum2 += Convert.ToDouble(v2)
 			End Sub
 
 			''' <summary>
