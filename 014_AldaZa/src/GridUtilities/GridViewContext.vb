@@ -93,6 +93,7 @@ Public Class GridViewcontext(Of t)
       _parent = parent
     End Sub
     Friend Sub SetObject(obj As t)
+      button.Enabled = True
       button.Enabled = ShouldEnableorAdd(obj)
       button.Caption = GetCaption(obj)
       _mu.Caption = button.Caption
@@ -145,14 +146,20 @@ Public Class GridViewcontext(Of t)
       If shouldadd Then
         _mu.Caption = GetCaption(obj)
       End If
-      button.Tag = obj
+      _mu.Tag = obj
     End Sub
 
     ''' <summary>
     ''' Routes menu clicks through the button's own click handler.
     ''' </summary>
     Private Sub _mu_Click(sender As Object, e As EventArgs) Handles _mu.Click
-      button.PerformClick()
+      Dim prevtag = button.Tag
+      button.Tag = _mu.Tag
+      Try
+        button.PerformClick()
+      Finally
+        button.Tag = prevtag
+      End Try
     End Sub
 
     Friend Sub Addtomenu(e As PopupMenuShowingEventArgs)
