@@ -33,7 +33,7 @@ Public Class RadioGroupBuilder
     Public Shared Sub BuildFromEnumList(ByVal ph As TDWrapper, ByVal boundfield As String, ByVal lst As System.Collections.IList, ByVal rg As DevExpress.XtraEditors.RadioGroup)
 
         Dim lst1 = CR.KV.GetaEnumListofKVPFromType(ph.GetPD(boundfield).PropertyType, lst)
-        For Each kv As CR.KV.IKeyvalue In lst
+        For Each kv As CR.KV.IKeyvalue In lst1
             rg.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(kv.KeyObj, kv.Value))
         Next
 
