@@ -162,7 +162,7 @@ Public Class GridViewBuilder(Of t As {IDbCloneable, IPK, IIsValid, New})
     ''' and footer hidden.
     ''' </summary>
     Protected Sub SetLookupBindingSource(ByVal rel As RepositoryItemLookUpEdit, ByVal ld As ListData)
-        If ld Is Nothing Then Return
+        If ld Is Nothing OrElse rel Is Nothing Then Return
 
         Dim bs As New BindingSource()
         bs.DataSource = ld.Lst
@@ -320,7 +320,7 @@ Public Class GridViewBuilder(Of t As {IDbCloneable, IPK, IIsValid, New})
             End If
             GetList().Remove(obj)
             _gv.RefreshData()
-            Setcaptions(res, Nothing)
+            Setcaptions(_gv.GetRow(_gv.FocusedRowHandle), Nothing)
         Else
             MsgBox(res.Serror, MsgBoxStyle.OkOnly, My.Application.Info.AssemblyName)
         End If
