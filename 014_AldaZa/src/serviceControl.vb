@@ -113,7 +113,11 @@ Public Class ServiceControl
 
   Private Sub sbStop_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles sbStop.ItemClick
     If Not _refreshfail Then
-      _sc.Stop()
+      Try
+        _sc.Stop()
+      Catch ex As Exception
+        barStatus.Text = ex.Message
+      End Try
     End If
 
 
