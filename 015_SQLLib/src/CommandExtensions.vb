@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.Runtime.CompilerServices
+Imports System.Text.RegularExpressions
 
 Module CommandExtensions
     <Extension()>
@@ -17,7 +18,7 @@ Module CommandExtensions
         Dim i As Integer = -1
         For Each param As SqlParameter In cmd.Parameters
 
-            str = str.Replace(param.ParameterName, GetValuestring(param))
+            str = Regex.Replace(str, Regex.Escape(param.ParameterName) & "(?![\w@#$])", Function(m) GetValuestring(param))
 
         Next
         Return str
