@@ -57,7 +57,7 @@ Public Class TWMHolder
             For Each styp In assembly.GetTypes
                 If styp.IsSubclassOf(stype) Then
                     If styp.BaseType.Name = "PropListBase" Then
-                        Return sbtype
+                        Return styp
                     End If
                 End If
             Next
