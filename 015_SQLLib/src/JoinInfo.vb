@@ -320,7 +320,9 @@ Public MustInherit Class SqlObject
         ''' </summary>
         Public Overridable Sub SetParameterIndexes(ByVal i As Integer)
             If PDW Is Nothing Then i = 0
-
+            AssignIndexes(i)
+        End Sub
+        Private Sub AssignIndexes(ByRef i As Integer)
             If _lstUpdate IsNot Nothing Then
                 For Each uinfo In _lstUpdate
                     uinfo.SetIndex(i)
@@ -333,7 +335,7 @@ Public MustInherit Class SqlObject
             End If
             If _lstJoins IsNot Nothing Then
                 For Each ji In _lstJoins
-                    ji.SetParameterIndexes(i)
+                    ji.AssignIndexes(i)
                 Next
 
             End If
@@ -390,7 +392,7 @@ Public MustInherit Class SqlObject
         Private Function Getupdates() As String
             Dim sout As String = ""
             Dim i As Integer
-            sout = "Update " & PartFrom() & _Top
+            sout = "Update " & If(_Top = "", "", "TOP (" & _Top.Substring(4).Trim() & ") ") & PartFrom()
             sout &= " SET "
             i = 0
             If _lstUpdate IsNot Nothing Then
@@ -1218,7 +1220,7 @@ Public MustInherit Class SqlObject
                 If col.DataType Is GetType(String) Then Return ""
                 If col.DataType Is GetType(Date) Then Return GPI.Dates.Standard.EMPTYDATE
                 If col.DataType Is GetType(Byte()) Then
-                    Return New Byte()
+                    Return New Byte() {}
                 End If
                 Return 0
             End Function
