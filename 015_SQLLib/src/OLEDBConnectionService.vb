@@ -3,7 +3,7 @@
 ''' before any derived constructor body runs, so it must not depend on derived fields.
 ''' </summary>
 Public MustInherit Class OLEDBConnectionService
-    Private Sub New()
+    Protected Sub New()
         _IDBConnect = GetConnection()
     End Sub
     Protected _IDBConnect As ALTEVIA.Connections.IDBConnect
@@ -28,6 +28,8 @@ Public MustInherit Class OLEDBConnectionService
         Catch ex As Exception
             serr = ex.Message
             Return False
+        Finally
+            olecon.Dispose()
         End Try
 
     End Function
