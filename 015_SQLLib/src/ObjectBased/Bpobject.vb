@@ -371,7 +371,7 @@ Public MustInherit Class Bpobject
 
                     tvsource = bp.PD.GetValue(objSource)
                     tvTarget = bp.PD.GetValue(objtarget)
-                    If tvsource <> tvTarget Then serror = bp.PD.Name & " source " & tvsource.ToString & " target " & tvTarget.ToString : Return False
+                    If tvsource <> tvTarget Then serror = bp.PD.Name & " source " & Convert.ToString(tvsource) & " target " & Convert.ToString(tvTarget) : Return False
                 End If
             Next
             Return True
@@ -777,13 +777,22 @@ Public MustInherit Class Bpobject
         End Sub
 
         Protected Overridable Sub SetNewPropertyDictOrList(propObject As Bpobject, bpparent As Bpobject, dict As IDictionary, pk As Object)
+            dict.Add(pk, propObject)
             PD.SetValue(bpparent, dict)
         End Sub
         Protected Overridable Function GetNewDict() As IDictionary
             Return CType(Activator.CreateInstance(PD.PropertyType), IDictionary)
         End Function
         Protected Overridable Sub AddNewPropObjectDictOrList(propObject As Bpobject, bpparent As Bpobject)
-
+            Dim dict As IDictionary = CType(PD.GetValue(bpparent), IDictionary)
+            If dict Is Nothing Then Return
+            Dim cache As IDictionary = _childrenByParentKey.Item(bpparent.PrimaryKey)
+            For Each k In cache.Keys
+                If cache.Item(k) Is propObject Then
+                    dict.Add(k, propObject)
+                    Exit For
+                End If
+            Next
 
         End Sub
         ''' <summary>
@@ -1079,9 +1088,9 @@ Public MustInherit Class Bpobject
         End Function
         Public Function Createnewdict(obj As Bpobject) As IDictionary()
             Dim ltypes As Type
-            ltypes = GetType(List(Of )).MakeGenericType(New Type() {obj.GetType})
-            Dim lst1 As IList = CType(Activator.CreateInstance(ltypes), IList)
-            Return CType(lst1, IDictionary())
+            ltypes = GetType(Dictionary(Of ,)).MakeGenericType(New Type() {GetType(Object), obj.GetType})
+            Dim lst1 As IDictionary = CType(Activator.CreateInstance(ltypes), IDictionary)
+            Return New IDictionary() {lst1}
 
         End Function
 
@@ -1116,6 +1125,8 @@ Public MustInherit Class Bpobject
                     lstr.Add(bp)
                     dict.Add(proKey, bp)
                     Debug.Print(CStr(proKey) + " created " + obj.GetType.Name)
+                Else
+                    bp = dict.Item(proKey)
                 End If
 
                 For Each pjoin In Me._Joins.lst
@@ -1340,6 +1351,7 @@ Public MustInherit Class Bpobject
         ''' A ParamArray arrives as an Object array, which is an IList.
         ''' </summary>
         Public Function Wherein(bp As BuilderProp, ParamArray wherobj() As Object)
+            If wherobj.Length = 0 Then Return Me
             _wher.Add(New Whers.WhereIn(_wher, bph.BpFind(bp.ToString), wherobj, False, False))
             Return Me
         End Function
@@ -2321,8 +2333,8 @@ Public MustInherit Class Bpobject
         End Sub
         ''' <summary>
         ''' A Bpobject becomes its key and an enum becomes an Int16. Numbers use the invariant
-        ''' culture, so 2.5 is written "2.5" in any locale. Everything else, including dates, is
-        ''' quoted as N'...' with quotes doubled, so it's becomes N'it''s'.
+        ''' culture, so 2.5 is written "2.5" in any locale. Dates use the invariant ISO 8601 form.
+        ''' Everything else is quoted as N'...' with quotes doubled, so it's becomes N'it''s'.
         ''' </summary>
         Private Function ToSqlInValue(obj As Object) As String
             Dim dbvalue As Object = Me.ConvertObjectDBVal(obj)
@@ -2332,6 +2344,8 @@ Public MustInherit Class Bpobject
                 Case TypeCode.Byte, TypeCode.SByte, TypeCode.Int16, TypeCode.UInt16, TypeCode.Int32, TypeCode.UInt32,
                      TypeCode.Int64, TypeCode.UInt64, TypeCode.Decimal, TypeCode.Double, TypeCode.Single
                     Return Convert.ToString(dbvalue, Globalization.CultureInfo.InvariantCulture)
+                Case TypeCode.DateTime
+                    Return "'" + CDate(dbvalue).ToString("yyyy-MM-dd\THH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) + "'"
                 Case Else
                     Return "N'" + dbvalue.ToString.Replace("'", "''") + "'"
             End Select
