@@ -41,8 +41,8 @@ Public Class DataTableHolder
         For Each stype As Type In asmm.GetTypes()
             ' The base type itself is excluded; only its subtypes get tables.
             If GetType(Bpobject).IsAssignableFrom(stype) = True And stype IsNot GetType(Bpobject) Then
-                ' Interfaces cannot be instantiated, so they are skipped before CreateInstance.
-                If (stype.IsInterface) Then
+                ' Interfaces and abstract types cannot be instantiated, so they are skipped before CreateInstance.
+                If (stype.IsInterface OrElse stype.IsAbstract) Then
                     Continue For
                 End If
                 bpo = CType(Activator.CreateInstance(stype), Bpobject)
