@@ -111,7 +111,7 @@ Public Class DBFuncs
         Dim q As New Bpobject.DeleteQuery(prop)
         With q
             .Where(prop.PrimaryKey, obj.PrimaryKey)
-            srv.ExecuteCommand(q.GetComand)
+            Return srv.ExecuteCommand(q.GetComand)
         End With
         Return True
 
@@ -147,7 +147,7 @@ Public Class DBFuncs
         End If
     End Function
     Public Function GetDictPk(Of c, t As {Bpobject, New})(qu As Bpobject.SelectQuery, Optional con As SqlClient.SqlConnection = Nothing) As Object
-        Dim dt As DataTable = srv.GetDataTable(qu.GetComand)
+        Dim dt As DataTable = srv.GetDataTable(qu.GetComand, con)
         Return qu.GetDictPk(Of c, t)(dt)
     End Function
     Public Function GetListwithError(Of t As {Bpobject, New})(qu As Bpobject.SelectQuery, ByRef serr As String, Optional con As SqlClient.SqlConnection = Nothing) As List(Of t)
