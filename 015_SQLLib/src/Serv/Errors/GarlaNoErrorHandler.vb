@@ -120,6 +120,7 @@ Namespace Serv.Errors
             Dim _rewaitConnect As ManualResetEvent
             Dim _sc As ServiceController
             Dim _runstop As Boolean
+            Dim _waitLock As New Object
 
             Public Property RunServiceCheck As Boolean
 
@@ -227,20 +228,26 @@ Namespace Serv.Errors
                 ' Set first so AllowOpenConnection and ConStatus report the outage for the whole
                 ' wait.
                 IsServiceStopped = True
-                If _rewaitConnect IsNot Nothing Then
-                    ' Another thread is already polling. Block until it finishes instead of
-                    ' starting a second loop.
-                    If Not _rewaitConnect.WaitOne(0) Then
-                        _rewaitConnect.WaitOne()
-                        Return True
+                Dim otherPolling As Boolean = False
+                SyncLock _waitLock
+                    If _rewaitConnect IsNot Nothing Then
+                        ' Another thread is already polling. Block until it finishes instead of
+                        ' starting a second loop.
+                        If Not _rewaitConnect.WaitOne(0) Then
+                            otherPolling = True
+                        Else
+                            ' Unsignalled from here on, so Waitonevent blocks other callers until this
+                            ' loop sets it again.
+                            _rewaitConnect.Reset()
+                        End If
+                    Else
+                        _rewaitConnect = New ManualResetEvent(False)
 
                     End If
-                    ' Unsignalled from here on, so Waitonevent blocks other callers until this
-                    ' loop sets it again.
-                    _rewaitConnect.Reset()
-                Else
-                    _rewaitConnect = New ManualResetEvent(False)
-
+                End SyncLock
+                If otherPolling Then
+                    _rewaitConnect.WaitOne()
+                    Return Not _runstop
                 End If
                 ADebug.DebugBase.Current?.DebugWrite("Service Checker start checking service")
                 Do
@@ -298,7 +305,7 @@ Namespace Serv.Errors
                 End Get
 
                 Set(value As Boolean)
-                    _runstop = True
+                    _runstop = value
                 End Set
 
             End Property
@@ -312,6 +319,7 @@ Namespace Serv.Errors
         ''' Lazily created single instance. Every ServiceBase shares it.
         ''' </summary>
         Private Shared _inst As GarlaNoErrorHandler
+        Private Shared ReadOnly _instLock As New Object
 
         Public Sub New(ByVal sb As IConnectionTester)
             MyBase.New
@@ -325,10 +333,12 @@ Namespace Serv.Errors
         End Sub
         Public Shared ReadOnly Property Inst As GarlaNoErrorHandler
             Get
-                If _inst Is Nothing Then
-                    _inst = New GarlaNoErrorHandler()
-                End If
-                Return _inst
+                SyncLock _instLock
+                    If _inst Is Nothing Then
+                        _inst = New GarlaNoErrorHandler()
+                    End If
+                    Return _inst
+                End SyncLock
             End Get
 
         End Property
