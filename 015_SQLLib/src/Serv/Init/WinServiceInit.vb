@@ -49,6 +49,8 @@ Namespace Serv.Init
         End Sub
         Private _th As Thread
 
+        Private _stopRequested As Boolean
+
         Property WidowsService As ServiceProcess.ServiceBase
 
         Public ReadOnly Property WinServiceFunctions() As IWinServFunctions
@@ -82,12 +84,14 @@ Namespace Serv.Init
 
             ' The Boolean is boxed into the thread's start argument and read back by
             ' RunStartupFunctions.
+            Volatile.Write(_stopRequested, False)
             _th = New Thread(AddressOf RunStartupFunctions)
             _th.Start(True)
 
         End Sub
         Sub StartServicenoInit()
 
+            Volatile.Write(_stopRequested, False)
             _th = New Thread(AddressOf RunStartupFunctions)
             _th.Start(False)
 
@@ -106,6 +110,10 @@ Namespace Serv.Init
             Try
 
                 OnStartupRun()
+
+                If Volatile.Read(_stopRequested) Then
+                    Return
+                End If
 
 
                 If _WinServFunctions IsNot Nothing Then
@@ -148,6 +156,7 @@ Namespace Serv.Init
 
         Sub StopMe()
 
+            Volatile.Write(_stopRequested, True)
             _WinServFunctions.StopMe()
             ' Ends any service wait in progress within about 100 ms and releases threads blocked
             ' on it.
@@ -191,7 +200,7 @@ Namespace Serv.Init
             If SQLServiceName() <> "" Then
 
                 ' Blocks startup until the SQL service or a connection is available. The result is
-                ' not checked, so startup continues even after a stop request.
+                ' not checked here; RunStartupFunctions ends startup after a stop request.
                 _startupinfo.Serv.eh.WaitFORSQlOnConnectonfailOrStartUp()
                 Thread.Sleep(300)
             End If
