@@ -363,6 +363,8 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
                             sqlCommand1.ExecuteScalar()
                         End If
                         _eh.SqlExecutedOK()
+                    Else
+                        Return False
                     End If
                 End Using
             End Using
@@ -392,6 +394,8 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
 
                         sqlCommand1.ExecuteNonQuery()
                         _eh.SqlExecutedOK()
+                    Else
+                        Return False
                     End If
                 End Using
             End Using
@@ -402,6 +406,7 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
             Else
                 Throw ex
             End If
+            Return False
         End Try
         Return True
 
@@ -422,6 +427,8 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
                         sqlCommand1.Connection = con
                         sqlCommand1.ExecuteNonQuery()
                         _eh.SqlExecutedOK()
+                    Else
+                        Return False
                     End If
                 End Using
             End Using
@@ -432,6 +439,7 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
             Else
                 Throw ex
             End If
+            Return False
         End Try
         Return True
 
@@ -448,7 +456,7 @@ Public MustInherit Class SQLService(Of t As {New, SqlObject})
 
     Public Overridable Function SaveObjectwithProps(obj As t, ParamArray props() As String) As Boolean
 
-        SaveObjectWithPropertyList(obj, props)
+        Return SaveObjectWithPropertyList(obj, props)
 
     End Function
 
