@@ -96,7 +96,7 @@ Namespace Serv
 
                     Try
 
-
+                        conx.Open()
                         _eh.ConnectionOpenOK()
                         Return conx
                     Catch ex As Exception
