@@ -114,7 +114,7 @@ Public Class SQLServTester
 
 
     ''' <summary>
-    ''' Any exception from Refresh reports the service as missing.
+    ''' Any exception from Refresh or from reading Status reports the service as missing.
     ''' </summary>
     Public Shared Function DoesServiceExist(serviceName As String) As Boolean
 
@@ -123,6 +123,7 @@ Public Class SQLServTester
         Try
 
             _sc.Refresh()
+            Dim status As ServiceControllerStatus = _sc.Status
 
         Catch ex As Exception
 
