@@ -45,7 +45,7 @@ Public Class TWMHolder
         If ltype Is Nothing Then
             For Each tt In assembly.GetTypes
                 If tt.IsSubclassOf(stype) AndAlso tt.BaseType.Name = "PropListBase" Then
-                    Return ltype
+                    Return tt
                 End If
             Next
         End If
@@ -66,6 +66,9 @@ Public Class TWMHolder
 
     Public Function GetTypeWrapper(stype As Type, Optional buildprop As Boolean = True) As TypewithMembers
         Dim res As TypewithMembers = Nothing
+        If _dict.ContainsKey(stype) = False Then
+            SetTypeWrapper(stype, buildprop)
+        End If
         If _dict.ContainsKey(stype) Then
             res = _dict(stype)
         End If
