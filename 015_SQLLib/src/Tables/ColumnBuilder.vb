@@ -38,6 +38,7 @@ Public Class ColumnBuilder
             Me.ShouldWrite = .ShouldWrite
             Me.Index = index
             Me.Size = .Size
+            Me.ColumnType = .ColumnType
             Me.Allownull = .Allownull
             Me.isuniqueid = .isuniqueid
             Me.defaultval = .defaultval
