@@ -66,6 +66,7 @@ Public MustInherit Class ReportMaker(Of t As XtraReport)
         If _rptInfo IsNot Nothing Then
             _rptInfo.Rpt.Dispose()
             _rptInfo = Nothing
+            WasBuilt = False
         End If
     End Sub
 
