@@ -140,7 +140,7 @@ Namespace Archiving
 
         End Function
         ''' <summary>
-        ''' Picks the table with the smallest EndDate and returns that EndDate. Returns EMPTYDATE
+        ''' Picks the table with the smallest EndDate and returns its StartDate. Returns EMPTYDATE
         ''' when no tables are listed.
         ''' </summary>
         Public Function FindFirstArchDay() As Date
@@ -156,7 +156,7 @@ Namespace Archiving
             Next
 
             If ti IsNot Nothing Then
-                Return ti.EndDate
+                Return ti.StartDate
             End If
             Return EMPTYDATE
 
@@ -350,7 +350,7 @@ Namespace Archiving
                 ' loop on.
                 startSearch = DateAdd(DateInterval.Month, archperiod, startSearch)
                 newti = CheckTableandCreate(newti)
-                If newti IsNot Nothing Then
+                If newti IsNot Nothing AndAlso Not _lstTI.Contains(newti) Then
                     _lstTI.Add(newti)
 
                 End If
