@@ -132,7 +132,9 @@ Partial Public Class Messagbuilder
                         total += item.CustomerTime
                     End If
                 Next
-                Return TimeSpanExtension.GetFormattedString(New TimeSpan(CLng(total.Ticks / _lst.Count)))
+                Dim answered As Long = Count
+                If answered = 0 Then Return TimeSpanExtension.GetFormattedString(New TimeSpan)
+                Return TimeSpanExtension.GetFormattedString(New TimeSpan(CLng(total.Ticks / answered)))
             End Get
         End Property
 
