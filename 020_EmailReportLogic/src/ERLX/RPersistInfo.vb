@@ -101,28 +101,35 @@ Namespace ERLX
 
         End Sub
         ''' <summary>
-        ''' The old file is deleted before the new one is written. Every exception is swallowed, so
-        ''' the caller is never told about a failure.
+        ''' The new file is written beside the old one and then takes its place, so a failed write
+        ''' keeps the old file. Errors are swallowed, so a failed save does not stop the caller.
         ''' </summary>
         Protected Sub Serialise(ByVal obj As Object, ByVal path As String)
 
 
 
+            Dim tmpPath As String = path & ".tmp"
             Try
                 Dim fil As IO.FileInfo = New IO.FileInfo(path)
                 fil.Directory.Create()
                 Dim serializer As New XmlSerializer(obj.GetType)
-                If File.Exists(path) = True Then
-                    File.Delete(path)
-                End If
-                Using writer As TextWriter = New StreamWriter(path)
+                Using writer As TextWriter = New StreamWriter(tmpPath)
 
 
                     serializer.Serialize(writer, obj)
 
 
                 End Using
+                If File.Exists(path) = True Then
+                    File.Replace(tmpPath, path, Nothing)
+                Else
+                    File.Move(tmpPath, path)
+                End If
             Catch ex As Exception
+                Try
+                    If File.Exists(tmpPath) Then File.Delete(tmpPath)
+                Catch
+                End Try
             End Try
         End Sub
         ''' <summary>
