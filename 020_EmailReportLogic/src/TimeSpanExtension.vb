@@ -1,7 +1,7 @@
 Module TimeSpanExtension
     <System.Runtime.CompilerServices.Extension()>
     Public Function GetFormattedString(ts As TimeSpan) As String
-        Return ts.Hours.ToString("D2") & ":" & ts.Minutes.ToString("D2") & ":" & ts.Seconds.ToString("D2")
+        Return (ts.Days * 24 + ts.Hours).ToString("D2") & ":" & ts.Minutes.ToString("D2") & ":" & ts.Seconds.ToString("D2")
     End Function
 
 End Module
