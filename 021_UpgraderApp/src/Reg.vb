@@ -59,9 +59,10 @@ Public Class Reg
   ''' </summary>
   Public Function GetLastReceived(Applicationgroup As String, ByRef serr As String) As Byte()
     Try
-      Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(RegPath)
-      Dim b = TryCast(regkey.GetValue(Applicationgroup), Byte())
-      Return b
+      Using regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(RegPath)
+        Dim b = TryCast(regkey.GetValue(Applicationgroup), Byte())
+        Return b
+      End Using
     Catch ex As Exception
       serr = "GetLastReceived from reg " & ex.Message
       Return Nothing
@@ -73,18 +74,22 @@ Public Class Reg
   ''' Nothing.
   ''' </summary>
   Public Sub ClearData(Applicationgroup As String)
-    Dim regkey As RegistryKey = Registry.LocalMachine.CreateSubKey(RegPath)
-    regkey.SetValue(Applicationgroup, New Byte() {})
+    Using regkey As RegistryKey = Registry.LocalMachine.CreateSubKey(RegPath)
+      regkey.SetValue(Applicationgroup, New Byte() {})
+    End Using
   End Sub
 
   Public Sub SaveLastReceivedData(Applicationgroup As String, ba As ByteAppender)
-    Dim regkey As RegistryKey = Registry.LocalMachine.CreateSubKey(RegPath)
-    regkey.SetValue(Applicationgroup, ba.Buff)
+    Using regkey As RegistryKey = Registry.LocalMachine.CreateSubKey(RegPath)
+      regkey.SetValue(Applicationgroup, ba.Buff)
+    End Using
   End Sub
   Public Sub AddGroupName(appgroup As Registration.ApplicationGroups)
     ' Opened without CreateSubKey, so the key must already exist; repeating a group is harmless.
-    Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(RegPath, True)
-    regkey.CreateSubKey("AG_" & appgroup.ToString)
+    Using regkey As RegistryKey = Registry.LocalMachine.OpenSubKey(RegPath, True)
+      Using subkey As RegistryKey = regkey.CreateSubKey("AG_" & appgroup.ToString)
+      End Using
+    End Using
   End Sub
 
 
