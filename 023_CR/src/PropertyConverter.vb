@@ -157,13 +157,17 @@ Public Class PropertyConverter
             Next
             Dim strs() As String = strvalue.Split(",")
             Dim ind As Integer = 0
+            Dim found As New List(Of Integer)
             For Each s As String In strs
                 ind = uars.IndexOf(CInt(s))
                 If ind >= 0 Then
                     lst.Add(ar(ind))
+                    If Not found.Contains(ind) Then
+                        found.Add(ind)
+                    End If
                 End If
             Next
-            If strs.Length = ar.Length Then
+            If found.Count = ar.Length Then
                 allchosen = True
             Else
                 allchosen = False
@@ -181,6 +185,7 @@ Public Class PropertyConverter
             Dim ar() As t = System.Enum.GetValues(GetType(t))
             Dim strs() As String = strvalue.Split(",")
             Dim cor As Integer = 0
+            Dim seen As New List(Of Integer)
             Dim i As Integer
             For Each s As String In strs
                 If IsNumeric(s) Then
@@ -189,7 +194,10 @@ Public Class PropertyConverter
                         ' Enum.ToObject also accepts values the enum does not define, and ToString
                         ' then gives the number itself, e.g. 99 gives "99".
                         result &= System.Enum.ToObject(GetType(t), i).ToString & ","
-                        cor += 1
+                        If System.Enum.IsDefined(GetType(t), System.Enum.ToObject(GetType(t), i)) AndAlso Not seen.Contains(i) Then
+                            seen.Add(i)
+                            cor += 1
+                        End If
                     Catch ex As Exception
 
                     End Try
