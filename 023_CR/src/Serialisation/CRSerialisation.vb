@@ -52,18 +52,18 @@ Public Class BinarySerialiser
     ''' </summary>
     Public Function DeSerialise(Of t As Class)() As t
         If System.IO.File.Exists(_Path) Then
-            Using fstream = New FileStream(_Path, FileMode.Open)
-                Dim bf As New BinaryFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
-                Try
+            Try
+                Using fstream = New FileStream(_Path, FileMode.Open, FileAccess.Read)
+                    Dim bf As New BinaryFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
                     fstream.Position = 0 'pos after save should be zero anyway
                     Dim obj As Object = bf.Deserialize(fstream)
                     Dim tp As t = TryCast(obj, t)
                     Return tp
-                Catch ex As Exception
-                    serr = ex.Message
-                End Try
-                Return Nothing
-            End Using
+                End Using
+            Catch ex As Exception
+                serr = ex.Message
+            End Try
+            Return Nothing
         Else
             Return Nothing
         End If
@@ -74,15 +74,15 @@ Public Class BinarySerialiser
     ''' </summary>
     Public Function DeSerialiseNonClass(Of t)(ByRef obj As t) As Boolean
         If System.IO.File.Exists(_Path) Then
-            Using fstream = New FileStream(_Path, FileMode.Open)
-                Dim bf As New BinaryFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
-                Try
+            Try
+                Using fstream = New FileStream(_Path, FileMode.Open, FileAccess.Read)
+                    Dim bf As New BinaryFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
                     obj = CType(bf.Deserialize(fstream), t)
                     Return True
-                Catch ex As Exception
-                    serr = ex.Message
-                End Try
-            End Using
+                End Using
+            Catch ex As Exception
+                serr = ex.Message
+            End Try
         End If
         Return False
     End Function
