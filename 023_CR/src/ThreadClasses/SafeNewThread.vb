@@ -7,6 +7,7 @@ Public MustInherit Class SafeNewThread
     Private _isStoppedorShuttingDown1 As Boolean = True
     Protected _ar As System.Threading.AutoResetEvent
     Public UseSyncronousClose As Boolean = False
+    Private _stopTask As Task
     Public Property ForceShutdownMS As Integer = 5000
     Protected _lastReset As DateTime = GPI.Dates.Standard.EMPTYDATE
     Public Overridable ReadOnly Property RefreshMinutes As Integer
@@ -39,6 +40,13 @@ Public MustInherit Class SafeNewThread
     ''' </summary>
     Public Overridable Sub start()
         If IsStoppedorShuttingDown Then
+            Dim pending As Task = _stopTask
+            If pending IsNot Nothing AndAlso Task.CurrentId.GetValueOrDefault(-1) <> pending.Id Then
+                Try
+                    pending.Wait()
+                Catch ex As AggregateException
+                End Try
+            End If
             IsStoppedorShuttingDown = False
             _th = New Threading.Thread(AddressOf Me.Runthread)
             _th.Start()
@@ -107,6 +115,7 @@ Public MustInherit Class SafeNewThread
                 SendEX("Runthread", ex)
             Catch ex As Exception
                 HandleException(ex)
+                IsStoppedorShuttingDown = True
             End Try
         Finally  ' the thread could be aborted or something happened that I didn't handle
             ' Signals shutdownsub that the loop has ended, on any exit path.
@@ -151,6 +160,7 @@ Public MustInherit Class SafeNewThread
             shutdownsub()
         Else
             Dim tk As New Task(AddressOf Me.shutdownsub)
+            _stopTask = tk
             tk.Start()
         End If
     End Sub
