@@ -149,6 +149,7 @@ Public Class CountMeView
                 ' control returns to the message loop, or the next Refresh redraws the old count.
                 CMeZone.DB.SaveObjectOneProperty(_currentSelection.Ans, CMeZone.Prop.CurrentCount)
             End If
+            Ans.Form.Dispose()
         End If
     End Sub
     ''' <summary>
