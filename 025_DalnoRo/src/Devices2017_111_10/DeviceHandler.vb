@@ -254,7 +254,7 @@ Public Class DeviceHandler
 
             ' With a form width of 1000, a list left of 10 and 3 flagged panels: (1000 - 20) / 3 =
             ' 326.67, so 327.
-            Dim pwidth As Integer = CInt((_frm.Width - di.LV.Left * 2) / pcount)
+            Dim pwidth As Integer = CInt((_frm.Width - di.LV.Left * 2) / If(pcount > 0, pcount, 1))
             Dim last As Integer = di.Pnl.Left
             Dim lp As New List(Of Point)
             For Each kvp In _dict.Values
