@@ -20,7 +20,7 @@ Public Class UserGroupHandler
     End Function
 
     Public Shared Function showUserGroupChange(nmu As NMUser) As Boolean
-        Dim frm = New frmLoginUserGroups3(nmu)
+        Using frm = New frmLoginUserGroups3(nmu)
         If frm.ShowDialog = DialogResult.OK Then
             Dim ugsaver = frm.Usergroupsaver
             Dim markaschangepending As Boolean
@@ -31,10 +31,12 @@ Public Class UserGroupHandler
                 If markaschangepending Then
                     Dim serr As String = ""
                     UAUController.Inst.MarkasUserUserUgroupChangepending(nmu, serr)
+                    If Not String.IsNullOrEmpty(serr) Then MsgBox(serr)
                 End If
                 Return True
             End If
         End If
+        End Using
         Return False
     End Function
 
