@@ -115,7 +115,12 @@ Public Class FrmWizardTest
 
         NMLogic.DataBaseSaver.ClientSaver.Inst.SaveAsLoginPending(_nmUser, usa, msg)
 
-        ' The event is logged after the save call, then the form closes with OK so the caller can
+        If Not String.IsNullOrEmpty(msg) Then
+            MsgBox(msg, , "SelbeNor")
+            Exit Sub
+        End If
+
+        ' The event is logged after a successful save, then the form closes with OK so the caller can
         ' tell a save from Exit.
         CalviLio.AppEventManager.Inst.CreateNonBreakEvent(_nmUser, NMApp.Reports.AppEvents.NotificationsFromLogin, usa)
         Me.DialogResult = Windows.Forms.DialogResult.OK
