@@ -29,6 +29,7 @@ Public Class UserViewHandler
                 Dim fu As New frmChooseUserSend(e.UA)
                 fu.StartPosition = FormStartPosition.CenterParent
                 fu.ShowDialog(_parent)
+                fu.Dispose()
             Case NMControls.UserAvailableView.EventType.Log_In_User
                 ShowUserLogin()
             Case NMControls.UserAvailableView.EventType.Log_Out
@@ -81,6 +82,7 @@ Public Class UserViewHandler
         f.Height = _parent.Height
         f.Width = _parent.Width
         f.ShowDialog(_parent)
+        f.Dispose()
     End Sub
 
     Private Sub UserView1_FocusRowChanged(sender As NMControls.UserAvailableView, e As NMControls.UserAvailableView.UserAEventArgs) Handles UserView1.FocusRowChanged
