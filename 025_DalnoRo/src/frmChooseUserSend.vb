@@ -151,8 +151,13 @@ Public Class frmChooseUserSend
         Dim list As List(Of DAL.OBJ.UserAvailable) = DAL.OBJ.UserAvailable.DB.GetUservAialablesforUserSend
         CalviLio.UserView.DeviceHelper.Inst.UpdateUserAvailables(list, False)
 
-        UserAvailableBindingSource.DataSource = list
-        Me.GridView1.RefreshData()
+        If _DisplayMode = DisplayMode.ChooseUser Then
+            Dim focused As DAL.OBJ.UserAvailable = GridView1.GetRow(GridView1.FocusedRowHandle)
+            If Not focused Is Nothing Then _oldUa = focused
+            UserAvailableBindingSource.DataSource = list
+            Me.GridView1.RefreshData()
+            Me.ChooseUser()
+        End If
         ncounter += 1
         ' The full device refresh runs on every 16th tick, about every 48 seconds at 3000 ms per
         ' tick.
