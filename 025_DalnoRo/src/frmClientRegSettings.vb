@@ -36,8 +36,9 @@ Public Class frmClientRegSettings
 
         With NMApp.Debugging.ClientDebugger.This.TodaysFile
             If .Exists Then
-                Dim logForm = New frmServiceLog(.FullName)
-                logForm.ShowDialog()
+                Using logForm = New frmServiceLog(.FullName)
+                    logForm.ShowDialog()
+                End Using
             Else
                 MsgBox("File does not exist")
             End If
@@ -50,8 +51,9 @@ Public Class frmClientRegSettings
         OpenFileDialog1.InitialDirectory = NMApp.Debugging.MessageServiceDebugger.This.BasePath
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             Dim fileName As String = OpenFileDialog1.FileName
-            Dim logForm = New frmServiceLog(fileName)
-            logForm.ShowDialog()
+            Using logForm = New frmServiceLog(fileName)
+                logForm.ShowDialog()
+            End Using
         End If
 
     End Sub
