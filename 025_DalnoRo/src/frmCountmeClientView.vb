@@ -6,6 +6,7 @@ Imports CalviLio.NMUI
 Imports NMLogic
 Imports CalviLio.Sensors
 Imports CalviLio.Sensors.CountMe
+Imports System.Linq
 
 Public Class frmCountmeClientView
     Implements CountMeView.ICMForm
@@ -52,9 +53,12 @@ Public Class frmCountmeClientView
     End Property
 
     Friend Function getrect() As Rectangle Implements CountMeView.ICMForm.getrect
-        ' Tiles are laid out below the top 80 pixels; a 1593x880 client area gives (0, 80, 1593,
-        ' 800).
-        Return New Rectangle(0, 80, Me.ClientSize.Width, Me.ClientSize.Height - 80)
+        ' Tiles are laid out below the top 80 pixels, or below the ribbon if it is taller; a
+        ' 1593x880 client area with a shorter ribbon gives (0, 80, 1593, 800).
+        Dim top As Integer = 80
+        Dim ribbon = Me.Controls.OfType(Of DevExpress.XtraBars.Ribbon.RibbonControl)().FirstOrDefault()
+        If ribbon IsNot Nothing Then top = Math.Max(top, ribbon.Bottom)
+        Return New Rectangle(0, top, Me.ClientSize.Width, Me.ClientSize.Height - top)
     End Function
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         If _cv IsNot Nothing Then
