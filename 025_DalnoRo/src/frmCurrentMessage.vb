@@ -655,6 +655,7 @@ Partial Public Class frmCurrentMessage
         End If
     End Sub
     Private Sub timAverage_Tick(sender As Object, e As EventArgs) Handles timAverage.Tick
+        If _LiveAverageFuncs Is Nothing Then Exit Sub
         _LiveAverageFuncs.GetAverageTimes(_cust.SharedDataUIInfo)
         refreshAverage()
     End Sub
