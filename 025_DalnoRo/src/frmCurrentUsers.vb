@@ -28,8 +28,9 @@ Partial Public Class frmCurrentUsers
         ' Customisation needs a developer-level login. Nothing changes unless that dialog returns
         ' OK.
         Dim ShowPassword As New frmLogin(NMApp.AccessLevels.Developer)
-        ShowPassword.ShowDialog()
-        If ShowPassword.DialogResult = DialogResult.OK Then
+        Dim loginResult = ShowPassword.ShowDialog()
+        ShowPassword.Dispose()
+        If loginResult = DialogResult.OK Then
             _cust.EnableCustomisation(Me, True)
             _FloatIngCust = New frmFloatCustUser(_cust, Me)
             ' The floating window is owned by this form, so it stays above it.
@@ -315,8 +316,9 @@ Partial Public Class frmCurrentUsers
     ''' </summary>
     Private Sub barAvDisplay_ItemDoubleClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barAvDisplay.ItemDoubleClick
         Dim frm As New frmEditAverage(_LiveAverageFuncs)
-
-        If frm.ShowDialog(Me) = DialogResult.OK Then
+        Dim editResult = frm.ShowDialog(Me)
+        frm.Dispose()
+        If editResult = DialogResult.OK Then
             _LiveAverageFuncs.GetAverageTimes(_cust.SharedDataUIInfo)
 
             refreshAverage()
@@ -327,8 +329,9 @@ Partial Public Class frmCurrentUsers
 
     Private Sub barAvDisplay_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barAvDisplay.ItemClick
         Dim frm As New frmEditAverage(_LiveAverageFuncs)
-
-        If frm.ShowDialog(Me) = DialogResult.OK Then
+        Dim editResult = frm.ShowDialog(Me)
+        frm.Dispose()
+        If editResult = DialogResult.OK Then
             _LiveAverageFuncs.GetAverageTimes(_cust.SharedDataUIInfo)
 
             refreshAverage()
@@ -339,8 +342,9 @@ Partial Public Class frmCurrentUsers
 
     Private Sub RepositoryItemLiveAverageCtl1_MouseUp(sender As Object, e As MouseEventArgs) Handles RepositoryItemLiveAverageCtl1.MouseUp
         Dim frm As New frmEditAverage(_LiveAverageFuncs)
-
-        If frm.ShowDialog(Me) = DialogResult.OK Then
+        Dim editResult = frm.ShowDialog(Me)
+        frm.Dispose()
+        If editResult = DialogResult.OK Then
             _LiveAverageFuncs.GetAverageTimes(_cust.SharedDataUIInfo)
 
             refreshAverage()
