@@ -118,6 +118,7 @@ Public Class frmDefinitionsOnCancel
         Dim _size As Size
         Dim _location As Point
         Private _settingBlank As Boolean
+        Private _ownFont As Font
         ''' <summary>
         ''' The flag stops the text change made here from raising focusSet. It is cleared by this
         ''' box's next GotFocus or TextChanged, whichever comes first.
@@ -143,7 +144,14 @@ Public Class frmDefinitionsOnCancel
                 Dim oldfont = _textedit.Font
                 ' The font is 30% of the row height, so a 120-high row gets a size of 36 in the
                 ' old font's unit.
-                _textedit.Properties.Appearance.Font = New Font(oldfont.Name, Value.Height * 0.3, oldfont.Style, oldfont.Unit)
+                If Value.Height > 0 Then
+                    Dim newfont = New Font(oldfont.Name, Value.Height * 0.3, oldfont.Style, oldfont.Unit)
+                    _textedit.Properties.Appearance.Font = newfont
+                    If _ownFont IsNot Nothing Then
+                        _ownFont.Dispose()
+                    End If
+                    _ownFont = newfont
+                End If
             End Set
         End Property
         ''' <summary>
