@@ -114,7 +114,7 @@ Public Class frmLoginCancel
                             SetOk(userChosen)
                         Else
                             errors = "Insufficient access rights or wrong user"
-
+                            Me.UserChosen = Nothing
                         End If
                 End Select
 
