@@ -126,10 +126,10 @@ Public Class frmLoginWizard
                         dc.Pnl.Location = New Point(left, Me._top + 5)
                         dc.Pnl.Height = height
                         dc.Pnl.Width = width
-                        ' The panel's own top is subtracted again. For a form 800 high with _top
-                        ' 154, the panel height is 656, the panel sits at y 159, and the list gets
-                        ' 656 - 159 - 10 = 487.
-                        dc.LV.Height = height - dc.Pnl.Location.Y - 10
+                        ' The list's own top within the panel is subtracted. For a form 800 high
+                        ' with _top 154, the panel height is 656, the list sits at y 29, and the
+                        ' list gets 656 - 29 - 10 = 617.
+                        dc.LV.Height = height - dc.LV.Location.Y - 10
                         dc.LV.Width = dc.Pnl.Width - 10
                         left = dc.Pnl.Right
                     End If
@@ -454,6 +454,10 @@ Public Class frmLoginWizard
             uau = Me._DeviceHandler.SetUAUDevices(uau)
 
             NMLogic.DataBaseSaver.ClientSaver.Inst.SaveAsLoginPending(Me._nmUser, uau, ErrStr)
+            If Not String.IsNullOrEmpty(ErrStr) Then
+                MsgBox(ErrStr, MsgBoxStyle.OkOnly, "SelbeNor")
+                Return
+            End If
             CalviLio.AppEventManager.Inst.CreateNonBreakEvent(Me._nmUser, NMApp.Reports.AppEvents.AppStarted, uau)
 
         End If
@@ -542,7 +546,10 @@ Public Class frmLoginWizard
     Private Sub frmLoginWizard_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 
         If Me._afterLoad Then
-            If Me._DeviceHandler IsNot Nothing Then Me._DeviceHandler.resize()
+            If Me._DeviceHandler IsNot Nothing Then
+                Me._DeviceHandler.resize()
+                If Me._currentStage <> Stage.Devices Then Me._DeviceHandler.HidePanels()
+            End If
 
             Me.pnlNotGroup.Height = Me.ClientRectangle.Height - Me.SidePanel1.Bottom
         End If
@@ -632,6 +639,7 @@ Public Class frmLoginWizard
     Public Sub SetVisibleStage()
         Select Case _currentStage
             Case Stage.NotificationGroups
+                _DeviceHandler.HidePanels()
                 Me.tabZones.Visible = False
                 Me.pnlNotGroup.Dock = DockStyle.Fill
                 Me.pnlNotGroup.Height = Me.ClientRectangle.Height - Me.SidePanel1.Bottom
