@@ -36,12 +36,12 @@ Public Class frmLogoutChoice
         End If
         Dim mstrError As String = ""
         NMLogic.UAUController.Inst.MarkUserasLogOutAfterCall(_nmu, mstrError)
-        CalviLio.AppEventManager.Inst.CreateNonBreakEvent(_nmu, Reports.AppEvents.AutoLogout, _nmu.UserAvailUpdate_Child)
-        ' An error is only shown; the AutoLogout event is already recorded and the dialog still
-        ' returns OK.
+        ' On an error it is shown, no AutoLogout event is recorded and the dialog stays open.
         If (mstrError <> "") Then
             MsgBox(mstrError)
+            Return
         End If
+        CalviLio.AppEventManager.Inst.CreateNonBreakEvent(_nmu, Reports.AppEvents.AutoLogout, _nmu.UserAvailUpdate_Child)
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
