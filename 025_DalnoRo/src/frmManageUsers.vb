@@ -656,7 +656,7 @@ Public Class frmManageUsers
 
                 Dim noog As String = nmu.UserAvailUpdate_Child.Zones
                 ' The right panel is shown only when the user has zones. When NotifyEvents is
-                ' empty, the notification binding source is left as it was.
+                ' empty, the notification binding source is set to an empty list.
                 pnlRight.Visible = (noog <> "")
                 If noog <> "" Then
                     ZoneBindingSource.DataSource = Zone.DB.GetZones(noog)
@@ -666,6 +666,8 @@ Public Class frmManageUsers
                 noog = nmu.UserAvailUpdate_Child.NotifyEvents
                 If noog <> "" Then
                     NotifyEventBindingSource.DataSource = NotifyEvent.DB.GetNotifyEvents(noog)
+                Else
+                    NotifyEventBindingSource.DataSource = New List(Of NotifyEvent)()
                 End If
 
 
@@ -714,7 +716,7 @@ Public Class frmManageUsers
         Try
             GridView1.SaveLayoutToXml("Manageusersgrid.xml")
         Catch ex As Exception
-
+            MsgBox("The layout could not be saved: " & ex.Message, MsgBoxStyle.OkOnly, "SelbeNor")
         End Try
 
 
