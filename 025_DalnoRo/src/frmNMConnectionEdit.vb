@@ -102,11 +102,11 @@ Public Class frmNMConnectionEdit
 
         ' Save casts Settings to CPSetting, so with no stored setting the control is switched from
         ' the designer's CommPortSetings type to CPSetting.
-        If obj.CPSetting_Parent Is Nothing Then
+        If nmcon.CPSetting_Parent Is Nothing Then
 
             SerialSettings1.DataType = GetType(CPSetting)
         Else
-            SerialSettings1.Settings = obj.CPSetting_Parent
+            SerialSettings1.Settings = nmcon.CPSetting_Parent
         End If
 
         setvisibleContype(nmcon.ConnectionType)
@@ -287,6 +287,7 @@ Public Class frmNMConnectionEdit
         Dim f = New frmPassThroughFilterEdit(CType(Me.NMConnectionBindingSource.DataSource, NMConnection))
 
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
 
@@ -295,8 +296,10 @@ Public Class frmNMConnectionEdit
     ''' </summary>
     Private Sub ConnectionTypeLookUpEdit_EditValueChanging(sender As Object, e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles ConnectionTypeLookUpEdit.EditValueChanging
 
-        Dim connectiontype = CType(e.NewValue, ConnectionType)
-        setvisibleContype(connectiontype)
+        If e.NewValue IsNot DBNull.Value Then
+            Dim connectiontype = CType(e.NewValue, ConnectionType)
+            setvisibleContype(connectiontype)
+        End If
 
     End Sub
 
@@ -372,7 +375,9 @@ Public Class frmNMConnectionEdit
 
 
     Private Sub TargetLookUpEdit_EditValueChanging(sender As Object, e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles TargetLookUpEdit.EditValueChanging
-        setVisiblefromTarget(CType(e.NewValue, ConnectionTargets))
+        If e.NewValue IsNot DBNull.Value Then
+            setVisiblefromTarget(CType(e.NewValue, ConnectionTargets))
+        End If
     End Sub
 
     ''' <summary>
