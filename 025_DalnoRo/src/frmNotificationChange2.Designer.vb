@@ -202,7 +202,7 @@ Partial Class frmNotificationChange2
         Me.tlpnotgrop.ColumnCount = 2
         Me.tlpnotgrop.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.tlpnotgrop.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.tlpnotgrop.Controls.Add(Me.GridControl3, 0, 0)
+        Me.tlpnotgrop.Controls.Add(Me.GridControl3, 1, 0)
         Me.tlpnotgrop.Controls.Add(Me.GridControl5, 0, 0)
         Me.tlpnotgrop.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.tlpnotgrop.Location = New System.Drawing.Point(0, 333)
