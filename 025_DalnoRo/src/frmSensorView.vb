@@ -195,6 +195,7 @@ Public Class frmSensorView
                 barAck.Enabled = sender.Ans.AcknowledgeUnackEnabled
             End If
         End If
+        df.Dispose()
     End Sub
 
     Private Sub BarButtonItem1_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarEditSensor.ItemClick
