@@ -21,7 +21,7 @@ Public Class frmSettings
         ' Nothing is saved and the dialog stays open unless the server check left err empty.
         If err = "" Then
             NMLogic.ServerChooser.Inst.UpdateSIP(_sip, err)
-
+            If err <> "" Then MsgBox(err)
             reg.SaveAll()
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
