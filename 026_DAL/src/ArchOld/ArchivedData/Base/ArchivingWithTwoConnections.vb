@@ -104,6 +104,8 @@ Namespace ArchOld.ArchivedData.Base
                 Return True
             Catch ex As Exception
                 serr = ex.Message
+            Finally
+                ocon.Dispose()
             End Try
             Return False
 
@@ -265,6 +267,7 @@ Namespace ArchOld.ArchivedData.Base
                 ' and not the new archive name. A passed-in obj loses any table name it had.
                 obj.SetTodefault()
                 dt = GetDataSchema(obj.GetTableName(), NMCON)
+                If dt Is Nothing Then Return False
 
                 If dt Is Nothing = False Then
                     Dim index As Integer
