@@ -90,12 +90,14 @@ Public Class SensorDataDirectDualServiceFunctions
     End Function
 
     ''' <summary>
-    ''' Reads live rows whose AnaSensor_ID is in lstAnaId.
+    ''' Reads live rows whose AnaSensor_ID is in lstAnaId and whose Time_Received is from startdate to enddate.
     ''' </summary>
     Public Function GetSensorDataDirect(ByVal startdate As Date, ByVal enddate As Date, ByVal lstAnaId As List(Of Integer)) As List(Of Objects.SqlDirect.SensorDataDirect)
         Dim tb As New Objects.SqlDirect.SensorDataDirect
         With tb.SqlData
             .WhereIn(prop.AnaSensor_ID, lstAnaId)
+            .WhereGreaterorEqual(prop.Time_Received, startdate)
+            .WhereLessorEqual(prop.Time_Received, enddate)
         End With
         Return BS.GetListFromQuery(tb.SqlData, Serv.DataDirect.Connections.NMCON)
     End Function
