@@ -101,7 +101,7 @@ Public Class SensorTable
     Public ReadOnly Property Count As Integer
         Get
             ' The key range is inclusive. FirstPK 100 and LastPK 199 give 100.
-            Return _LastPK - _FirstPK + 1
+            Return CInt(Math.Min(CLng(_LastPK) - _FirstPK + 1, Integer.MaxValue))
         End Get
     End Property
     ''' <summary>
