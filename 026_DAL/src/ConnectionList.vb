@@ -41,6 +41,9 @@ Public Class ConnectionList
     ''' Every item is added or refreshed first, so the removal pass sees the current list.
     ''' </summary>
     Public Sub AddUpdatefromList(Of t As IEqualssd)(lst As List(Of t))
+        For Each oldobj As sdTestObject In _AddressList
+            oldobj.Bfound = False
+        Next
         For Each iequ As t In lst
             AddUpdate(iequ)
         Next
@@ -106,7 +109,7 @@ Public Class ConnectionList
 
             Dim ieq As IEqualssd = TryCast(obj, IEqualssd)
             If ieq Is Nothing = False Then
-                Return ieq.EqualToMyType(obj)
+                Return _sobj.EqualToMyType(ieq)
             End If
 
             Dim sdTestObject As sdTestObject = TryCast(obj, sdTestObject)
