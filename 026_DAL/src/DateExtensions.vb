@@ -33,7 +33,7 @@ Module DateExtensions
     End Function
     <System.Runtime.CompilerServices.Extension()>
     Public Function DevExpressLongDate(ByVal dt As Date) As String
-        Return dt.ToString("{0:dd/MM/yyyy HH:mm:ss}")
+        Return dt.ToString("dd/MM/yyyy HH:mm:ss")
 
 
     End Function
@@ -66,7 +66,7 @@ Module DateExtensions
     End Function
 
     <System.Runtime.CompilerServices.Extension()>
-    Public Function ConvertAusLongDate(ByVal dt As Date, str As String) As Boolean
+    Public Function ConvertAusLongDate(ByRef dt As Date, str As String) As Boolean
         ' The string must match this format exactly. The invariant culture makes "/" and ":"
         ' literal.
         ConvertAusLongDate = DateTime.TryParseExact(str, "dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture, DateTimeStyles.None, dt)
@@ -87,7 +87,7 @@ Module DateExtensions
     <System.Runtime.CompilerServices.Extension()>
     Public Function FiledateTimeFull(ByVal sdate As Date) As String
 
-        Dim amendedadate = Format(sdate, "yyyy_MM_dd_HH_ss")
+        Dim amendedadate = Format(sdate, "yyyy_MM_dd_HH_mm_ss")
         Return amendedadate
 
 
@@ -104,7 +104,7 @@ Module DateExtensions
 
 
     <System.Runtime.CompilerServices.Extension()>
-    Public Function ConvertAusExtraLongDate(ByVal dt As Date, str As String) As Boolean
+    Public Function ConvertAusExtraLongDate(ByRef dt As Date, str As String) As Boolean
         ' A string without exactly three millisecond digits fails to parse.
         ConvertAusExtraLongDate = DateTime.TryParseExact(str, "dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture, DateTimeStyles.None, dt)
 
