@@ -196,10 +196,21 @@ Public Class CustomMapper
     End Function
     Public Function MapStringToPartName(mpstring As String) As NMApp.MessageParts.MessagePartNames Implements NMApp.MessageParts.ICustomMap.MapStringToPartName
         Dim mp As NMApp.MessageParts.MessagePartNames
-        ' The display name is turned into a CustomNumbers name and then parsed as a
-        ' MessagePartNames name. If parsing fails, mp keeps its default value of 0.
-        Dim num As String = _CustomParts.GetCustomNum(mpstring).ToString
-        [Enum].TryParse(num, mp)
+        ' A configured display name maps to its custom string part; otherwise the string is
+        ' parsed as a MessagePartNames name. If parsing fails, mp keeps its default value of 0.
+        For Each cn As DAL.OBJ.CustomColName In _CustomParts.DictValues
+            If cn.DisplayName = mpstring Then
+                Select Case cn.CustomNum
+                    Case NMApp.MessageParts.CustomNumbers.one
+                        Return NMApp.MessageParts.MessagePartNames.Custom1_String
+                    Case NMApp.MessageParts.CustomNumbers.two
+                        Return NMApp.MessageParts.MessagePartNames.Custom2_String
+                    Case NMApp.MessageParts.CustomNumbers.three
+                        Return NMApp.MessageParts.MessagePartNames.Custom3_String
+                End Select
+            End If
+        Next
+        [Enum].TryParse(mpstring, mp)
         Return mp
 
     End Function
