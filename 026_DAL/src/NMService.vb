@@ -32,7 +32,7 @@ Public Class NMService(Of t As {New, SqlObject})
         Return New DORMERIX.Utilities.AllowDBDelete
     End Function
     Public Sub ReplaceConnection(ByVal cd As GPI.Connections.IDBConnect)
-        Me._conStringHolder.Init(New Registry())
+        Me._conStringHolder.Init(cd)
     End Sub
 
     Public Overridable Function GetAllHT() As Hashtable
