@@ -254,11 +254,13 @@ Public Class OledbService
         If IsServicefail(ex.Message) Then
             ' The flag stops a second reconnect thread from starting while one is running;
             ' CheckConnection clears it when it finishes.
-            If _isReconRunning = False Then
-                _isReconRunning = True
-                Dim l_tr As New System.Threading.Thread(AddressOf Me.CheckConnection)
-                l_tr.Start()
-            End If
+            SyncLock Me._re
+                If _isReconRunning = False Then
+                    _isReconRunning = True
+                    Dim l_tr As New System.Threading.Thread(AddressOf Me.CheckConnection)
+                    l_tr.Start()
+                End If
+            End SyncLock
         End If
 
 
@@ -272,11 +274,16 @@ Public Class OledbService
         System.Threading.Thread.Sleep(10000)
         ' Passing False skips the gate this thread just reset, which would otherwise block
         ' forever. It also keeps HandleError out of the retry loop.
-        Do While OpenNewConnection(False) Is Nothing
+        Dim con As OleDbConnection = OpenNewConnection(False)
+        Do While con Is Nothing
             System.Threading.Thread.Sleep(30000)
+            con = OpenNewConnection(False)
         Loop
-        _re.Set()
-        _isReconRunning = False
+        con.Dispose()
+        SyncLock Me._re
+            _re.Set()
+            _isReconRunning = False
+        End SyncLock
     End Sub
 
 
