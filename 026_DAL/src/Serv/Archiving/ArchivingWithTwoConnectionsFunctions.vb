@@ -53,7 +53,7 @@ Public Class ArchivingWithTwoConnectionsFunctions
         Dim stemp As String = "Provider=SQLOLEDB;Data Source=" + con.ServerName + " ;Initial Catalog="
         stemp = stemp + con.Database
         stemp = stemp + ";User ID=" + con.User_Id + ";Password=" + con.Password
-        Dim conn As New OleDb.OleDbConnection
+        Using conn As New OleDb.OleDbConnection
         conn.ConnectionString = stemp
         Try
             conn.Open()
@@ -64,6 +64,7 @@ Public Class ArchivingWithTwoConnectionsFunctions
             Return False
 
         End Try
+        End Using
     End Function
 
     ''' <summary>
@@ -105,7 +106,7 @@ Public Class ArchivingWithTwoConnectionsFunctions
         Dim cmd As New OleDb.OleDbCommand
         Dim con As New OleDb.OleDbConnection
         Dim reader As OleDb.OleDbDataReader
-        Dim ret As Boolean = True
+        Dim ret As Boolean = False
         Using con
             con.ConnectionString = GetOledbConStr(conindex)
             Try
