@@ -24,6 +24,16 @@ Public Class FieldHolder
                     Return "bit"
                 Case "Single"
                     Return "real"
+                Case "Decimal"
+                    Return "decimal"
+                Case "Double"
+                    Return "float"
+                Case "Byte"
+                    Return "tinyint"
+                Case "Guid"
+                    Return "uniqueidentifier"
+                Case "Byte[]"
+                    Return "varbinary"
 
             End Select
             ' A type outside this list gives Nothing, which leaves an empty type in FieldString.
@@ -36,10 +46,13 @@ Public Class FieldHolder
             Dim typ As Type = myField("DataType")
             Dim DataTypeStr As String = typ.Name
             Select Case DataTypeStr
-                Case "String"
-                    ' Only strings get a length, e.g. ColumnSize 50 gives "(50)".
+                Case "String", "Byte[]"
+                    ' Strings and binaries get a length, e.g. ColumnSize 50 gives "(50)".
                     Dim colSize As Integer = CInt(myField("ColumnSize"))
+                    If colSize > 8000 Then Return "(max)"
                     Return "(" & colSize & ")"
+                Case "Decimal"
+                    Return "(" & CInt(myField("NumericPrecision")) & "," & CInt(myField("NumericScale")) & ")"
             End Select
             Return ""
 
