@@ -15,7 +15,7 @@ Public Class FielddataHolder
             Dim result As String
 
             Dim ty As Type = myField("DataType")
-            ' Only the seven CLR types listed below map to a SQL type name.
+            ' The seven CLR types listed below map to a SQL type name; any other type becomes sql_variant.
             Select Case ty.Name
 
                 Case "String"
@@ -33,6 +33,7 @@ Public Class FielddataHolder
                 Case "Single"
                     result = "real"
                 Case Else
+                    result = "sql_variant"
 
             End Select
             Return result
@@ -47,6 +48,7 @@ Public Class FielddataHolder
 
                 Case "String"
                     Dim sz As Integer = myField("ColumnSize")
+                    If sz > 8000 Then Return "(max)"
                     Return "(" & sz & ")"
                 Case Else
 
