@@ -42,10 +42,10 @@ Public Class BPArchDBSerVfuncs
     Public Sub New()
     End Sub
 
-    Private Shared _inst As BPServFuncs
-    Public Shared ReadOnly Property Inst As BPServFuncs
+    Private Shared _inst As BPArchDBSerVfuncs
+    Public Shared ReadOnly Property Inst As BPArchDBSerVfuncs
         Get
-            If _inst Is Nothing Then _inst = New BPServFuncs()
+            If _inst Is Nothing Then _inst = New BPArchDBSerVfuncs()
             Return _inst
         End Get
     End Property
