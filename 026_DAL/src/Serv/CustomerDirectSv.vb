@@ -40,6 +40,8 @@ Public Class CustomerDirectSv
                             cmd.ExecuteScalar()
                         End If
                         _eh.SqlExecutedOK()
+                    Else
+                        Return False
                     End If
                 End Using
             End Using
