@@ -26,7 +26,7 @@ Public Class DBSourceConnectionServices
 
 
   Public Overrides Function SaveObject(ByVal obj As DBSourceConnection) As Boolean
-    NMConnectionSv.Inst.SaveObject(obj.NMConnection_Parent)
+    If Not NMConnectionSv.Inst.SaveObject(obj.NMConnection_Parent) Then Return False
     Return MyBase.SaveObject(obj)
   End Function
 
