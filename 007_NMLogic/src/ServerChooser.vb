@@ -71,6 +71,7 @@ Public Class ServerChooser
         For Each sip In lst
             If sip.IsDefault Then
                 defaultserver = sip
+                Exit For
             End If
         Next
         If lst.Count > 0 Then
@@ -82,7 +83,7 @@ Public Class ServerChooser
         Return defaultserver.ConnectString
     End Function
     ''' <summary>
-    ''' Returns Nothing for an empty list; otherwise the last flagged entry, or the first entry when
+    ''' Returns Nothing for an empty list; otherwise the first flagged entry, or the first entry when
     ''' none is flagged.
     ''' </summary>
     Private Function getDefault(lst As List(Of ServerIP)) As ServerIP
@@ -91,6 +92,7 @@ Public Class ServerChooser
         For Each sip In lst
             If sip.IsDefault Then
                 defaultserver = sip
+                Exit For
             End If
         Next
         If lst.Count > 0 Then
