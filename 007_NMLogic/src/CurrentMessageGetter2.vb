@@ -124,7 +124,7 @@ Public Class CurrentMessageGetter2
 
     Private Sub WorkerThread()
         Dim lst As List(Of DAL.OBJ.CurrentMessage)
-        While _Shutdown = False
+        While _Shutdown = False AndAlso Thread.CurrentThread Is _TH
             lst = GetMessages()
             Dim fhs As filterholder()
             SyncLock lstFilter
