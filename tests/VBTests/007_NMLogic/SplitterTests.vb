@@ -23,6 +23,12 @@ Namespace NMLogicTests
             Assert.Empty(sp.RemoveMessages())
             sp.AddString(stx & "D" & etx)
             Assert.Equal({stx & "D" & etx}, sp.RemoveMessages())
+            sp.AddString(stx & "E" & etx & stx & "F")
+            Assert.Equal({stx & "E" & etx}, sp.RemoveMessages())
+            sp.AddString("G" & etx & vbCrLf)
+            Assert.Equal({stx & "FG" & etx}, sp.RemoveMessages())
+            sp.AddString(stx & "H" & etx)
+            Assert.Equal({stx & "H" & etx}, sp.RemoveMessages())
         End Sub
 
         <Fact>
