@@ -32,6 +32,16 @@ Namespace NMLogicTests
         End Sub
 
         <Fact>
+        Public Sub SimplCommPortSplitter_KeepsAFrameSplitOverTwoReads()
+            Dim sp As New NMLogic.CPUtilities.SimplCommPortSplitter
+            Dim stx = ChrW(2), etx = ChrW(3)
+            sp.AddString(stx & "A" & etx & stx & "B")
+            Assert.Equal({stx & "A" & etx}, sp.RemoveMessages())
+            sp.AddString("C" & etx)
+            Assert.Equal({stx & "BC" & etx}, sp.RemoveMessages())
+        End Sub
+
+        <Fact>
         Public Sub NoRepeatSplitter_DropsARepeatedLine_AndJoinsALineSplitOverTwoReads()
             Dim sp = SplitterBase.GetSplitter(New Splitter With {.SplitterType = NMApp.Splitters.NoRepeat,
                 .SingleEndChar = True, .EndCharAscValue = 13})
