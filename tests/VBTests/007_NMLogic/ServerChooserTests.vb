@@ -23,6 +23,22 @@ Namespace NMLogicTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub SaveServers_PutsTheDefaultTheFileKeepsInTheRegistry()
+            Dim reg As New NMApp.Registry
+            Dim file = IO.Path.Combine(reg.ApplicationPath, "ServerList.xml")
+            Try
+                Dim a As New NMLogic.ServerChooser.ServerIP("", "10.0.0.1", "A") With {.IsDefault = True}
+                Dim b As New NMLogic.ServerChooser.ServerIP("", "10.0.0.2", "B") With {.IsDefault = True}
+                Dim serr = ""
+                NMLogic.ServerChooser.Inst.SaveServers(New List(Of NMLogic.ServerChooser.ServerIP) From {a, b}, reg, serr)
+                Assert.True(a.IsDefault)
+                Assert.Equal("10.0.0.1", reg.ServerName)
+            Finally
+                IO.File.Delete(file)
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
