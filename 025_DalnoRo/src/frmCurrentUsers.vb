@@ -298,8 +298,7 @@ Partial Public Class frmCurrentUsers
     End Sub
 
     Private Sub timAverage_Tick(sender As Object, e As EventArgs) Handles timAverage.Tick
-        ' Relies on Load having set _LiveAverageFuncs from the repository item's LAF before
-        ' timAverage was enabled.
+        If _LiveAverageFuncs Is Nothing Then Exit Sub
         _LiveAverageFuncs.GetAverageTimes(_cust.SharedDataUIInfo)
 
         refreshAverage()
