@@ -282,6 +282,7 @@ Public Class FrmWizardTest
     Public Sub SetVisibleStage()
         Select Case Me._currentStage
             Case Stage.NotificationGroups
+                Me._DeviceHandler.HidePanels()
                 Me.gcGroupSource.Visible = True
                 Me.gcGroupTarget.Visible = True
                 Me.gcZonesSource.Visible = False
@@ -376,6 +377,7 @@ Public Class FrmWizardTest
 
         If Me._DeviceHandler IsNot Nothing Then
             Me._DeviceHandler.resize()
+            If Me._currentStage <> Stage.Devices Then Me._DeviceHandler.HidePanels()
         End If
 
         Positiongrids(gcZonesSource, gcZonesTarget)
