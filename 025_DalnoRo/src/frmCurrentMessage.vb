@@ -428,6 +428,7 @@ Partial Public Class frmCurrentMessage
             _FloatIngCust = New frmFloatIngCustJoined(_cust, Me)
             _FloatIngCust.Show(Me)
         End If
+        fr.Dispose()
     End Sub
 
     Private Sub Splitter1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles Splitter1.SplitterMoved
@@ -684,6 +685,7 @@ Partial Public Class frmCurrentMessage
             refreshAverage()
             barLastMin.Caption = _LiveAverageFuncs.DisplayPeriod
         End If
+        fr.Dispose()
 
     End Sub
 
@@ -694,6 +696,7 @@ Partial Public Class frmCurrentMessage
             refreshAverage()
             barLastMin.Caption = _LiveAverageFuncs.DisplayPeriod
         End If
+        fr.Dispose()
     End Sub
 
     Private Sub barLastMin_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barLastMin.ItemClick
@@ -703,6 +706,7 @@ Partial Public Class frmCurrentMessage
             refreshAverage()
             barLastMin.Caption = _LiveAverageFuncs.DisplayPeriod
         End If
+        fr.Dispose()
     End Sub
 
     Private Sub RepositoryItemLiveAverageCtl1_MouseUp(sender As Object, e As MouseEventArgs) Handles RepositoryItemLiveAverageCtl1.MouseUp
@@ -712,6 +716,7 @@ Partial Public Class frmCurrentMessage
             refreshAverage()
             barLastMin.Caption = _LiveAverageFuncs.DisplayPeriod
         End If
+        fr.Dispose()
     End Sub
 #Region "LoadMe"
     Private _CustomMapper As CalviLio.CustomMapper2
