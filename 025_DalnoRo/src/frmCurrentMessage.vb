@@ -585,6 +585,7 @@ Partial Public Class frmCurrentMessage
         If DAL.OBJ.UserAvailUpdate.DB.UsersAreLoggedIn Then
             Dim fr As New frmChooseUserSend(UserView1.UserAvailable)
             fr.ShowDialog(Me)
+            fr.Dispose()
         Else
             MsgBox("No users are logged in to SelbeNor", MsgBoxStyle.OkOnly, "SelbeNor")
         End If
@@ -870,6 +871,7 @@ Partial Public Class frmCurrentMessage
             Case UserAvailableView.EventType.SendMessage_to
                 Dim fr As New frmChooseUserSend(e.UA) With {.StartPosition = FormStartPosition.CenterParent}
                 fr.ShowDialog(frmparent)
+                fr.Dispose()
 
             Case UserAvailableView.EventType.Log_In_User
                 ShowUserLogin(frmparent)
