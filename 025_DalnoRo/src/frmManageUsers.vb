@@ -574,6 +574,7 @@ Public Class frmManageUsers
                 frmsend = New frmChooseUserSend()
             End If
             frmsend.ShowDialog(Me)
+            frmsend.Dispose()
             Return
         End If
         MsgBox("No users are logged in to SelbeNor", MsgBoxStyle.OkOnly, "SelbeNor")
