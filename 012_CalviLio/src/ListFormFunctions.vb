@@ -451,6 +451,7 @@ Public Class ListFormFunctions(Of t As {IDbCloneable, IPK, IIsValid, New}, e As 
         Else
             OnFailedit()
         End If
+        ef.form.Dispose()
     End Sub
 
     Protected Overridable Sub ShowEditFormfromObject(obj As t)
@@ -466,6 +467,7 @@ Public Class ListFormFunctions(Of t As {IDbCloneable, IPK, IIsValid, New}, e As 
         Else
             OnFailedit()
         End If
+        ef.form.Dispose()
     End Sub
 
     ''' <summary>
@@ -491,6 +493,7 @@ Public Class ListFormFunctions(Of t As {IDbCloneable, IPK, IIsValid, New}, e As 
         Else
             OnFailedit()
         End If
+        ef.form.Dispose()
     End Sub
 
     Private Sub BarEdit_ItemClick(sender As Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs) Handles BarEdit.ItemClick
