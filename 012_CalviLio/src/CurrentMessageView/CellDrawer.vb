@@ -90,10 +90,10 @@ Public Class CellDrawer
         pnt.X = e.Bounds.Left
         pnt.Y = e.Bounds.Top + e.Bounds.Height / 2 - pointheight / 2
         If stext = "" Then
-            e.Graphics.DrawString(e.DisplayText, e.Appearance.Font, New SolidBrush(Color.Black), pnt)
+            e.Graphics.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, pnt)
             Return
         End If
-        e.Graphics.DrawString(stext, e.Appearance.Font, New SolidBrush(Color.Black), pnt)
+        e.Graphics.DrawString(stext, e.Appearance.Font, Brushes.Black, pnt)
     End Sub
 
     Private Sub Drawborder(e As RowCellCustomDrawEventArgs)
