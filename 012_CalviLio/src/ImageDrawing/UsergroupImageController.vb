@@ -288,9 +288,10 @@ Public Class UsergroupImageController
         End Function
         Private Sub Drawborder(e As RowCellCustomDrawEventArgs, gv As GridView)
             If e.Column.VisibleIndex = 0 AndAlso e.RowHandle = gv.FocusedRowHandle Then
-                Dim p As New Pen(Color.Black)
-                p.Width = 3.0F
-                e.Cache.DrawRectangle(p, e.Bounds)
+                Using p As New Pen(Color.Black)
+                    p.Width = 3.0F
+                    e.Cache.DrawRectangle(p, e.Bounds)
+                End Using
             End If
         End Sub
     End Class
