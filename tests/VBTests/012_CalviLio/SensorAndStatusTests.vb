@@ -54,6 +54,19 @@ Namespace CalviLioTests
         End Sub
 
         <Fact>
+        Public Sub SensorGauge_AnAlarmShowsRed()
+            Dim s As New AnaSensor With {.SensorName = "Cooler", .MinValue = -30, .MaxValue = 10, .LowAlarm = -25, .HighAlarm = -5, .BatteryLevel = 3, .CurrentLevel = -2}
+            Assert.True(AnaSensor.DB.SaveObject(s))
+
+            Using f As New SensorForm
+                f.Show()
+                Dim g = SensorHandler.Inst.LoadForm(Of ASControl)(New List(Of AnaSensor) From {s}, f, ASControl.Gaugesize, f.ClientRectangle)(CInt(s.PrimaryKey))
+                g.Redraw(New AnaSensor With {.CurrentLevel = 8, .ErrorShort = Sensors.SensorError.OK, .AlarmState = Sensors.AlarmState.Alarm})
+                Assert.Contains(f.Controls.OfType(Of DevExpress.XtraEditors.LabelControl), Function(l) l.ForeColor.ToArgb = Color.Red.ToArgb)
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub ConnectionStatus_FlagAndCaptionFollowTheErrorHandler()
             Dim green As New Bitmap(1, 1), yellow As New Bitmap(1, 1), red As New Bitmap(1, 1)
             Dim item As New BarStaticItem
