@@ -217,6 +217,7 @@ Public Class frmConnectionTest
         Dim sett As NMLogic.Emails.Pop3.Settings = GetSettings()
         Dim f As New frmOneOffMessage(sett.NMConnection)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub barTestService_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestService.ItemClick
