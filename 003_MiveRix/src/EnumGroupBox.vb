@@ -41,6 +41,9 @@ Public Class EnumGroupBox
     Public Sub BuildFromEnumList(lst As IList)
         WasInitialised = False
         Dim oldvalue As Object = EditValue
+        For Each rb As RadioButton In lstRadio
+            rb.Dispose()
+        Next
         GroupBox1.Controls.Clear()
         lstRadio.Clear()
         For Each o As Object In lst
