@@ -93,6 +93,13 @@ Namespace CompAPITests
             NMFunctions.FacialRecognition.EntranceEvent(EventJson(502, t0.AddMinutes(15)), serr)
             Assert.Equal(3, Events(502).Rows.Count)
             Assert.Equal(2, Notifications(502).Rows.Count)
+
+            ' ResendIfDifferentCamera is off, so a sighting on another camera inside the window is
+            ' not notified either.
+            _fx.Exec("INSERT INTO FRCameras (Identifier, Zone_ID, SName) VALUES (@p0, @p1, @p2)", "8", 3, "Back door")
+            NMFunctions.FacialRecognition.EntranceEvent(EventJson(502, t0.AddMinutes(17), camera:=8), serr)
+            Assert.Equal(4, Events(502).Rows.Count)
+            Assert.Equal(2, Notifications(502).Rows.Count)
         End Sub
 
         <Fact>
