@@ -103,6 +103,14 @@ Namespace CompAPITests
         End Sub
 
         <Fact>
+        Public Sub EntranceEvent_WithoutGroupsIsRecordedAndNotified()
+            Dim serr = ""
+            NMFunctions.FacialRecognition.EntranceEvent(EventJson(507, Now, groups:="").Replace("""groups"":[],", ""), serr)
+            Assert.Equal(1, Events(507).Rows.Count)
+            Assert.Equal(1, Notifications(507).Rows.Count)
+        End Sub
+
+        <Fact>
         Public Sub EntranceEvent_StrangerIsKeptButNotNotifiedWhenSaveUnknownsIsOff()
             Dim serr = ""
             NMFunctions.FacialRecognition.EntranceEvent(EventJson(505, Now, groups:="{""group_id"":9,""category"":""Stranger Detected""}"), serr)
