@@ -63,6 +63,8 @@ Public Class SensorDataDirectService
     Public Function GetSensorDataDirect(ByVal startdate As DateTime, ByVal enddate As DateTime, ByVal lstAnaId As List(Of Integer)) As List(Of DAL.OBJ.SensorDataDirect)
         Dim mess As New SensorDataDirect
         mess.SqlData.WhereIn(prop.AnaSensor_ID, lstAnaId)
+        mess.SqlData.WhereGreaterorEqual(prop.Time_Received, startdate)
+        mess.SqlData.WhereLessorEqual(prop.Time_Received, enddate)
         Return BS.GetListFromQuery(mess.SqlData, Connections.NMCON)
 
     End Function
