@@ -81,7 +81,7 @@ Public Class SensorTable
         Get
             ' This assumes the keys have no gaps. For example, FirstPK 101 and LastPK 200 give
             ' 100.
-            Return _LastPK - _FirstPK + 1
+            Return CInt(Math.Min(CLng(_LastPK) - _FirstPK + 1, Integer.MaxValue))
         End Get
     End Property
     'returns the first pk in the range to archive
