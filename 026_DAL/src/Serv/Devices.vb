@@ -622,12 +622,12 @@ End Class
         End With
     End Sub
     ''' <summary>
-    ''' The parent connection is saved first, with no null check on it, and only the result of the
-    ''' source save is returned.
+    ''' The parent connection is saved first, with no null check on it. If that save fails, False is
+    ''' returned and the source is not saved.
     ''' </summary>
     Public Overrides Function SaveObject(obj As DBSourceConnection) As Boolean
 
-        NMConnection.DB.SaveObject(obj.NMConnection_Parent)
+        If Not NMConnection.DB.SaveObject(obj.NMConnection_Parent) Then Return False
         Return MyBase.SaveObject(obj)
     End Function
     Public Function GetDBSourceConnection(nmcon As NMConnection) As DBSourceConnection
