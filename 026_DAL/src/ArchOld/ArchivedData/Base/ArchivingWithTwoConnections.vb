@@ -150,8 +150,8 @@ Namespace ArchOld.ArchivedData.Base
         End Function
 
         ''' <summary>
-        ''' Returns False only when the query ran and found no matching base table. If the
-        ''' connection does not open, or the query fails before reading, the result stays True.
+        ''' Returns True only when the query ran and found a matching base table. If the
+        ''' connection does not open, or the query fails before reading, the result stays False.
         ''' </summary>
         Public Function DoesTableExist(tableName As String, conindex As Integer) As Boolean
 
@@ -159,7 +159,7 @@ Namespace ArchOld.ArchivedData.Base
             Dim reader As OleDb.OleDbDataReader
             Dim dt As DataTable = Nothing
             Dim ocon As New OleDb.OleDbConnection
-            Dim bok As Boolean = True
+            Dim bok As Boolean = False
 
             Using ocon
                 Dim constr As String
