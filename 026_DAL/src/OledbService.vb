@@ -138,8 +138,8 @@ Public Class OledbService
     Public Function DoesTableExist(tableName As String) As Boolean
         Dim reader As OleDbDataReader
         Dim dt As DataTable = Nothing
-        ' Starts True, so the result is True when no connection opens or an OleDbException occurs.
-        Dim bf As Boolean = True
+        ' Starts False, so the result is False when no connection opens or an OleDbException occurs.
+        Dim bf As Boolean = False
         Using con As OleDbConnection = Me.OpenNewConnection
 
             If con IsNot Nothing Then
