@@ -208,9 +208,9 @@ Public Class ArchivingWithTwoConnectionsFunctions
             Dim con As New OleDb.OleDbConnection
             con.ConnectionString = GetOledbConStr(0)
             obj.SetTodefault()
-            ' When the schema cannot be read, the table gets only the key column and the
-            ' constraint.
+            ' When the schema cannot be read, no table is created.
             Dim dt As DataTable = GetDataSchema(obj.GetTableName, 0)
+            If dt Is Nothing Then Return False
             Dim f As FieldHolder
             Dim i As Integer
             If dt IsNot Nothing Then
