@@ -22,6 +22,7 @@ Namespace DALTests
             map.InitRefresh()
             Assert.Equal("Seat", map.MapEnumToString(MessageParts.MessagePartNames.Custom1_String))
             Assert.Equal(MessageParts.CustomNumbers.Custom2.ToString, map.MapEnumToString(MessageParts.MessagePartNames.Custom2_String))
+            Assert.Equal(MessageParts.MessagePartNames.Custom1_String, map.MapStringToPartName("Seat"))
             Assert.Equal(CInt(b2.PrimaryKey), map.CParts.GetMappingPK(MessageParts.CustomNumbers.Custom1, "B2"))
             Assert.Equal(-1, map.CParts.GetMappingPK(MessageParts.CustomNumbers.Custom1, "C3"))
         End Sub
