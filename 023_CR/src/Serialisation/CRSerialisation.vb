@@ -108,13 +108,15 @@ Public Class XMLSerialise
             Dim fi As New System.IO.FileInfo(Path)
             fi.Directory.Create()
             Dim writer As New XmlSerializer(obj.GetType())
-            If File.Exists(_path) Then
-                File.Delete(_path)
-            End If
-            Using file As TextWriter = New StreamWriter(_path)
+            Using file As TextWriter = New StreamWriter(_path & ".tmp")
                 writer.Serialize(file, obj)
 
             End Using
+            If File.Exists(_path) Then
+                File.Replace(_path & ".tmp", _path, Nothing)
+            Else
+                File.Move(_path & ".tmp", _path)
+            End If
         Catch ex As Exception
             serr = ex.Message
         End Try
