@@ -114,8 +114,9 @@ Partial Public Class Messagbuilder
           End If
 
         Next
-        ' Same rule as AverageTimeseconds: excluded calls still count in the divisor.
-        Dim resultTs As New TimeSpan(CType(propSum.Ticks / Me._lst.Count, Int64))
+        ' Only the calls that add time count in the divisor.
+        If Me.Count = 0 Then Return TimeSpan.Zero.GetFormattedString
+        Dim resultTs As New TimeSpan(CType(propSum.Ticks / Me.Count, Int64))
 
         Return resultTs.GetFormattedString
       End Get
