@@ -33,9 +33,11 @@ Partial Public Class Messagbuilder
                     sc.AddGrouper(gr, m.NMUser_ID)
                 End If
                 gr.Add(m)
-                ' The same rule as AverageTime: closed or timed-out calls add no time but count.
-                If Not m.WasClosedorTimedout Then total += m.CustomerTime
-                cnt += 1
+                ' The same rule as AverageTime: closed or timed-out calls add no time and don't count.
+                If Not m.WasClosedorTimedout Then
+                    total += m.CustomerTime
+                    cnt += 1
+                End If
             Next
             Dim groupers = sc.dict.ToList
             groupers.Sort(Function(a, b) a.Value.CompareTo(b.Value))
