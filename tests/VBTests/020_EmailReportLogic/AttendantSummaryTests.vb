@@ -48,6 +48,23 @@ Namespace EmailReportLogicTests
             Assert.Equal({15.0, 45.0, 60.0}, sc.lstms.Select(Function(m) m.PropAverageSecs).ToArray())
         End Sub
 
+        ''' <summary>
+        ''' A timed-out call adds no time and is not counted; an answer after a day shows its hours.
+        ''' </summary>
+        <Fact>
+        Public Sub TimedOutCallsAreLeftOutOfTheAverages()
+            Dim t0 As New Date(2024, 3, 1, 10, 0, 0)
+            Dim lst = Calls().Where(Function(m) m.NMUser_ID = 1).ToList()
+            lst.Add(New Messagbuilder.MDD With {.NMUser_Parent = _bob, .NMUser_ID = 2, .NotifyEvent = Events(1),
+                                                .Time_Received = t0, .Time_Notified = t0, .TimeFinalised = t0.AddHours(26)})
+            lst.Add(New Messagbuilder.MDD With {.NMUser_Parent = _bob, .NMUser_ID = 2, .NotifyEvent = Events(1), .WasTimedOut = True,
+                                                .Time_Received = t0, .Time_Notified = t0, .TimeFinalised = t0.AddSeconds(600)})
+            Dim rps As New RPersistInfo With {.MessageGrouping = NMApp.NmAPPX.Reports.AttendantResponseGrouping.NotificationsIn1Group}
+            Dim sc = Messagbuilder.MDDSummary.GetsummaryList(lst, rps)
+            Assert.Equal({"Ann,00:01:00,2,0", "Bob,26:00:00,1,1"}, sc.lstms.Select(Function(m) m.CSV).ToArray())
+            Assert.Equal(TimeSpan.FromSeconds((30 + 90 + 26 * 3600) / 3), sc.totaveragets)
+        End Sub
+
     End Class
 
 End Namespace
