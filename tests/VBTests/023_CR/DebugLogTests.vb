@@ -44,7 +44,12 @@ Public Class DebugLogTests
                 Return 500
             End Get
         End Property
+        Public FailOnce As Boolean
         Protected Overrides Sub WorkerFunction()
+            If FailOnce Then
+                FailOnce = False
+                Throw New InvalidOperationException("lost connection")
+            End If
             Interlocked.Increment(Runs)
         End Sub
         Public ReadOnly Stopped As New ManualResetEventSlim
@@ -94,6 +99,23 @@ Public Class DebugLogTests
         Assert.Contains("Worker1 thread started", text)
         Assert.Contains("Worker1 worker func thread finished", text)
         Assert.False(w.IsRunning)
+    End Sub
+
+    <Fact>
+    Public Sub SafeNewThread_StartsAgainAfterItsLoopFailed()
+        Dim w As New Worker With {.Writer = _dbg, .UseSyncronousClose = True, .FailOnce = True}
+        w.start()
+        Assert.True(w.Stopped.Wait(5000))
+        Assert.False(w.IsRunning)
+
+        w.Stopped.Reset()
+        w.start()
+        Dim until = Now.AddSeconds(10)
+        While w.Runs = 0 AndAlso Now < until
+            Thread.Sleep(20)
+        End While
+        w.StopMe()
+        Assert.True(w.Runs > 0)
     End Sub
 
     <Fact>
