@@ -22,7 +22,8 @@ Partial Class DateControl
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.StartEndTimesBindingSource = New System.Windows.Forms.BindingSource()
+        Me.components = New System.ComponentModel.Container()
+        Me.StartEndTimesBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.DataLayoutControl1 = New DevExpress.XtraDataLayout.DataLayoutControl()
         Me.StartDateDateEdit = New DevExpress.XtraEditors.DateEdit()
         Me.EndDateDateEdit = New DevExpress.XtraEditors.DateEdit()
