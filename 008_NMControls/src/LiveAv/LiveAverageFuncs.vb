@@ -97,6 +97,7 @@ Namespace LiveAv
       ' X+126.
       g.DrawString(":", Font, brush, _totalNumRect, sf)
       p.Dispose()
+      sf.Dispose()
 
     End Sub
 
@@ -112,6 +113,7 @@ Namespace LiveAv
       Using subBrush As New SolidBrush(_parent.SubTextColor)
         g.DrawString(DisplayPeriod, _parent.SubTextFont, subBrush, _SubtextRect, sf)
       End Using
+      sf.Dispose()
 
 
     End Sub
