@@ -117,6 +117,7 @@ Partial Public Class LiveAverage
         g.DrawString(":", Me.Font, sb, New Point(Me.rightRect.X + 1, cpRight.Y - v - 3), sf)
         sb.Dispose()
         pen.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub LiveAverage_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.BackColorChanged
