@@ -417,6 +417,7 @@ Public Class UserAvailableView
             Set(ByVal value As System.Drawing.Color)
                 ' A new brush replaces the old one, and the setter below repaints the grid to show
                 ' it.
+                _brush.Dispose()
                 _brush = New SolidBrush(value)
             End Set
         End Property
