@@ -47,6 +47,27 @@ Namespace NMControlsTests
             End Using
         End Sub
 
+        <Fact>
+        Public Sub TestReportFilter_SavedNotificationGroupChoiceRoundTrips()
+            Dim tag = Guid.NewGuid.ToString("N").Substring(0, 6)
+            For Each n In {"A", "B"}
+                Dim g As New NotifyGroup With {.GroupName = "RF" & n & tag}
+                Assert.True(NotifyGroup.DB.SaveObject(g))
+                Assert.True(NotifyEvent.DB.SaveObject(New NotifyEvent With {.NotName = "RF" & n & tag, .NotifyGroup_Parent = g}))
+            Next
+            Dim groups = NotifyGroup.DB.GetALLandNotifyEvents()
+            Dim chosen = groups.Where(Function(g) g.GroupName <> "RFB" & tag).ToList()
+            Dim saved As New ReportInfo With {.ReportType = ReportTypes.Call_Counts,
+                .NotGroupInts = String.Join(",", chosen.Select(Function(g) CInt(g.PrimaryKey))),
+                .NotifyInts = String.Join(",", chosen.SelectMany(Function(g) g.NotifyEvent_List).Select(Function(e) CInt(e.PrimaryKey)))}
+            Using f As New TestReportFilter()
+                f.Loadme(saved.ReportType, saved)
+                Dim back As New ReportInfo With {.ReportType = ReportTypes.Call_Counts}
+                f.GetItemsChosen(back)
+                Assert.Equal(saved.NotGroupInts, back.NotGroupInts)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
