@@ -33,6 +33,15 @@ Public Class EncryptionTests
     End Sub
 
     <Fact>
+    Public Sub MarCrypt_StringFormRoundTrips()
+        For i = 1 To 20
+            Dim serr As String = ""
+            Dim text = MarCrypt.EncryptAsString("s3cret pass", serr, "Venue One")
+            Assert.Equal("s3cret pass", MarCrypt.DecryptasString(text, serr, "Venue One"))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub NonSiteencrypter_RoundTripsBytes()
         Dim enc As New NonSiteencrypter
         Dim bytes = enc.EncryptAsBytes("PasswordV8 value")
@@ -45,5 +54,6 @@ Public Class EncryptionTests
         Dim enc = FancyCrypt.EncryptStringToBytes(text, "Password")
         Assert.Equal(2 * FancyCrypt.MAXENCRYPTEDBYTES, enc.Length)
         Assert.Equal(text, FancyCrypt.DecryptAsString(enc, "Password"))
+        Assert.Equal(text, FancyCrypt.DecryptAsString(FancyCrypt.EncryptStringToBytes(text)))
     End Sub
 End Class
