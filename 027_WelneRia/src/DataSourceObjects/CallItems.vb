@@ -588,9 +588,7 @@ Namespace DataSourceObjects
                             _enumList.Add(_enumArr(_val))
                         End If
                     Next
-                    ' The all-chosen flag compares the token count with the member count, so
-                    ' unmatched or repeated tokens still count toward it.
-                    If ss.Length = _enumArr.Length Then
+                    If _enumList.Distinct().Count = _enumArr.Length Then
                         allchosen = True
                     Else
                         allchosen = False
