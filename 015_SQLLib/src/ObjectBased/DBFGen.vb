@@ -220,7 +220,7 @@ Public Class DBFGen(Of t As {Bpobject, New})
         Return sqlsel.GetMe.GetDictFrom(Of t)(srv)
     End Function
     Public Overloads Function GetDictPk(Of c)(qu As Bpobject.SelectQuery, Optional con As SqlClient.SqlConnection = Nothing) As Dictionary(Of c, t)
-        Dim dt As DataTable = srv.GetDataTable(qu.GetComand)
+        Dim dt As DataTable = srv.GetDataTable(qu.GetComand, con)
         Return qu.GetDictPk(Of c, t)(dt)
     End Function
     ''' <summary>
@@ -284,7 +284,7 @@ Public Class DBFGen(Of t As {Bpobject, New})
     End Sub
     Public Function GetListFromQuery(qu As Bpobject.SelectQuery, Optional ByVal con As SqlClient.SqlConnection = Nothing) As List(Of t)
         Dim dt As DataTable = Nothing
-        dt = srv.GetDataTable(qu.GetComand)
+        dt = srv.GetDataTable(qu.GetComand, con)
         Return qu.GetObjectList(Of t)(dt)
     End Function
     Public Function GetAllByName() As IList
@@ -434,8 +434,7 @@ Public Class DBFGen(Of t As {Bpobject, New})
         End With
     End Function
     ''' <summary>
-    ''' Deletes by primary key only and always returns True. Errors surface only through the
-    ''' service.
+    ''' Deletes by primary key only and returns the service's result.
     ''' </summary>
     Public Overridable Overloads Function Delete(obj As t) As Boolean Implements CR.Serv.IService(Of t).Delete
 
@@ -443,7 +442,7 @@ Public Class DBFGen(Of t As {Bpobject, New})
         Dim q As New Bpobject.DeleteQuery(obj.GetNewBPholder)
         With q
             .Where(prop.PrimaryKey, obj.PrimaryKey)
-            srv.ExecuteCommand(q.GetComand)
+            Return srv.ExecuteCommand(q.GetComand)
         End With
         Return True
 
