@@ -222,7 +222,7 @@ Public Class DBFuncs
                 lstprops.Add(prop)
             End If
         Next
-        Return SaveObject(obj, lstprops)
+        Return SaveObject(obj, lstprops, Con)
     End Function
     ''' <summary>
     ''' Names that are not found in the holder are skipped without notice.
@@ -238,11 +238,12 @@ Public Class DBFuncs
         Return SaveObject(obj, lstprops)
     End Function
     ''' <summary>
-    ''' ShouldInsert chooses between insert and update. Con is assigned even when it is Nothing. The
-    ''' method always returns True, so failures show only through the service.
+    ''' ShouldInsert chooses between insert and update. Con is assigned even when it is Nothing. A
+    ''' failed insert with the key or update returns the service's False.
     ''' </summary>
     Public Function SaveObject(obj As Bpobject, Optional ByVal lstprop As IEnumerable(Of Bpobject.BuilderProp) = Nothing, Optional ByVal Con As SqlClient.SqlConnection = Nothing) As Boolean
         Dim comm As SqlCommand
+        Dim ok As Boolean = True
         If obj.ShouldInsert Then
             comm = obj.PropHolder.GetInsertcommand(obj, lstprop)
             comm.Connection = Con
@@ -252,16 +253,16 @@ Public Class DBFuncs
 
                 obj.PrimaryKey = srv.ExecuteScalar(comm)
             Else
-                srv.ExecuteCommand(comm)
+                ok = srv.ExecuteCommand(comm)
             End If
         Else
 
             comm = obj.PropHolder.GetUpdateSavecommand(obj, lstprop)
             comm.Connection = Con
-            srv.ExecuteCommand(comm)
+            ok = srv.ExecuteCommand(comm)
         End If
 
-        Return True
+        Return ok
     End Function
     Public Sub SaveWithProperties(obj As Bpobject, ParamArray Props As Bpobject.BuilderProp())
         SaveObject(obj, Props)
