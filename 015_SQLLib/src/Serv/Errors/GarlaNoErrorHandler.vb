@@ -182,10 +182,11 @@ Namespace Serv.Errors
                         End If
                         Try
                             _sc.Refresh()
+                            Dim status As ServiceControllerStatus = _sc.Status
                             Return True
 
                         Catch ex As Exception
-                            ' Refresh throws when the service cannot be queried, for example when
+                            ' Reading Status throws when the service cannot be queried, for example when
                             ' it is not installed on this machine. Dropping the controller
                             ' switches the wait loop to test connections.
                             _sc = Nothing
