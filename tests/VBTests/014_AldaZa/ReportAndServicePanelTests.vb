@@ -40,11 +40,12 @@ Public Class ReportAndServicePanelTests
                 Assert.Equal(start.AddDays(7), dc.EditValue.ReportEnd)
                 Assert.Equal("One Week", dc.BarPeriodTimes.Caption)
 
-                ' The start-day menu moves only the start and names the period it implies.
+                ' The start-day menu moves the start, ends the range one period later and names
+                ' that period.
                 dc.BarStartDay = New BarSubItem()
                 Menu(dc.BarStartDay, "Beginning of This Year").PerformClick()
                 Assert.Equal(New Date(Now.Year, 1, 1), dc.EditValue.ReportStart)
-                Assert.Equal(start.AddDays(7), dc.EditValue.ReportEnd)
+                Assert.Equal(New Date(Now.Year + 1, 1, 1), dc.EditValue.ReportEnd)
                 Assert.Equal("One Year", dc.BarPeriodTimes.Caption)
             End Using
         Finally
