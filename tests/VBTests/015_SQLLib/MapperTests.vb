@@ -61,6 +61,23 @@ Namespace SQLLibTests
             Assert.Equal("Base", cmd.Parameters("@value3").Value)
         End Sub
 
+        <Fact>
+        Public Sub TwoJoinedTableConditionsGetTheirOwnParameters()
+            Assert.NotNull(ServiceDevice.DB)
+            Dim sd As New ServiceDevice
+            With sd.SqlData
+                .OuterJoin(ServiceDevice.Prop.NMConnection_Parent).Where(NMConnection.Prop.DeviceName, "Base")
+                .OuterJoin(ServiceDevice.Prop.NMUser_Parent).Where(NMUser.Prop.NMUserName, "Ann")
+            End With
+            Dim cmd = sd.SqlData.GetCommand()
+            Dim sql = cmd.CommandText.Replace(vbCrLf, " ")
+
+            Assert.Contains("tab1.DeviceName = @value0", sql)
+            Assert.Contains("tab2.NMUserName = @value1", sql)
+            Assert.Equal("Base", cmd.Parameters("@value0").Value)
+            Assert.Equal("Ann", cmd.Parameters("@value1").Value)
+        End Sub
+
     End Class
 
 End Namespace
