@@ -46,8 +46,7 @@ Namespace Logic
 
                 'connect maybe
                 Dim defip As ServerIP = Nothing
-                ' Only the first server marked default is tested. Save returns the last one, so
-                ' these differ if several are marked.
+                ' Only the first server marked default is tested, the one Save writes.
                 For Each sip In _frm.ServerIPlist
                     If sip.IsDefault Then : defip = sip : Exit For : End If
                 Next
