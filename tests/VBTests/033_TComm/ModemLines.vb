@@ -35,6 +35,8 @@ Friend Module ModemLines
         Dim psi As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}"" -noshadow -method ""{2}""", args(0), GetType(ModemLines).Assembly.Location, testMethod)) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         psi.EnvironmentVariables("LD_PRELOAD") = BuildShim()
+        ' The child's fixtures point the registry at their own SQL stand-in, which ends with the child.
+        psi.EnvironmentVariables("MONO_REGISTRY_PATH") = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         Dim child = Process.Start(psi)
         Dim outTask = child.StandardOutput.ReadToEndAsync()
         Dim errTask = child.StandardError.ReadToEndAsync()
