@@ -150,18 +150,8 @@ Public MustInherit Class UserStatControllerBase
     Protected MustOverride Function GetLoginForm(alevel As AccessLevels) As ILoginForm
 
     Public Function CheckUserLogin1(ByVal alevel As AccessLevels) As Boolean
-        Dim lgf As ILoginForm = GetLoginForm(alevel)
-
-        Try
-            lgf.Form.ShowDialog()
-
-            If lgf.Form.DialogResult = DialogResult.OK Then
-                Return True
-            End If
-            Return False
-        Finally
-            lgf.Form.Dispose()
-        End Try
+        Dim user As DAL.OBJ.NMUser = Nothing
+        Return CheckUserLogin(alevel, user)
     End Function
     Public Shared Function Getloglevelrequired(ByVal nmu As NMUser) As AccessLevels
         Select Case nmu.AccessLevel
