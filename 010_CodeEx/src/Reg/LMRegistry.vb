@@ -545,10 +545,7 @@ Namespace Reg
         ''' </summary>
         Protected Sub WriteEncrypted(ByVal Value As String, <CallerMemberName> Optional prop As String = Nothing)
             If ShouldWrite Then
-                Dim bytes = MarCrypt.EncryptAsByte(Value, "", "")
-                Using rk = Registry.LocalMachine.CreateSubKey(RegPath)
-                    rk.SetValue(prop, bytes)
-                End Using
+                Write(MarCrypt.EncryptAsByte(Value, "", ""), prop)
             Else
                 SetEncryptedObject(prop, Value)
             End If
