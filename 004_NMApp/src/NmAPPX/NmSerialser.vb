@@ -38,24 +38,8 @@ Public Class NmSerialser
             path &= "\" & filename
         End If
 
-        Try
-            Dim f As New FileInfo(path)
-            f.Directory.Create()
-            Dim xs As New XmlSerializer(obj.GetType())
-            Dim tmp = f.FullName & ".tmp"
-
-            Using sw As TextWriter = New StreamWriter(tmp)
-
-                xs.Serialize(sw, obj)
-            End Using
-            If File.Exists(f.FullName) Then
-                File.Replace(tmp, f.FullName, Nothing)
-            Else
-                File.Move(tmp, f.FullName)
-            End If
-        Catch ex As Exception
-            Dim s = ex.Message
-        End Try
+        Dim xs As New CR.Serialisation.XMLSerialise(New FileInfo(path).FullName)
+        xs.Serialise(obj)
     End Sub
     Public Shared Sub Serialise(obj As Object, filename As String, Optional frm As Form = Nothing)
         If frm Is Nothing Then

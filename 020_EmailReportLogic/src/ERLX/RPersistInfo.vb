@@ -105,32 +105,8 @@ Namespace ERLX
         ''' keeps the old file. Errors are swallowed, so a failed save does not stop the caller.
         ''' </summary>
         Protected Sub Serialise(ByVal obj As Object, ByVal path As String)
-
-
-
-            Dim tmpPath As String = path & ".tmp"
-            Try
-                Dim fil As IO.FileInfo = New IO.FileInfo(path)
-                fil.Directory.Create()
-                Dim serializer As New XmlSerializer(obj.GetType)
-                Using writer As TextWriter = New StreamWriter(tmpPath)
-
-
-                    serializer.Serialize(writer, obj)
-
-
-                End Using
-                If File.Exists(path) = True Then
-                    File.Replace(tmpPath, path, Nothing)
-                Else
-                    File.Move(tmpPath, path)
-                End If
-            Catch ex As Exception
-                Try
-                    If File.Exists(tmpPath) Then File.Delete(tmpPath)
-                Catch
-                End Try
-            End Try
+            Dim xs As New CR.Serialisation.XMLSerialise(path)
+            xs.Serialise(obj)
         End Sub
         ''' <summary>
         ''' Returns Nothing if the serializer cannot be built, the file is missing, or reading

@@ -119,6 +119,10 @@ Public Class XMLSerialise
             End If
         Catch ex As Exception
             serr = ex.Message
+            Try
+                If File.Exists(_path & ".tmp") Then File.Delete(_path & ".tmp")
+            Catch
+            End Try
         End Try
     End Sub
     ''' <summary>
