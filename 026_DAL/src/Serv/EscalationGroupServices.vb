@@ -106,7 +106,7 @@ Public Class EscalationGroupServices
       EscalationServices.Inst.Delete(esc)
     Next
 
-    MyBase.Delete(obj)
+    Return MyBase.Delete(obj)
   End Function
 
 End Class
