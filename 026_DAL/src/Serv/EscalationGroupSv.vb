@@ -125,11 +125,13 @@ Public Class EscalationGroupSv
     Dim ok As Boolean
 
     ' Every level is deleted before the schedule itself.
-    For Each ec In obj.Escalation_List
+    Dim lst As List(Of Escalation) = obj.Escalation_List
+    If lst Is Nothing Then lst = Escalation.DB.GetEscalations(obj)
+    For Each ec In lst
       Escalation.DB.Delete(ec)
     Next
 
-    MyBase.Delete(obj)
+    ok = MyBase.Delete(obj)
     Return ok
   End Function
 End Class
