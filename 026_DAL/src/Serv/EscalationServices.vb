@@ -33,7 +33,7 @@ Public Class EscalationServices
   End Function
 
   Public Function SaveObjectSimple(obj As Escalation) As Boolean
-    MyBase.SaveObject(obj)
+    Return MyBase.SaveObject(obj)
   End Function
 
   Public Overrides Function SaveObject(obj As Escalation) As Boolean
