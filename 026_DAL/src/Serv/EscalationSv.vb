@@ -65,7 +65,7 @@ Public Class EscalationSv
   End Function
 
   Public Function SaveObjectSimple(ByVal obj As Escalation) As Boolean
-    MyBase.SaveObject(obj)
+    Return MyBase.SaveObject(obj)
 
   End Function
   ''' <summary>
