@@ -34,7 +34,7 @@ Public Class ProductServices
         Dim prd = New OBJ.Product
         With prd.SqlData
             .InnerJoin(prop.ProdCategory_Parent)
-            .Where(prop.PrimaryKey, cat.PrimaryKey)
+            .Where(prop.ProdCategory_Parent, cat)
         End With
         Return GetListFromQuery(prd.SqlData)
     End Function
