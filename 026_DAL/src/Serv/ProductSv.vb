@@ -55,7 +55,7 @@ Public Class ProductSv
     Dim prodEx As New Product
     With prodEx.SqlData
       .InnerJoin(prop.ProdCategory_Parent)
-      .Where(prop.PrimaryKey, cat.PrimaryKey)
+      .Where(prop.ProdCategory_Parent, cat)
       Return GetListFromQuery(prodEx.SqlData)
     End With
   End Function
