@@ -29,9 +29,11 @@ Public Class SensorDataServices
     End Function
 
     Public Overrides Function SaveObject(obj As OBJ.SensorData) As Boolean
-        ' Returns True whatever the base save reports. Archiving runs only after the save, with
+        ' Returns False when the base save fails. Archiving runs only after a successful save, with
         ' this row's key and receive time.
-        MyBase.SaveObject(obj)
+        If Not MyBase.SaveObject(obj) Then
+            Return False
+        End If
         If Archiver IsNot Nothing Then
             Archiver.ArchiveOldSensorData(obj.PrimaryKey, obj.Time_Received)
         End If
