@@ -44,10 +44,10 @@ Public Class SensorDataSv : Inherits NMService(Of SensorData)
     End Function
     ''' <summary>
     ''' Archiving runs after the base save, so the row's PrimaryKey is set. The base result is
-    ''' ignored and True is always returned.
+    ''' returned, and archiving is skipped when the base save fails.
     ''' </summary>
     Overrides Function SaveObject(obj As SensorData) As Boolean
-        MyBase.SaveObject(obj)
+        If Not MyBase.SaveObject(obj) Then Return False
         If Not Archiver Is Nothing Then
             Archiver.ArchiveOldSensorData(obj.PrimaryKey, obj.Time_Received)
         End If
