@@ -12,7 +12,7 @@ Public Class SiteInfoServices
             Return _inst
         End Get
     End Property
-    Private prop As OBJ.SiteInfo.lProp
+    Private prop As OBJ.SiteInfo.XProp
     Private Sub New()
         prop = OBJ.SiteInfo.Prop
     End Sub
