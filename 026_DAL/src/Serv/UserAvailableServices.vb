@@ -77,7 +77,7 @@ Public Class UserAvailableServices
 
             ' Group lists are taken from dict by user key. Users missing from dict keep what the
             ' query loaded.
-            If dict.ContainsKey(ua.NMUser_Parent.PrimaryKey) Then
+            If ua.NMUser_Parent IsNot Nothing AndAlso dict.ContainsKey(ua.NMUser_Parent.PrimaryKey) Then
                 ua.NMUser_Parent.NMUserUGroup_List = dict(ua.NMUser_Parent.PrimaryKey).NMUserUGroup_List
             End If
 
