@@ -86,7 +86,7 @@ Namespace Serv
             End With
             Dim list As List(Of OBJ.UserAvailable) = GetListFromQuery(o.SqlData)
             For Each uv As OBJ.UserAvailable In list
-                If dict.ContainsKey(uv.NMUser_Parent.PrimaryKey) Then
+                If uv.NMUser_Parent IsNot Nothing AndAlso dict.ContainsKey(uv.NMUser_Parent.PrimaryKey) Then
                     uv.NMUser_Parent.NMUserUGroup_List = dict(uv.NMUser_Parent.PrimaryKey).NMUserUGroup_List
                 End If
                 For Each uacm As OBJ.UserAvailCM In uv.UserAvailCM_List
