@@ -169,7 +169,7 @@ Public Class ZoneSv
 
         ' need to remove dupes
         For Each zne In lst
-            If Not ven.Contains(zne.Venue_Parent.DisplayName) Then
+            If Not ("," & ven).Contains("," & zne.Venue_Parent.DisplayName & ",") Then
                 ven &= zne.Venue_Parent.DisplayName & ","
             End If
         Next
