@@ -104,8 +104,9 @@ Module StringExtensions
         ' For "abcdef", "xxdef" and 3, "def" is compared with "def" and the result is True.
         If comareobj.Length < len Then
             ' When comareobj is shorter than len, the whole of comareobj is compared. If aString
-            ' is shorter still, Substring throws ArgumentOutOfRangeException.
+            ' is shorter still, the result is False.
             len = comareobj.Length
+            If aString.Length < len Then Return False
         Else
             If aString.Length < len Then
                 Return False 'the object string is longer than the string so not the same
