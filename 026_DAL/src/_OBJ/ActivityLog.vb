@@ -55,7 +55,7 @@ Public Class ActivityLog
             ' Reading is capped at 500 characters, but the stored text is kept in full. A
             ' 620-character message reads back as its first 500 characters. DisplayMessage and CSV
             ' read _Message directly, so they are not capped.
-            If _Message.Length > 500 Then Return _Message.Substring(0, 500)
+            If _Message IsNot Nothing AndAlso _Message.Length > 500 Then Return _Message.Substring(0, 500)
             Return _Message
         End Get
         Set(value As String)
@@ -141,7 +141,7 @@ Public Class ActivityLog
     End Function
     Public ReadOnly Property DisplayMessage
         Get
-            Return getDisplayMessage(_Message)
+            Return getDisplayMessage(If(_Message, ""))
         End Get
     End Property
     Public Shared ReadOnly Property DB As ActivityLogSv
@@ -159,15 +159,23 @@ Public Class ActivityLog
             str &= Formatting.DateFMT.DateandTime(Date_Time) & ","
 
             ' The display form is used so line breaks in a message cannot split the CSV row.
-            str &= DisplayMessage & ","
+            str &= CsvField(CStr(DisplayMessage)) & ","
 
-            str &= ConnectionName & ","
-            str &= _OutputTarget & ","
+            str &= CsvField(ConnectionName) & ","
+            str &= CsvField(_OutputTarget) & ","
             str &= omTypeString
 
             Return str
         End Get
     End Property
+    ''' <summary>
+    ''' Wraps a field in quotes when it holds a comma or quote, doubling any quotes inside.
+    ''' </summary>
+    Private Shared Function CsvField(ByVal s As String) As String
+        If s Is Nothing Then Return ""
+        If s.Contains(",") OrElse s.Contains("""") Then Return """" & s.Replace("""", """""") & """"
+        Return s
+    End Function
     ''' <summary>
     ''' Keep this header in step with the field order in CSV.
     ''' </summary>
