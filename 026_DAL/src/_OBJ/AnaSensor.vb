@@ -67,6 +67,8 @@ Public Class AnaSensor
         End Get
         Set(ByVal value As Sensors.SensorError)
             _ErrorShort = value
+            OnValueChanged("ErrorShort")
+            OnValueChanged("SError")
             ' BattteryAlarmState depends on the error code, so a change notice for it is raised
             ' here too.
             OnValueChanged("BattteryAlarmState")
@@ -652,7 +654,10 @@ Public Class AnaSensor
     End Function
 
     Public Sub SetAlarmstate()
-        If _CurrentLevel = 0 And _BatteryLevel = 0 Then _AlarmState = Sensors.AlarmState.Not_Inuse
+        If _CurrentLevel = 0 And _BatteryLevel = 0 Then
+            _AlarmState = Sensors.AlarmState.Not_Inuse
+            Return
+        End If
         If _CurrentLevel >= _HighAlarm Then
 
             _AlarmState = Sensors.AlarmState.High
