@@ -238,8 +238,9 @@ Public Class Break
     End Function
     Public Function BreakWarningMessage(breakStart As DateTime) As String
         Dim ts As TimeSpan = _TsWarning
+        Dim totMin As Integer = CInt(Math.Truncate(ts.TotalMinutes))
         ' With no lead time this gives the same text as the finish message.
-        If (ts.Minutes = 0) And (ts.Seconds = 0) Then
+        If (totMin = 0) And (ts.Seconds = 0) Then
             Return _BreakName & " is over "
         End If
 
@@ -247,10 +248,10 @@ Public Class Break
         Dim smin, ssec As String
         ' Minutes are always named, so a 30 s lead reads "will finish in 0 minutes and 30
         ' seconds".
-        If ts.Minutes = 1 Then
-            smin = ts.Minutes & " minute"
+        If totMin = 1 Then
+            smin = totMin & " minute"
         Else
-            smin = ts.Minutes & " minutes"
+            smin = totMin & " minutes"
         End If
 
         If ts.Seconds = 0 Then
