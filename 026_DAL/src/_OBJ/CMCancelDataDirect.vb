@@ -289,28 +289,36 @@ Public Class CMCancelDataDirect
     End Property
 
     ''' <summary>
-    ''' Values are joined with commas and are not quoted or escaped, so a comma inside MemberName or
-    ''' DefinitionResult shifts every later column. Because &amp; and += treat Nothing as empty, an
+    ''' Values are joined with commas; a value holding a comma, quote or line break is wrapped in
+    ''' quotes with inner quotes doubled. Because &amp; and += treat Nothing as empty, an
     ''' unset parent gives an empty cell.
     ''' </summary>
     Public ReadOnly Property GetCSV As String Implements DevReportSettings.ICSVObject.CSV
         Get
             Dim s As String = ""
-            s += Dates.Standard.GetAusLongDate(CancelDate) & ","
+            s += CsvField(Dates.Standard.GetAusLongDate(CancelDate)) & ","
             s += MachineId & ","
-            s += NotifcationName & ","
-            s += MachineGroup & ","
-            s += UserID & ","
-            s += CancelledBy & ","
-            s += MemberId & ","
-            s += MemberName & ","
+            s += CsvField(NotifcationName) & ","
+            s += CsvField(MachineGroup) & ","
+            s += CsvField(UserID) & ","
+            s += CsvField(CancelledBy) & ","
+            s += CsvField(MemberId) & ","
+            s += CsvField(MemberName) & ","
 
             ' The last value has no trailing comma, matching CSVColumns.
-            s += DefinitionResult
+            s += CsvField(DefinitionResult)
 
 
             Return s
         End Get
     End Property
+
+    Private Shared Function CsvField(value As String) As String
+        If value Is Nothing Then Return ""
+        If value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & value.Replace("""", """""") & """"
+        End If
+        Return value
+    End Function
 End Class
 End Namespace
