@@ -159,8 +159,8 @@ Public Class CMENotification
                 ' Both bounds are inclusive: with 08:00 to 17:00, 17:00:00 gives True and 17:00:01
                 ' gives False.
                 If tnow >= _StartTime.TimeOfDay And tnow <= _EndTime.TimeOfDay Then Return True
-            Else
-                If tnow <= _StartTime.TimeOfDay And tnow >= _EndTime.TimeOfDay Then Return True
+            ElseIf _StartTime.TimeOfDay > _EndTime.TimeOfDay Then
+                If tnow >= _StartTime.TimeOfDay Or tnow <= _EndTime.TimeOfDay Then Return True
             End If
         End If
     End Function
