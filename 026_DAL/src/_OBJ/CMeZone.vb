@@ -240,7 +240,7 @@ Public Class CMeZone
     Public ReadOnly Property IsAlarm() As Boolean
         Get
             Dim state As NMApp.Sensors.AlarmState = GetAlarmState()
-            If Not (state = NMApp.Sensors.AlarmState.High Or state = NMApp.Sensors.AlarmState.Low) Then Return True
+            If (state = NMApp.Sensors.AlarmState.High Or state = NMApp.Sensors.AlarmState.HighHigh Or state = NMApp.Sensors.AlarmState.Low) Then Return True
             Return False
         End Get
     End Property
