@@ -900,7 +900,8 @@ Namespace OBJ
             End Function
 
             Public Sub RemoveMam(mam As MobileAppMessage)
-                If lst.Count > 0 Then lst.RemoveAt(lst.Count - 1)
+                Dim idx = lst.FindIndex(Function(a) a.Mam Is mam OrElse (mam IsNot Nothing AndAlso a.Mam IsNot Nothing AndAlso mam.PrimaryKey > 0 AndAlso a.Mam.PrimaryKey = mam.PrimaryKey))
+                If idx >= 0 Then lst.RemoveAt(idx)
             End Sub
 
             Function GetAppids() As List(Of Integer)
@@ -1282,7 +1283,7 @@ Namespace OBJ
                             End If
                             msg = builder.Buildmessage(Me, dictBday)
                         End If
-                        If Not added Then msg = msg & "BDay " & cust.GetBdayshort() & " " & msg
+                        If Not added Then msg = "BDay " & cust.GetBdayshort() & " " & msg
                     End If
 
                 Case AlertTypes.Notification_Count
@@ -2372,7 +2373,7 @@ Namespace OBJ
         ''' every case.
         ''' </summary>
         Public Sub SpawnEscalations()
-            AttemptEscations()
+            If EscalationGroup_Parent IsNot Nothing Then AttemptEscations()
             If UaParentIsEmpty Then
                 Dim egrp = EscalationGroup_Parent()
                 If egrp Is Nothing Then
