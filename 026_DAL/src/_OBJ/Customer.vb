@@ -402,7 +402,7 @@ Public Class Customer
     ''' </summary>
     Public Function GetNextreverse(ByVal al As Alert, ByVal dtnow As Date) As Date
         Dim dt = Me.DateofBirth
-        Dim bd As New Date(dtnow.Year, dt.Month, dt.Day)
+        Dim bd As New Date(dtnow.Year, dt.Month, Math.Min(dt.Day, Date.DaysInMonth(dtnow.Year, dt.Month)))
 
         Dim r As New Random
         Dim i = r.Next(1, 29)
@@ -417,7 +417,7 @@ Public Class Customer
     ''' </summary>
     Public Function IsCloseToBirthday(ByVal al As Alert, ByVal dtnow As Date) As Boolean
         Dim dt = Me.DateofBirth
-        Dim bd As New Date(dtnow.Year, dt.Month, dt.Day)
+        Dim bd As New Date(dtnow.Year, dt.Month, Math.Min(dt.Day, Date.DaysInMonth(dtnow.Year, dt.Month)))
         Dim bdm = (bd.Month)
         Dim cm = (dtnow.Month)
         ' Around the new year the birthday is moved into the nearer year. A birthday on 28
