@@ -142,8 +142,10 @@ Public Class CustomerFirstCard
             Try
                 If _CustomerImage IsNot Nothing Then
                     Using ms = New MemoryStream(_CustomerImage)
-                        Dim displayedImage As Image = System.Drawing.Image.FromStream(ms)
-                        Return displayedImage
+                        Using decoded As Image = System.Drawing.Image.FromStream(ms)
+                            Dim displayedImage As Image = New Bitmap(decoded)
+                            Return displayedImage
+                        End Using
                     End Using
                 End If
             Catch ex As Exception
@@ -175,8 +177,10 @@ Public Class CustomerFirstCard
             Try
                 If CustBitMap IsNot Nothing Then
                     Using ms = New MemoryStream(CustBitMap)
-                        Dim displayedImage As Image = System.Drawing.Image.FromStream(ms)
-                        Return displayedImage
+                        Using decoded As Image = System.Drawing.Image.FromStream(ms)
+                            Dim displayedImage As Image = New Bitmap(decoded)
+                            Return displayedImage
+                        End Using
                     End Using
                 End If
             Catch ex As Exception
