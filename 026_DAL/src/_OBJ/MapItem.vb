@@ -614,7 +614,7 @@ Public Class MapItem
 
                 Catch ex As Exception
                     SetError(ex.Message)
-                    Return Nothing
+                    Return mb
 
                 End Try
                 If value IsNot Nothing Then
@@ -734,6 +734,7 @@ Public Class MapItem
                 For Each mi In _DeleteList
                     mi.Delete()
                 Next
+                _DeleteList = Nothing
             End If
 
             ' we need a dummy top level , but we dont want to save it
