@@ -837,6 +837,7 @@ Public Class MessageData
 
     Public ReadOnly Property NotifyColour() As Color
         Get
+            If Me._NotifyEvent Is Nothing Then Return Color.Empty
             Return Me._NotifyEvent.Colour
         End Get
     End Property
@@ -850,7 +851,7 @@ Public Class MessageData
         If _lstEscalations Is Nothing Then _lstEscalations = New List(Of Escalation)
         Dim e As Escalation
         Dim i As Integer
-        For Each s As String In Me._Escalations.Split(","c)
+        For Each s As String In If(Me._Escalations, "").Split(","c)
             If IsNumeric(s) Then
                 i = CInt(s)
                 If dict.ContainsKey(i) Then
