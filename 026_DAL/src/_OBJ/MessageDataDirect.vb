@@ -470,9 +470,18 @@ Namespace OBJ
         ''' </summary>
         Public ReadOnly Property CSV As String
             Get
-                Return "" & ALTEVIA.Dates.Standard.GetAusLongDate(Time_Received) & "," & ALTEVIA.Dates.Standard.GetAusLongDate(Time_Notified) & "," & CustomerTimeMinutesString & "," & MemberName & "," & AttendantString & "," & Notification_TypeString & "," & ZoneString & "," & SequenceString & "," & Machine_IDString & "," & MemberId & "," & NotifygroupString & ","
+                Return "" & CsvField(ALTEVIA.Dates.Standard.GetAusLongDate(Time_Received)) & "," & CsvField(ALTEVIA.Dates.Standard.GetAusLongDate(Time_Notified)) & "," & CsvField(CustomerTimeMinutesString) & "," & CsvField(MemberName) & "," & CsvField(AttendantString) & "," & CsvField(Notification_TypeString) & "," & CsvField(ZoneString) & "," & CsvField(SequenceString) & "," & CsvField(Machine_IDString) & "," & CsvField(MemberId) & "," & CsvField(NotifygroupString) & ","
             End Get
         End Property
+        Private Shared Function CsvField(ByVal s As String) As String
+            If s Is Nothing Then
+                Return ""
+            End If
+            If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+                Return """" & s.Replace("""", """""") & """"
+            End If
+            Return s
+        End Function
         Public ReadOnly Property CustomerTime As TimeSpan
             Get
                 Return TimeFinalised - Time_Received
@@ -759,7 +768,10 @@ Namespace OBJ
         End Property
         Public ReadOnly Property NotifyColour As Color
             Get
-                Return _NotifyEvent.Colour
+                If _NotifyEvent IsNot Nothing Then
+                    Return _NotifyEvent.Colour
+                End If
+                Return Nothing
             End Get
         End Property
 
