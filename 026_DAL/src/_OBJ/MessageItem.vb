@@ -103,7 +103,7 @@ Namespace OBJ
         Public Function CompareTo(other As MessageItem) As Integer Implements IComparable(Of MessageItem).CompareTo
             ' With no parent event, only PartIndex is compared, whatever the other item's parent
             ' is.
-            If Me.NotifyEvent_Parent Is Nothing Then
+            If Me.NotifyEvent_Parent Is Nothing OrElse other.NotifyEvent_Parent Is Nothing Then
                 Return Me.PartIndexsort(other)
             Else
                 If Me.NotifyEvent_Parent.DisplayName = other.NotifyEvent_Parent.DisplayName Then
