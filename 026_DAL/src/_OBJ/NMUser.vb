@@ -816,7 +816,7 @@ Public Class NMUser
                 Return ValidationResult.Success
             End If
             ' Optional node before "@", then the domain, then an optional resource after "/".
-            Dim mt = Text.RegularExpressions.Regex.Match(usr._IMUserName, "(?:(?<node>[^@]+)@)?(?<domain>[^/]+)(?:/(?<resource>.+))?")
+            Dim mt = Text.RegularExpressions.Regex.Match(usr._IMUserName, "\A(?:(?<node>[^@/\s]+)@)?(?<domain>[^@/\s]+)(?:/(?<resource>.+))?\z")
             If Not mt.Success Then
                 Return New ValidationResult("Please enter a valid JID")
             Else
