@@ -598,8 +598,8 @@ Public Class NotifyEvent
 
     ''' <summary>
     ''' Keeps the parent in step with its children: it is selected when any child is selected and
-    ''' cleared when none are. This needs a parent group and Dispath_Complete On, because Afterclick
-    ''' is set through NotifyGroup_Parent.
+    ''' cleared when none are. This needs a parent group, which is reached through the field, so
+    ''' Dispath_Complete may be On or Off.
     ''' </summary>
     Public Sub UpdateParentonselectionChange(value As Boolean)
         ' afterclick is one-shot and must be set again before the next click-driven change.
@@ -612,14 +612,14 @@ Public Class NotifyEvent
 
                     ' Set before DisplaySelected so the group does not push the value back down to
                     ' every child.
-                    Me.NotifyGroup_Parent.Afterclick = True
+                    _NotifyGroup_Parent.Afterclick = True
                     _NotifyGroup_Parent.DisplaySelected = True
                 End If
             Else
                 If Not _NotifyGroup_Parent.AreanyChildrenChosen Then
                     ActionBeforeNGChange?.Invoke(_NotifyGroup_Parent)
 
-                    Me.NotifyGroup_Parent.Afterclick = True
+                    _NotifyGroup_Parent.Afterclick = True
                     _NotifyGroup_Parent.DisplaySelected = False
                 End If
             End If
