@@ -221,12 +221,14 @@ Public Class NotifyGroup
    Public Function GetImageFromBounds(width As Integer, height As Integer) As Image
 
       If ImageBytes IsNot Nothing Then
-         Dim mstream As MemoryStream = New MemoryStream(Me.ImageBytes)
-         Dim ImageFromDB As Bitmap = New Bitmap(DirectCast(mstream, Stream))
+         Using mstream As MemoryStream = New MemoryStream(Me.ImageBytes)
+         Using ImageFromDB As Bitmap = New Bitmap(DirectCast(mstream, Stream))
          Dim newimage As New Bitmap(ImageFromDB, width, height)
 
 
          Return newimage
+         End Using
+         End Using
       End If
       Return Nothing
    End Function
