@@ -544,7 +544,7 @@ Namespace OBJ
 
         ''' <summary>
         ''' Creates and saves one ReportInfoUser per key in ReportNMUsers, but only while the
-        ''' in-memory list is empty. The saved rows are not added to that list.
+        ''' in-memory list is empty. The saved rows are added to that list.
         ''' </summary>
         Public Sub SaveEmailUsersfrom()
             Dim lst As List(Of Integer) = CR.CSV.Converter.Getlist(ReportNMUsers)
@@ -555,6 +555,7 @@ Namespace OBJ
                 For Each nmu In lstnmu
                     Dim riu As New ReportInfoUser With {.NMUser_Parent = nmu, .ReportInfo_Parent = Me}
                     riu.SaveMe()
+                    _ReportInfoUser_list.Add(riu)
                 Next
             End If
 
