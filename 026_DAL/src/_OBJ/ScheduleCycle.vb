@@ -26,7 +26,7 @@ Public Class DateHelper
         Dim tsnow As New TimeSpan(dtnow.Day, dtnow.Hour, dtnow.Minute, dtnow.Second)
         Dim tsStart As New TimeSpan(FirstEvent.Day, FirstEvent.Hour, FirstEvent.Minute, FirstEvent.Second)
         Dim tsDiff As TimeSpan = tsnow - tsStart
-        Return totalyrs + tsDiff.TotalDays / 31
+        Return totalyrs + tsDiff.TotalDays / 31 / 12
     End Function
 
     Public Shared Function GetNextMonthlyCycleFromDate(ByVal FirstEvent As Date, ByVal dtnow As Date, ByVal NumMonthsinCycle As Integer) As Date
@@ -336,6 +336,8 @@ Public Class ScheduleCycle
             ' Example: 12 months in the parent and a 5 month step give 2; zero months falls back
             ' to one event.
             If _NumberOfMonths Then
+                ' Without a parent there is no cycle length, so the stored count is kept.
+                If sev Is Nothing Then Return _NumberOfEvents
                 Return CInt(Math.Truncate(sev.GetMonths() / _NumberOfMonths))
             Else
                 Return 1
@@ -519,7 +521,7 @@ Public Class ScheduleCycle
 
     Friend Function GetNextEvent(ByVal lastEventCycle As Date, ByVal index As Integer) As Date
         If _IsMonthly Then
-            Dim dt1 = DateAdd(DateInterval.Month, index + 1, lastEventCycle)
+            Dim dt1 = DateAdd(DateInterval.Month, (index + 1) * _NumberOfMonths, lastEventCycle)
             Return dt1
         Else
             ' Occurrence index + 1 spans after lastEventCycle; with a 2 hour span and index 0 this
