@@ -862,13 +862,13 @@ Namespace OBJ
             se._NotifyEvent_Parent = Me._NotifyEvent_Parent
             se._NextCycle = _NextCycle
             se._OneOffEvent = _OneOffEvent
+            se._ScheduleCycle_Parent = _ScheduleCycle_Parent
             If Me._ScheduleCycle_Parent IsNot Nothing Then
                 se._ScheduleCycle_Parent = Me._ScheduleCycle_Parent.CloneMewithoutparent
                 se._ScheduleCycle_Parent.sev = se
             End If
             se._NotifyEvent_Parent = _NotifyEvent_Parent
             se._CycleCount = _CycleCount
-            se._ScheduleCycle_Parent = _ScheduleCycle_Parent
             se._FirstEvent = _FirstEvent
             se._Zone_Parent = _Zone_Parent
             se.PrimaryKey = Me.PrimaryKey
