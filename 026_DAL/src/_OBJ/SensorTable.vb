@@ -138,7 +138,7 @@ Public Class SensorTable
             If .FirstDate <= FirstDate Then
                 FirstDate = .FirstDate
             End If
-            If .LastPK <= LastPK Then
+            If .LastPK >= LastPK Then
                 LastPK = .LastPK
             End If
         End With
