@@ -309,7 +309,7 @@ Public Class SiteInfo
             If _LastClearTime = EMPTYDATE Then Return True
             Dim ts As TimeSpan = New TimeSpan(MemberClearTimeHourPart, MemberclearTimeMinutPart, 0)
 
-            If dtNow > _TimeMemberClear + ts Then
+            If dtNow > _LastClearTime + ts Then
                 Return True
             End If
             Return False
@@ -340,8 +340,15 @@ Public Class SiteInfo
             Return "day once"
         End If
         Dim sret As String = ""
+        If ts.Days > 0 Then
+            sret = ts.Days & " day"
+            If ts.Days > 1 Then
+                sret &= "s"
+            End If
+            sret &= " "
+        End If
         If ts.Hours > 0 Then
-            sret = ts.Hours & " hour"
+            sret &= ts.Hours & " hour"
             If ts.Hours > 1 Then
                 sret &= "s"
             End If
