@@ -443,7 +443,7 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
 
 
         End If
-        If Not CheckUserisinZone(cm) Then
+        If cm.Zone_Parent IsNot Nothing AndAlso Not CheckUserisinZone(cm) Then
 
             lstmess.Add("is not logged into " & cm.Zone_Parent.DisplayName)
         End If
@@ -811,6 +811,7 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
         Dim bon As Boolean
         If Countdev > posindev Then
             _HasDevicesAvailable = True
+            bisonline = lst.Exists(Function(p) p.sdTestObject.Isonline)
         Else
             For Each pr In lst
 
@@ -1214,6 +1215,7 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
         Select Case ls
             Case Users.LoginStatus.ChangeZones, Users.LoginStatus.AddZones
                 _Zones = uau.Zones
+                ResetZoneList()
                 Me.BuildVenueDictionary(UserHandler.dictZone)
                 UpdateTimeinZoneDictionary(Now)
                 uau.LoginStatus = Users.LoginStatus.Idle
