@@ -29,13 +29,13 @@ Public Class AttendantEventCSVBuilder
             ' A missing attendant or authorising user leaves an empty cell so later columns keep
             ' their position.
             If dr.NMUser_Parent IsNot Nothing Then
-                myStringBuilder &= dr.NMUser_Parent.NMUserName + ","
+                myStringBuilder &= dr.NMUser_Parent.NMUserName.Replace(",", " | ") + ","
             Else
                 myStringBuilder &= "" + ","
             End If
 
             If dr.AuthNMUser_Parent IsNot Nothing Then
-                myStringBuilder &= dr.AuthNMUser_Parent.NMUserName + ","
+                myStringBuilder &= dr.AuthNMUser_Parent.NMUserName.Replace(",", " | ") + ","
             Else
                 myStringBuilder &= "" + ","
             End If
