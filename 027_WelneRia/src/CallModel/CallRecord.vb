@@ -342,6 +342,7 @@ Public Class CallRecord
     ''' </summary>
     Public ReadOnly Property CustomerTimeMinutesString As String
         Get
+            If Not WasFinalised Then Return ""
             Dim ts = Me.TimeFinalised - Me.TimeReceived
             Return Format(Math.Truncate(ts.TotalMinutes), "00") & ":" & Format(ts.Seconds, "00")
         End Get
@@ -358,20 +359,26 @@ Public Class CallRecord
             s &= GetAusLongDate(Me.TimeNotified) & ","
             s &= GetAusLongDate(Me.TimeFinalised) & ","
             s &= Me.CustomerTimeMinutesString & ","
-            s &= Me.MemberName & ","
-            s &= Me.AttendantName & ","
-            s &= Me.EventName & ","
-            s &= Me.ZoneName & ","
-            s &= Me.SequenceName & ","
-            s &= Me.MachineId & ","
-            s &= Me.MemberId & ","
-            s &= Me.NotifyGroupName & ","
+            s &= CsvField(Me.MemberName) & ","
+            s &= CsvField(Me.AttendantName) & ","
+            s &= CsvField(Me.EventName) & ","
+            s &= CsvField(Me.ZoneName) & ","
+            s &= CsvField(Me.SequenceName) & ","
+            s &= CsvField(Me.MachineId) & ","
+            s &= CsvField(Me.MemberId) & ","
+            s &= CsvField(Me.NotifyGroupName) & ","
 
 
             Return s
         End Get
 
     End Property
+
+    Private Shared Function CsvField(value As String) As String
+        If value Is Nothing Then Return ""
+        If value.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return value
+        Return """" & value.Replace("""", """""") & """"
+    End Function
 End Class
 
 End Namespace
