@@ -132,7 +132,7 @@ Friend Class nulldataInserter(Of t As Structure, c As {IArgumentGrouping(Of t), 
             Next
 
         Next
-        _Series.Sort()
+        _Series.Sort(StringComparer.Ordinal)
     End Sub
     Friend Function GetList() As List(Of c)
         Dim ms As New List(Of c)
