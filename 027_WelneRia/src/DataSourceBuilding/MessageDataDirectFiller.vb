@@ -48,8 +48,8 @@ Namespace DataSourceBuilding
 
         Public ReadOnly Property DictNotGroups() As Dictionary(Of Integer, NotifyGroup)
             Get
-                ' Built once from the events present at first access. Load does not reset it, so
-                ' later reloads do not rebuild it.
+                ' Built from the events present at first access. Load resets it, so it is rebuilt
+                ' after each reload.
                 If _dictNotGroups Is Nothing Then
                     _dictNotGroups = NotifyEvent.BuildNotGroupDictionary(_dictNotifyEvent.Values, False)
                 End If
@@ -73,6 +73,7 @@ Namespace DataSourceBuilding
             Me._dictZone.Clear()
             Me._dictNMUser.Clear()
             Me._dictSCHEvent.Clear()
+            _dictNotGroups = Nothing
 
             _dictSCHEvent = ScheduledEvent.DB.GetAllDictPK(Of Integer)(ScheduledEvent.Prop.Zone_Parent, Zone.Prop.Venue_Parent)
             ' With bwithsleep, each of the eight steps is followed by a 100 ms pause, adding about
@@ -178,8 +179,8 @@ Namespace DataSourceBuilding
                         Else
                             sret += "," & _dictZone(Id).ZoneName
                         End If
+                        cnt += 1
                     End If
-                    cnt += 1
                 Next
                 Return sret
             End If
@@ -289,10 +290,11 @@ Namespace DataSourceBuilding
             End Property
 
             ''' <summary>
-            ''' A group with no events counts as all selected, so Groupstring writes its group name.
+            ''' A group with no events does not count as all selected, so Groupstring writes nothing for it.
             ''' </summary>
             Protected ReadOnly Property AllChildrenSelected() As Boolean
                 Get
+                    If NotifyEvent_List.Count = 0 Then Return False
                     For Each ne As NotifyEvLogic In NotifyEvent_List
 
                         If Not ne.IsSelected Then Return False
