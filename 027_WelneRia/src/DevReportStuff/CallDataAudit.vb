@@ -247,9 +247,9 @@ Public Class CallDataAudit
         AR.Summary = String.Format(
             "Calls: {0}   Served: {1}   Missed: {2}   Unassigned: {3}   Escalated(past dispatch): {4}   Anomalies: {5}   Errors: {6}",
             totalCalls, outcomeServed, outcomeMissed, outcomeUnassigned, escalatedPastDispatch, callswithAnomalies, callswithModelError)
-        ' The OK text assumes every call matched. Calls that failed before the cross-check only
-        ' show under Errors.
-        AR.Summary &= "   CallRecord cross-check: " & If(callDataMisMatch = 0, "OK (" & totalCalls & "/" & totalCalls & " match)", "MISMATCHES: " & callDataMisMatch)
+        ' The OK text counts only calls that were compared. Calls that failed before the
+        ' cross-check only show under Errors.
+        AR.Summary &= "   CallRecord cross-check: " & If(callDataMisMatch = 0, "OK (" & models.Count & "/" & totalCalls & " match)", "MISMATCHES: " & callDataMisMatch)
 
         ' header and summary ahead of the per-call log
         Dim full As New StringBuilder
