@@ -205,8 +205,8 @@ Public Class CalDetailsReportMaker
         Dim itemCells As XRTableCellCollection = rpt.ColumnstableRow.Cells
         Dim visibleCount As Integer = Math.Min(cols.Count, Math.Min(headerCells.Count, itemCells.Count))
         _reportColumns = cols.Take(visibleCount).ToList()
-        For i As Integer = 0 To headerCells.Count - 1
-            Dim hdr As XRTableCell = headerCells(i)
+        For i As Integer = 0 To Math.Max(headerCells.Count, itemCells.Count) - 1
+            Dim hdr As XRTableCell = If(i < headerCells.Count, headerCells(i), Nothing)
             Dim itm As XRTableCell = If(i < itemCells.Count, itemCells(i), Nothing)
             If i < visibleCount Then
                 hdr.Visible = True
@@ -224,8 +224,10 @@ Public Class CalDetailsReportMaker
                     itm.Weight = 1.0
                 End If
             Else
-                hdr.Visible = False
-                hdr.Weight = 0.0001
+                If hdr IsNot Nothing Then
+                    hdr.Visible = False
+                    hdr.Weight = 0.0001
+                End If
                 If itm IsNot Nothing Then
                     itm.Visible = False
                     itm.Weight = 0.0001
