@@ -34,7 +34,12 @@ Public Class PcLinkAttachmentCreator
         CreateAttachment = New System.Net.Mail.Attachment(ms, _rptFilename & ".pdf", "application/pdf")
         'create file for debugging purposses
 
-        _pc.ExportToPdf(_rptFilename & ".pdf")
+#If DEBUG Then
+        Try
+            _pc.ExportToPdf(_rptFilename & ".pdf")
+        Catch ex As Exception
+        End Try
+#End If
 
 
     End Function
