@@ -110,7 +110,10 @@ Public Class CMDReportInfo
         serr = _ser.serr
     End Sub
     Public Shared Function deserialise(ByRef serr As String) As CMDReportInfo
-        Return _ser.Deserialise(Of CMDReportInfo)()
+        _ser.serr = ""
+        Dim result As CMDReportInfo = _ser.Deserialise(Of CMDReportInfo)()
+        serr = _ser.serr
+        Return result
     End Function
 
     Public Property ReportType As Reports.ReportTypes Implements IReportInfo.ReportType
