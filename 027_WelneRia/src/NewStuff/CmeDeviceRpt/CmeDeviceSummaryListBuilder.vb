@@ -103,16 +103,16 @@ Public Class CmeDeviceSummaryListBuilder
                     nextcme.ShouldAdd = True
                     lst.Add(nextcme)
                 Else
+                    If Not cme.ShouldAdd Then lst.Add(cme)
                     cme.ShouldAdd = True
-                    lst.Add(cme)
                 End If
                 Return True
             End If
             If cme.curtime < nextdate Then
                 'Not end of range and current date < range
             Else
+                If Not cme.ShouldAdd Then lst.Add(cme)
                 cme.ShouldAdd = True
-                lst.Add(cme)
                 Return True
             End If
         End If
