@@ -49,8 +49,8 @@ Public Class CountmeDataMaker
     End Class
 
     ''' <summary>
-    ''' Highest CurrentCount seen by GetData, and only the OneDayeach branch raises it. Nothing here
-    ''' resets it, so the value carries over between reports built by the same instance.
+    ''' Highest count seen by GetData for the current report. GetData resets it on each call, and
+    ''' both branches raise it from the values they return.
     ''' </summary>
     Private _maxcount As Integer
     Protected Class MultiseriesChartConfig
@@ -215,6 +215,7 @@ Public Class CountmeDataMaker
     Protected Overrides Function GetData(si As CountmeReportInfo) As IList
         Dim SE As DevReportSettings.IStartEndTimes = si.SE
         Dim datum As List(Of DAL.OBJ.CmeZoneData) = DAL.OBJ.CmeZoneData.DB.GetReportData(SE.ReportStart, SE.ReportEnd, si.GetZoneInts())
+        _maxcount = 0
         ' For OneDayeach, raw rows are split per zone and each zone's rows are grouped by
         ' TimeGrouping from ReportStart. Other periods build one summary list through
         ' CmeZonePeriodBuilder.
@@ -240,6 +241,9 @@ Public Class CountmeDataMaker
         Else
             Dim zpb As New CmeZonePeriodBuilder(SE.ReportStart, si.SummaryPeriod)
             Dim periods As List(Of CmeDeviceRpt.CmePeriodSummary) = zpb.BuildSummary(datum)
+            For Each p As CmeDeviceRpt.CmePeriodSummary In periods
+                _maxcount = Max(CInt(p.Entries), _maxcount)
+            Next
             DataSourceBuilding.MessageDataDirectFiller.Inst.FillZoneParentsPeriod(periods)
             Return periods
         End If
