@@ -37,7 +37,7 @@ Public Class CountmeReportInfo
         ShowParts = ri.ShowParts
         ' IsDaily is carried in ReservedInt. UpdateRi writes it back to the same field, so the two
         ' must stay paired.
-        IsDaily = ri.ReservedInt
+        IsDaily = If(ri.ReservedInt = 0, DailyOrNonDaily.NonDaily, CType(ri.ReservedInt, DailyOrNonDaily))
         SummaryPeriod = ri.SummaryPeriod
 
     End Sub
@@ -71,7 +71,10 @@ Public Class CountmeReportInfo
     Private Shared _ser As New XMLSerialise("LastCountMeReportInfo.dat")
 
     Shared Function deserialise(ByRef serr As String) As CountmeReportInfo
-        Return _ser.Deserialise(Of CountmeReportInfo)()
+        _ser.serr = ""
+        Dim res As CountmeReportInfo = _ser.Deserialise(Of CountmeReportInfo)()
+        serr = _ser.serr
+        Return res
     End Function
 
     Property ReportType As ReportTypes = ReportTypes.CMeData Implements IReportInfo.ReportType
