@@ -33,8 +33,9 @@ Public Class NewReportBuilder
         Dim rmaker = GetReportmaker(rir.ReportType)
         Dim res = rmaker.Build(rir)
 
-        Dim frm As New frmPrintPreview(res.PrintObject, res.CsvBuilder, rir)
-        frm.ShowDialog()
+        Using frm As New frmPrintPreview(res.PrintObject, res.CsvBuilder, rir)
+            frm.ShowDialog()
+        End Using
     End Sub
     ''' <summary>
     ''' Only these three report types have a maker. Any other type returns Nothing.
