@@ -1,5 +1,6 @@
 Imports DAL.ArchOld.Objects.SqlDirect
 Imports DAL.OBJ
+Imports System.Linq
 
 Namespace NewStuff
 ''' <summary>
@@ -48,9 +49,9 @@ Public Class SensorReportDictionaries
         Dim ret As String = ""
         Dim countcat As New Dictionary(Of Integer, SensorCategory)
         Dim cnt As Integer
-        ' Needs Init first, because _dictAna is Nothing before then. Only counts are compared, not
-        ' ids. An empty selection with no known sensors also gives "All Sensors".
-        If _dictAna.Values.Count = listint.Count Then
+        ' Needs Init first, because _dictAna is Nothing before then. Every known id must be in
+        ' the selection. An empty selection with no known sensors also gives "All Sensors".
+        If _dictAna.Keys.All(Function(k) listint.Contains(k)) Then
             Return "All Sensors"
         End If
         For Each i In listint
