@@ -52,7 +52,10 @@ Public Class SensorReportInfo
             serr = _ser.serr
     End Sub
     Public Shared Function deserialise(ByRef serr As String) As SensorReportInfo
-        Return _ser.Deserialise(Of SensorReportInfo)()
+        _ser.serr = ""
+        Dim result = _ser.Deserialise(Of SensorReportInfo)()
+        serr = _ser.serr
+        Return result
     End Function
 
     Private _ReportType As NMApp.Reports.ReportTypes = NMApp.Reports.ReportTypes.SensorReport
