@@ -24,10 +24,13 @@ Public Class SensorTableHolder
     End Sub
     Public Sub refresh()
         Dim lstalltable As New List(Of SensorTable)
-        ' If loading fails, the previous list stays. Before the first success it stays Nothing.
+        ' If loading fails, the previous list stays. Before the first success the error is passed on.
         Try
             lstalltable = SensorTable.DB.GetCurrentTables
         Catch ex As Exception
+            If _lstSensorTables Is Nothing Then
+                Throw
+            End If
             Return
         End Try
 
