@@ -133,9 +133,10 @@ Public Class ReportBuilder
 							   ReportLog.DescribeFilters(rir), Nothing)
 			End If
 
-			Dim frm As New frmPrintPreview(prco.PrintObject, prco.CsvBuilder, rir)
-			' ShowDialog blocks until the preview is closed.
-			frm.ShowDialog()
+			Using frm As New frmPrintPreview(prco.PrintObject, prco.CsvBuilder, rir)
+				' ShowDialog blocks until the preview is closed.
+				frm.ShowDialog()
+			End Using
 		Catch ex As Exception
 			ReportLog.Failure("Report FAILED to build on screen: " & ReportLog.Describe(rir), ex, Nothing)
 			' Throw rethrows the original exception with its stack trace, after the failure has
