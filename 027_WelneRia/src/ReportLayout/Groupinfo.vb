@@ -106,7 +106,7 @@ Public Class GroupInfo
             Dim lbt As New XRLabel
             With lbt
                 .BackColor = BackColor()
-                .DataBindings.Add("Text", bindingsource, _col.Header, " {0} Total")
+                .DataBindings.Add("Text", bindingsource, _col.FieldName, " {0} Total")
                 .ForeColor = LayoutBuilder.COTEXTDARKISH
                 .Font = LayoutBuilder.GridFontBold
             End With
@@ -335,7 +335,7 @@ Public Class ReportFooter
     End Function
 
     Protected Overrides Function GetSummaryRunning() As SummaryRunning
-        Return SummaryRunning.Page
+        Return SummaryRunning.Report
     End Function
 
     Protected Overrides Function TotalText(ByVal si As LayoutBuilder.Summarylinfo) As String
