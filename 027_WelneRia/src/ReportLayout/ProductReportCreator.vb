@@ -51,7 +51,7 @@ Public Class ProductReportCreator
             ' Chart-only layout: landscape, with the chart filling the page inside 20 insets. A
             ' detail height of 0 prints no rows.
             rpt.Landscape = True
-            rpt.XrChart2.LeftF = rpt.Margins.Left + 20
+            rpt.XrChart2.LeftF = 20
             rpt.XrChart2.WidthF = rpt.PageWidth - rpt.Margins.Left - rpt.Margins.Right - 40
             rpt.ReportHeader.HeightF = rpt.PageHeight - rpt.Margins.Top - rpt.Margins.Bottom - 20
             rpt.XrChart2.HeightF = rpt.ReportHeader.HeightF - rpt.XrChart2.TopF - 20
