@@ -169,7 +169,7 @@ Public MustInherit Class PassThroughConBase
         Dim buff() As Byte
         ' ASCII encoding replaces each non-ASCII character with '?'.
         buff = System.Text.Encoding.ASCII.GetBytes(msg)
-        SendBytes(buff, buff.Length)
+        Return SendBytes(buff, buff.Length)
 
     End Function
 
