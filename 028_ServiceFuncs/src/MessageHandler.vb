@@ -302,10 +302,19 @@ Partial Class ServiceBase
                 Dim lst As List(Of Alert) = Alert.DB.GetAllFromType(GetalertType)
                 ' Only alerts not yet held get a handler; existing handlers keep their
                 ' _DateAlertSent across refreshes.
+                Dim lstKeep As New List(Of Integer)
                 For Each al As Alert In lst
+                    lstKeep.Add(al.PrimaryKey)
                     If Not _dict.ContainsKey(al.PrimaryKey) Then
                         Dim ah As New AlertHandler(al, Me)
                         _dict.Add(al.PrimaryKey, ah)
+                    Else
+                        _dict(al.PrimaryKey).UpdateAlert(al)
+                    End If
+                Next
+                For Each pk As Integer In New List(Of Integer)(_dict.Keys)
+                    If Not lstKeep.Contains(pk) Then
+                        _dict.Remove(pk)
                     End If
                 Next
                 _lstNotMePk.Clear()
@@ -333,6 +342,10 @@ Partial Class ServiceBase
                 Public Sub New(al As Alert, parent As AverageCallTimeBuilder)
                     Me._al = al
                     Me._parent = parent
+                End Sub
+
+                Friend Sub UpdateAlert(al As Alert)
+                    Me._al = al
                 End Sub
 
                 Friend Function GetAlertOnMainThread(dtnow As Date) As CurrentMessage
