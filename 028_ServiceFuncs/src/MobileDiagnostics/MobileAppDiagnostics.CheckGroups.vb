@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Net
 Imports System.Text
+Imports System.Text.RegularExpressions
 Imports CodeRepository
 Imports CodeEx
 Imports DAL.OBJ
@@ -1026,6 +1027,13 @@ Partial Public Class MobileAppDiagnostics
     Private Sub CheckNotifyGroupOverlap(ByVal ua As UserAvailable)
         ' A blank or Nothing filter allows every group, so the check passes without looking at the
         ' attendant.
+        If Me._nmcon Is Nothing Then
+            Me._rep.Add("usr.groupfilter", CAT_USER, "Connection notify-group filter",
+                        MobileCheckStatus.Skipped,
+                        "Skipped - no mobile app connection was supplied.",
+                        "", "", Nothing)
+            Exit Sub
+        End If
         Dim cf As String = If(Me._nmcon.NotifyGroups, "").Trim
         If cf = "" Then
             Me._rep.Add("usr.groupfilter", CAT_USER, "Connection notify-group filter",
@@ -1390,8 +1398,8 @@ Partial Public Class MobileAppDiagnostics
 
         Dim mine As List(Of String) = lines.Where(
          Function(l) Me._sd Is Nothing OrElse
-                     l.Replace(" ", "").IndexOf(marker.Replace(" ", ""), StringComparison.OrdinalIgnoreCase) >= 0 OrElse
-                     l.IndexOf("MessageId: " & Me._sd.PrimaryKey, StringComparison.OrdinalIgnoreCase) >= 0).ToList
+                     Regex.IsMatch(l.Replace(" ", ""), Regex.Escape(marker.Replace(" ", "")) & "(?!\d)", RegexOptions.IgnoreCase) OrElse
+                     Regex.IsMatch(l, Regex.Escape("MessageId: " & Me._sd.PrimaryKey) & "(?!\d)", RegexOptions.IgnoreCase)).ToList
 
         ' Error lines are collected from the whole file, whichever device they concern.
         Dim errors As List(Of String) = lines.Where(
