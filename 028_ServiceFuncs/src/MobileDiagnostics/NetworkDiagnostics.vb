@@ -91,6 +91,7 @@ Namespace MobileDiagnostics
         If Not connected.AsyncWaitHandle.WaitOne(timeoutMs) Then
           r.FailedStage = "TCP"
           r.FailureDetail = "no answer within " & timeoutMs & "ms - the connection is being silently dropped, which is what a firewall configured to DROP looks like"
+          client.Close()
           Return r
         End If
         ' EndConnect rethrows the connect error, such as a refusal, for the Catch below to
