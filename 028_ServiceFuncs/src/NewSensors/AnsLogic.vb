@@ -111,7 +111,7 @@ Namespace NewSensors
                 ' of the prev argument: HighAlarm gives high, any other area gives low.
                 If Me.AcknowledgedState <> AcknowlegedState.Acknowledged Then
                     ainfo = New AnaSensor.AlertInfo(Me)
-                    ainfo.IsReset = False
+                    ainfo.IsReset = True
                     If prev.GetArea = StateArea.HighAlarm Then
                         ainfo.Level = AnaSensor.AlertInfo.AlarmLevel.high
                     Else
@@ -163,7 +163,7 @@ Namespace NewSensors
                     duetime = New Duetime(StateArea.HighAlarm, Me)
                 End If
             ElseIf _CurrentLevel > Me.HighAlarm - Me.DeadZone Then
-                If prevarea = StateArea.normal Or prevarea = StateArea.LowDead Or prevarea = StateArea.normal Or prevarea = StateArea.[error] Then
+                If prevarea = StateArea.normal Or prevarea = StateArea.LowDead Or prevarea = StateArea.LowAlarm Or prevarea = StateArea.[error] Then
                     duetime = New Duetime(StateArea.HighDead, Me)
                 End If
             ElseIf _CurrentLevel > Me.LowAlarm + Me.DeadZone Then
@@ -173,10 +173,10 @@ Namespace NewSensors
             ElseIf _CurrentLevel > Me.LowAlarm Then
                 If prevarea <> StateArea.LowDead And prevarea <> StateArea.LowAlarm Then
                     duetime = New Duetime(StateArea.LowDead, Me)
-                Else
-                    If prevarea <> StateArea.LowAlarm Then
-                        duetime = New Duetime(StateArea.LowAlarm, Me)
-                    End If
+                End If
+            Else
+                If prevarea <> StateArea.LowAlarm Then
+                    duetime = New Duetime(StateArea.LowAlarm, Me)
                 End If
             End If
             Return duetime
