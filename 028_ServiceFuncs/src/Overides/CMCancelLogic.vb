@@ -100,10 +100,10 @@ Namespace Overides
         End Property
 
         Private Function ContainsEventandIsMainCancel(cmremove As CurrentMessage) As Boolean
-            ' Whichever method runs first fills _lstpk: from Notifications here, and from
-            ' ParentNotifications in ContainsEventandMachine and UpdateMachineGroupID.
-            If _lstpk Is Nothing Then _lstpk = CR.CSV.Converter.Getlist(Notifications)
-            If _lstpk.Contains(cmremove.NotifyEventPK) Then
+            ' The event list here is read from Notifications and not cached; _lstpk holds
+            ' ParentNotifications for ContainsEventandMachine and UpdateMachineGroupID.
+            Dim lstNotifications = CR.CSV.Converter.Getlist(Notifications)
+            If lstNotifications.Contains(cmremove.NotifyEventPK) Then
                 If _CancelMachineID = cmremove.Machine_ID Then
                     Return True
                 End If
@@ -159,7 +159,7 @@ Namespace Overides
 
             Dim m = ContainsMachine(cm)
 
-            Return m
+            Return t AndAlso m
 
         End Function
 
@@ -207,7 +207,7 @@ Module StringExtensions
         If value Is Nothing Then
             Return InputValue & comma & " """ & sproperty & """ : null"
         ElseIf value.GetType Is GetType(String) Then
-            Return InputValue & comma & " """ & sproperty & """ : """ & value & Chr(&H22)
+            Return InputValue & comma & " """ & sproperty & """ : """ & CStr(value).Replace("\", "\\").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n").Replace(vbTab, "\t") & Chr(&H22)
         Else
             Return InputValue & comma & " """ & sproperty & """ : " & value.ToString
         End If
