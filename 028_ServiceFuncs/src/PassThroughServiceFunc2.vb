@@ -108,7 +108,7 @@ Public Class PassThroughServiceFunc2
 
         _NMPipeCollection.Open()
         For Each scon In _dictConSources.Values
-            If Not scon.NMCON.ConnectEachTime Then
+            If Not scon.NMCON.ConnectEachTime AndAlso scon._SourceCon IsNot Nothing Then
                 scon._SourceCon.Connect()
             End If
         Next
@@ -132,7 +132,7 @@ Public Class PassThroughServiceFunc2
         _NMPipeCollection.Close()
 
         For Each scon In _dictConSources.Values
-            If Not scon.NMCON.ConnectEachTime Then
+            If Not scon.NMCON.ConnectEachTime AndAlso scon._SourceCon IsNot Nothing Then
                 scon._SourceCon.Close(False)
             End If
         Next
@@ -492,11 +492,11 @@ Public Class PassThroughServiceFunc2
                         If pc.IsConnected AndAlso pc.ClientConnected Then
                             ' Without a pipe filter the raw string is sent. With one, it must
                             ' both decode and pass Allow.
-                            If Not Shouldfilter Then
+                            If ShouldSendDirect Then
                                 Dim output As Byte()
                                 output = System.Text.Encoding.ASCII.GetBytes(str)
                                 pc.SendBytes(New ByteAppender(output))
-                            Else
+                            ElseIf Shouldfilter Then
 
                                 cmstring.CM = _parent._decoder.Decode(str, nmcon.PrimaryKey, Nothing)
                                 ' The flag covers the whole list, even though only messages
