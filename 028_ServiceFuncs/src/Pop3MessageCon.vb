@@ -85,7 +85,7 @@ Public Class Pop3MessageCon
         ' Disconnect is only reached when List returned a list.
         If _con.Connect Then
             Dim m = _con.List
-            If m.Count > 0 Then
+            If m IsNot Nothing AndAlso m.Count > 0 Then
                 DF.DebugWrite("found " & m.Count & "messages on " & Me.Name)
             End If
             If m IsNot Nothing Then
@@ -120,7 +120,7 @@ Public Class Pop3MessageCon
     ''' </summary>
     Public Sub RunPopMessages()
         Dim m = _con.List
-        If m.Count > 0 Then
+        If m IsNot Nothing AndAlso m.Count > 0 Then
             DF.DebugWrite("found " & m.Count & "messages on " & Me.Name)
         End If
         If m IsNot Nothing Then
