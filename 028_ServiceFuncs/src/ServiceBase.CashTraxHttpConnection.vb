@@ -168,7 +168,7 @@ Partial Public Class ServiceBase
             End Function
             Protected Overridable Sub Logauth(auth As AuthenticationHeaderValue)
                 If auth IsNot Nothing Then
-                    debugWrite("authorisation " & auth.ToString)
+                    debugWrite("authorisation scheme " & auth.Scheme)
                 Else
                     debugWrite("auth was nothing")
                 End If
