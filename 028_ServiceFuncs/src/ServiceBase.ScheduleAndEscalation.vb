@@ -461,9 +461,6 @@ Partial Public Class ServiceBase
       ' refresh.
       tempPk = 99999
       For Each ne In lstne
-        If Not dictne.ContainsKey(CInt(ne.PrimaryKey)) Then
-          dictne.Add(CInt(ne.PrimaryKey), ne.EscalationGroup_Parent)
-        End If
         Dim egParent As DAL.OBJ.EscalationGroup = ne.EscalationGroup_Parent
         If egParent IsNot Nothing Then
           ' Only groups loaded in lsteg get per-event auto escalations. The dictionary copy is
@@ -486,6 +483,9 @@ Partial Public Class ServiceBase
           If Not dicteg.ContainsKey(CInt(egParent.PrimaryKey)) Then
             dicteg.Add(CInt(egParent.PrimaryKey), egParent)
           End If
+        End If
+        If Not dictne.ContainsKey(CInt(ne.PrimaryKey)) Then
+          dictne.Add(CInt(ne.PrimaryKey), egParent)
         End If
       Next
       ' Each loaded group is built once more without an event after all per-event builds are done.
