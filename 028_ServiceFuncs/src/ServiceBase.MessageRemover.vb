@@ -276,6 +276,7 @@ Partial Public Class ServiceBase
 					RemovefromList(lst, False)
 					ServiceParent.OnListChange()
 				End If
+				lst.Clear()
 				For Each mm In DictMachine.Values
 					mm.AddtoDeleteListRemoveandLocally(lst)
 				Next
@@ -486,10 +487,10 @@ Partial Public Class ServiceBase
 						If lst IsNot Nothing Then
 							Dim Cts = lst.Count
 							cmh.RemoveLocally(lst)
+							For Each cmDelete In lst
+								lstdelete.Add(cmDelete)
+							Next
 						End If
-						For Each cmDelete In lst
-							lstdelete.Add(cmDelete)
-						Next
 					Next
 					Dim NMlist = _parent._Parent._NonMachinMessageHolder.FindMessagesTobeReversed(cm)
 					If NMlist IsNot Nothing Then
