@@ -580,7 +580,7 @@ Partial Public Class ServiceBase
                 Friend Sub AddAlert(ByVal al As OBJ.Alert)
                     If al.ContainsSensorcategory(_ans.SensorCategory_Parent) Then
                         Dim asm As New AlertandMessageState(al)
-                        _dictams.Add(al.AlertType, _ans.PrimaryKey, asm)
+                        _dictams.Add(al.AlertType, al.PrimaryKey, asm)
                     End If
                 End Sub
                 Friend Function GetListUpdatefromANS(ans As OBJ.AnaSensor) As List(Of OBJ.AnaSensor.AlamSateOBJBase)
