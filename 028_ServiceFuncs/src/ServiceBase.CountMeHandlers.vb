@@ -348,8 +348,8 @@ Partial Public Class ServiceBase
                         End If
                     Next
                     ' The last shift built is never marked ADDED inside the loop, so it is always
-                    ' appended here. With an empty list, one Shift with no entries is still added.
-                    If s IsNot Nothing AndAlso Not s.ADDED Then
+                    ' appended here. With an empty list, no Shift is added.
+                    If lst.Count > 0 AndAlso s IsNot Nothing AndAlso Not s.ADDED Then
                         s.ADDED = True
                         Me._lst.Add(s)
                     End If
@@ -711,6 +711,8 @@ Partial Public Class ServiceBase
                     For Each l As DAL.OBJ.CurMessageUpdate In lst
                         If l.UserAvailable_Parent IsNot Nothing Then
                             user = Me._parent._parent.UsersHandler.GetUser(l.UserAvailable_Parent)
+                        Else
+                            user = Nothing
                         End If
                         curlst.Add(l.CreateCurrentMessage(user))
                         ' Each update is deleted right after it is converted, so it yields one
