@@ -150,17 +150,20 @@ Namespace SyncQue
 
         ''' <summary>
         ''' Pending items are flushed to the handler on the caller's thread, ignoring the delay,
-        ''' before the polling loop is told to end.
+        ''' after the polling loop has ended.
         ''' </summary>
         Sub stopMe()
+            _mshutdown = True
+            If _thread IsNot Nothing Then
+                _thread.Join()
+            End If
+
             Dim lst As List(Of ITimeable)
             lst = qd.GetMessagesNoDelay
 
             For Each cm In lst
                 _objh.HandleDelayedObject(cm)
             Next
-
-            _mshutdown = True
 
         End Sub
     End Class
