@@ -27,7 +27,7 @@ Public Class DualPipeMultiTypeCon
 
         ' Open and IsConnected need _con set to an IConnection; unlike Close, they do not check
         ' for Nothing.
-        CType(_con, IConnection).Connect()
+        Return CType(_con, IConnection).Connect()
 
     End Function
 
@@ -59,7 +59,7 @@ Public Class DualPipeMultiTypeCon
 
     Public Overrides Function HandleMessage(ByVal Buffer() As Byte, bytesread As Integer) As Byte()
 
-        Dim strBuff As String = System.Text.Encoding.ASCII.GetString(Buffer)
+        Dim strBuff As String = System.Text.Encoding.ASCII.GetString(Buffer, 0, bytesread)
         If _LogIPRead Then
             DF.DebugWrite(strBuff)
         End If
