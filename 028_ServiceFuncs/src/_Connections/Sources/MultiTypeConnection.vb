@@ -224,7 +224,7 @@ Namespace _Connections.Sources
                 MyBase.Close()
             End Sub
             Function Connect() As Boolean Implements IConnection.Connect
-                MyBase.Connect()
+                Return MyBase.Connect()
             End Function
             Overrides Function OnReceiveBytes(ba As TComm.AGarlaNo.BawithSoc) As TComm.AGarlaNo.BawithSoc
                 Loggers.ActivityCreator.Inst.CreateReceivedActivity(ba.GetString, DateAndTime.Now, Me._nmcon, ba.ReadWritelen)
