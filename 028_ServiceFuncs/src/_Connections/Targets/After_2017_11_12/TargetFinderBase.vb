@@ -206,13 +206,15 @@ Public Class TargetFinderBase
                     'look for devices that have zone connections defined (user available only)
                     'only one connection for any zone is found.
                     'the connection has the zone information in the sd table
-                    For Each zone_pk As Integer In ua.ZonePKIntList
-                        If _dictZonePK.TryGetValue(zone_pk, _con) Then
-                            lst.Add(_con)
-                            _con.SdSend = sdevice
-                            Exit For        'once found the connection parent get the device is wants and get out
-                        End If
-                    Next
+                    If ua IsNot Nothing Then
+                        For Each zone_pk As Integer In ua.ZonePKIntList
+                            If _dictZonePK.TryGetValue(zone_pk, _con) Then
+                                lst.Add(_con)
+                                _con.SdSend = sdevice
+                                Exit For        'once found the connection parent get the device is wants and get out
+                            End If
+                        Next
+                    End If
             End Select
 nextsd:
         Next
