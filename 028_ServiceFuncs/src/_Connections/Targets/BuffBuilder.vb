@@ -50,9 +50,11 @@ Namespace _Connections.Targets
             End Get
         End Property
         Sub AppendBuff(tempbuff() As Byte, Optional len As Integer = 0)
-            ' The first array passed in becomes the buffer itself, with no copy made.
+            ' The first array passed in is copied too, so the buffer never shares the caller's array.
             If _buff Is Nothing Then
-                _buff = tempbuff
+                Dim firstlen As Integer = If(len > 0, len, tempbuff.Length)
+                ReDim _buff(firstlen - 1)
+                Array.Copy(tempbuff, 0, _buff, 0, firstlen)
 
             ElseIf len > 0 Then
                 Dim otherstart As Integer = _buff.Length
