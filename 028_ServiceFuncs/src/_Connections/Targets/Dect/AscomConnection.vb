@@ -221,9 +221,9 @@ Public Class AscomConnection
     ''' <param name="oo"></param>
     ''' <returns></returns>
     Public Function SendMessage(oo As OutputObject) As Boolean Implements IOutputConnectionBuild.SendMessage
-        ' IsConnected is checked before SendMsgLog. So when _con is not connected the message is
-        ' dropped, even if a Simulator is set. True is returned either way.
-        If IsConnected Then
+        ' IsConnected is checked before SendMsgLog. So when _con is not connected and no Simulator
+        ' is set the message is dropped. True is returned either way.
+        If Simulator IsNot Nothing OrElse IsConnected Then
 
             Dim bb = GetMessage(oo.msg, oo.deviceaddress, oo.cm)
 
@@ -242,7 +242,7 @@ Public Class AscomConnection
     ''' <param name="strmessage">The strmessage.</param>
     ''' <returns></returns>
     Public Function SendMessage(strmessage As String)
-        If IsConnected Then
+        If Simulator IsNot Nothing OrElse IsConnected Then
 
             ' The string is sent as given, without the address framing or trailer that GetMessage
             ' adds.
@@ -262,6 +262,7 @@ Public Class AscomConnection
 
     Public Function Close() As Boolean Implements IOutputConnectionBuild.Close
         _con.Close(False)
+        Return True
     End Function
 
     Public ReadOnly Property ConnectEachTime As Boolean Implements IOutputConnectionBuild.ConnectEachTime
