@@ -193,11 +193,11 @@ Namespace _Connections.Targets
 
             Public Property IsOnline As Boolean Implements IOnlineStatus.IsOnline
                 Get
-                    ' IgnoreOnlineStatus wins first. Non-await mode then returns the shared flag,
-                    ' and await mode always reports online.
+                    ' IgnoreOnlineStatus wins first. Await mode then returns the shared flag,
+                    ' and non-await mode always reports online.
                     If _sd.IgnoreOnlineStatus Then
                         Return True
-                    ElseIf Not _parent.NMCon.SendAsyncAwait Then
+                    ElseIf _parent.NMCon.SendAsyncAwait Then
                         Return _parent._isconnected
                     Else
                         Return True
@@ -264,7 +264,7 @@ Namespace _Connections.Targets.Mobile
             _bb.Append(currentitempk)
             'currentaleritemid,(Double)
             If esc IsNot Nothing Then
-                _bb.Append(CInt(esc.PrimaryKey))
+                _bb.Append(CDbl(esc.PrimaryKey))
                 ' An auto-selected reservation asks the client for Yes; any other setting asks for
                 ' Message.
                 If esc.ShouldReserve = NMApp.ShouldReserve.AutoSelect Then
@@ -284,8 +284,8 @@ Namespace _Connections.Targets.Mobile
             If cm IsNot Nothing Then
                 _bb.Append(cm.Colour.ToArgb)
             Else
-                ' -1.0 is written when there is no message colour.
-                _bb.Append(-1.0)
+                ' -1 is written when there is no message colour.
+                _bb.Append(-1)
             End If
             _bb.Append(msg)
             ' Ends with EscValue, the same last item as the heartbeat frame.
