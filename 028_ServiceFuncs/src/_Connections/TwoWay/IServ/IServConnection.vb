@@ -43,13 +43,15 @@ Public Class MsgSynDict
     End Sub
 
     ''' <summary>
-    ''' Returns Nothing when the id is not tracked. Reads without taking the lock that Action uses.
+    ''' Returns Nothing when the id is not tracked. Reads under the same lock that Action uses.
     ''' </summary>
     Public Function GetMsgStatus(iresp As XM.IHasExtenalId) As IServConnection.MessageContainer.RequestandStat
         Dim rv As IServConnection.MessageContainer.RequestandStat = Nothing
-        If _Recentmessages.ContainsKey(iresp.externalid) Then
-            rv = _Recentmessages(iresp.externalid)
-        End If
+        SyncLock Me
+            If _Recentmessages.ContainsKey(iresp.externalid) Then
+                rv = _Recentmessages(iresp.externalid)
+            End If
+        End SyncLock
         Return rv
     End Function
 
