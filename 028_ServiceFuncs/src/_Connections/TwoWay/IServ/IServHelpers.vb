@@ -136,7 +136,7 @@ Public Class XMLParser
                                                     ' new user, and text after "name" sets the latest
                                                     ' user's name. A text node's Name is empty, so it
                                                     ' resets priorstring. A name that comes before any
-                                                    ' address throws and ends parsing through the Catch.
+                                                    ' address is skipped.
                                                     If priorstring = "address" Then
                                                         If userreader.NodeType = Xml.XmlNodeType.Text Then
                                                             currentuser = New Userdata
@@ -144,7 +144,7 @@ Public Class XMLParser
                                                             request.senderdata.Add(currentuser)
                                                         End If
                                                     ElseIf priorstring = "name" Then
-                                                        If userreader.NodeType = Xml.XmlNodeType.Text Then
+                                                        If userreader.NodeType = Xml.XmlNodeType.Text AndAlso currentuser IsNot Nothing Then
                                                             currentuser.name = userreader.Value
                                                         End If
                                                     End If
