@@ -90,7 +90,7 @@ Public Class SystemData
     ''' </summary>
     Public Function GetTimeStamp(dt As DateTime) As String
         Dim origin As New DateTime(1970, 1, 1, 0, 0, 0, 0, DateTimeKind.Utc)
-        Dim diff As TimeSpan = dt - origin
+        Dim diff As TimeSpan = dt.ToUniversalTime() - origin
         Dim tsec As Long = CLng(diff.TotalSeconds)
         Return tsec.ToString("x").PadLeft(8, "0"c)
     End Function
