@@ -22,7 +22,9 @@ Public Class CustomBlobBaseEditPainter
         Dim img As Image = Nothing
         If TypeOf ee.EditValue Is Byte() Then
             ' A byte array is turned into an image and then scaled to the square.
-            img = New Bitmap(RepositoryItemCustomImageEdit.GetImage(TryCast(ee.EditValue, Byte())), rect.Size)
+            Using src As Image = RepositoryItemCustomImageEdit.GetImage(TryCast(ee.EditValue, Byte()))
+                img = New Bitmap(src, rect.Size)
+            End Using
         Else
             If TypeOf ee.EditValue Is Image Then
                 img = New Bitmap(CType(ee.EditValue, Image), rect.Size)
@@ -35,6 +37,7 @@ Public Class CustomBlobBaseEditPainter
         End If
 
         info.Cache.Paint.DrawImage(info.Graphics, img, rect)
+        img.Dispose()
     End Sub
 
     ''' <summary>
