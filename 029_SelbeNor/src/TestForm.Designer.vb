@@ -206,12 +206,12 @@ Partial Class TestForm
         Me.EndTimeDateEdit.MenuManager = Me.BarManager1
         Me.EndTimeDateEdit.Name = "EndTimeDateEdit"
         Me.EndTimeDateEdit.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
-        Me.EndTimeDateEdit.Properties.DisplayFormat.FormatString = "d"
+        Me.EndTimeDateEdit.Properties.DisplayFormat.FormatString = "t"
         Me.EndTimeDateEdit.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.EndTimeDateEdit.Properties.EditFormat.FormatString = "d"
+        Me.EndTimeDateEdit.Properties.EditFormat.FormatString = "t"
         Me.EndTimeDateEdit.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.EndTimeDateEdit.Properties.EditValueChangedFiringMode = DevExpress.XtraEditors.Controls.EditValueChangedFiringMode.Default
-        Me.EndTimeDateEdit.Properties.Mask.EditMask = "d"
+        Me.EndTimeDateEdit.Properties.Mask.EditMask = "t"
         Me.EndTimeDateEdit.Size = New System.Drawing.Size(499, 20)
         Me.EndTimeDateEdit.StyleController = Me.DataLayoutControl1
         Me.EndTimeDateEdit.TabIndex = 8
@@ -224,12 +224,12 @@ Partial Class TestForm
         Me.StartTimeDateEdit.MenuManager = Me.BarManager1
         Me.StartTimeDateEdit.Name = "StartTimeDateEdit"
         Me.StartTimeDateEdit.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
-        Me.StartTimeDateEdit.Properties.DisplayFormat.FormatString = "d"
+        Me.StartTimeDateEdit.Properties.DisplayFormat.FormatString = "t"
         Me.StartTimeDateEdit.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.StartTimeDateEdit.Properties.EditFormat.FormatString = "d"
+        Me.StartTimeDateEdit.Properties.EditFormat.FormatString = "t"
         Me.StartTimeDateEdit.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.StartTimeDateEdit.Properties.EditValueChangedFiringMode = DevExpress.XtraEditors.Controls.EditValueChangedFiringMode.Default
-        Me.StartTimeDateEdit.Properties.Mask.EditMask = "d"
+        Me.StartTimeDateEdit.Properties.Mask.EditMask = "t"
         Me.StartTimeDateEdit.Size = New System.Drawing.Size(499, 20)
         Me.StartTimeDateEdit.StyleController = Me.DataLayoutControl1
         Me.StartTimeDateEdit.TabIndex = 7
