@@ -42,7 +42,10 @@ Public Class UcOutputItems
     Dim WithEvents _gb As Builder
 
 
+    Private _parentSet As Boolean
+
     Public Sub SetParent(NMConnection As DAL.OBJ.NMConnection)
+        _parentSet = True
         _gb.Setparent(NMConnection)
         Me.IPOutputItemBindingSource.DataSource = DAL.OBJ.IPOutputItem.DB.ByIndex(NMConnection)
         GridView1.RefreshData()
@@ -82,11 +85,13 @@ Public Class UcOutputItems
 
 
     ''' <summary>
-    ''' Load lists every item, not one connection's, so a SetParent made before Load is replaced
-    ''' here.
+    ''' Load lists every item only when no SetParent was made before Load; otherwise the
+    ''' connection's list is kept.
     ''' </summary>
     Private Sub UcOutputItems_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.IPOutputItemBindingSource.DataSource = DAL.OBJ.IPOutputItem.DB.Getall
+        If Not _parentSet Then
+            Me.IPOutputItemBindingSource.DataSource = DAL.OBJ.IPOutputItem.DB.Getall
+        End If
         _gb.BuildgridLookups()
     End Sub
 
