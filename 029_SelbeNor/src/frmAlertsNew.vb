@@ -105,9 +105,13 @@ Public Class frmAlertsNew
                 Case Else
                     frm = New frmAlertEdit(am)
             End Select
-            If frm.ShowDialog = DialogResult.OK Then
-                GridView1.RefreshData()
-            End If
+            Try
+                If frm.ShowDialog = DialogResult.OK Then
+                    GridView1.RefreshData()
+                End If
+            Finally
+                frm.Dispose()
+            End Try
         End If
 
     End Sub
