@@ -143,8 +143,8 @@ Public Class frmAppLog
         AppLogBindingSource.DataSource = sorted
         AppLogBindingSource.ResetBindings(False)
 
-        ' The bound rows have changed, so the text for the old focused row is cleared.
-        txtDetail.Clear()
+        ' The bound rows have changed, so the detail text is rebuilt from the row now focused.
+        gvLog_FocusedRowChanged(gvLog, Nothing)
 
 
     End Sub
