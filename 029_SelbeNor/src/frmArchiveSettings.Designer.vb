@@ -22,7 +22,8 @@ Partial Class frmArchiveSettings
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.BarManager1 = New DevExpress.XtraBars.BarManager()
+        Me.components = New System.ComponentModel.Container()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.Bar1 = New DevExpress.XtraBars.Bar()
         Me.barSave = New DevExpress.XtraBars.BarButtonItem()
         Me.BarExit = New DevExpress.XtraBars.BarButtonItem()
@@ -30,7 +31,7 @@ Partial Class frmArchiveSettings
         Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
-        Me.Registry_ArchivingBindingSource = New System.Windows.Forms.BindingSource()
+        Me.Registry_ArchivingBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.DataLayoutControl1 = New DevExpress.XtraDataLayout.DataLayoutControl()
         Me.LastArchivedDateStringLabel1 = New System.Windows.Forms.Label()
         Me.ArchivePeriodMonthsSpinEdit = New DevExpress.XtraEditors.SpinEdit()
