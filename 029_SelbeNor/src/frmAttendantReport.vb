@@ -24,6 +24,7 @@ Public Class frmAttendantReport
     End Sub
 
     Private Sub barPrint_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barPrint.ItemClick
+        RPersistInfoBindingSource.EndEdit()
         Dim rp As EmailReportLogic.ERLX.RPersistInfo = TryCast(RPersistInfoBindingSource.DataSource, EmailReportLogic.ERLX.RPersistInfo)
 
         If rp IsNot Nothing Then
@@ -36,6 +37,7 @@ Public Class frmAttendantReport
             Dim frm As Form = New WelneRia.frmPrintPreview(at)
             frm.WindowState = FormWindowState.Maximized
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -120,6 +122,7 @@ Public Class frmAttendantReport
         If rq IsNot Nothing Then
             Dim frm As New DalnoRo.frmReportInfoEdit(rq)
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 End Class
