@@ -24,13 +24,13 @@ Public Class frmBaseUnitAlarm
             End If
             dbalert.AlertType = AlertTypes.Unit_Alert
         End If
+        If dbalert.PromptDelayInMinutes = 0 Then dbalert.PromptDelayInMinutes = 10
         AlertBindingSource.DataSource = dbalert
 
         Dim eb As New eb
         eb.SetService(Alert.DB)
         eb.BuildEnumLookupandSpins(Of Alert)(LayoutControlGroup2)
         _Alert = alert
-        If alert.PromptDelayInMinutes = 0 Then alert.PromptDelayInMinutes = 10
     End Sub
 
 
