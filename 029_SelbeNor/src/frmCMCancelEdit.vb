@@ -134,8 +134,9 @@ Public Class frmCMCancelEdit
 
         ' Definitions opens only when the builder holds an object, and it opens as a modal dialog.
         If cmc Is Nothing = False Then
-            Dim f As New frmDefinitionsFromCancel(cmc)
-            f.ShowDialog()
+            Using f As New frmDefinitionsFromCancel(cmc)
+                f.ShowDialog()
+            End Using
         End If
 
     End Sub
