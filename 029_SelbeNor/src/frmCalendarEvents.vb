@@ -32,6 +32,7 @@ Public Class frmCalendarEvents
             ' or remove.
             Call GridView1.RefreshData()
         End If
+        add.Dispose()
     End Sub
 
 
@@ -64,7 +65,7 @@ Public Class frmCalendarEvents
         If NMConfirm.Delete Then
             Dim delitem = DirectCast(GridView1.GetRow(GridView1.FocusedRowHandle), ScheduledEvent)
             ' The database delete runs first, so if it fails the row stays in the list.
-            If ExtraAllowDelete(delitem).Allow Then
+            If delitem IsNot Nothing AndAlso ExtraAllowDelete(delitem).Allow Then
                 ScheduledEvent.DB.Delete(delitem)
                 GetList.Remove(delitem)
                 Call GridView1.RefreshData()
@@ -112,6 +113,7 @@ Public Class frmCalendarEvents
             If reuse.ShowDialog = DialogResult.OK Then
                 Call GridView1.RefreshData()
             End If
+            reuse.Dispose()
         End If
     End Sub
 
@@ -122,6 +124,7 @@ Public Class frmCalendarEvents
             If reuse.ShowDialog = DialogResult.OK Then
                 Call GridView1.RefreshData()
             End If
+            reuse.Dispose()
         End If
 
     End Sub
