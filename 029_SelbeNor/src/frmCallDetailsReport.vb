@@ -141,8 +141,9 @@ Public Class frmCallDetailsReport
         TestReportFilter1.GetItemsChosen(_ri)
 
         Dim maker As New WelneRia.DevReportStuff.ReportMakers.CalDetailsReportMaker(_ri) With {.ReportPeriods = CType(DevdateControl1.EditValue, DevReportSettings.IStartEndTimes)}
-        Dim frmprint As New WelneRia.frmPrintPreview(maker)
-        frmprint.ShowDialog(Me)
+        Using frmprint As New WelneRia.frmPrintPreview(maker)
+            frmprint.ShowDialog(Me)
+        End Using
     End Sub
 
 
@@ -153,8 +154,9 @@ Public Class frmCallDetailsReport
 
     Private Sub BarSceduleEmail_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarScheduleEmail.ItemClick
         _ri.ReportType = Reports.ReportTypes.CallDetailsReport
-        Dim frm As New DalnoRo.frmReportInfoEdit(_ri)
-        frm.ShowDialog()
+        Using frm As New DalnoRo.frmReportInfoEdit(_ri)
+            frm.ShowDialog()
+        End Using
     End Sub
 
 
