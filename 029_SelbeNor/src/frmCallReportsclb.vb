@@ -162,8 +162,9 @@ Public Class frmCallReportsclb
             ri.ReportPeriod = di
         End If
 
-        Dim frm As New frmEmailReportEdit(ri)
-        frm.ShowDialog()
+        Using frm As New frmEmailReportEdit(ri)
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub barSave_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
