@@ -27,6 +27,7 @@ Public Class frmCardMovements
         Else
             barStartDate.EditValue = Now.Date.AddDays(-1)
         End If
+        _dt = CDate(barStartDate.EditValue).Date + _dt.TimeOfDay
         ' Refresh at once only while paused; when live, the two-second timer picks up the new
         ' start time.
         If barPauseResume.Caption <> "Pause Update" Then
