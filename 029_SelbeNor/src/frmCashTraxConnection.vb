@@ -60,7 +60,8 @@ Public Class frmCashTraxConnection
 	End Sub
 
 	Private Sub BarNotifications_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarNotifications.ItemClick
-		Dim f As New frmCashTraxNotifications()
-		f.ShowDialog()
+		Using f As New frmCashTraxNotifications()
+			f.ShowDialog()
+		End Using
 	End Sub
 End Class
