@@ -49,10 +49,11 @@ Public Class frmCountMeAlert
         eb.BuildEnumLookupandSpins(Of DAL.OBJ.Alert)(Me.LayoutControlGroup2)
         _Alert = alert
 
-        If alert.AverCallTimePeriodMinutes = 0 Then alert.AverCallTimePeriodMinutes = 30
-        If alert.PromptDelayInMinutes = 0 Then
-            alert.PromptDelayInMinutes = 10
+        If dbalert.AverCallTimePeriodMinutes = 0 Then dbalert.AverCallTimePeriodMinutes = 30
+        If dbalert.PromptDelayInMinutes = 0 Then
+            dbalert.PromptDelayInMinutes = 10
         End If
+        Me.AlertBindingSource.ResetBindings(False)
 
     End Sub
 
