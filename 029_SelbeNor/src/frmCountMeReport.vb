@@ -96,6 +96,7 @@ Public Class frmCountMeReport
             ' is shown to the user.
             _cmri = CountmeReportInfo.deserialise(msg)
             If msg <> "" Then MsgBox(msg)
+            If _cmri IsNot Nothing Then luPeriod.EditValue = _cmri.SummaryPeriod
         End If
         ' From here on _cmri is never Nothing.
         If _cmri Is Nothing Then _cmri = New CountmeReportInfo
@@ -220,6 +221,7 @@ Public Class frmCountMeReport
         End If
         Dim frm = New frmEmailReportEdit(ri)
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
