@@ -84,9 +84,9 @@ Public Class frmCustomColumnsmapping
         Dim CCN As CustomColName
         CCN = gvCustomColName.GetRow(e.FocusedRowHandle)
         BarDelete.Enabled = (CCN IsNot Nothing)
+        BarAddCustomMapping.Enabled = (CCN IsNot Nothing)
 
-        ' When no row is focused, the mapping grid and caption keep showing the previous column's
-        ' data.
+        ' When no row is focused, the mapping grid and caption are cleared.
         If CCN IsNot Nothing Then
             barName.Caption = CCN.ColumnName
             Dim ML As List(Of CustomMapping)
@@ -94,6 +94,10 @@ Public Class frmCustomColumnsmapping
             ' rows of the previous column are not carried over.
             ML = CustomMapping.DB.GetFromColumn(CCN)
             CustomMappingBindingSource.DataSource = ML
+            gvCustomMapping.RefreshData()
+        Else
+            barName.Caption = String.Empty
+            CustomMappingBindingSource.DataSource = New List(Of CustomMapping)
             gvCustomMapping.RefreshData()
         End If
     End Sub
