@@ -110,11 +110,12 @@ Public Class frmCustomerFirstCards
             Dim b As CustomerFirstCard = lfb.GetCurrent
             ' With no current row the chosen file is ignored.
             If b IsNot Nothing Then
+                Dim buf = CodeEx.FilessandStreams.GetbufferFromFile(s.FileName, strError)
                 If (strError <> "") Then
                     MsgBox(strError)
                 Else
                     Dim fi As New System.IO.FileInfo(s.FileName)
-                    b.CustomerImage = CodeEx.FilessandStreams.GetbufferFromFile(s.FileName, strError)
+                    b.CustomerImage = buf
                     b.ImageName = fi.Name
                     ' Builds the 32x32 thumbnail from FaceImage, read after CustomerImage and
                     ' ImageName have been set for the chosen file.
