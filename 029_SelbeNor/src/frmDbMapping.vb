@@ -21,6 +21,9 @@ Partial Public Class frmDbMapping : Inherits ADebug.DelegateForm
 
     Private Sub frmDbMapping_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Me.AllowAction = False
+        If Not _con Is Nothing Then
+            _con.Close()
+        End If
     End Sub
 
     Private Sub frmDbMapping_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -58,6 +61,10 @@ Partial Public Class frmDbMapping : Inherits ADebug.DelegateForm
         _tvb.ClearAll()
         Dim con As DAL.OBJ.DBSourceConnection = BarConnection.EditValue
         If Not con Is Nothing Then
+            If Not _con Is Nothing Then
+                _con.Close()
+                _con = Nothing
+            End If
             barLastUploadId.EditValue = con.LastUploadId
             _tvb.LoadEnums(con.NMConnection_Parent, NMLogic.DatabaseConnection.GetConnectionEnumType(con))
             _con = CType(ServiceFuncs.ServiceBase.MsgConnectionSourceHandler.GetnewConnection(con.NMConnection_Parent, Nothing), LogicServiceFuncs.IDatabaseMsgSourceCon)
