@@ -145,7 +145,8 @@ Public Class frmDectExtensions
         Dim obj As DAL.OBJ.ServiceDevice = GV.GetRow(GV.FocusedRowHandle)
 
 
-        Dim frm As New frmDeviceTest_2019_04_13(obj)
-        frm.ShowDialog(Me)
+        Using frm As New frmDeviceTest_2019_04_13(obj)
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 End Class
