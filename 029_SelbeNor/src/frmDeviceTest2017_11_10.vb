@@ -19,6 +19,11 @@ Partial Class frmDeviceTest2017_11_10
 
         Private _parent As frmDeviceTest2017_11_10
 
+        ''' <summary>
+        ''' Message text taken on the UI thread before the thread starts.
+        ''' </summary>
+        Friend MessageText As String
+
         Public Sub New(parent As frmDeviceTest2017_11_10)
             _parent = parent
             Writer = NMApp.Debugging.ServerDebugger.This
@@ -43,7 +48,7 @@ Partial Class frmDeviceTest2017_11_10
                 ' The service state is read again on the worker thread. If it switched to
                 ' Use_Service after the click, nothing is sent, but EndSend is still written.
                 If ._SVCHandler.CurStat <> CpStatus.Use_Service Then
-                    Dim nmo As New NMLogic.LogicServiceFuncs.OutputObject(dev, .tbMessage.Text)
+                    Dim nmo As New NMLogic.LogicServiceFuncs.OutputObject(dev, MessageText)
                     ' CInt fails if the device key does not convert to an Integer.
                     nmo.DeviceId = CInt(dev.PrimaryKey)
                     ._con.SendMessage(nmo)
@@ -130,6 +135,13 @@ Partial Class frmDeviceTest2017_11_10
 
             End Try
         End Sub
+
+        Friend Sub Unload()
+            If _scNM IsNot Nothing Then
+                _scNM.Dispose()
+                _scNM = Nothing
+            End If
+        End Sub
     End Class
 
     Private Enum CpStatus As Integer
@@ -164,6 +176,10 @@ Partial Class frmDeviceTest2017_11_10
         If msg = "EndSend" Then
             Me.barSendmessage.Enabled = True
         End If
+    End Sub
+
+    Private Sub frmDeviceTest2017_11_10_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        _SVCHandler.Unload()
     End Sub
 
     Private Sub frmDeviceTest2017_11_10_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -218,6 +234,9 @@ Partial Class frmDeviceTest2017_11_10
     Private Sub setconnection(ByVal nmcon As DAL.OBJ.NMConnection)
 
         If nmcon IsNot Nothing Then
+            If _con IsNot Nothing Then
+                _con.Close()
+            End If
             _con = NotifyConnectionTargetFinder.GetNewConnection(nmcon, NMApp.ConnectionTargets.FakeDevice)
             _con.BuildConGetSettings(nmcon)
             If _con IsNot Nothing Then
@@ -406,6 +425,7 @@ Partial Class frmDeviceTest2017_11_10
             End If
         Else
             ' A direct send runs on the worker thread rather than the UI thread.
+            Me._SendThread.MessageText = Me.tbMessage.Text
             Me._SendThread.start()
         End If
 
