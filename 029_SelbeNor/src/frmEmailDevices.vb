@@ -65,8 +65,9 @@ Public Class frmEmailDevices
 
     Private Sub BarSendTest_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarSendTest.ItemClick
         Dim imDev As DAL.OBJ.ServiceDevice = CType(Me.GridView1.GetRow(Me.GridView1.FocusedRowHandle), DAL.OBJ.ServiceDevice)
-        Dim frm As New frmDeviceTest_2019_04_13(imDev)
-        frm.ShowDialog(Me)
+        Using frm As New frmDeviceTest_2019_04_13(imDev)
+            frm.ShowDialog(Me)
+        End Using
     End Sub
     Protected Overrides Sub ShowMessage(ByVal msg As String)
         ListBox1.Items.Add(msg)
