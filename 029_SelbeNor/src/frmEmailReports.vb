@@ -190,6 +190,7 @@ Public Class frmEmailReports
                 Else
                     OnFailedit()
                 End If
+                frmRF.form.Dispose()
 
 
             End If
@@ -201,7 +202,7 @@ Public Class frmEmailReports
             Dim lz = CType(ifrm.BS.DataSource, IList)
             Dim ai = Me.gv.FocusedRowHandle
             If ai >= 0 Then
-                lz(ai) = New RILogic(obj)
+                lz(Me.gv.GetDataSourceRowIndex(ai)) = New RILogic(obj)
             End If
         End Sub
     End Class
@@ -237,6 +238,7 @@ Public Class frmEmailReports
                     If frm.DialogResult = Windows.Forms.DialogResult.OK Then
                         _lfb.RefreshDatasource()
                     End If
+                    frm.Dispose()
                 Case ReportTypes.AttendantReports
                     Dim frm As New frmAttendantReport(ro)
 
@@ -244,6 +246,7 @@ Public Class frmEmailReports
                     If frm.DialogResult = Windows.Forms.DialogResult.OK Then
                         _lfb.RefreshDatasource()
                     End If
+                    frm.Dispose()
                 Case ReportTypes.ActivityTimeline
                     Dim frm As New frmAppEventReports(ro)
 
@@ -251,6 +254,7 @@ Public Class frmEmailReports
                     If frm.DialogResult = Windows.Forms.DialogResult.OK Then
                         ReportInfo.DB.SaveObject(ro)
                     End If
+                    frm.Dispose()
                 Case ReportTypes.MainLog
                     Dim frm As New frmNewReport(ro)
 
@@ -259,6 +263,7 @@ Public Class frmEmailReports
                         Dim group As String = ro.Grouping
                         ReportInfo.DB.SaveObject(ro)
                     End If
+                    frm.Dispose()
                 Case ReportTypes.SensorTimeline
                     Dim frm As New frmSensorReports(ro)
 
@@ -266,6 +271,7 @@ Public Class frmEmailReports
                     If frm.DialogResult = Windows.Forms.DialogResult.OK Then
                         ReportInfo.DB.SaveObject(ro)
                     End If
+                    frm.Dispose()
                 Case ReportTypes.CounterReport
 
                     Dim frm As New frmCountMeReport(ro)
@@ -274,6 +280,7 @@ Public Class frmEmailReports
                     If frm.DialogResult = Windows.Forms.DialogResult.OK Then
                         ReportInfo.DB.SaveObject(ro)
                     End If
+                    frm.Dispose()
                 Case ReportTypes.DeviceReport
 
                     Dim frm As New frmCountmeDeviceRpt(ro)
@@ -282,9 +289,11 @@ Public Class frmEmailReports
                     If frm.DialogResult = Windows.Forms.DialogResult.OK Then
                         ReportInfo.DB.SaveObject(ro)
                     End If
+                    frm.Dispose()
                 Case ReportTypes.MsgDetailsReport
                     Dim frm As New frmCallDetailsReport(ro)
                     frm.ShowDialog()
+                    frm.Dispose()
                 Case Else
                     Dim frm As New frmNewReport(ro)
 
@@ -293,6 +302,7 @@ Public Class frmEmailReports
                         Dim group As String = ro.Grouping
                         ReportInfo.DB.SaveObject(ro)
                     End If
+                    frm.Dispose()
 
 
             End Select
