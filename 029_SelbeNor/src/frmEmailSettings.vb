@@ -169,7 +169,7 @@ Public Class frmEmailSettings
             Exit Sub
         End If
 
-        Dim frmDest As New frmtestDesination()
+        Using frmDest As New frmtestDesination()
         ' Cancelling the destination dialog stops before any SMTP traffic is sent.
         If frmDest.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
             Exit Sub
@@ -247,6 +247,7 @@ Public Class frmEmailSettings
         ' The file path is shown even if writing it failed.
         MsgBox(probe.Summary & vbCrLf & senderLine & vbCrLf & vbCrLf & _
                "Full transcript: " & sFile, MsgBoxStyle.OkOnly, "Email Test")
+        End Using
     End Sub
 
 #End Region ' Form Events
