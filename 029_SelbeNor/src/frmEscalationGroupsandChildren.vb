@@ -296,6 +296,7 @@ Public Class frmEscalationGroupsandChildren
     End Sub
 
     Private Sub barInsertRepeat_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barInsertREpeat.ItemClick
+        If _lffEscalationGroup.GetCurrent Is Nothing Then Return
         Dim Escal As List(Of DAL.OBJ.Escalation) = EscalationBindingSource.DataSource
         Dim Group = _lffEscalationGroup.GetCurrent
         Dim Escalation As DAL.OBJ.Escalation = _lffEscalation.GetCurrent
@@ -313,6 +314,7 @@ Public Class frmEscalationGroupsandChildren
 
     Private Sub barAddCancel_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barAddCancel.ItemClick
         Dim Group = _lffEscalationGroup.GetCurrent
+        If Group Is Nothing Then Return
         Dim Escalation As DAL.OBJ.Escalation = _lffEscalation.GetCurrent
         ' A cancel call takes level Count and is appended at the end. It does not go beside the
         ' current step like the other inserts.
@@ -328,6 +330,7 @@ Public Class frmEscalationGroupsandChildren
 
     Private Sub barCreateXmlFile_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barCreateXmlFile.ItemClick
         Dim ControlGroup As DAL.OBJ.EscalationGroup = _lffEscalationGroup.GetCurrent
+        If ControlGroup Is Nothing Then Return
         With Me.SaveFileDialog1
             ' Reset clears the file name and directory left from an earlier export.
             .Reset()
