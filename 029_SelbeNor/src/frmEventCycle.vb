@@ -124,11 +124,13 @@ Public Class frmEventCycle
       ItemForIsMonthly.Visibility = Utils.LayoutVisibility.Always
       setismonthlyisibles(schc, schc.IsMonthly)
     ElseIf schc.sev.Cycle = NMApp.service.EventCycle.Monthly Then
-      ' The monthly option applies only when CycleCount exceeds 2; ItemForIsMonthly keeps its
-      ' current visibility in this branch.
+      ' The monthly option applies only when CycleCount exceeds 2; ItemForIsMonthly is shown only
+      ' then.
       If schc.sev.CycleCount > 2 Then
+        ItemForIsMonthly.Visibility = Utils.LayoutVisibility.Always
         setismonthlyisibles(schc, schc.IsMonthly)
       Else
+        ItemForIsMonthly.Visibility = Utils.LayoutVisibility.Never
         setismonthlyisibles(schc, False)
       End If
     Else
