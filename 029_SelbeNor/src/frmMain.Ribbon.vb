@@ -666,11 +666,11 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub barViewSensor6_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barViewSensor6.ItemClick
-        ShowsensorView(DirectCast(sender, BarButtonItem))
+        ShowsensorView(Me.barViewSensor6)
     End Sub
 
     Private Sub barViewSensor7_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barViewSensor7.ItemClick
-        ShowsensorView(DirectCast(sender, BarButtonItem))
+        ShowsensorView(Me.barViewSensor7)
     End Sub
 
     Private Sub barSenseorBaseUnit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSenseorBaseUnit.ItemClick
