@@ -112,7 +112,7 @@ Public Class frmMappingActivity : Inherits ADebug.DelegateForm : Implements  ILo
             ' On the focused row only the Message cell is highlighted; the other cells keep their
             ' direction colour.
             If e.Column Is colMessage Then
-                e.Cache.FillRectangle(New SolidBrush(Color.Navy), e.Bounds)
+                e.Cache.FillRectangle(Brushes.Navy, e.Bounds)
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds, Brushes.White)
                 e.Handled = True
             Else
@@ -129,11 +129,15 @@ Public Class frmMappingActivity : Inherits ADebug.DelegateForm : Implements  ILo
             ' Incoming rows are pale cyan; every other type is pale yellow.
             If act.MessageType = ActivityLogType.Incoming Then
                 Dim myColor = Color.FromArgb(200, 255, 255)
-                e.Cache.FillRectangle(New SolidBrush(myColor), e.Bounds)
+                Using fillBrush As New SolidBrush(myColor)
+                    e.Cache.FillRectangle(fillBrush, e.Bounds)
+                End Using
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds, Brushes.Black)
             Else
                 Dim myColor = Color.FromArgb(255, 255, 200)
-                e.Cache.FillRectangle(New SolidBrush(myColor), e.Bounds)
+                Using fillBrush As New SolidBrush(myColor)
+                    e.Cache.FillRectangle(fillBrush, e.Bounds)
+                End Using
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds, Brushes.Black)
             End If
             ' Handled stops the grid from painting the cell again over the custom fill.
@@ -237,7 +241,10 @@ Public Class frmMappingActivity : Inherits ADebug.DelegateForm : Implements  ILo
                 Else
                     ShowMessage("Decode returned Null current message")
                 End If
-                _frm.ShowDialog()
+                Dim shownFrm = _frm
+                shownFrm.ShowDialog()
+                shownFrm.Dispose()
+                If _frm Is shownFrm Then _frm = Nothing
             End If
         End If
     End Sub
@@ -408,7 +415,10 @@ Public Class frmMappingActivity : Inherits ADebug.DelegateForm : Implements  ILo
         Else
             ShowMessage("Decode returned Null current message")
         End If
-        _frm.ShowDialog()
+        Dim shownFrm = _frm
+        shownFrm.ShowDialog()
+        shownFrm.Dispose()
+        If _frm Is shownFrm Then _frm = Nothing
     End Sub
 
     Public ReadOnly Property EnableOneMap As Boolean Implements ILoggerandMessage.EnableOneMap
