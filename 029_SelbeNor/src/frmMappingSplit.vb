@@ -84,7 +84,7 @@ Public Class frmMappingSplit
 
         Public Overrides Function HandleMessage(ByVal Buffer() As Byte, ByVal bytesread As Integer) As Byte()
             ' Encoding.ASCII turns any byte above 127 into '?'.
-            Dim str As String = System.Text.Encoding.ASCII.GetString(Buffer)
+            Dim str As String = System.Text.Encoding.ASCII.GetString(Buffer, 0, bytesread)
             If _sow IsNot Nothing Then
                 _sow.ActionSub(str)
             End If
@@ -134,8 +134,8 @@ Public Class frmMappingSplit
         frm.ShowDialog(Me)
         ' The caption records the opened map file's name. BarSaveToFile later offers it as the
         ' default name.
-        Me.BarFileName.Caption = frm.FileName
         If frm.DialogResult = Windows.Forms.DialogResult.OK Then
+            Me.BarFileName.Caption = frm.FileName
             Me.DbMappControl1.LoadFromFile(frm.Directory, frm.FileName, GetNMCON)
 
         End If
@@ -395,6 +395,9 @@ Public Class frmMappingSplit
 #Region "Device Parameter"
 
     Private Sub Barsettings_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles Barsettings.ItemClick
+        If _connection Is Nothing Then
+            Exit Sub
+        End If
         Dim nmcon As NMConnection = _connection.NM_Connection_Parent
         Dim frm As New frmNMConnectionEdit
         frm.SetObject(nmcon)
@@ -409,6 +412,9 @@ Public Class frmMappingSplit
     ''' and replace _connection during the session.
     ''' </summary>
     Private Sub BarStartCommportConnect_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarStartCommportConnect.ItemClick
+        If _connection Is Nothing Then
+            Exit Sub
+        End If
         Me._allowInvoke = True
         Me.BarStartCommportConnect.Enabled = False
         barCloseCommport.Enabled = True
