@@ -327,9 +327,10 @@ Public Class frmMobileAppDiagnostics
         End If
         ' The test message dialog gets only the connection; the selected device is not passed to
         ' it.
-        Dim f As New frmTestMobileApp(Me.SelectedConnection)
-        f.StartPosition = FormStartPosition.CenterParent
-        f.ShowDialog(Me)
+        Using f As New frmTestMobileApp(Me.SelectedConnection)
+            f.StartPosition = FormStartPosition.CenterParent
+            f.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub BarExit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarExit.ItemClick
