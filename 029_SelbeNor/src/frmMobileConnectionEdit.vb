@@ -462,9 +462,10 @@ Public Class frmMobileConnectionEdit
         ' Save applies.
         Dim nmcon As DAL.OBJ.NMConnection = NMConnectionBindingSource.DataSource
 
-        Dim f As New frmMobileAppDiagnostics(Nothing, nmcon)
-        f.StartPosition = FormStartPosition.CenterParent
-        f.ShowDialog(Me)
+        Using f As New frmMobileAppDiagnostics(Nothing, nmcon)
+            f.StartPosition = FormStartPosition.CenterParent
+            f.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
