@@ -70,8 +70,9 @@ Public Class frmMoblePhones
     Private Sub bartestDect_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarSendTest.ItemClick
         Dim pager As DAL.OBJ.ServiceDevice = GridView1.GetRow(GridView1.FocusedRowHandle)
 
-        Dim tst As New frmDeviceTest_2019_04_13(pager)
-        tst.ShowDialog(Me)
+        Using tst As New frmDeviceTest_2019_04_13(pager)
+            tst.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
