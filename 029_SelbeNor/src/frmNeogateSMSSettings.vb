@@ -32,7 +32,9 @@ Public Class frmNeogateSMSSettings
         NeoGateSettingBindingSource.EndEdit()
         Dim nmsettings As NeoGateSetting = DirectCast(NeoGateSettingBindingSource.DataSource, NeoGateSetting)
         If CType(nmsettings, DORMERIX.Objects.ValidityObject).IsValid Then
-            nmsettings.NMConnection_Parent.DBCopymeToTarget(_nmcon)
+            If _nmcon IsNot Nothing Then
+                nmsettings.NMConnection_Parent.DBCopymeToTarget(_nmcon)
+            End If
             ' The parent connection is stored before the setting that refers to it.
             NMConnection.DB.SaveObject(nmsettings.NMConnection_Parent)
             NeoGateSetting.DB.SaveObject(nmsettings)
