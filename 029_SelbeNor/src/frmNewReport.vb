@@ -94,8 +94,9 @@ Public Class frmNewReport
             rip.ReportPeriod = di
         End If
 
-        Dim frm As New frmEmailReportEdit(rip)
-        frm.ShowDialog()
+        Using frm As New frmEmailReportEdit(rip)
+            frm.ShowDialog()
+        End Using
 
     End Sub
 
