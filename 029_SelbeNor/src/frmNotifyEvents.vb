@@ -223,7 +223,7 @@ Public Class frmNotifyEvents
 
             ' The whole current list is queued for deletion because the restored list replaces it;
             ' nothing is removed from the database until Save runs DeleteOldItemsOk.
-            lfb.DeleteList = CType(Me.NotifyEventBindingSource.DataSource, List(Of DAL.OBJ.NotifyEvent))
+            lfb.DeleteList.AddRange(CType(Me.NotifyEventBindingSource.DataSource, List(Of DAL.OBJ.NotifyEvent)))
             Me._bwasFileImport = True
             lfb.BWASEdited = True
             Dim nerslt = CType(frmRestore.SerialLst, List(Of DAL.OBJ.NotifyEvent))
@@ -375,14 +375,17 @@ Public Class frmNotifyEvents
             flst.Sort(New fisorter)
             For Each fi In flst
                 Try
-                    Dim fs As New FileStream(fi.FullName, FileMode.Open)
-                    fs.Seek(0, SeekOrigin.Begin)
-                    Dim loadedImage As Image = Image.FromStream(fs)
+                    Dim loadedImage As Image
+                    Using fs As New FileStream(fi.FullName, FileMode.Open)
+                        fs.Seek(0, SeekOrigin.Begin)
+                        Using streamImage As Image = Image.FromStream(fs)
+                            loadedImage = New Bitmap(streamImage)
+                        End Using
+                    End Using
                     Dim index As Integer = ImageCollection1.Images.Add(loadedImage)
                     ' The file name becomes the image key. The combo item values are these keys,
                     ' so ImageName holds a file name.
                     ImageCollection1.Images.InnerImages(index).Name = fi.Name
-                    fs.Close()
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try
@@ -395,7 +398,7 @@ Public Class frmNotifyEvents
             ' One row per image, so the whole list shows without scrolling.
             Me.RepositoryItemImageComboBox1.DropDownRows = ImageCollection1.Images.Count
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Class fisorter
