@@ -173,6 +173,7 @@ Public Class frmNotifyGroups
             ' Groups with no stored image leave the cell blank.
             If img IsNot Nothing Then
                 e.Graphics.DrawImage(img, imgsize)
+                e.Handled = True
             End If
 
         End If
