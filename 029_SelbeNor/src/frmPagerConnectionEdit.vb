@@ -164,7 +164,7 @@ Public Class frmPagerConnectionEdit
                     ItemForRemotePort.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
                     ItemForListeningPort.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
 
-                    ItemForCPSetting_Parent.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+                    ItemForCPSetting_Parent.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
             End Select
         End If
             ' Keeps the serial settings panel just inside the popup editor's width. This runs
