@@ -130,7 +130,7 @@ Public Class frmPrintitems
         Dim rowObj As PrintItem = CType(GridView1.GetRow(row.RowHandle), PrintItem)
 
         ' A drop outside any row changes nothing.
-        If rowObj Is Nothing Then Exit Sub
+        If rowObj Is Nothing OrElse droppedObj Is Nothing Then Exit Sub
         ' The index set here is overwritten, because Reindex renumbers every item by list
         ' position. Dragging C onto A in A(0), B(1), C(2) gives C(0), A(1), B(2).
         droppedObj.ItemIndex = rowObj.ItemIndex
