@@ -24,16 +24,19 @@ Public Class frmProdPrinters2
         DirectPrinter.Inst.InitRefresh(MessageServiceDebugger.This)
         AldaZa.ReLookUpBuilder.CreateFromropertyType(reOutputType, GetType(OutPutTypes), Nothing)
         DirectPrinter.Inst.Start()
-        ' With no control box, Exit is the only way to close the form, so DirectPrinter.Close
-        ' always runs before closing.
+        ' With no control box, Exit is the usual way to close the form; DirectPrinter.Close
+        ' runs in FormClosed however the form is closed.
         ControlBox = False
         AllowLog = True
     End Sub
     
     Private Sub barExit_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarExit.ItemClick
+        Close()
+    End Sub
+
+    Private Sub frmProdPrinters_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         DirectPrinter.Inst.Close()
         AllowLog = False
-        Close()
     End Sub
 
     Private Sub barAdd_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarAdd.ItemClick
