@@ -19,6 +19,9 @@ Public Class frmReuseCalendarEvent
         ' Commits pending editor values into the copy before they are read.
         ScheduledEventBindingSource.EndEdit()
         Dim tmp = CType(ScheduledEventBindingSource.DataSource, DAL.OBJ.ScheduledEvent)
+        Dim oldMessage = _sch.CustomMessage
+        Dim oldFirstEvent = _sch.FirstEvent
+        Dim oldIsCompleted = _sch.IsCompleted
         _sch.CustomMessage = tmp.CustomMessage
         _sch.FirstEvent = tmp.FirstEvent
         _sch.IsCompleted = tmp.IsCompleted
@@ -29,6 +32,9 @@ Public Class frmReuseCalendarEvent
             Me.Close()
         Else
             MsgBox(_sch.sError)
+            _sch.CustomMessage = oldMessage
+            _sch.FirstEvent = oldFirstEvent
+            _sch.IsCompleted = oldIsCompleted
 
         End If
     End Sub
