@@ -189,8 +189,8 @@ Public Class frmScheduledEventEdit
         End Sub
 
         ''' <summary>
-        ''' The Cycle lookup offers only Daily, Weekly, Monthly and Annually. Other fields pass a
-        ''' Nothing list to CreateFromEnum.
+        ''' The Cycle lookup offers only Daily, Weekly, Monthly and Annually. Other fields use the
+        ''' base builder's lookup for their own enum type.
         ''' </summary>
         Protected Overrides Function CreateEnumLD(ByVal stype As System.Type, ByVal sfield As String) As AldaZa.EditorBuilder.ListData
             Dim Enumlist As List(Of NMApp.service.EventCycle) = Nothing
@@ -203,6 +203,8 @@ Public Class frmScheduledEventEdit
                 Enumlist.Add(NMApp.service.EventCycle.Monthly)
                 Enumlist.Add(NMApp.service.EventCycle.Annually)
 
+            Else
+                Return MyBase.CreateEnumLD(stype, sfield)
             End If
             Return ListData.CreateFromEnum(Of NMApp.service.EventCycle)(Enumlist)
         End Function
