@@ -167,14 +167,17 @@ Public Class frmScheduledEvents
             For Each file As IO.FileInfo In sList
                 ' Format File List Entry
                 Try
-                    Dim FS As New IO.FileStream(file.FullName, IO.FileMode.Open)
-                    FS.Seek(0, IO.SeekOrigin.Begin)
-                    Dim nextimage As Image = Image.FromStream(FS)
-                    Dim index As Integer = ImageCollection1.Images.Add(nextimage)
-                    ' The file name becomes the image key, which the combo items and lookups by
-                    ' name use.
-                    ImageCollection1.Images.InnerImages.Item(index).Name = file.Name
-                    FS.Close()
+                    Using FS As New IO.FileStream(file.FullName, IO.FileMode.Open)
+                        FS.Seek(0, IO.SeekOrigin.Begin)
+                        Using srcImage As Image = Image.FromStream(FS)
+                            Dim nextimage As Image = New Bitmap(srcImage)
+                            Dim index As Integer = ImageCollection1.Images.Add(nextimage)
+                            ' The file name becomes the image key, which the combo items and lookups by
+                            ' name use.
+                            ImageCollection1.Images.InnerImages.Item(index).Name = file.Name
+                        End Using
+                        FS.Close()
+                    End Using
                 Catch e As Exception
                     MsgBox(e.Message)
                 End Try
@@ -188,6 +191,7 @@ Public Class frmScheduledEvents
             ' Shows every image in the drop-down without scrolling.
             RepositoryItemImageComboBox1.DropDownRows = ImageCollection1.Images.Count
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
