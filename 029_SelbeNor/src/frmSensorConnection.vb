@@ -126,8 +126,9 @@ Public Class frmSensorConnection
     End Sub
 
     Private Sub barLink_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barLink.ItemClick
-        Dim bublink As New frmSensorBaseUnits(NMConnectionBindingSource.DataSource)
-        bublink.ShowDialog()
+        Using bublink As New frmSensorBaseUnits(NMConnectionBindingSource.DataSource)
+            bublink.ShowDialog()
+        End Using
         ' The grid is re-queried whatever the link dialog returned.
         refreshbaseunits(NMConnectionBindingSource.DataSource)
     End Sub
