@@ -141,6 +141,7 @@ Public Class frmSensorReports
 
 
     Private Sub BarEmail_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarEmail.ItemClick
+        UpdateSRIfromControls()
         Dim RI As DAL.OBJ.ReportInfo = _sri.GetReportInfo()
 
         ' The period menu's Tag holds a DateInterval as an integer. When no period has been
