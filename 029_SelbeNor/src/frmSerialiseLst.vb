@@ -61,6 +61,7 @@ Public Class frmSerialiseLst
                 Dim i As Integer = MsgBox("Serialisation file already exists. do you whish to replace it ?", MsgBoxStyle.OkCancel)
                 If i = MsgBoxResult.Ok Then
                     _Serialiser.Serialise(_lstSerial, txtFileName.Text)
+                    _filename = txtFileName.Text
                     ' DialogResult OK tells the ShowDialog caller the save went ahead; Exit
                     ' returns Cancel.
                     DialogResult = Windows.Forms.DialogResult.OK
@@ -75,6 +76,7 @@ Public Class frmSerialiseLst
                 Next
 
                 _Serialiser.Serialise(cdl, txtFileName.Text)
+                _filename = txtFileName.Text
                 DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             End If
