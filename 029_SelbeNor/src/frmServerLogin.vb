@@ -102,7 +102,7 @@ Public Class frmServerLogin
     Public Shared Function UserAuthorised(ByVal accesslevel As NMApp.AccessLevels) As Boolean
 
 
-        Dim myf As New frmServerLogin(NMApp.AccessLevels.SuperUser)
+        Using myf As New frmServerLogin(NMApp.AccessLevels.SuperUser)
         myf.ShowDialog()
 
         If myf.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -110,6 +110,7 @@ Public Class frmServerLogin
         Else
             Return False
         End If
+        End Using
 
     End Function
 
@@ -146,8 +147,10 @@ Public Class frmServerLogin
 
         End If
 
-        NMApp.AppLogging.SafeShutdown.RunStep(LOGSOURCE, "UserAvailableListGetter2", Sub() CalviLio.UserView.UserAvailableListGetter2.Inst.StopMe())
-        NMApp.AppLogging.SafeShutdown.RunStep(LOGSOURCE, "CurrentMessageGetter3", Sub() NMLogic.Client.CurrentMessageGetter3.Inst.StopMe())
+        If bStartup Then
+            NMApp.AppLogging.SafeShutdown.RunStep(LOGSOURCE, "UserAvailableListGetter2", Sub() CalviLio.UserView.UserAvailableListGetter2.Inst.StopMe())
+            NMApp.AppLogging.SafeShutdown.RunStep(LOGSOURCE, "CurrentMessageGetter3", Sub() NMLogic.Client.CurrentMessageGetter3.Inst.StopMe())
+        End If
 
     End Sub
 
