@@ -14,9 +14,10 @@ Public Class frmService
     End Sub
 
     Public Sub OpenLoggingForm(ByVal spath As String, ByVal loggingclass As IDebugWriter) Implements AldaZa.ServiceControl.ILogFormOpener.OpenLoggingForm
-        Dim frm As New frmServiceLog(spath)
-        ' ShowDialog runs its own message loop, so Timer1 keeps refreshing while the log is open.
-        frm.ShowDialog()
+        Using frm As New frmServiceLog(spath)
+            ' ShowDialog runs its own message loop, so Timer1 keeps refreshing while the log is open.
+            frm.ShowDialog()
+        End Using
 
     End Sub
 
