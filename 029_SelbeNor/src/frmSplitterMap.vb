@@ -89,8 +89,8 @@ Public Class frmSplitterMap
                 txtTestStrings.Text = line
 
             End If
-            ' Exits only after the line read while counter is 5 has been appended.
-            If counter > 4 Then Exit While
+            ' Exits after the line read while counter is 4 has been appended.
+            If counter >= 4 Then Exit While
             counter += 1
         End While
         sr.Close()
@@ -171,6 +171,9 @@ Public Class frmSplitterMap
 #Region "SourceConnection"
     Private Sub setSourceConnection()
         If CType(barConnection.EditValue, NMConnection) IsNot Nothing Then
+            If _connection IsNot Nothing AndAlso _connection.IsConnected Then
+                _connection.Close()
+            End If
             _connection = ServiceFuncs.ServiceBase.MsgConnectionSourceHandler.GetnewConnection(CType(barConnection.EditValue, NMConnection), Nothing)
             _connection.Debugger = NMApp.Debugging.MessageServiceDebugger.This
             NMApp.Debugging.MessageServiceDebugger.This.DelegateForm = Me
@@ -226,6 +229,7 @@ Public Class frmSplitterMap
     Private Sub barEditSplit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barEditSplit.ItemClick
         Dim f = New frmSplitters
         f.ShowDialog()
+        f.Dispose()
         LoadSplitters()
     End Sub
 
