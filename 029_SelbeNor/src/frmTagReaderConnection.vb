@@ -48,10 +48,10 @@ Public Class frmTagReaderConnection
     End Sub
 
     Private Sub setvis()
-        ' The TCP server socket type hides IP address and listening port; every other type shows
+        ' The TCP server socket type hides IP address and shows listening port; every other type shows
         ' both.
         If CType(NMConnectionBindingSource.DataSource, NMConnection).TagReaderSocketTypes = NMApp.Devices.Tags.TagSocketType.TCPServer_e Then
-            ItemForListeningPort.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+            ItemForListeningPort.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
             ItemForIPAddress.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         Else
             ItemForListeningPort.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
@@ -76,5 +76,6 @@ Public Class frmTagReaderConnection
         ' Passes the bound object, so unsaved edits on this form are visible there.
         Dim f As New frmTagReaders(c)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 End Class
