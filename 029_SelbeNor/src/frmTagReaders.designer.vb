@@ -271,7 +271,7 @@ Partial Class frmTagReaders
         Me.colTagNumLength.FieldName = "TagNumLength"
         Me.colTagNumLength.Name = "colTagNumLength"
         Me.colTagNumLength.OptionsColumn.AllowEdit = False
-        Me.colTagNumLength.OptionsColumn.ShowCaption = False
+        Me.colTagNumLength.OptionsColumn.ReadOnly = True
         Me.colTagNumLength.Visible = True
         Me.colTagNumLength.VisibleIndex = 7
         '
