@@ -92,6 +92,7 @@ Public Class frmTagReaders
             ' ShowDialog blocks until the editor closes, so the refresh below sees its changes; it
             ' reloads whether the dialog was saved or cancelled.
             fTagEdit.ShowDialog()
+            fTagEdit.Dispose()
             GetDataSourceRefresh()
         End Sub
 
@@ -123,6 +124,7 @@ Public Class frmTagReaders
 
             Dim fTagEdit As New frmTagEdit(trcd)
             fTagEdit.ShowDialog()
+            fTagEdit.Dispose()
             _FormgridH.GetDataSourceRefresh()
         End If
 
