@@ -72,7 +72,9 @@ Public Class frmTierFirstCard
         Dim disAlerts As DAL.OBJ.Alert
         ' Existing alerts are edited on a clone, so Exit leaves the caller's object unchanged; new
         ' alerts are bound directly.
-        If Not _Alert.IsNew Then
+        If _Alert Is Nothing Then
+            disAlerts = New DAL.OBJ.Alert()
+        ElseIf Not _Alert.IsNew Then
             _Alert.SetReverseIdentifierParent()
             disAlerts = _Alert.DBCloneMe()
         Else
