@@ -23,6 +23,7 @@ Public Class frmUserImport
             ' The caption doubles as the loaded file's path. Every other handler treats "" as no
             ' file loaded and passes this text to the importer.
             barFileName.Caption = fdlg.FileName
+            _RecordNum = 0
             Importer_ColumnInfoBindingSource.DataSource = Importer.Inst.ImportFile(fdlg.FileName, 0, True)
             GridView1.RefreshData()
             EnableButtuns()
