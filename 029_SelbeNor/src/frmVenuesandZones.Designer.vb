@@ -390,7 +390,7 @@ Partial Class frmVenuesandZones
         'colTimeClosed
         '
         Me.colTimeClosed.ColumnEdit = Me.RepositoryItemTimeEdit2
-        Me.colTimeClosed.DisplayFormat.FormatString = "dd/mm/YYY :HH:mm:ss"
+        Me.colTimeClosed.DisplayFormat.FormatString = "dd/MM/yyyy HH:mm:ss"
         Me.colTimeClosed.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.colTimeClosed.FieldName = "TimeClosed"
         Me.colTimeClosed.Name = "colTimeClosed"
