@@ -199,6 +199,18 @@ Namespace DALTests
             Assert.Equal(2, Escalation.DB.GetOneByPk(esc.PrimaryKey).EscalationLevel)
         End Sub
 
+        ''' <summary>The attendant list's Venues column: each venue of the user's zones once, a name inside another kept.</summary>
+        <Fact>
+        Public Sub UserAvailable_VenuesNamesEachVenueOfItsZones()
+            Dim zones As New List(Of String)
+            For Each n In {"Main Bar", "Bar", "Deck", "Deck Upper"}
+                Dim v = Saved(Venue.DB, New Venue With {.DisplayName = n})
+                zones.Add(CStr(Saved(Zone.DB, New Zone With {.DisplayName = n & " Zone", .Venue_Parent = v}).PrimaryKey))
+            Next
+            Dim ua As New UserAvailable With {.Zones = String.Join(",", zones)}
+            Assert.Equal({"Bar", "Deck", "Deck Upper", "Main Bar"}, ua.Venues.Split(","c).OrderBy(Function(s) s))
+        End Sub
+
         <Fact>
         Public Sub ScheduledEvent_WithoutACycleDeletedWithItsNotifyEvent()
             Dim ne = Saved(NotifyEvent.DB, New NotifyEvent With {.DisplayName = "Cleaning", .Identifier = "CL"})
