@@ -93,14 +93,14 @@ Public Class CmeZoneSummaryListBuilder
                     nextcme.ShouldAdd = True
                     lst.Add(nextcme)
                 Else
+                    If Not cme.ShouldAdd Then lst.Add(cme)
                     cme.ShouldAdd = True
-                    lst.Add(cme)
                 End If
                 Return True
             ElseIf cme.currentdate >= nextdate Then
 
+                If Not cme.ShouldAdd Then lst.Add(cme)
                 cme.ShouldAdd = True
-                lst.Add(cme)
                 Return True
             End If
         End If
