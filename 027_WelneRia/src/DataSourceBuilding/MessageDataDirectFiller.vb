@@ -165,9 +165,8 @@ Namespace DataSourceBuilding
 
         Public Function GetZoneNames(listint As List(Of Integer)) As String
 
-            ' A list as long as the zone dictionary is reported as "All Zones" without checking
-            ' its ids.
-            If listint.Count = _dictZone.Count Then
+            ' Every known zone id must be in the list for "All Zones".
+            If _dictZone.Keys.All(Function(k) listint.Contains(k)) Then
                 Return "All Zones"
             Else
                 Dim cnt = 0
