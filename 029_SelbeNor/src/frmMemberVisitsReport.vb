@@ -104,6 +104,7 @@ Public Class frmMemberVisitsReport
 
             rpttoView.WindowState = FormWindowState.Maximized
             rpttoView.ShowDialog()
+            rpttoView.Dispose()
 
 
         End If
