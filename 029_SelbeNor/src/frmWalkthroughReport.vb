@@ -33,6 +33,7 @@ Public Class frmWalkthroughReport
         ' Lets create a report preview form - feed the report maker to it to create this report and print
         Dim frm As New frmPrintPreview(rptMaker)
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub BarScheduleEmail_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarScheduleEmail.ItemClick
