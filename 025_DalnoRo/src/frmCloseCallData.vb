@@ -47,6 +47,7 @@ Public Class frmCloseCallData
 
         Dim f As New WelneRia.frmPrintPreview(_rptmaker)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub barScheduleReport_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barScheduleReport.ItemClick
