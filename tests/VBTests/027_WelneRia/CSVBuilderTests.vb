@@ -47,6 +47,16 @@ Namespace WelneRiaTests
         End Sub
 
         ''' <summary>
+        ''' A definition holding a comma stays one quoted cell, so the row keeps four columns.
+        ''' </summary>
+        <Fact>
+        Public Sub CallsClosedCSVBuilder_QuotesADefinitionWithAComma()
+            Dim c = CallAt(New Date(2024, 3, 1, 10, 0, 0), 3, "Served, late")
+            Dim csv = New WelneRia.CallsClosedCSVBuilder(Report(NMApp.Reports.ReportTypes.CancelledCalls), New List(Of MessageDataDirect) From {c}).GetCSVString()
+            Assert.EndsWith(",03:00,""Served, late""" & vbCrLf, csv)
+        End Sub
+
+        ''' <summary>
         ''' Two rows, pre-dispatch and dispatch time, with each grouping's averages: as minutes and
         ''' seconds, then as minutes.
         ''' </summary>
@@ -69,6 +79,19 @@ Namespace WelneRiaTests
             Assert.Contains("All Events | All Days" & vbCrLf, csv)
             Assert.EndsWith("Time Received,Event Type,Attendant,Authorising User,Event Information" & vbCrLf & vbCrLf &
                             NMApp.Formatting.DateFMT.DateandTime(ev.Date_Time) & "," & ev.EventTypeString & ",ann,," & ev.DisplayInfo.Replace(",", " | ") & vbCrLf, csv)
+        End Sub
+
+        ''' <summary>
+        ''' An attendant name holding a comma stays in the Attendant column.
+        ''' </summary>
+        <Fact>
+        Public Sub AttendantEventCSVBuilder_KeepsANameWithACommaInOneCell()
+            Dim ev As New DAL.OBJ.ApplicationEvent With {.Date_Time = New Date(2024, 3, 1, 9, 0, 0), .EventType = NMApp.Reports.AppEvents.Login_Attendant,
+                .NMUser_Parent = New DAL.OBJ.NMUser With {.NMUserName = "Lee, Ann"}, .EventInfo = ""}
+            Dim csv = New WelneRia.AttendantEventCSVBuilder(Report(NMApp.Reports.ReportTypes.AttendantEvents), New List(Of DAL.OBJ.ApplicationEvent) From {ev}).GetCSVString()
+            Dim cells = csv.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries).Last().Split(","c)
+            Assert.Equal(5, cells.Length)
+            Assert.Equal("Lee |  Ann", cells(2))
         End Sub
 
         <Fact>

@@ -223,6 +223,29 @@ Namespace WelneRiaTests
         End Sub
 
         ''' <summary>
+        ''' Counts thinned to one row per 15 minutes: a reading kept for one boundary is listed once,
+        ''' even when it is also the nearest to the next boundary.
+        ''' </summary>
+        <Fact>
+        Public Sub PeopleCountReport_ListsEachKeptReadingOnce()
+            Dim zone = Exec("INSERT INTO Zones (ZoneName, Venue_ID) VALUES ('Foyer', @p0)", Exec("INSERT INTO Venues (VenueName) VALUES ('Club')"))
+            For Each c In {(New Date(2024, 3, 1, 10, 10, 0), 5, 5, 0), (New Date(2024, 3, 1, 10, 16, 0), 3, 0, 2), (New Date(2024, 3, 1, 10, 50, 0), 4, 1, 0)}
+                Exec("INSERT INTO CMeZoneDatas (Zone_ID, currentdate, CurrentCount, ChangeType, innum, outnum) VALUES (@p0, @p1, @p2, 0, @p3, @p4)", zone, c.Item1, c.Item2, c.Item3, c.Item4)
+            Next
+            Dim ri As New WelneRia.NewStuff.CountmeReportInfo(New DAL.OBJ.ReportInfo With {.ReportType = NMApp.Reports.ReportTypes.CountmeReportsingle,
+                .ZoneInts = CStr(zone), .SummaryPeriod = NMApp.Reports.CmeReportperiods.OneDayeach, .TimeGrouping = 15})
+            ri.SE = New DevReports.DevStartEndDates With {.ReportStart = New Date(2024, 3, 1), .ReportEnd = New Date(2024, 3, 2)}
+
+            Dim attachments = WelneRia.NewStuff.NewReportBuilder.Inst.GetAttachmentsCreatorsBuilddates(ri)
+
+            Dim csv As String
+            Using att = attachments(1).CreateAttachment(), r As New IO.StreamReader(att.ContentStream)
+                csv = r.ReadToEnd()
+            End Using
+            Assert.EndsWith(DAL.OBJ.CmeZoneData.CSVColumns & vbCrLf & "Foyer,01/03/2024 10:10:00,5,5,0" & vbCrLf & "Foyer,01/03/2024 10:16:00,3,0,2" & vbCrLf & "Foyer,01/03/2024 10:50:00,4,1,0" & vbCrLf, csv)
+        End Sub
+
+        ''' <summary>
         ''' "Send test" on an attendant response-time schedule mails the last finished period's
         ''' report to its users, with the per-attendant CSV.
         ''' </summary>
@@ -292,7 +315,7 @@ Namespace WelneRiaTests
             Dim usr = AddCancellations()
             Dim ne = Exec("INSERT INTO NotifyEvents (NotName, Dispath_Complete) VALUES ('Valet', 1)")
             For Each t In {New Date(2024, 4, 1, 9, 0, 0), New Date(2024, 4, 1, 11, 0, 0), New Date(2024, 4, 5, 9, 0, 0)}
-                Exec("INSERT INTO MessageDatas (Time_Received, Time_Notified, TimeFinalised, NotifyEvent_ID, NMUser_ID, ManualRemove) VALUES (@p0, @p1, @p2, @p3, @p4, 0)",
+                Exec("INSERT INTO MessageDatas (Time_Received, Time_Notified, TimeFinalised, NotifyEvent_ID, NMUser_ID, MemberName, ManualRemove) VALUES (@p0, @p1, @p2, @p3, @p4, 'Day, Bob', 0)",
                      t, t.AddMinutes(1), t.AddMinutes(4), ne, usr)
             Next
             Dim maker As New WelneRia.DevReportStuff.ReportMakers.CalDetailsReportMaker(New WelneRia.OverrideObjects.RILogic With {.Filter = ""})
@@ -308,6 +331,8 @@ Namespace WelneRiaTests
             Assert.StartsWith("Time Received,Time Assigned,Time Finalised,Duration (mm:ss),", lines(0))
             Assert.Equal("", lines(1))
             Assert.StartsWith("01/04/2024 09:00:00,01/04/2024 09:01:00,01/04/2024 09:04:00,04:00,", lines(2))
+            ' A member name holding a comma stays one quoted cell.
+            Assert.StartsWith("01/04/2024 09:00:00,01/04/2024 09:01:00,01/04/2024 09:04:00,04:00,""Day, Bob"",", lines(2))
             Assert.StartsWith("01/04/2024 11:00:00,", lines(3))
             Assert.Equal({""}, lines.Skip(4).ToArray())
         End Sub
