@@ -214,5 +214,13 @@ Namespace ServiceFuncsTests
                 sb.CloseOutputs()
             End Try
         End Sub
+        <Fact>
+        Public Sub CancelRuleGroupTakesOnlyCallsOfItsOwnEventsOnItsMachines()
+            ' The rule cancels event 71 on the group's machine 8301; a call of event 72 on that machine is not its call.
+            Dim grp As New Overides.NMGLogic With {.CMCancel_Parent = New CMCancel With {.NotifyEventPKs = "71"},
+                .NMGMachine_List = New List(Of NMGMachine) From {New NMGMachine With {.MachineId = 8301}}}
+            Assert.False(grp.ContainsEventandMachine(New CurrentMessage With {.Machine_ID = 8301, .NotifyEvent_Parent = New NotifyEvent With {.PrimaryKey = 72}}))
+            Assert.True(grp.ContainsEventandMachine(New CurrentMessage With {.Machine_ID = 8301, .NotifyEvent_Parent = New NotifyEvent With {.PrimaryKey = 71}}))
+        End Sub
     End Class
 End Namespace
