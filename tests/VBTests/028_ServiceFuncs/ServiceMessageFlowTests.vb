@@ -215,6 +215,36 @@ Namespace ServiceFuncsTests
             End Try
         End Sub
         <Fact>
+        Public Sub ManualCallWithNoAttendantAfterOneWithAnAttendantGetsNoAttendant()
+            ServiceConnectionTests.RemoveOtherOutputs()
+            Dim z As Zone = Nothing, ne As NotifyEvent = Nothing, ug As UserGroup = Nothing
+            SaveSiteAndInput(8401, "MU", z, ne, ug)
+            Dim m1 = NMMachine.DB.Getall().Single(Function(m) m.Machine_ID = 8401)
+            Dim m2 = Saved(NMMachine.DB, New NMMachine With {.MachineIdentifier = "8402", .Machine_ID = 8402, .Zone_Parent = z})
+            Dim u = Saved(NMUser.DB, New NMUser With {.Name = "manualann"})
+            Dim serr = ""
+            NMLogic.DataBaseSaver.ClientSaver.Inst.SaveAsLoginPending(u, New UserAvailUpdate With {.Devices = "",
+                .Zones = CStr(z.PrimaryKey), .NotifyEvents = CStr(ne.PrimaryKey)}, serr)
+            Dim sb As New ServiceAfterLicence
+            sb.InitAfterLicence()
+            Try
+                sb.Cycle(New List(Of ServiceBase.PKStringDRQue.PKStringDR))
+                ' A client asks for a call by this attendant, then a call with no attendant chosen.
+                Saved(CurMessageUpdate.DB, New CurMessageUpdate With {.CMUpdateType = NMApp.Messaging.CurrentMessageUpdateType.NormalMessage,
+                    .NotifyEvent_Parent = ne, .NMMachine_Parent = m1, .UserAvailable_Parent = UserAvailable.DB.GetUAFromNM(u)})
+                Saved(CurMessageUpdate.DB, New CurMessageUpdate With {.CMUpdateType = NMApp.Messaging.CurrentMessageUpdateType.NormalMessage,
+                    .NotifyEvent_Parent = ne, .NMMachine_Parent = m2})
+                Threading.Thread.Sleep(2100)
+                sb.Cycle(New List(Of ServiceBase.PKStringDRQue.PKStringDR))
+                Dim live = sb.MsgHandler.GetCurrentList()
+                Assert.NotNull(live.Single(Function(c) c.Machine_ID = 8401).Manual_User)
+                Assert.Null(live.Single(Function(c) c.Machine_ID = 8402).Manual_User)
+            Finally
+                sb.CloseOutputs()
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub CancelRuleGroupTakesOnlyCallsOfItsOwnEventsOnItsMachines()
             ' The rule cancels event 71 on the group's machine 8301; a call of event 72 on that machine is not its call.
             Dim grp As New Overides.NMGLogic With {.CMCancel_Parent = New CMCancel With {.NotifyEventPKs = "71"},
