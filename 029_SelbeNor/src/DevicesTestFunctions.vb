@@ -55,6 +55,7 @@ Public Class DevicesTestFunctions
 
 
     Public Sub SendMessage()
+        _SendThread.MessageText = _frm.MessageText
         _SendThread.start()
     End Sub
 
@@ -91,6 +92,9 @@ Public Class DevicesTestFunctions
             ' On load an existing connection is kept. A lookup change always replaces it.
             If bonload Then
                 If Not _con Is Nothing Then Return
+            End If
+            If Not _con Is Nothing Then
+                _con.Close()
             End If
             _con = ConFinder.GetNewConnection(nmcon, NMApp.ConnectionTargets.OutbutConn)
             If Not _con Is Nothing Then
@@ -178,6 +182,7 @@ Public Class DevicesTestFunctions
         If Not _con Is Nothing Then
             _con.Close()
         End If
+        _SVCHandler.Unload()
     End Sub
 
     Public Sub ClosePort()
@@ -224,6 +229,7 @@ Public Class DevicesTestFunctions
         Inherits CR.ThreadClasses.SafeNewThread
 
         Private _parent As DevicesTestFunctions
+        Friend MessageText As String
         Public Sub New(ByVal parent As DevicesTestFunctions)
             _parent = parent
             _parent.Debugger = NMApp.Debugging.MessageServiceDebugger.This
@@ -253,7 +259,7 @@ Public Class DevicesTestFunctions
                 ._con.LogAllMessages = True
                 Dim dev As DAL.OBJ.ServiceDevice = _parent._frm.Dev
                 If ._SVCHandler.CurStat <> CpStatus.Use_Service Then
-                    Dim oj As New LogicServiceFuncs.OutputObject(dev, ._frm.MessageText)
+                    Dim oj As New LogicServiceFuncs.OutputObject(dev, MessageText)
                     oj.DeviceId = CInt(dev.PrimaryKey)
                     ._con.SendMessage(oj)
                 End If
@@ -326,6 +332,13 @@ Public Class DevicesTestFunctions
 
             End Try
 
+        End Sub
+
+        Friend Sub Unload()
+            If _scNM IsNot Nothing Then
+                _scNM.Dispose()
+                _scNM = Nothing
+            End If
         End Sub
 
     End Class
