@@ -72,6 +72,15 @@ Namespace SelbeNorTests
             Assert.Equal(42, CType(Alert.DB.GetOneByPk(a.PrimaryKey), Alert).MaxValue)
         End Sub
 
+        <Theory>
+        <InlineData(NMApp.AlertTypes.CountMe, "frmCountMeAlert")>
+        <InlineData(NMApp.AlertTypes.BaseUnitAlarm, "frmBaseUnitAlarm")>
+        Public Sub Alerts_ADialogSavesThePromptDelayDefault_ForAStoredZero(type As NMApp.AlertTypes, dialog As String)
+            Dim a = SavedAlert("Alert " & SiteData.Tag, type)
+            Assert.Equal(dialog, EditInList(a, Sub(d) Click(d, "barSave")).Name)
+            Assert.Equal(10, CType(Alert.DB.GetOneByPk(a.PrimaryKey), Alert).PromptDelayInMinutes)
+        End Sub
+
         <Fact>
         Public Sub Alerts_AddGivesTheNewAlertItsOwnAlarmEvent_AndDeleteRemovesIt()
             Dim f = Open(Of SelbeNor.frmAlertsNew)()
