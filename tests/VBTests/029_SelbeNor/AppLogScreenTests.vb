@@ -33,6 +33,8 @@ Namespace SelbeNorTests
                 Ctl(Of DevExpress.XtraBars.BarEditItem)(f, "barSearchEdit").EditValue = "boiler"
                 Pump()
                 Assert.Equal({"Boiler pressure low"}, Rows(Of AppLogEntry)(f, "AppLogBindingSource").Select(Function(en) en.Message).ToArray())
+                ' The detail box shows the row focused after the filter.
+                Assert.Contains("Boiler pressure low", Ctl(Of TextBox)(f, "txtDetail").Text)
 
                 Answering(Sub() Click(f, "barPurge"), Sub(d) CalviLioTests.DialogAnswer.Click(d, "Yes"))
                 Assert.False(File.Exists(old))
