@@ -43,6 +43,17 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub CardMovements_AStartTimeLaterThanNowStartsYesterday()
+            Dim t = SiteData.Tag
+            Movement("in" & t, Now)
+            Dim f = Open(Of SelbeNor.frmCardMovements)()
+            Click(f, "barPauseResume")
+            Ctl(Of DevExpress.XtraBars.BarEditItem)(f, "BarViewStartTime").EditValue = Now.Date + Now.AddMinutes(5).TimeOfDay
+            Pump()
+            Assert.Contains("in" & t, Listed(f))
+        End Sub
+
+        <Fact>
         Public Sub CashTrax_NotificationsAndConnectionSave_WithTheDefaultPort()
             Dim eg = Saved(EscalationGroup.DB, New EscalationGroup With {.GroupName = "Trax " & SiteData.Tag})
             Dim ng = Saved(NotifyGroup.DB, New NotifyGroup With {.DisplayName = "Trax " & SiteData.Tag})
