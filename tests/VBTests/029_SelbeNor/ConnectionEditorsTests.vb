@@ -103,6 +103,14 @@ Namespace SelbeNorTests
             Assert.Equal("127.0.0.1", reopened.IPAddress)
         End Sub
 
+        <Fact>
+        Public Sub TagReaderConnection_ServerTypeShowsTheListeningPort()
+            Dim c = New NMConnection With {.DeviceName = "tag " & SiteData.Tag, .ConnectionType = NMApp.ConnectionType.TagInterface,
+                                           .TagReaderSocketTypes = NMApp.Devices.Tags.TagSocketType.ServerOnly}
+            Dim f = Show(New SelbeNor.frmTagReaderConnection(c))
+            Assert.Equal(DevExpress.XtraLayout.Utils.LayoutVisibility.Always, Ctl(Of DevExpress.XtraLayout.LayoutControlItem)(f, "ItemForListeningPort").Visibility)
+        End Sub
+
     End Class
 
 End Namespace

@@ -109,6 +109,25 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub ReuseCalendarEvent_RejectedSaveLeavesTheEventUnchanged()
+            Dim eg = Saved(EscalationGroup.DB, New EscalationGroup With {.GroupName = "E" & SiteData.Tag})
+            Dim ng = Saved(NotifyGroup.DB, New NotifyGroup With {.DisplayName = "N" & SiteData.Tag})
+            Dim ne = New NotifyEvent With {.NotName = "C" & SiteData.Tag, .Identifier = "C" & SiteData.Tag, .EscalationGroup_Parent = eg, .NotifyGroup_Parent = ng}
+            Assert.True(NotifyEvent.DB.SaveObject(ne))
+            Dim se = New ScheduledEvent With {.NotifyEvent_Parent = ne, .Cycle = NMApp.service.EventCycle.Calendar, .OneOffEvent = True, .IsCompleted = True, .CustomMessage = "old"}
+            Assert.True(ScheduledEvent.DB.SaveObject(se))
+            Dim f = Show(New SelbeNor.frmReuseCalendarEvent(se))
+            Dim tmp = CType(Ctl(Of BindingSource)(f, "ScheduledEventBindingSource").DataSource, ScheduledEvent)
+            tmp.CustomMessage = "Quiz night"
+            tmp.FirstEvent = Now.AddDays(-1)
+            Ctl(Of BindingSource)(f, "ScheduledEventBindingSource").ResetBindings(False)
+            Answering(Sub() Click(f, "barSave"), Sub(d) CalviLioTests.DialogAnswer.Click(d, "OK"))
+            Assert.NotEqual(DialogResult.OK, f.DialogResult)
+            Assert.Equal("old", se.CustomMessage)
+            Assert.True(se.IsCompleted)
+        End Sub
+
+        <Fact>
         Public Sub ZoneSequences_ListTheZonesSequences_AndKeepAnEditedSequenceInThatZone()
             Dim z = Saved(Zone.DB, SiteData.NewZone())
             Dim other = Saved(Zone.DB, New Zone With {.DisplayName = "O" & SiteData.Tag})

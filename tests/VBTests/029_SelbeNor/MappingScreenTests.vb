@@ -247,6 +247,25 @@ Namespace SelbeNorTests
             Assert.Equal({"X1|"}, Parts(f))
         End Sub
 
+        <Fact>
+        Public Sub SplitterTesting_ReadsOnlyTheFilesFirstFiveLines()
+            Dim port As Integer
+            PipeSource(port)
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "five" & SiteData.Tag & ".txt")
+            IO.File.WriteAllLines(file, {"L1", "L2", "L3", "L4", "L5", "L6"})
+            Dim store As New CR.Serialisation.FileNameXmlser
+            Dim before = store.Deserialise
+            store.Serialise(file)
+            Try
+                Dim f = Open(Of SelbeNor.frmSplitterMap)()
+                Click(f, "barGetFive")
+                Assert.Equal(String.Join(vbCrLf, {"L1", "L2", "L3", "L4", "L5"}), Ctl(Of Control)(f, "txtTestStrings").Text)
+            Finally
+                store.Serialise(If(before, ""))
+                IO.File.Delete(file)
+            End Try
+        End Sub
+
     End Class
 
 End Namespace

@@ -106,6 +106,14 @@ Namespace SelbeNorTests
             PagerConSetting.DB.Delete(ps)
         End Sub
 
+        <Fact>
+        Public Sub PagerConnectionEdit_SerialTypeShowsTheSerialSettings()
+            Dim f As New SelbeNor.frmPagerConnectionEdit
+            f.SetObject(New NMConnection With {.DeviceName = "pg" & SiteData.Tag, .Target = NMApp.ConnectionTargets.Pager, .ConnectionType = NMApp.ConnectionType.Serial})
+            Show(f)
+            Assert.Equal(DevExpress.XtraLayout.Utils.LayoutVisibility.Always, Ctl(Of DevExpress.XtraLayout.LayoutControlItem)(f, "ItemForCPSetting_Parent").Visibility)
+        End Sub
+
     End Class
 
 End Namespace

@@ -119,6 +119,21 @@ Namespace SelbeNorTests
             Assert.Equal(CStr(s.PrimaryKey), ri.TierInts)
         End Sub
 
+        <Fact>
+        Public Sub SensorReports_EmailSchedulesTheChoicesOnScreen()
+            Dim cat = Saved(SensorCategory.DB, New SensorCategory With {.DisplayName = "Temp" & SiteData.Tag})
+            Dim s = Saved(AnaSensor.DB, New AnaSensor With {.SensorName = "Probe" & SiteData.Tag, .SensorCategory_Parent = cat})
+            Dim ri As New ReportInfo With {.ReportType = NMApp.Reports.ReportTypes.Sensor, .TierInts = CStr(s.PrimaryKey), .ShowDetails = False}
+            Dim f = Show(New SelbeNor.frmSensorReports(ri))
+            Ctl(Of DevExpress.XtraEditors.CheckEdit)(f, "chkShowData").Checked = True
+            Dim scheduled As ReportInfo = Nothing
+            Answering(Sub() Click(f, "BarEmail"), Sub(d)
+                                                      scheduled = CType(Ctl(Of BindingSource)(d, "ReportInfoBindingSource").DataSource, ReportInfo)
+                                                      d.Close()
+                                                  End Sub)
+            Assert.True(scheduled.ShowDetails)
+        End Sub
+
     End Class
 
 End Namespace
