@@ -95,6 +95,7 @@ Public Class frmMobileApps
         Dim a_row As DAL.OBJ.ServiceDevice = GridView1.GetRow(Me.GridView1.FocusedRowHandle)
         Dim m As New frmDeviceTest_2019_04_13(a_row)
         m.ShowDialog(Me)
+        m.Dispose()
     End Sub
 
     Private Sub BarDiagnose_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarDiagnose.ItemClick
@@ -103,6 +104,7 @@ Public Class frmMobileApps
         ' are passed as Nothing.
         Dim frmw = New frmMobileAppDiagnostics(a_row, If(a_row Is Nothing, Nothing, a_row.NMConnection_Parent)) With {.StartPosition = FormStartPosition.CenterParent}
         frmw.ShowDialog(Me)
+        frmw.Dispose()
         ' The list is reloaded from the database after the dialog closes so its changes show; this
         ' replaces the list that GetList returns.
         Me.ServiceDeviceBindingSource.DataSource = DAL.OBJ.ServiceDevice.DB.GetServiceDevicesByTypewithConParent(NMApp.DeviceTypes.MobileDevices)
