@@ -138,6 +138,7 @@ Public Class frmPagers
         Dim device As ServiceDevice = gvDevice.GetRow(gvDevice.FocusedRowHandle)
         Dim dt As New frmDeviceTest_2019_04_13(device)
         dt.ShowDialog(Me)
+        dt.Dispose()
     End Sub
 
     Private Sub BarButtonItem1_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarDeleteMessages.ItemClick
