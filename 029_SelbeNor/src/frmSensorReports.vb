@@ -159,6 +159,7 @@ Public Class frmSensorReports
 
         Dim frm As New SelbeNor.frmEmailReportEdit(RI)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub barSave_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
         UpdateSRIfromControls()
