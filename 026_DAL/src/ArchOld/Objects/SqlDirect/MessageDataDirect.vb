@@ -619,21 +619,26 @@ Namespace ArchOld.Objects.SqlDirect
 				' Field order here is the report's column order. Every field, including the last,
 				' ends with a comma, so a line has 11 values and a trailing separator.
 				Dim CSVLINE As String = ""
-				CSVLINE &= Dates.Standard.GetAusLongDate(Time_Received) & ","
-				CSVLINE &= Dates.Standard.GetAusLongDate(Time_Notified) & ","
-				CSVLINE &= CustomerTimeMinutesString & ","
-				CSVLINE &= MemberName & ","
-				CSVLINE &= AttendantString & ","
-				CSVLINE &= Notification_TypeString & ","
-				CSVLINE &= ZoneString & ","
-				CSVLINE &= SequenceString & ","
-				CSVLINE &= Machine_IDString & ","
-				CSVLINE &= MemberId & ","
-				CSVLINE &= NotifygroupString & ","
+				CSVLINE &= CsvField(Dates.Standard.GetAusLongDate(Time_Received)) & ","
+				CSVLINE &= CsvField(Dates.Standard.GetAusLongDate(Time_Notified)) & ","
+				CSVLINE &= CsvField(CustomerTimeMinutesString) & ","
+				CSVLINE &= CsvField(MemberName) & ","
+				CSVLINE &= CsvField(AttendantString) & ","
+				CSVLINE &= CsvField(Notification_TypeString) & ","
+				CSVLINE &= CsvField(ZoneString) & ","
+				CSVLINE &= CsvField(SequenceString) & ","
+				CSVLINE &= CsvField(Machine_IDString) & ","
+				CSVLINE &= CsvField(MemberId) & ","
+				CSVLINE &= CsvField(NotifygroupString) & ","
 
 				Return CSVLINE
 			End Get
 		End Property
+		Private Shared Function CsvField(ByVal s As String) As String
+			If s Is Nothing Then Return ""
+			If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then Return """" & s.Replace("""", """""") & """"
+			Return s
+		End Function
 		''' <summary>
 		''' Time from arrival to finalising. It equals InitialWaitTime plus DispatchTime.
 		''' </summary>
@@ -887,11 +892,12 @@ Namespace ArchOld.Objects.SqlDirect
 		End Property
 
 		''' <summary>
-		''' Unlike the other NotifyEvent readers this has no Nothing check, so SetNotifyEvent must
-		''' have found a match first.
+		''' Like the other NotifyEvent readers, this gives an empty colour when SetNotifyEvent found
+		''' no match.
 		''' </summary>
 		Public ReadOnly Property NotifyColour As System.Drawing.Color
 			Get
+				If NotifyEvent Is Nothing Then Return Nothing
 				Return NotifyEvent.Colour
 			End Get
 		End Property
