@@ -81,4 +81,31 @@ Public Class CountMeNotificationTests
         Assert.Contains(left, Function(c) c.PrimaryKey = keep.PrimaryKey)
     End Sub
 
+    ''' <summary>
+    ''' A notification set for 22:00 to 06:00 (not on Count Me shift times) runs through the night
+    ''' and not in the day (028 CountmeNotificationHandler asks ContainsTime).
+    ''' </summary>
+    <Fact>
+    Public Sub CountMeNotification_OvernightTimes_HoldAtNightAndNotInTheDay()
+        Dim cme As New CMENotification With {.StartTime = New Date(2024, 1, 1, 22, 0, 0), .EndTime = New Date(2024, 1, 1, 6, 0, 0)}
+        Assert.True(cme.ContainsTime(New Date(2024, 3, 1, 23, 30, 0)))
+        Assert.True(cme.ContainsTime(New Date(2024, 3, 2, 2, 0, 0)))
+        Assert.False(cme.ContainsTime(New Date(2024, 3, 2, 12, 0, 0)))
+    End Sub
+
+    ''' <summary>
+    ''' A counted zone is in alarm (shown acknowledged / offered for acknowledgement) at its high
+    ''' and capacity limits, and not at a normal count.
+    ''' </summary>
+    <Fact>
+    Public Sub CountMeZone_InAlarmAtItsHighAndCapacityLimits_NotAtANormalCount()
+        Dim cmez As New CMeZone With {.LowAlarm = 10, .HighAlarm = 80, .HighHighAlarm = 100, .DeadBand = 5, .AlarmState = NMApp.Sensors.AlarmState.Normal}
+        cmez.CurrentCount = 50
+        Assert.False(cmez.IsAlarm)
+        cmez.CurrentCount = 85
+        Assert.True(cmez.IsAlarm)
+        cmez.CurrentCount = 120
+        Assert.True(cmez.IsAlarm)
+    End Sub
+
 End Class
