@@ -155,6 +155,16 @@ Module StringExtensions
 
     End Function
 
+    ''' <summary>
+    ''' One CSV cell: Nothing gives an empty cell, and a value holding a comma, quote, CR or LF is
+    ''' quoted with its quotes doubled.
+    ''' </summary>
+    Public Function CsvField(ByVal s As String) As String
+        If s Is Nothing Then Return ""
+        If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return s
+        Return """" & s.Replace("""", """""") & """"
+    End Function
+
     Sub test()
         Dim astring = "PLAYER'S CHOICE CLASS (1.CF002)"
         Dim asb = astring.FindBetween("("c, ")"c)

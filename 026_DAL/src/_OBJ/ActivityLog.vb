@@ -169,14 +169,6 @@ Public Class ActivityLog
         End Get
     End Property
     ''' <summary>
-    ''' Wraps a field in quotes when it holds a comma or quote, doubling any quotes inside.
-    ''' </summary>
-    Private Shared Function CsvField(ByVal s As String) As String
-        If s Is Nothing Then Return ""
-        If s.Contains(",") OrElse s.Contains("""") Then Return """" & s.Replace("""", """""") & """"
-        Return s
-    End Function
-    ''' <summary>
     ''' Keep this header in step with the field order in CSV.
     ''' </summary>
     Public Shared Function Columnscsv() As String

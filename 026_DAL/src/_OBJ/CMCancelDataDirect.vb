@@ -312,13 +312,5 @@ Public Class CMCancelDataDirect
             Return s
         End Get
     End Property
-
-    Private Shared Function CsvField(value As String) As String
-        If value Is Nothing Then Return ""
-        If value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
-            Return """" & value.Replace("""", """""") & """"
-        End If
-        Return value
-    End Function
 End Class
 End Namespace

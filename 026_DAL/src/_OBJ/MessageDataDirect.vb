@@ -473,15 +473,6 @@ Namespace OBJ
                 Return "" & CsvField(ALTEVIA.Dates.Standard.GetAusLongDate(Time_Received)) & "," & CsvField(ALTEVIA.Dates.Standard.GetAusLongDate(Time_Notified)) & "," & CsvField(CustomerTimeMinutesString) & "," & CsvField(MemberName) & "," & CsvField(AttendantString) & "," & CsvField(Notification_TypeString) & "," & CsvField(ZoneString) & "," & CsvField(SequenceString) & "," & CsvField(Machine_IDString) & "," & CsvField(MemberId) & "," & CsvField(NotifygroupString) & ","
             End Get
         End Property
-        Private Shared Function CsvField(ByVal s As String) As String
-            If s Is Nothing Then
-                Return ""
-            End If
-            If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
-                Return """" & s.Replace("""", """""") & """"
-            End If
-            Return s
-        End Function
         Public ReadOnly Property CustomerTime As TimeSpan
             Get
                 Return TimeFinalised - Time_Received

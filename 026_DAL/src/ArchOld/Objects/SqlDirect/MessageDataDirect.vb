@@ -634,11 +634,6 @@ Namespace ArchOld.Objects.SqlDirect
 				Return CSVLINE
 			End Get
 		End Property
-		Private Shared Function CsvField(ByVal s As String) As String
-			If s Is Nothing Then Return ""
-			If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then Return """" & s.Replace("""", """""") & """"
-			Return s
-		End Function
 		''' <summary>
 		''' Time from arrival to finalising. It equals InitialWaitTime plus DispatchTime.
 		''' </summary>
