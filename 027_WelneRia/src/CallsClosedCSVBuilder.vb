@@ -15,17 +15,12 @@ Public Class CallsClosedCSVBuilder
         For Each o As Object In lst
             md = o
             myStringBuilder &= NMApp.Formatting.DateFMT.DateandTime(md.Time_Received) + ","
-            myStringBuilder &= CsvField(md.Notification_TypeString) + ","
+            myStringBuilder &= CallModel.CallFieldRegistry.CsvEscape(md.Notification_TypeString) + ","
             myStringBuilder &= md.CustomerTimeMinutesString + ","
-            myStringBuilder &= CsvField(md.Definition) + vbCrLf
+            myStringBuilder &= CallModel.CallFieldRegistry.CsvEscape(md.Definition) + vbCrLf
         Next
         Return myStringBuilder
 
-    End Function
-    Private Shared Function CsvField(s As String) As String
-        If s Is Nothing Then Return ""
-        If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return s
-        Return """" & s.Replace("""", """""") & """"
     End Function
     Protected Overridable Function Getheader() As String
         Return "Time Received,Event Type,Call Completion Time,Definition"

@@ -159,7 +159,7 @@ Namespace CallModel
         ''' quote, CR or LF. Embedded quotes are doubled, so  say "hi", ok  becomes  "say ""hi"",
         ''' ok" . Leading and trailing spaces are left unquoted.
         ''' </summary>
-        Private Shared Function CsvEscape(s As String) As String
+        Friend Shared Function CsvEscape(s As String) As String
             If s Is Nothing Then Return ""
             If s.Contains(",") OrElse s.Contains("""") OrElse s.Contains(vbCr) OrElse s.Contains(vbLf) Then
                 Return """" & s.Replace("""", """""") & """"

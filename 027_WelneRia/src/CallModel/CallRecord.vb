@@ -359,14 +359,14 @@ Public Class CallRecord
             s &= GetAusLongDate(Me.TimeNotified) & ","
             s &= GetAusLongDate(Me.TimeFinalised) & ","
             s &= Me.CustomerTimeMinutesString & ","
-            s &= CsvField(Me.MemberName) & ","
-            s &= CsvField(Me.AttendantName) & ","
-            s &= CsvField(Me.EventName) & ","
-            s &= CsvField(Me.ZoneName) & ","
-            s &= CsvField(Me.SequenceName) & ","
-            s &= CsvField(Me.MachineId) & ","
-            s &= CsvField(Me.MemberId) & ","
-            s &= CsvField(Me.NotifyGroupName) & ","
+            s &= CallFieldRegistry.CsvEscape(Me.MemberName) & ","
+            s &= CallFieldRegistry.CsvEscape(Me.AttendantName) & ","
+            s &= CallFieldRegistry.CsvEscape(Me.EventName) & ","
+            s &= CallFieldRegistry.CsvEscape(Me.ZoneName) & ","
+            s &= CallFieldRegistry.CsvEscape(Me.SequenceName) & ","
+            s &= CallFieldRegistry.CsvEscape(Me.MachineId) & ","
+            s &= CallFieldRegistry.CsvEscape(Me.MemberId) & ","
+            s &= CallFieldRegistry.CsvEscape(Me.NotifyGroupName) & ","
 
 
             Return s
@@ -374,11 +374,6 @@ Public Class CallRecord
 
     End Property
 
-    Private Shared Function CsvField(value As String) As String
-        If value Is Nothing Then Return ""
-        If value.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return value
-        Return """" & value.Replace("""", """""") & """"
-    End Function
 End Class
 
 End Namespace
