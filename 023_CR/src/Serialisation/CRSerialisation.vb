@@ -102,8 +102,12 @@ Public Class XMLSerialise
             _path = value
         End Set
     End Property
+    ''' <summary>
+    ''' The error text of the last Serialise or Deserialise call; each call clears it first.
+    ''' </summary>
     Public Property serr As String
     Public Sub Serialise(ByVal obj As Object)
+        serr = ""
         Try
             Dim fi As New System.IO.FileInfo(Path)
             fi.Directory.Create()
@@ -130,6 +134,7 @@ Public Class XMLSerialise
     ''' when parsing fails. Only a parse failure sets serr.
     ''' </summary>
     Public Function Deserialise(Of t)() As t
+        serr = ""
         Dim ser As XmlSerializer
         Try
             ser = New XmlSerializer(GetType(t))

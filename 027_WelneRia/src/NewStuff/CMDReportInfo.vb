@@ -110,7 +110,6 @@ Public Class CMDReportInfo
         serr = _ser.serr
     End Sub
     Public Shared Function deserialise(ByRef serr As String) As CMDReportInfo
-        _ser.serr = ""
         Dim result As CMDReportInfo = _ser.Deserialise(Of CMDReportInfo)()
         serr = _ser.serr
         Return result

@@ -71,7 +71,6 @@ Public Class CountmeReportInfo
     Private Shared _ser As New XMLSerialise("LastCountMeReportInfo.dat")
 
     Shared Function deserialise(ByRef serr As String) As CountmeReportInfo
-        _ser.serr = ""
         Dim res As CountmeReportInfo = _ser.Deserialise(Of CountmeReportInfo)()
         serr = _ser.serr
         Return res

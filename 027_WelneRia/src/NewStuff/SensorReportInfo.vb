@@ -52,7 +52,6 @@ Public Class SensorReportInfo
             serr = _ser.serr
     End Sub
     Public Shared Function deserialise(ByRef serr As String) As SensorReportInfo
-        _ser.serr = ""
         Dim result = _ser.Deserialise(Of SensorReportInfo)()
         serr = _ser.serr
         Return result
