@@ -38,8 +38,9 @@ Public Class frmWalkthroughReport
 
     Private Sub BarScheduleEmail_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarScheduleEmail.ItemClick
 
-        Dim frm As New frmReportInfoEdit(ReportTypes.Walkthroughs, Nothing)
-        frm.ShowDialog(Me)
+        Using frm As New frmReportInfoEdit(ReportTypes.Walkthroughs, Nothing)
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub BarExit_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarExit.ItemClick
