@@ -291,6 +291,12 @@ Public Class frmWalkthroughs
         Dim wt As Walkthrough = _lffWalkthrough.GetCurrent
         If wt Is Nothing Then Exit Sub
 
+        ' Pending grid edits are pushed into the objects first, so the check sees what is on screen.
+        gvWalkthroughs.PostEditor()
+        gvSteps.PostEditor()
+        WalkthroughBindingSource.EndEdit()
+        WalkthroughStepBindingSource.EndEdit()
+
         Dim problems As New List(Of String)
         Dim warnings As New List(Of String)
 
