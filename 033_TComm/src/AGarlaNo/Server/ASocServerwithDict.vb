@@ -81,8 +81,9 @@ Public MustInherit Class ASocServerwithDict
     ''' <remarks></remarks>
     Overrides Sub OnConnectRequest(ar As System.IAsyncResult)
         Dim listener As Net.Sockets.Socket = CType(ar.AsyncState, Net.Sockets.Socket)
+        Dim soc As Net.Sockets.Socket = Nothing
         Try
-            Dim soc As Net.Sockets.Socket = listener.EndAccept(ar)
+            soc = listener.EndAccept(ar)
 
             LogMe("End Accept " & GetRemoteEndpointString(soc))
 
@@ -91,8 +92,12 @@ Public MustInherit Class ASocServerwithDict
             _dict.AddUpdateSocket(soc)
 
             StartReceive(soc, AddressOf ReadCallback)
-            ' The accept is re-armed only after this connection is set up. If any step above
-            ' throws, the catch only logs, and no further accept is started here.
+        Catch ex As Exception
+            Logex("OnConnectRequest", ex, Nothing)
+            If soc IsNot Nothing Then soc.Close()
+        End Try
+        ' The accept is re-armed whether or not this connection was set up.
+        Try
             listener.BeginAccept(AddressOf OnConnectRequest, _listener)
         Catch ex As Exception
             Logex("OnConnectRequest", ex, Nothing)
@@ -122,7 +127,7 @@ Public MustInherit Class ASocServerwithDict
             Protected _parent As ASocketDict
             Public Sub New(soc As Net.Sockets.Socket, Parent As ADictBase)
                 _soc = soc
-                _parent = Parent
+                _parent = TryCast(Parent, ASocketDict)
             End Sub
 
             Public ReadOnly Property IpdAddress As String
@@ -182,51 +187,61 @@ Public MustInherit Class ASocServerwithDict
             Dim i = GetRemoteIntAddress(soc)
             ' A reconnect from a known address keeps the existing holder and only swaps its
             ' socket.
-            If _dict.ContainsKey(i) Then
-                _dict(i).UpdateSoc(soc)
-            Else
-                _dict.Add(i, _parent.GetNewSocHolder(soc))
-            End If
+            SyncLock _dict
+                If _dict.ContainsKey(i) Then
+                    _dict(i).UpdateSoc(soc)
+                Else
+                    _dict.Add(i, _parent.GetNewSocHolder(soc))
+                End If
+            End SyncLock
 
         End Sub
 
         Public Overrides Sub Disconnectall()
             ' Sockets are shut down, but the holders stay in the dictionary.
-            For Each ash In _dict.Values
-                If ash.Connected Then
-                    ash.Shutdown(Net.Sockets.SocketShutdown.Both)
-                End If
-            Next
+            SyncLock _dict
+                For Each ash In _dict.Values
+                    If ash.Connected Then
+                        ash.Shutdown(Net.Sockets.SocketShutdown.Both)
+                    End If
+                Next
+            End SyncLock
         End Sub
 
         Public Overrides Sub SendToAll(ba As BawithSoc)
-            For Each sh In _dict.Values
-                ' The same ba is reused for every client. Only Soc changes, and it is left
-                ' pointing at the last client sent to.
-                ba.Soc = sh.ClientSoc
-                _parent.SendBuff(ba)
-            Next
+            SyncLock _dict
+                For Each sh In _dict.Values
+                    ' The same ba is reused for every client. Only Soc changes, and it is left
+                    ' pointing at the last client sent to.
+                    ba.Soc = sh.ClientSoc
+                    _parent.SendBuff(ba)
+                Next
+            End SyncLock
         End Sub
 
         Public Overrides Sub SenddToIpAddress(ipaddress As String, ba As BawithSoc)
             Dim l = GetIntAddress(ipaddress)
             ' -1 from GetIntAddress means the text gave no address. That address, or one with no
             ' entry, is skipped with nothing logged.
-            If l <> -1 AndAlso _dict.ContainsKey(l) Then
-                Dim sh = _dict.Item(l)
-                ba.Soc = sh.ClientSoc
-                _parent.SendBuff(ba)
-            End If
+            SyncLock _dict
+                If l <> -1 AndAlso _dict.ContainsKey(l) Then
+                    Dim sh = _dict.Item(l)
+                    ba.Soc = sh.ClientSoc
+                    _parent.SendBuff(ba)
+                End If
+            End SyncLock
         End Sub
 
         Public Overrides Function GetSocket(soc As Net.Sockets.Socket) As ADictBase.ASocHolder
             Dim p = GetRemoteAddressPort(soc)
             ' The port is ignored here, matching how entries are added.
-            If _dict.ContainsKey(p.Address) Then
-                Return _dict.Item(p.Address)
-            Else
-                Return Nothing
-            End If
+            SyncLock _dict
+                If _dict.ContainsKey(p.Address) Then
+                    Return _dict.Item(p.Address)
+                Else
+                    Return Nothing
+                End If
+            End SyncLock
         End Function
     End Class
 
@@ -253,58 +268,68 @@ Public MustInherit Class ASocServerwithDict
             Dim pa = GetRemoteAddressPort(soc)
             Dim subdict As Dictionary(Of Integer, ADictBase.ASocHolder)
 
-            If _dict.ContainsKey(pa.Address) Then
-                subdict = _dict.Item(pa.Address)
-            Else
-                subdict = New Dictionary(Of Integer, ADictBase.ASocHolder)()
-                _dict.Add(pa.Address, subdict)
-            End If
+            SyncLock _dict
+                If _dict.ContainsKey(pa.Address) Then
+                    subdict = _dict.Item(pa.Address)
+                Else
+                    subdict = New Dictionary(Of Integer, ADictBase.ASocHolder)()
+                    _dict.Add(pa.Address, subdict)
+                End If
 
-            ' The same address and port reconnecting keeps the holder and swaps its socket.
-            If subdict.ContainsKey(pa.Prt) Then
-                subdict.Item(pa.Prt).UpdateSoc(soc)
-            Else
-                subdict.Add(pa.Prt, _parent.GetNewSocHolder(soc))
-            End If
+                ' The same address and port reconnecting keeps the holder and swaps its socket.
+                If subdict.ContainsKey(pa.Prt) Then
+                    subdict.Item(pa.Prt).UpdateSoc(soc)
+                Else
+                    subdict.Add(pa.Prt, _parent.GetNewSocHolder(soc))
+                End If
+            End SyncLock
         End Sub
 
         Public Overrides Sub Disconnectall()
-            For Each subdict In _dict.Values
-                For Each ash In subdict.Values
-                    If ash.Connected Then
-                        ash.Shutdown(Net.Sockets.SocketShutdown.Both)
-                    End If
+            SyncLock _dict
+                For Each subdict In _dict.Values
+                    For Each ash In subdict.Values
+                        If ash.Connected Then
+                            ash.Shutdown(Net.Sockets.SocketShutdown.Both)
+                        End If
+                    Next
                 Next
-            Next
+            End SyncLock
         End Sub
 
         Public Overrides Sub SendToAll(ba As BawithSoc)
-            For Each subdict In _dict.Values
-                For Each ash In subdict.Values
-                    ba.Soc = ash.ClientSoc
-                    _parent.SendBuff(ba)
+            SyncLock _dict
+                For Each subdict In _dict.Values
+                    For Each ash In subdict.Values
+                        ba.Soc = ash.ClientSoc
+                        _parent.SendBuff(ba)
+                    Next
                 Next
-            Next
+            End SyncLock
         End Sub
 
         Public Overrides Sub SenddToIpAddress(ipaddress As String, ba As BawithSoc)
             Dim l = GetIntAddress(ipaddress)
-            If l <> -1 AndAlso _dict.ContainsKey(l) Then
-                Dim subdict = _dict.Item(l)
-                ' Every connection from that address, on any port, receives the same buffer.
-                For Each ash In subdict.Values
-                    ba.Soc = ash.ClientSoc
-                    _parent.SendBuff(ba)
-                Next
-            End If
+            SyncLock _dict
+                If l <> -1 AndAlso _dict.ContainsKey(l) Then
+                    Dim subdict = _dict.Item(l)
+                    ' Every connection from that address, on any port, receives the same buffer.
+                    For Each ash In subdict.Values
+                        ba.Soc = ash.ClientSoc
+                        _parent.SendBuff(ba)
+                    Next
+                End If
+            End SyncLock
         End Sub
 
         Public Overrides Function GetSocket(soc As Net.Sockets.Socket) As ADictBase.ASocHolder
             Dim pa = GetRemoteAddressPort(soc)
-            If _dict.ContainsKey(pa.Address) Then
-                Dim subdict = _dict.Item(pa.Address)
-                If subdict.ContainsKey(pa.Prt) Then Return subdict.Item(pa.Prt)
-            End If
+            SyncLock _dict
+                If _dict.ContainsKey(pa.Address) Then
+                    Dim subdict = _dict.Item(pa.Address)
+                    If subdict.ContainsKey(pa.Prt) Then Return subdict.Item(pa.Prt)
+                End If
+            End SyncLock
             Return Nothing
         End Function
     End Class
