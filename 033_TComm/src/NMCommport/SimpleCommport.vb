@@ -13,6 +13,9 @@ Public MustInherit Class SimpleCommport
 
     Protected WithEvents _SerialPort As SerialPort = New SerialPort()
     Dim _iserror As Boolean
+    Dim _received As ByteAppender
+    Dim _pendingRead As IAsyncResult
+    Dim _pendingBuff As ByteAppender
     ''' <summary>
     ''' All the ports settings
     ''' </summary>
@@ -81,7 +84,13 @@ Public MustInherit Class SimpleCommport
         ' loop ends.
         If _SerialPort.IsOpen Then
             Dim ba As ByteAppender = CType(ar.AsyncState, ByteAppender)
-            Dim readcount As Integer = _SerialPort.BaseStream.EndRead(ar)
+            Dim readcount As Integer
+            Try
+                readcount = _SerialPort.BaseStream.EndRead(ar)
+            Catch ex As Exception
+                Debugger?.WriteEX("", ex)
+                Return
+            End Try
             ba.Cut(readcount)
             If LogReadDirect Then
                 Debugger?.DebugWrite(ba.GetCPlusPlusString)
@@ -124,6 +133,8 @@ Public MustInherit Class SimpleCommport
             If _DTREnable Then _SerialPort.DtrEnable = _DTREnable
             If _RTsEnable Then _SerialPort.RtsEnable = _RTsEnable
             _SerialPort.Open()
+            ' A read left pending on the port before it was closed is not reused.
+            _pendingRead = Nothing
             Debugger?.DebugWrite(_settings.CPName & "  Open OK at " & GetPortSettingString)
 
             ' _iserror makes isConnected report False after a failed open, even if IsOpen is true.
@@ -155,6 +166,8 @@ Public MustInherit Class SimpleCommport
 
     Public Overridable Function SendBuff(ba As ByteAppender, awaitreceive As Boolean) As ByteAppender
         Try
+            ' A reply that came in after an earlier send's wait is handed on first, not taken as this send's reply.
+            If _pendingRead IsNot Nothing AndAlso _pendingRead.IsCompleted Then TryReceiveAfterSend()
             _SerialPort.Write(ba.Buff, 0, ba.Length)
 
             If LogWriteDirect Then
@@ -165,7 +178,7 @@ Public MustInherit Class SimpleCommport
             If Not AlwaysReadingPort Then
                 If Not awaitreceive Then Return Nothing
                 ' On this path OnBytesReceived's return value is not written back to the port.
-                TryReceiveAfterSend()
+                If TryReceiveAfterSend() Then Return _received
 
             End If
         Catch ex As Exception
@@ -176,9 +189,13 @@ Public MustInherit Class SimpleCommport
     Private Function TryReceiveAfterSend() As Boolean
         Try
 
-            Dim ba1 As New ByteAppender(_settings.ReceiveBuffLen)
-
-            Dim MyResult As IAsyncResult = _SerialPort.BaseStream.BeginRead(ba1.Buff, 0, ba1.Length, Nothing, Nothing)
+            Dim ba1 As ByteAppender = _pendingBuff
+            Dim MyResult As IAsyncResult = _pendingRead
+            _pendingRead = Nothing
+            If MyResult Is Nothing Then
+                ba1 = New ByteAppender(_settings.ReceiveBuffLen)
+                MyResult = _SerialPort.BaseStream.BeginRead(ba1.Buff, 0, ba1.Length, Nothing, Nothing)
+            End If
             ' Waits up to 20000 ms (20 s) for the first bytes after a write.
             If MyResult.AsyncWaitHandle.WaitOne(20000, False) Then
                 Dim readcount As Integer = 0
@@ -191,11 +208,14 @@ Public MustInherit Class SimpleCommport
                     Return False
                 End If
                 ba1.Cut(readcount)
+                _received = ba1
                 OnBytesReceived(ba1)
 
 
             Else
                 Debugger?.DebugWrite("Read Timeout after write")
+                _pendingRead = MyResult
+                _pendingBuff = ba1
                 Return False
             End If
         Catch ex As Exception
