@@ -79,6 +79,7 @@ Public Class POP3Client
 
     Public Function Connect() As Boolean
         If Not ConnectTCPIP() Then
+            _con.Close()
             Return False
         End If
         If Not getmystream() Then
@@ -153,14 +154,16 @@ Public Class POP3Client
             Else
                 ReDim buffer(255)
                 Do
+                    Dim nextByte As Integer
                     If _settings.UseSSSL Then
-                        buffer(bytesRead) = CByte(SslStream.ReadByte())
+                        nextByte = SslStream.ReadByte()
                     Else
-                        buffer(bytesRead) = CByte(Stream.ReadByte())
+                        nextByte = Stream.ReadByte()
                     End If
-                    If buffer(bytesRead) = -1 Then
-                        Exit Do
+                    If nextByte = -1 Then
+                        Return Nothing
                     End If
+                    buffer(bytesRead) = CByte(nextByte)
                     bytesRead += 1
                     If buffer(bytesRead - 1) = 10 Then
                         Exit Do
@@ -174,7 +177,7 @@ Public Class POP3Client
         Catch ex As Exception
             ADebug.DebugBase.Current?.WriteEX("", ex)
         End Try
-        Return "." & vbCrLf
+        Return Nothing
     End Function
 
     Public Sub Submit(message As String)
@@ -240,6 +243,9 @@ Public Class POP3Client
         Dim messages As New List(Of POP3Message)
         Do
             Dim line As String = Response(FunctionName.List)
+            If line Is Nothing Then
+                Return Nothing
+            End If
             If line = "." & vbCrLf Then
                 Exit Do
             End If
@@ -264,8 +270,14 @@ Public Class POP3Client
         msg.Message = Nothing
         Do
             Dim line As String = Response(FunctionName.Header)
+            If line Is Nothing Then
+                Return Nothing
+            End If
             If line = "." & vbCrLf Then
                 Exit Do
+            End If
+            If line.StartsWith(".") Then
+                line = line.Substring(1)
             End If
             msg.Message &= line
         Loop
@@ -281,13 +293,21 @@ Public Class POP3Client
             Return Nothing
         End If
         msg.Message = Response(FunctionName.Retrieve, msg.ByteCount)
+        If msg.Message Is Nothing Then
+            Return Nothing
+        End If
         Do
             Dim line As String = Response(FunctionName.Retrieve)
+            If line Is Nothing Then
+                Return Nothing
+            End If
             If line = "." & vbCrLf Then
                 Exit Do
             End If
             msg.Message &= line
         Loop
+        ' A line that starts with a period comes with one more period (RFC 1939), which is removed.
+        msg.Message = msg.Message.Replace(vbCrLf & "..", vbCrLf & ".")
         msg.ByteCount = Len(msg.Message)
         Return msg
     End Function
