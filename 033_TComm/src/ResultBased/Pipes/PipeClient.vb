@@ -101,8 +101,11 @@ Namespace ResultBased.Pipes
 			Try
 				Dim ba As BaWithOffset = New BaWithOffset(Settings.ReceiveBuffLen)
 				Dim iasRes As IAsyncResult = _Pipestream.BeginRead(ba.Buff, 0, ba.Length, Nothing, Nothing)
-				If iasRes.AsyncWaitHandle.WaitOne Then
+				If iasRes.AsyncWaitHandle.WaitOne(Settings.TimeoutMS, False) Then
 					r.SetResultCut(_Pipestream.EndRead(iasRes), True, ba)
+				Else
+					r.IsTimeout = True
+					r.LogMe("read timeout ")
 				End If
 			Catch ex As Exception
 				r.Addex("TryReceiveData", ex)
@@ -138,6 +141,9 @@ Namespace ResultBased.Pipes
 
         Public Function Connect() As Result
             Dim r As Result = _parent.GetNewResult
+            If Not _Pipestream Is Nothing Then
+                _Pipestream.Dispose()
+            End If
             PipeClient = New NamedPipeClientStream(".", Settings.PipeName, PipeDirection.InOut,
              PipeOptions.Asynchronous, TokenImpersonationLevel.Impersonation)
 
@@ -257,19 +263,19 @@ Namespace ResultBased.Pipes
         End Sub
 
         Protected Overridable Sub ReadCallback(ar As IAsyncResult)
-            If IsConnected Then
-                Dim r As Result = _ClientFuncs.ReadCallback(ar)
+            Dim r As Result = _ClientFuncs.ReadCallback(ar)
 
-                If r.Success Then
-                    Dim newba As ByteAppender = r.BaReceive
-                    If Not newba Is Nothing Then
-                        OnReceiveBytes(newba, r.Readlen)
-                    End If
-                    Me.StartReceive()
-                Else
-
-                    OnConnectionFail()
+            If r.Success Then
+                Dim newba As ByteAppender = r.BaReceive
+                If Not newba Is Nothing Then
+                    OnReceiveBytes(newba, r.Readlen)
                 End If
+            End If
+            If r.Success AndAlso IsConnected Then
+                Me.StartReceive()
+            ElseIf Not _bShutdown Then
+
+                OnConnectionFail()
             End If
         End Sub
 
