@@ -311,7 +311,7 @@ Public Class SinglePipeServer
                     End If
                 End If
             End If
-            If r.HasException Then
+            If r.Success Then
 
                 StartReceive()
             End If
