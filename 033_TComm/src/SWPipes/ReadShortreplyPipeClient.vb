@@ -59,6 +59,7 @@ Namespace SWPipes
                 ' Returns False when already connected, so True means a new connection was made by
                 ' this call.
                 If _pipeClient.IsConnected Then Return False
+                _pipeClient.Dispose()
             End If
             ' "." is the local machine. Asynchronous is needed for BeginRead to use overlapped I/O
             ' instead of blocking a thread.
@@ -79,9 +80,16 @@ Namespace SWPipes
         End Function
 
         Private Sub ReadCallback(ar As IAsyncResult)
-            ' If the pipe has already dropped, this returns without EndRead and starts no
-            ' reconnection.
-            If Not IsConnected Then Return
+            ' If the pipe has already dropped, the read is ended and reconnection is started.
+            If Not IsConnected Then
+                Try
+                    _pipeClient.EndRead(ar)
+                Catch ex As Exception
+                    DebugBase.Current?.WriteEX("", ex)
+                End Try
+                StartReconnection()
+                Return
+            End If
 
             Dim buff = CType(ar.AsyncState, Byte())
             Dim IsNotConnected As Boolean
@@ -103,9 +111,10 @@ Namespace SWPipes
                 StartReceive()
             Catch ex As Exception
                 DebugBase.Current?.WriteEX("", ex)
+                IsNotConnected = True
             Finally
                 ' In Finally so the reconnect starts even if StartReceive fails. An exception from
-                ' EndRead leaves the flag False, so no reconnect is started.
+                ' EndRead sets the flag, so a reconnect is started.
                 If IsNotConnected Then StartReconnection()
 
             End Try
@@ -174,7 +183,7 @@ Namespace SWPipes
             _bShutdown = True
             Try
                 ' Any error from closing is ignored.
-                If _pipeClient.IsConnected Then _pipeClient.Close()
+                If _pipeClient IsNot Nothing Then _pipeClient.Close()
             Catch
 
             End Try
