@@ -54,9 +54,9 @@ Public Class CallBackClient
                     _timeoutrunning = False
                     Exit Sub
                 End If
-                ' Each pass sleeps 10 ms and the limit is TimeoutMS * 10 passes. With TimeoutMS =
-                ' 10000 that is 100000 passes, about 1000 s.
-                If i > ((_parent._settings.TimeoutMS * 10)) - 1 Then Exit Do
+                ' Each pass sleeps 10 ms and the limit is TimeoutMS / 10 passes. With TimeoutMS =
+                ' 10000 that is 1000 passes, about 10 s.
+                If i > ((_parent._settings.TimeoutMS \ 10)) - 1 Then Exit Do
                 i += 1
             Loop
             ' After an external close the task ends without reconnecting.
@@ -102,23 +102,28 @@ Public Class CallBackClient
         Public Function SetDataWasWaiting(cb As AsyncCallback) As Boolean
             ' The callback is replaced even when a receive is already pending, so that receive's
             ' data goes to the newest callback.
-            Me.cb = cb
+            SyncLock Me
+                Me.cb = cb
 
-            ' Returns True when a receive is already pending, and the caller then starts nothing.
-            If _IsCompleted Then
-                _IsCompleted = False
-                Return False
-            End If
-            Return True
+                ' Returns True when a receive is already pending, and the caller then starts nothing.
+                If _IsCompleted Then
+                    _IsCompleted = False
+                    Return False
+                End If
+                Return True
+            End SyncLock
         End Function
 
 
         Public Sub Invoke(ba As ByteAppender)
             Me.Ba = ba
+            Dim holder As New CallBackholder(_parent)
+            holder.cb = Me.cb
+            holder.Ba = Me.Ba
             Try
                 ' BeginInvoke runs the callback on the thread pool, so the socket completion
                 ' thread is not held by user code.
-                cb.BeginInvoke(Me, AddressOf EndMyInvoke, Me)
+                holder.cb.BeginInvoke(holder, AddressOf EndMyInvoke, holder)
 
             Catch ex As Exception
 
@@ -129,10 +134,11 @@ Public Class CallBackClient
 
         Public Sub EndMyInvoke(ia As IAsyncResult)
             Try
-                ' Exceptions thrown by the callback come out here at EndInvoke and are discarded.
+                ' Exceptions thrown by the callback come out here at EndInvoke and are logged.
                 CType(ia, System.Runtime.Remoting.Messaging.AsyncResult).AsyncDelegate.EndInvoke(ia)
                 '  this is the end invoke for the MAIN invoke
             Catch ex As Exception
+                DebugBase.Current?.WriteEX("", ex)
             End Try
         End Sub
 
@@ -200,7 +206,7 @@ Public Class CallBackClient
         Try
             Dim ar As IAsyncResult = _TP.Client.BeginSend(ba.Buff, 0, ba.Length, Net.Sockets.SocketFlags.None, Nothing, Nothing)
             ' The send waits up to TimeoutMS. On timeout no receive is started and the connection
-            ' is left as it is.
+            ' is closed and reconnected.
             If ar.AsyncWaitHandle.WaitOne(_settings.TimeoutMS, False) Then
                 Dim readed As Integer = _TP.Client.EndSend(ar)
                 If readed = 0 Then
@@ -212,6 +218,9 @@ Public Class CallBackClient
                     End If
                     If btimeoutreceive Then ReceiveAt(cb, , btimeoutreceive) Else ReceiveAt(cb, , btimeoutreceive)
                 End If
+            Else
+                DebugBase.Current?.DebugWrite("Send Time Out")
+                CloseReconnect()
             End If
         Catch ex As Exception
             DebugBase.Current?.WriteEX("", ex)
@@ -252,11 +261,13 @@ Public Class CallBackClient
                     EndRecCallBack(ar) 'this is just a derect call, no calls have been lost or dropped
                 Else
                     DebugBase.Current?.DebugWrite("ReceiveAt Time Out")
+                    _CallBackholder.Complete()
                     CloseReconnect()
                 End If
             End If
         Catch ex As Exception
             DebugBase.Current?.WriteEX("", ex)
+            _CallBackholder.Complete()
 
             CloseReconnect()
 
