@@ -120,7 +120,7 @@ Namespace Sock.Client
                 ADebug.DebugBase.Current?.WriteEX("", ex)
                 InternalClose()
             End Try
-            Return ba
+            Return Nothing
         End Function
     End Class
 
