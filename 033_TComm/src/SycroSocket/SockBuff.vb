@@ -173,6 +173,7 @@ Public Class SockBuff
 
                 Else
 
+                    CutDataFromBytesRead()
                     If Me._baseParent IsNot Nothing AndAlso _baseParent.AlwaysLogRead = True Then
                         CType(ADebug.DebugBase.Current, DebugSettings.IDebugBase)?.DebugWrite("ReceiveAsync " & BytesReadorwritten & " " & ba.GetCPlusPlusString)
                     End If
