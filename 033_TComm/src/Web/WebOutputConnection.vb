@@ -90,7 +90,7 @@ Public Class WebOutputConnection
                 ' logs the body and returns False.
                 If Me._ConSettings.SendAsyncAwait Then
 
-                    Send("sent " & content.ToString)
+                    Send("sent " & content?.ToString)
                     Dim response = Await httpClient.SendAsync(request)
                     If (response.StatusCode <> System.Net.HttpStatusCode.OK) And (response.StatusCode <> System.Net.HttpStatusCode.Created) Then
                         Send("Response was :" & response.StatusCode.ToString & " The reason phrase was " & response.ReasonPhrase)
@@ -106,7 +106,7 @@ Public Class WebOutputConnection
 
                     Return True
                 Else
-                    Send("sent async " & content.ToString)
+                    Send("sent async " & content?.ToString)
                     ' A separate client is used because the Using disposes httpClient as soon as
                     ' this method returns. It is disposed when the send finishes.
                     Dim sendClient As New HttpClient
