@@ -529,6 +529,12 @@ Public Class frmWalkthroughs
         Dim wt As Walkthrough = _lffWalkthrough.GetCurrent
         If wt Is Nothing Then Exit Sub
 
+        ' Pending grid edits are pushed into the objects first, so the locations locked are those on screen.
+        gvWalkthroughs.PostEditor()
+        gvSteps.PostEditor()
+        WalkthroughBindingSource.EndEdit()
+        WalkthroughStepBindingSource.EndEdit()
+
         ' Several steps can share a location. The dictionary keeps each location once, with its
         ' name for the messages.
         Dim usedGroups As New Dictionary(Of Integer, String)
