@@ -101,6 +101,24 @@ Namespace SelbeNorTests
             Assert.DoesNotContain("not active", shown)
         End Sub
 
+        <Fact>
+        Public Sub CheckConfiguration_JudgesAStepCellStillBeingTyped()
+            Dim wt = Saved(Walkthrough.DB, New Walkthrough With {.WalkName = "T" & SiteData.Tag})
+            Saved(WalkthroughStep.DB, New WalkthroughStep With {.StepName = "Bar", .StepOrder = 0, .Walkthrough_Parent = wt})
+            Dim f = OpenOn(wt)
+            Dim dgv = Ctl(Of Control)(f, "GridControl2").Controls.OfType(Of DataGridView).Single
+            dgv.CurrentCell = dgv.Rows(0).Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "SMachineID").Index)
+            dgv.BeginEdit(True)
+            dgv.EditingControl.Text = "7"
+            dgv.NotifyCurrentCellDirty(True)
+            Dim said As New List(Of String)
+            Answering(Sub() Click(f, "barCheckConfig"), Sub(d)
+                                                            said.Add(MsgText(d))
+                                                            CalviLioTests.DialogAnswer.Click(d, "OK")
+                                                        End Sub)
+            Assert.DoesNotContain("no machine id", said.Single)
+        End Sub
+
     End Class
 
 End Namespace
