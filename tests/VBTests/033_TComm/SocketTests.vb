@@ -89,6 +89,15 @@ Public Class SocketTests
         End Function
     End Class
 
+    Private Class AwaitingPipeClient
+        Inherits TComm.ResultBased.Pipes.PipeClient
+        Public Sub New(pipeName As String)
+            MyBase.New("test", pipeName)
+            _settings.TimeoutMS = 500
+        End Sub
+        Protected Overrides Property CommenceReadOnStartup As Boolean = False
+    End Class
+
     Public Sub New()
         Dim port = TestSockSettings.FreePort()
         _settings.ListeningPort = port
@@ -160,5 +169,19 @@ Public Class SocketTests
         Assert.True(TestSockSettings.WaitFor(Function() _client.IsConnectedandRunning))
         _client.SendBuff(Frame("late start"), False)
         Assert.True(TestSockSettings.WaitFor(Function() _client.Acks = 1))
+    End Sub
+
+    <Fact>
+    Public Sub PipeSendAwaitingReply_GivesUpAfterTheTimeout()
+        Dim name = "selbenor" & Guid.NewGuid().ToString("N")
+        Using server As New IO.Pipes.NamedPipeServerStream(name, IO.Pipes.PipeDirection.InOut, 1,
+                IO.Pipes.PipeTransmissionMode.Byte, IO.Pipes.PipeOptions.Asynchronous)
+            server.BeginWaitForConnection(Nothing, Nothing)
+            Dim client As New AwaitingPipeClient(name)
+            Assert.True(client.Connect())
+            Dim send = Task.Run(Sub() client.SendBytes(New ByteAppender("status?"), True))
+            Assert.True(send.Wait(5000))
+            client.Close()
+        End Using
     End Sub
 End Class
