@@ -95,6 +95,16 @@ Public Class Pop3Tests
     End Sub
 
     <Fact>
+    Public Sub LineStartingWithAPeriod_IsRetrievedWithOnePeriod()
+        File.WriteAllText(Path.Combine(_dir, "home", "alice", "Maildir", "new", "3.msg"), "Subject: Call table 16" & vbCrLf & vbCrLf & ".5 l water to table 16" & vbCrLf)
+        Dim con As New POP3Client(New PopSettings With {.InPort = _port})
+        Assert.True(con.Connect())
+        Dim bodies = con.List().Select(Function(p) con.Retrieve(p).Message).ToList()
+        con.Disconnect()
+        Assert.Contains(bodies, Function(b) b.EndsWith(vbCrLf & vbCrLf & ".5 l water to table 16" & vbCrLf))
+    End Sub
+
+    <Fact>
     Public Sub WrongPassword_DoesNotConnect()
         Dim con As New POP3Client(New PopSettings With {.InPort = _port, .Password = "wrong"})
         Assert.False(con.Connect())
