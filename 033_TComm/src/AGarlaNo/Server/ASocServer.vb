@@ -55,6 +55,11 @@ Namespace AGarlaNo.Server
                 Dim soc As Socket = listener.EndAccept(ar)
                 LogMe("End Accept " & GetRemoteEndpointString(soc))
                 StartReceive(soc, AddressOf ReadCallback)
+            Catch ex As Exception
+                Logex("OnConnectRequest", ex, Nothing)
+            End Try
+            ' The accept is re-armed whether or not this connection was set up.
+            Try
                 listener.BeginAccept(AddressOf OnConnectRequest, _listener)
             Catch ex As Exception
                 Logex("OnConnectRequest", ex, Nothing)
