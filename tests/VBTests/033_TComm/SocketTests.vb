@@ -184,4 +184,17 @@ Public Class SocketTests
             client.Close()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Server_KeepsAcceptingAfterClientsThatDropAtOnce()
+        Assert.True(_server.Connect())
+        For i = 1 To 20
+            Using c As New Net.Sockets.TcpClient("127.0.0.1", _settings.ListeningPort)
+                c.LingerState = New Net.Sockets.LingerOption(True, 0)
+            End Using
+        Next
+        Assert.True(_client.Connect())
+        _client.SendBuff(Frame("after drops"), False)
+        Assert.True(TestSockSettings.WaitFor(Function() _server.Frames.Contains("after drops")))
+    End Sub
 End Class
