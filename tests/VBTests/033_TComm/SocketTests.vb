@@ -197,4 +197,28 @@ Public Class SocketTests
         _client.SendBuff(Frame("after drops"), False)
         Assert.True(TestSockSettings.WaitFor(Function() _server.Frames.Contains("after drops")))
     End Sub
+
+    <Fact>
+    Public Sub CallBackClient_ReadsAgainAfterAReceiveTimeout()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, _settings.RemotePort)
+        l.Start()
+        Dim c As New TComm.Sock.Client.CallBackClient()
+        Try
+            _settings.TimeoutMS = 300
+            c.Init(_settings, Nothing)
+            Dim got As ByteAppender = Nothing
+            Dim cb As New AsyncCallback(Sub(ar) got = CType(ar.AsyncState, ByteAppender))
+            Assert.True(c.Connect())
+            c.ReceiveAt(cb, , True)
+            l.AcceptSocket().Close()
+            Assert.True(TestSockSettings.WaitFor(Function() l.Pending() AndAlso c.IsConnected))
+            l.AcceptSocket().Send(New Byte() {ACK})
+            c.ReceiveAt(cb, , True)
+            Assert.True(TestSockSettings.WaitFor(Function() got IsNot Nothing))
+            Assert.Equal(New Byte() {ACK}, got.Buff)
+        Finally
+            c.Close()
+            l.Stop()
+        End Try
+    End Sub
 End Class
