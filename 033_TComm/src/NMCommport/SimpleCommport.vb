@@ -13,7 +13,6 @@ Public MustInherit Class SimpleCommport
 
     Protected WithEvents _SerialPort As SerialPort = New SerialPort()
     Dim _iserror As Boolean
-    Dim _received As ByteAppender
     Dim _pendingRead As IAsyncResult
     Dim _pendingBuff As ByteAppender
     ''' <summary>
@@ -178,7 +177,7 @@ Public MustInherit Class SimpleCommport
             If Not AlwaysReadingPort Then
                 If Not awaitreceive Then Return Nothing
                 ' On this path OnBytesReceived's return value is not written back to the port.
-                If TryReceiveAfterSend() Then Return _received
+                Return TryReceiveAfterSend()
 
             End If
         Catch ex As Exception
@@ -186,7 +185,7 @@ Public MustInherit Class SimpleCommport
         End Try
     End Function
 
-    Private Function TryReceiveAfterSend() As Boolean
+    Private Function TryReceiveAfterSend() As ByteAppender
         Try
 
             Dim ba1 As ByteAppender = _pendingBuff
@@ -199,28 +198,27 @@ Public MustInherit Class SimpleCommport
             ' Waits up to 20000 ms (20 s) for the first bytes after a write.
             If MyResult.AsyncWaitHandle.WaitOne(20000, False) Then
                 Dim readcount As Integer = 0
-                TryReceiveAfterSend = True
 
                 readcount = _SerialPort.BaseStream.EndRead(MyResult)
                 ' A zero-byte read is reported as failure and is not passed on.
                 If readcount = 0 Then
                     Debugger?.DebugWrite("0 Bytes Recieved")
-                    Return False
+                    Return Nothing
                 End If
                 ba1.Cut(readcount)
-                _received = ba1
                 OnBytesReceived(ba1)
+                Return ba1
 
 
             Else
                 Debugger?.DebugWrite("Read Timeout after write")
                 _pendingRead = MyResult
                 _pendingBuff = ba1
-                Return False
+                Return Nothing
             End If
         Catch ex As Exception
             Debugger?.WriteEX("", ex)
-            Return False
+            Return Nothing
         End Try
     End Function
 
