@@ -116,10 +116,9 @@ Public Class CallBackClient
 
 
         Public Sub Invoke(ba As ByteAppender)
-            Me.Ba = ba
             Dim holder As New CallBackholder(_parent)
             holder.cb = Me.cb
-            holder.Ba = Me.Ba
+            holder.Ba = ba
             Try
                 ' BeginInvoke runs the callback on the thread pool, so the socket completion
                 ' thread is not held by user code.
