@@ -137,8 +137,7 @@ Public Class NMFunctions
 
     Public Shared Function FindmachineByMemberId(memberId As String, ByRef serr As String) As IMemberMachineInfo
         If ISTESTDATA Then
-            Dim fmemberMC = New TestMemberMachineInfo(memberId, "Test Name", "8501")
-            Return fmemberMC
+            Return New TestMemberMachineInfo(memberId, "Test Name", "8501")
         Else
             Database.ListBuilders.CardMovementBuilder.Inst.IsBymachine = False
             Dim lcm As List(Of Database.LogicObjects.CardMvtL) = Database.ListBuilders.CardMovementBuilder.Inst.GetObjects(serr, memberId)

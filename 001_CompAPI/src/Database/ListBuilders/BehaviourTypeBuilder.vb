@@ -16,8 +16,7 @@ Friend Class BehaviourTypeBuilder
     End Property
     Protected Overrides Function GetWhereandorder(whereobj As Object) As String
         If whereobj IsNot Nothing Then
-            Dim Str As String = " Where CompBehaviourType_ID = " & whereobj.ToString
-            Return Str
+            Return " Where CompBehaviourType_ID = " & whereobj.ToString
         Else
             Return ""
         End If

@@ -18,8 +18,7 @@ Friend Class NotifyEventBuilder
     Protected Overrides Function GetWhereandorder(whereobj As Object) As String
         If whereobj IsNot Nothing Then
             Dim mx = CType(whereobj, Short)
-            Dim str = " Where PlayerAlertType = " & mx.ToString
-            Return str
+            Return " Where PlayerAlertType = " & mx.ToString
         Else
             Return ""
         End If
