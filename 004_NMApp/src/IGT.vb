@@ -48,8 +48,7 @@ Public Class IGT
             If Not [Enum].IsDefined(GetType(MachineActions), actionval) Then
                 Return MachineActions.Invalid_Action
             End If
-            Dim actionenum As MachineActions = CType(actionval, MachineActions)
-            Return actionenum
+            Return CType(actionval, MachineActions)
         Catch ex As Exception
             Return MachineActions.Invalid_Action
         End Try

@@ -22,8 +22,7 @@ Public Class PelnolinConstants
     ''' </summary>
     Public Shared Function GetFunctionCode(ByVal str As String) As FCEnum
         Try
-            Dim Fc As FCEnum = CType(Asc(str(0)), FCEnum)
-            Return Fc
+            Return CType(Asc(str(0)), FCEnum)
         Catch ex As Exception
             Return FCEnum.Ivalid_Code
         End Try
@@ -31,8 +30,7 @@ Public Class PelnolinConstants
 
     Public Shared Function GetFunctionCode(ByVal chm As Char) As FCEnum
         Try
-            Dim Fc As FCEnum = CType(Asc(chm), FCEnum)
-            Return Fc
+            Return CType(Asc(chm), FCEnum)
         Catch ex As Exception
             Return FCEnum.Ivalid_Code
         End Try
@@ -56,8 +54,7 @@ Public Class PelnolinConstants
     ''' </summary>
     Public Shared Function GetDispatchEnum(ByVal chm As Char) As DisPatch
         Try
-            Dim mval As DisPatch = CType(Asc(chm), DisPatch)
-            Return mval
+            Return CType(Asc(chm), DisPatch)
         Catch ex As Exception
             Return PELNOLIN.DisPatch.Ivalid_Value
         End Try
@@ -65,8 +62,7 @@ Public Class PelnolinConstants
 
     Public Shared Function GetDispatchEnum(ByVal str As String) As DisPatch
         Try
-            Dim mval As DisPatch = CType(Asc(str(0)), DisPatch)
-            Return mval
+            Return CType(Asc(str(0)), DisPatch)
         Catch ex As Exception
             Return DisPatch.Ivalid_Value
         End Try
