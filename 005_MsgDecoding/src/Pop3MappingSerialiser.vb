@@ -15,8 +15,7 @@ Public Class Pop3MappingSerialiser
     End Property
     Const FILE_Name = "Pop3Mapping.xml"
     Private Function GetFilePath(reg As NMApp.Registry) As String
-        Dim filepath = reg.DataFilePath + "\" + FILE_Name
-        Return filepath
+        Return reg.DataFilePath + "\" + FILE_Name
     End Function
     ''' <summary>
     ''' Does nothing when the registry reports the main app client, leaving serr unchanged.
