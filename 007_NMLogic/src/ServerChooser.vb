@@ -246,8 +246,7 @@ Public Class ServerChooser
     ''' For example, ApplicationPath "C:\App" gives "C:\App\ServerList.xml".
     ''' </summary>
     Private Function GetPath(reg As Registry)
-        Dim path = IO.Path.Combine(reg.ApplicationPath, "ServerList.xml")
-        Return path
+        Return IO.Path.Combine(reg.ApplicationPath, "ServerList.xml")
     End Function
     Private Function GetDefaultFromReg(reg As Registry) As ServerIP
         Dim sc As ServerIP

@@ -80,8 +80,7 @@ Public Class RawPrinterHelper
     End Function
     Public ReadOnly Property PrinterIsOpen() As Boolean
         Get
-            Dim hstate As Boolean = PrinterOpen
-            Return hstate
+            Return PrinterOpen
         End Get
     End Property
     ''' <summary>

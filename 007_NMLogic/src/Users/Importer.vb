@@ -107,16 +107,13 @@ Public Class Importer
 
     End Function
     Private Function SerialPath() As String
-        Dim str As String = Append(regman.DocumentPath, SERIALFILENAME)
-        Return str
+        Return Append(regman.DocumentPath, SERIALFILENAME)
     End Function
     Private Function FixedfieldPath() As String
-        Dim str As String = Append(regman.DocumentPath, FIXEDFIELDFILENAME)
-        Return str
+        Return Append(regman.DocumentPath, FIXEDFIELDFILENAME)
     End Function
     Private Function UGMatchPath() As String
-        Dim str As String = Append(regman.DocumentPath, UGMATCHFILENAME)
-        Return str
+        Return Append(regman.DocumentPath, UGMATCHFILENAME)
     End Function
     Public Sub Serialise(ByVal lst As List(Of ColumnInfo))
         AllData.SetAllDataColinfo(lst)
@@ -549,9 +546,7 @@ Public Class Importer
         Public Shared Function Deserialise(ByRef serr As String, ByVal path As String) As AllFieldData
 
 
-            Dim fd = XMLSerialiseHelper.DeSerailizeFromFile(Of AllFieldData)(path, serr)
-
-            Return fd
+            Return XMLSerialiseHelper.DeSerailizeFromFile(Of AllFieldData)(path, serr)
         End Function
 
 
@@ -583,8 +578,7 @@ Public Class Importer
             XMLSerialiseHelper.SerailizetoFileCreatNew(path, Me, serr)
         End Sub
         Public Shared Function Deserialise(ByRef serr As String, ByVal path As String) As FixedFieldData
-            Dim f = XMLSerialiseHelper.DeSerailizeFromFile(Of FixedFieldData)(path, serr)
-            Return f
+            Return XMLSerialiseHelper.DeSerailizeFromFile(Of FixedFieldData)(path, serr)
         End Function
     End Class
 

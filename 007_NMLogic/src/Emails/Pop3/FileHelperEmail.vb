@@ -130,8 +130,7 @@ Namespace Emails.Pop3
         ''' </summary>
         Public Function GetList(sett As Settings) As List(Of TComm.POP3Message)
             If _dict.ContainsKey(sett.NMConnection.PrimaryKey) Then
-                Dim lst = _dict(sett.NMConnection.PrimaryKey).List
-                Return lst
+                Return _dict(sett.NMConnection.PrimaryKey).List
             End If
 
             Return New List(Of TComm.POP3Message)
@@ -143,8 +142,7 @@ Namespace Emails.Pop3
         Public Function GetHeader(sett As Settings, msg As TComm.POP3Message) As TComm.POP3Message
 
             If _dict.ContainsKey(sett.NMConnection.PrimaryKey) Then
-                Dim ret = _dict(sett.NMConnection.PrimaryKey).GetHeader(msg, 0)
-                Return ret
+                Return _dict(sett.NMConnection.PrimaryKey).GetHeader(msg, 0)
             End If
             Return msg
         End Function
@@ -155,8 +153,7 @@ Namespace Emails.Pop3
         Public Function Retrieve(sett As Settings, msg As TComm.POP3Message) As TComm.POP3Message
 
             If _dict.ContainsKey(sett.NMConnection.PrimaryKey) Then
-                Dim msg2 = _dict(sett.NMConnection.PrimaryKey).Retrieve(msg)
-                Return msg2
+                Return _dict(sett.NMConnection.PrimaryKey).Retrieve(msg)
 
             End If
 
