@@ -65,7 +65,7 @@ Public Class EnumCheckGroup
         
         ' With no controls vcount is 0, so call this only after the boxes exist.
         Dim newht As Integer = CInt(Math.Round(CRect.Height / vcount)) * vcount
-        Dim Diff As Integer = CInt(CRect.Height - newht)
+        Dim Diff As Integer = CRect.Height - newht
 
         ' *** This code may need adjusting when full enum width is decided *** '
         Dim rect As Rectangle
