@@ -25,15 +25,11 @@ namespace ControlPos
             Vertical,
         }
 
-        /// <summary>
-        /// The parameter named top is stored as X and left as Y, so callers pass X first despite
-        /// the names.
-        /// </summary>
-        public xline(int top, int left, int len, HV lt)
+        public xline(int x, int y, int len, HV lt)
         {
             _orient = lt;
-            From.X = top;
-            From.Y = left;
+            From.X = x;
+            From.Y = y;
 
             if (lt == HV.Horizontal)
             {
