@@ -10,7 +10,7 @@ Public Class frmCountMeEvents
         Me.Close()
     End Sub
 
-    Private Sub frmCmeDevices_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmCountMeEvents_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Zones load first because the Zones column maps each row's ZonePKs to ZoneName through
         ' this list.
         ZoneBindingSource.DataSource = OBJ.Zone.DB.GetByname
