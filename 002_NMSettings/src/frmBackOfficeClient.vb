@@ -93,7 +93,7 @@ Public Class frmBackOfficeClient
     ''' The loader runs first, so the lines after it override whatever it set, including
     ''' IsMainAppClient.
     ''' </summary>
-    Private Sub frmSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmBackOfficeClient_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         _SettingsForm.Load()
         RegistryData.IsMainAppClient = True
         ' With no control box, the Exit button is the only way out the form offers.

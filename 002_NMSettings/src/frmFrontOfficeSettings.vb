@@ -76,7 +76,7 @@ Public Class frmFrontOfficeSettings
     ''' </summary>
     Private _SettingsForm As New SF(Me)
 
-    Private Sub frmSettings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFrontOfficeSettings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         _SettingsForm.Load()
         ' With the control box hidden, Save and Exit are the only buttons that close the form.
         ControlBox = False
