@@ -300,7 +300,7 @@ Public Class EnumCheckGroup
 
 #Region "Overrides and handlers"
 
-    Private Sub EnumGroupBox_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub EnumCheckGroup_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         BuildCheckBoxes(False)
 
     End Sub

@@ -25,7 +25,7 @@ Public Class EnumCheckGroupWithDrag
 
         End Sub
 
-        Private Sub checkBOxwithindex_DragEnter(sender As Object, e As DragEventArgs) Handles Me.DragEnter
+        Private Sub CBwithIndex_DragEnter(sender As Object, e As DragEventArgs) Handles Me.DragEnter
             ' Must match the Copy effect allowed by DoDragDrop, or the drop is refused.
             e.Effect = DragDropEffects.Copy
         End Sub
