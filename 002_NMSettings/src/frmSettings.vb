@@ -153,7 +153,7 @@ Public Class frmSettings
 
     End Sub
 
-    Private Sub BarButtonItem1_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barExit.ItemClick
+    Private Sub barExit_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barExit.ItemClick
         DialogResult = System.Windows.Forms.DialogResult.OK
         Close()
     End Sub
