@@ -213,7 +213,7 @@ Public Class frmConnectionTest
     ''' <summary>
     ''' Wired to barTestMessage, which the designer keeps hidden.
     ''' </summary>
-    Private Sub BarButtonItem1_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestMessage.ItemClick
+    Private Sub barTestMessage_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestMessage.ItemClick
         Dim sett As NMLogic.Emails.Pop3.Settings = GetSettings()
         Dim f As New frmOneOffMessage(sett.NMConnection)
         f.ShowDialog()

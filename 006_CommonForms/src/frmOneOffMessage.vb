@@ -104,7 +104,7 @@ Public Class frmOneOffMessage
 
     End Sub
 
-    Private Sub GridControl2_DoubleClick(sender As Object, e As EventArgs) Handles StringWrapperGridControl.DoubleClick
+    Private Sub StringWrapperGridControl_DoubleClick(sender As Object, e As EventArgs) Handles StringWrapperGridControl.DoubleClick
         sendMessage()
 
     End Sub
@@ -115,7 +115,7 @@ Public Class frmOneOffMessage
         End If
     End Sub
 
-    Private Sub BarButtonItem1_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barsave.ItemClick
+    Private Sub barsave_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barsave.ItemClick
         Me.GridView1.SaveLayoutToXml("layout.xml")
 
     End Sub
