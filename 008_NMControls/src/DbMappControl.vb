@@ -225,7 +225,7 @@ Public Class DbMappControl
 
         End Sub
 
-        Private Sub ContextMenuStrip1_ItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles _cm.ItemClicked
+        Private Sub _cm_ItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles _cm.ItemClicked
             Dim cm As ContextMenuStrip = sender
             _cm.Tag = hti.Node
             If hasHitnode() Then
@@ -792,7 +792,7 @@ Public Class DbMappControl
     ''' This is bound to EditValueChanged, so the length field hides or shows as soon as the box is
     ''' ticked.
     ''' </summary>
-    Private Sub ReadToEndCheckEdit_CheckStateChanged(sender As Object, e As System.EventArgs) Handles ReadToEndCheckEdit.EditValueChanged
+    Private Sub ReadToEndCheckEdit_EditValueChanged(sender As Object, e As System.EventArgs) Handles ReadToEndCheckEdit.EditValueChanged
         If ReadToEndCheckEdit.Checked Then
             ItemForMessageLen.Visibility = LayoutVisibility.Never
         Else

@@ -165,7 +165,7 @@ Partial Public Class GroupingControl
     ''' With no product checked, detailed output is forced on and locked until at least one product
     ''' is checked again.
     ''' </summary>
-    Private Sub GroupingControl1_CheckStateChanged(CheckCount As Integer) Handles egbProductgrouping.CheckStateChanged
+    Private Sub egbProductgrouping_CheckStateChanged(CheckCount As Integer) Handles egbProductgrouping.CheckStateChanged
         'when all products are not on show, force choosing headers
         If Not Me._chkShowDetails Is Nothing Then
             If CheckCount = 0 Then
