@@ -134,19 +134,19 @@ Public Class frmBackOfficeClient
 #End Region
 
     Private Sub barLogfile_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barLogfile.ItemClick
-        _SettingsForm.barLogfile_ItemClick(FolderBrowserDialog1, LogFilePathLabel1)
+        _SettingsForm.ChooseLogFolder(FolderBrowserDialog1, LogFilePathLabel1)
     End Sub
 
     Private Sub barDeleteServer_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDeleteServer.ItemClick
-        _SettingsForm.barDeleteServer_ItemClick_1(Me.GridView1, ServerNameTextEdit)
+        _SettingsForm.DeleteFocusedServer(Me.GridView1, ServerNameTextEdit)
     End Sub
 
     Private Sub GridView1_FocusedRowChanged(ByVal sender As Object, ByVal e As FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
-        _SettingsForm.GridView1_FocusedRowChanged(Me.barTestConn, Me.barDeleteServer)
+        _SettingsForm.ShowFocusedServerOnButtons(Me.barTestConn, Me.barDeleteServer)
     End Sub
 
     Private Sub BarApplication_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarApplication.ItemClick
-        _SettingsForm.BarApplication_ItemClick_1(FolderBrowserDialog1, ApplicationPathLabel1)
+        _SettingsForm.ChooseApplicationFolder(FolderBrowserDialog1, ApplicationPathLabel1)
     End Sub
 
     Private Sub barTestConn_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestConn.ItemClick
@@ -159,7 +159,7 @@ Public Class frmBackOfficeClient
     End Sub
 
     Private Sub barclientFileUpdate_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barclientFileUpdate.ItemClick
-        _SettingsForm.barclientFileUpdate_ItemClick(FolderBrowserDialog1, ClientUpdateFilePathLabel1)
+        _SettingsForm.ChooseClientUpdateFolder(FolderBrowserDialog1, ClientUpdateFilePathLabel1)
     End Sub
     Private Sub GridView1_CellValueChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridView1.CellValueChanged
         _SettingsForm.setservername(Me.ServerNameTextEdit)

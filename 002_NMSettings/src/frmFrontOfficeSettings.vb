@@ -111,17 +111,17 @@ Public Class frmFrontOfficeSettings
         Me.Close()
     End Sub
     Private Sub barLogfile_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barLogfile.ItemClick
-        _SettingsForm.barLogfile_ItemClick(FolderBrowserDialog1, LogFilePathLabel1)
+        _SettingsForm.ChooseLogFolder(FolderBrowserDialog1, LogFilePathLabel1)
     End Sub
     Private Sub barDeleteServer_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDeleteServer.ItemClick
-        _SettingsForm.barDeleteServer_ItemClick_1(GridView1, ServerNameTextEdit)
+        _SettingsForm.DeleteFocusedServer(GridView1, ServerNameTextEdit)
     End Sub
     Private Sub GridView1_FocusedRowChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
         ' The test and delete buttons follow the focused row.
-        _SettingsForm.GridView1_FocusedRowChanged(barTestConn, barDeleteServer)
+        _SettingsForm.ShowFocusedServerOnButtons(barTestConn, barDeleteServer)
     End Sub
     Private Sub BarApplication_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarApplication.ItemClick
-        _SettingsForm.BarApplication_ItemClick_1(FolderBrowserDialog1, ApplicationPathLabel1)
+        _SettingsForm.ChooseApplicationFolder(FolderBrowserDialog1, ApplicationPathLabel1)
     End Sub
     Private Sub barTestConn_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestConn.ItemClick
 
@@ -134,7 +134,7 @@ Public Class frmFrontOfficeSettings
     End Sub
 
     Private Sub barclientFileUpdate_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barclientFileUpdate.ItemClick
-        _SettingsForm.barclientFileUpdate_ItemClick(FolderBrowserDialog1, ClientUpdateFilePathLabel1)
+        _SettingsForm.ChooseClientUpdateFolder(FolderBrowserDialog1, ClientUpdateFilePathLabel1)
     End Sub
 
     Private Sub GridView1_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridView1.CellValueChanged

@@ -81,7 +81,7 @@ Namespace Logic
             ServerNameTextEdit.Text = p.ServerName
         End Sub
 
-        Public Sub barclientFileUpdate_ItemClick(ByVal FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog, ByVal ClientUpdateFilePathLabel1 As System.Windows.Forms.Label)
+        Public Sub ChooseClientUpdateFolder(ByVal FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog, ByVal ClientUpdateFilePathLabel1 As System.Windows.Forms.Label)
             Dim cp = _frm.RegistryData
             Dim p As String
 
@@ -146,7 +146,7 @@ Namespace Logic
         End Function
 
 
-        Public Sub BarApplication_ItemClick_1(ByVal FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog, ByVal ApplicationPathLabel1 As System.Windows.Forms.Label)
+        Public Sub ChooseApplicationFolder(ByVal FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog, ByVal ApplicationPathLabel1 As System.Windows.Forms.Label)
             Dim p = _frm.RegistryData
             Dim theKey As String = p.ApplicationPath
             If theKey = "" Then
@@ -166,7 +166,7 @@ Namespace Logic
 
         End Sub
 
-        Public Sub GridView1_FocusedRowChanged(ByVal barTestConn As DevExpress.XtraBars.BarButtonItem, ByVal barDeleteServer As DevExpress.XtraBars.BarButtonItem)
+        Public Sub ShowFocusedServerOnButtons(ByVal barTestConn As DevExpress.XtraBars.BarButtonItem, ByVal barDeleteServer As DevExpress.XtraBars.BarButtonItem)
             Dim SIP As ServerIP = _frm.GetServeripRow()
             If SIP IsNot Nothing Then
 
@@ -185,7 +185,7 @@ Namespace Logic
 
         End Sub
 
-        Public Sub barDeleteServer_ItemClick_1(ByVal GridView1 As DevExpress.XtraGrid.Views.Grid.GridView, ByVal ServerNameTextEdit As DevExpress.XtraEditors.TextEdit)
+        Public Sub DeleteFocusedServer(ByVal GridView1 As DevExpress.XtraGrid.Views.Grid.GridView, ByVal ServerNameTextEdit As DevExpress.XtraEditors.TextEdit)
             Dim sip As ServerIP = _frm.GetServeripRow()
             If sip IsNot Nothing Then
 
@@ -207,7 +207,7 @@ Namespace Logic
 
         End Sub
 
-        Public Sub barLogfile_ItemClick(ByVal FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog, ByVal LogFilePathLabel1 As System.Windows.Forms.Label)
+        Public Sub ChooseLogFolder(ByVal FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog, ByVal LogFilePathLabel1 As System.Windows.Forms.Label)
             Dim dp = _frm.RegistryData
             Dim p As String = dp.LogFilePath
             If p = "" Then
