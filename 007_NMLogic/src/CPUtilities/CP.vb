@@ -41,7 +41,7 @@ Public Class Helpers
         Dim Sum As Byte = 0
         For i As Integer = start To start + len - 1
 
-            If data(i) = 3 OrElse data(i) = 4 Then
+            If data(i) = CPCHar.ETX OrElse data(i) = CPCHar.EOT Then
                 Exit For
             End If
 

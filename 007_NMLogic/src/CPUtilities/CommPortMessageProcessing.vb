@@ -46,7 +46,7 @@ Public Class MSGAdderBase : Implements NMCommport.IMessageAdder
 
     Public Function QuickCheck(buff() As Byte, bytesread As Integer) As NMCommport.MessageStatus Implements NMCommport.IMessageAdder.QuickCheck
         ' Checks the last byte read.
-        If bytesread > 0 AndAlso buff(bytesread - 1) = 3 Then
+        If bytesread > 0 AndAlso buff(bytesread - 1) = CPCHar.ETX Then
             Return NMCommport.MessageStatus.NotQuick
         End If
         Return NMCommport.MessageStatus.NotComplete
