@@ -17,10 +17,7 @@ Friend Class CustomerBuilder
 
 
     Protected Overrides Function GetWhereandorder(whereobj As Object) As String
-        Dim Str As String = ""
-
-        Str = " Where MemberId = " & SqlValue(whereobj)
-        Return Str
+        Return " Where MemberId = " & SqlValue(whereobj)
     End Function
 
     Private Shared Function SqlValue(value As Object) As String

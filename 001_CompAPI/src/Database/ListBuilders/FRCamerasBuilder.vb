@@ -18,11 +18,7 @@ Friend Class FRCamerasBuilder
 
 
     Protected Overrides Function GetWhereandorder(whereobj As Object) As String
-        Dim Str As String = ""
-
-        Str = " Where Identifier = " & SqlValue(whereobj)
-
-        Return Str
+        Return " Where Identifier = " & SqlValue(whereobj)
     End Function
 
     Private Shared Function SqlValue(value As Object) As String

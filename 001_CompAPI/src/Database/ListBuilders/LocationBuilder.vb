@@ -17,9 +17,7 @@ Friend Class LocationBuilder
 
     Protected Overrides Function GetWhereandorder(whereobj As Object) As String
         If whereobj IsNot Nothing Then
-            Dim str = ""
-            str = " Where NFCTagId = " & SqlValue(whereobj)
-            Return str
+            Return " Where NFCTagId = " & SqlValue(whereobj)
 
         Else
             Dim str = ""
