@@ -303,7 +303,7 @@ Public Class DataBaseSaver
         ''' UpdateMessageStatus sets it while marking those app messages Expired. The removal record
         ''' goes last.
         ''' </summary>
-        Public Sub OnMessageRemoved2(cm As CurrentMessage, ByRef serr As String) Implements Interfaces.IMessageSaver.OnMessageRemoved
+        Public Sub OnMessageRemoved(cm As CurrentMessage, ByRef serr As String) Implements Interfaces.IMessageSaver.OnMessageRemoved
             Dim md = cm.MessageData_Parent
             CurrentMessage.DB.Delete(cm)
             UserAvailCM.DB.DeleteAllFromCM(cm)

@@ -230,7 +230,7 @@ Partial Public Class ServiceBase
 
 					' A save error only goes to the debug log; the loop still finalises the
 					' remaining calls.
-					NMLogic.DataBaseSaver.ServiceSaver.Inst.OnMessageRemoved2(cm, outError)
+					NMLogic.DataBaseSaver.ServiceSaver.Inst.OnMessageRemoved(cm, outError)
 					If outError <> "" Then DF.DebugWrite(outError)
 				Next
 

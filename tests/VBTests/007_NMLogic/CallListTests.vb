@@ -57,7 +57,7 @@ Namespace NMLogicTests
                 Assert.False(CurrentMessageGetter3.Inst.GetMessages(New AllCalls, res.CurrentList).AreDifferent)
 
                 Dim serr = ""
-                NMLogic.DataBaseSaver.ServiceSaver.Inst.OnMessageRemoved2(cm, serr)
+                NMLogic.DataBaseSaver.ServiceSaver.Inst.OnMessageRemoved(cm, serr)
                 Assert.Null(CurrentMessage.DB.GetOneByPk(pk))
                 Assert.DoesNotContain(Polled(pk, False).CurrentList, Function(c) CInt(c.PrimaryKey) = pk)
             Finally
