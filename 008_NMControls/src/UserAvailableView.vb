@@ -52,7 +52,7 @@ Public Class UserAvailableView
     Dim _lastRefreshcount As Long = 0
     Dim _refreshuserCounter As Integer
 
-    Public Sub UpdateView2(_cust As CUIUser)
+    Public Sub UpdateView(_cust As CUIUser)
 
         Dim controlschanged As Boolean
         Try

@@ -501,7 +501,7 @@ Partial Public Class frmCurrentMessage
             gvcurrentMessage.RefreshData()
         End If
         If _cust.ViewUsers Then
-            UserView1.UpdateView2(_cust.UserCustInfo)
+            UserView1.UpdateView(_cust.UserCustInfo)
         End If
         SetconStatus(barManageUsers, BarStatusZones)
         SetRegIcons(False, _cust.Site, barreg)

@@ -69,7 +69,7 @@ Partial Public Class frmCurrentUsers
         Dim s = ""
         _cust.Deserialise(Me, s)
         ' UserView1 holds this _cust instance. SetCustomisationItems replaces _cust without
-        ' reassigning UserView1.Cust, but Timer1 always passes the current _cust to UpdateView2.
+        ' reassigning UserView1.Cust, but Timer1 always passes the current _cust to UpdateView.
         UserView1.Cust = _cust
         UserView1.SetLogicItems(NMLogic.Client.BackwardsCompat.Inst, CalviLio.UserView.DeviceHelper.Inst, NMApp.Debugging.MessageServiceDebugger.This)
 
@@ -127,7 +127,7 @@ Partial Public Class frmCurrentUsers
     End Sub
 
     Private Sub frmCurrentUsers_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Stops the 700 ms refresh and disables the view so UpdateView2 is not called on a closing
+        ' Stops the 700 ms refresh and disables the view so UpdateView is not called on a closing
         ' form.
         Timer1.Stop()
         UserView1.Disabled = True
@@ -138,7 +138,7 @@ Partial Public Class frmCurrentUsers
         ' While customisation is enabled the user list is not refreshed, but the connection status
         ' below still updates on every tick.
         If Not _cust.CustomisationEnabled Then
-            UserView1.UpdateView2(_cust)
+            UserView1.UpdateView(_cust)
         End If
         frmCurrentMessage.SetconStatus(barManageUsers, BarStatusZones)
 
