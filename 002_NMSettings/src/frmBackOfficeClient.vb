@@ -137,7 +137,7 @@ Public Class frmBackOfficeClient
         _SettingsForm.ChooseLogFolder(FolderBrowserDialog1, LogFilePathLabel1)
     End Sub
 
-    Private Sub barDeleteServer_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDeleteServer.ItemClick
+    Private Sub barDeleteServer_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDeleteServer.ItemClick
         _SettingsForm.DeleteFocusedServer(Me.GridView1, ServerNameTextEdit)
     End Sub
 
@@ -145,11 +145,11 @@ Public Class frmBackOfficeClient
         _SettingsForm.ShowFocusedServerOnButtons(Me.barTestConn, Me.barDeleteServer)
     End Sub
 
-    Private Sub BarApplication_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarApplication.ItemClick
+    Private Sub BarApplication_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarApplication.ItemClick
         _SettingsForm.ChooseApplicationFolder(FolderBrowserDialog1, ApplicationPathLabel1)
     End Sub
 
-    Private Sub barTestConn_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestConn.ItemClick
+    Private Sub barTestConn_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestConn.ItemClick
         Dim sErr As String = ""
         If _SettingsForm.Testcon(sErr, GetServeripRow) Then
             MsgBox("Connected Ok")

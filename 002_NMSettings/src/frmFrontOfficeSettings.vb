@@ -113,17 +113,17 @@ Public Class frmFrontOfficeSettings
     Private Sub barLogfile_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barLogfile.ItemClick
         _SettingsForm.ChooseLogFolder(FolderBrowserDialog1, LogFilePathLabel1)
     End Sub
-    Private Sub barDeleteServer_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDeleteServer.ItemClick
+    Private Sub barDeleteServer_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDeleteServer.ItemClick
         _SettingsForm.DeleteFocusedServer(GridView1, ServerNameTextEdit)
     End Sub
     Private Sub GridView1_FocusedRowChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
         ' The test and delete buttons follow the focused row.
         _SettingsForm.ShowFocusedServerOnButtons(barTestConn, barDeleteServer)
     End Sub
-    Private Sub BarApplication_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarApplication.ItemClick
+    Private Sub BarApplication_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarApplication.ItemClick
         _SettingsForm.ChooseApplicationFolder(FolderBrowserDialog1, ApplicationPathLabel1)
     End Sub
-    Private Sub barTestConn_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestConn.ItemClick
+    Private Sub barTestConn_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestConn.ItemClick
 
         Dim s As String = ""
         If _SettingsForm.Testcon(s, GetServeripRow()) Then

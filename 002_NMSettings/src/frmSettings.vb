@@ -180,7 +180,7 @@ Public Class frmSettings
     End Sub
 
 
-    Private Sub barDeleteServer_ItemClick_1(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDeleteServer.ItemClick
+    Private Sub barDeleteServer_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDeleteServer.ItemClick
         ' The focused row can be Nothing, for example when the list is empty.
         Dim sip As ServerChooser.ServerIP = CType(GridView1.GetRow(GridView1.FocusedRowHandle), ServerChooser.ServerIP)
         If sip Is Nothing Then
@@ -224,7 +224,7 @@ Public Class frmSettings
         End If
     End Sub
 
-    Private Sub BarApplication_ItemClick_1(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarApplication.ItemClick
+    Private Sub BarApplication_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarApplication.ItemClick
         Dim reg As NMApp.Registry = CType(RegistryBindingSource.DataSource, NMApp.Registry)
         Dim sPath As String = reg.ApplicationPath
         If sPath <> "" Then
@@ -248,7 +248,7 @@ Public Class frmSettings
 
     End Sub
 
-    Private Sub barTestConn_ItemClick_1(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestConn.ItemClick
+    Private Sub barTestConn_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barTestConn.ItemClick
         Dim sip As ServerChooser.ServerIP = CType(GridView1.GetRow(GridView1.FocusedRowHandle), ServerChooser.ServerIP)
 
         If sip Is Nothing Then
