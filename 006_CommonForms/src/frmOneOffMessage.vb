@@ -124,7 +124,7 @@ Public Class frmOneOffMessage
     ''' Choosing a file only stores and shows its name; the grids are filled in Load, so the new
     ''' file is read the next time the form opens.
     ''' </summary>
-    Private Sub barGetfile_ItemClick_1(sender As Object, e As ItemClickEventArgs) Handles barGetfile.ItemClick
+    Private Sub barGetfile_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barGetfile.ItemClick
         Dim s As String = _fp.Deserialise()
         Dim dlg As New OpenFileDialog
 
@@ -144,7 +144,7 @@ Public Class frmOneOffMessage
 
     End Sub
 
-    Private Sub barReset_ItemClick_1(sender As Object, e As ItemClickEventArgs) Handles barReset.ItemClick
+    Private Sub barReset_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barReset.ItemClick
         TestMessageBuilder.Inst.Deletefile()
         ' The address is read again after Deletefile so the box shows what GetDestination now
         ' returns.
