@@ -94,8 +94,7 @@ namespace DORMERIX.Dates
         public virtual string GetDateString()
         {
             // "F" is the culture's full date and long time pattern, so the text varies by locale.
-            string _datestring = "From " + ReportStart.ToString("F") + " to " + ReportEnd.ToString("F");
-            return _datestring;
+            return "From " + ReportStart.ToString("F") + " to " + ReportEnd.ToString("F");
         }
         public override string ToString()
         {
