@@ -89,7 +89,7 @@ namespace DORMERIX.Dates
         public static string EasilySortedFormat(DateTime sdate)
         {
             // Zero-padded, largest unit first, so ordinal string order matches date order.
-            return (string)Strings.Format(sdate, "yyyy_MM_dd_HH_mm");
+            return Strings.Format(sdate, "yyyy_MM_dd_HH_mm");
         }
         public virtual string GetDateString()
         {
