@@ -40,17 +40,17 @@ namespace DORMERIX.Utilities
                     {
                         // Invoke blocks until the UI thread has run the callback, so this call
                         // waits on the message loop.
-                        frm.Invoke((Action<object>)_ifrm.Myaction, obj);
+                        frm.Invoke(_ifrm.Myaction, obj);
                     }
                     else
                     {
-                        ((Action<object>)_ifrm.Myaction)(obj);
+                        _ifrm.Myaction(obj);
                     }
                 }
             }
             else
             {
-                ((Action<object>)_ifrm.Myaction)(obj);
+                _ifrm.Myaction(obj);
             }
         }
     }
