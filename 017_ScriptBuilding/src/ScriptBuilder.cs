@@ -64,8 +64,7 @@ namespace ScriptBuilding
 		{
 			get
 			{
-				string args = "MapScript.dat";
-                return args;
+				return "MapScript.dat";
 			}
 		}
 
@@ -73,8 +72,7 @@ namespace ScriptBuilding
 		{
 			get
 			{
-				string argname = "SetMessageBase";
-				return argname;
+				return "SetMessageBase";
 			}
 		}
 
