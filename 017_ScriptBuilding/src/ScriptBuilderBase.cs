@@ -154,7 +154,7 @@ namespace ScriptBuilding
                 while (index <= num)
                 {
                     CompilerError current = CompilerErrors[index];
-                    ((DebugSettings.IDebugBase)ADebug.DebugBase.Current)?.DebugWrite(current.ErrorText);
+                    ADebug.DebugBase.Current?.DebugWrite(current.ErrorText);
                     ++index;
                 }
             }
@@ -207,7 +207,7 @@ namespace ScriptBuilding
                 // check Errors, not just null.
                 if (oCompiled.Errors.Count != 0)
                 {
-                    ((DebugSettings.IDebugBase)ADebug.DebugBase.Current)?.DebugWrite("Compile Errors");
+                    ADebug.DebugBase.Current?.DebugWrite("Compile Errors");
                     LogCompileErrors(oCompiled.Errors);
                     serr = "Compile Errors";
                 }
@@ -217,7 +217,7 @@ namespace ScriptBuilding
                 ProjectData.SetProjectError(exception1);
                 Exception exception = exception1;
                 serr = exception.Message;
-                ((DebugSettings.IDebugBase)ADebug.DebugBase.Current)?.WriteEX("", exception);
+                ADebug.DebugBase.Current?.WriteEX("", exception);
                 ProjectData.ClearProjectError();
             }
 
@@ -310,7 +310,7 @@ namespace ScriptBuilding
                         ProjectData.SetProjectError(exception1);
                         Exception exception = exception1;
 
-                        ((DebugSettings.IDebugBase)ADebug.DebugBase.Current)?.WriteEX("", exception);
+                        ADebug.DebugBase.Current?.WriteEX("", exception);
                         ProjectData.ClearProjectError();
                         returnValue = null;
                     }
