@@ -33,8 +33,7 @@ Public Class CLBBuilder(Of t As IPK)
         For Each itm As t In clb.CheckedItems
             lstSel.Add(itm.PrimaryKey)
         Next
-        Dim chosenstr As String = CR.CSV.Converter.GetlistasString(lstSel)
-        Return chosenstr
+        Return CR.CSV.Converter.GetlistasString(lstSel)
     End Function
 
     ''' <summary>

@@ -175,8 +175,7 @@ Public Class CheckedListBoxFromStringProp(Of T As {New, IPK})
             lstChosen.Add(getIdValue(chosenobj))
 
         Next
-        Dim strvalues As String = GetStringFromIntList(lstChosen)
-        Return strvalues
+        Return GetStringFromIntList(lstChosen)
     End Function
 
     Public Function GetChosenInts() As List(Of Integer)

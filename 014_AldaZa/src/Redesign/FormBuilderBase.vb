@@ -56,8 +56,7 @@ Public Class FormBuilderBase(Of t As {New, IDbCloneable, GPI.IIsValid, GPI.IPK})
     ''' </summary>
     Protected Function GetNewDisplayobject() As IDisplayFieldObject
         Dim tobj As t = Activator.CreateInstance(Of t)()
-        Dim dobj As IDisplayFieldObject = TryCast(tobj, IDisplayFieldObject)
-        Return dobj
+        Return TryCast(tobj, IDisplayFieldObject)
     End Function
 
 

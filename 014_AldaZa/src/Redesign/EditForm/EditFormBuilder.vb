@@ -266,8 +266,7 @@ Public Class EditFormBuilder(Of t As {New, IDbCloneable, GPI.IIsValid, GPI.IPK})
         Protected Overridable Function GetListDataForSqlobjCol(ByVal sprop As String) As Object
             Dim stype As Type = GetPropertyDatasourceType(sprop)
             If stype Is Nothing Then Return Nothing
-            Dim ld = CType(FormBuilderBase(Of t).GetListDataForSqlobjCol(stype, listbuider), ListData)
-            Return ld
+            Return CType(FormBuilderBase(Of t).GetListDataForSqlobjCol(stype, listbuider), ListData)
         End Function
         ''' <summary>
         ''' Expects a non-null ld. Rows are one more than the item count, capped at 20: 5 items show

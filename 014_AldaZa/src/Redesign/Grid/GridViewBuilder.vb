@@ -378,8 +378,7 @@ Public Class GridViewBuilder(Of t As {IDbCloneable, IPK, IIsValid, New})
         Protected Overridable Function GetListDataForSqlobjCol(col As GridColumn) As Object
             Dim itype As Type = GetPropertyDatasourceType(col)
             If itype Is Nothing Then Return Nothing
-            Dim ld As ListData = FormBuilderBase(Of t).GetListDataForSqlobjCol(itype, listbuider)
-            Return ld
+            Return FormBuilderBase(Of t).GetListDataForSqlobjCol(itype, listbuider)
         End Function
         Public Overridable Sub UpdateCheckCombo(ld As ListData, rel As RepositoryItemCheckedComboBoxEdit)
             Dim bs As New BindingSource()
