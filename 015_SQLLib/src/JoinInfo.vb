@@ -86,8 +86,7 @@ Public MustInherit Class SqlObject
     End Property
 
     Public Overridable Function DBcloneMe() As SQLLib.Common.IDbCloneable Implements SQLLib.Common.IDbCloneable.DBcloneMe
-        Dim obj As SqlObject = InitOld.TWMHolder.Inst.DBCloneobject(Me)
-        Return obj
+        Return InitOld.TWMHolder.Inst.DBCloneobject(Me)
     End Function
 
     Public Overridable Sub DBCopymeToTarget(ByVal TargetObj As SQLLib.Common.IDbCloneable) Implements SQLLib.Common.IDbCloneable.DBCopymeToTarget
@@ -586,8 +585,7 @@ Public MustInherit Class SqlObject
         End Property
         Public Function CreatenewList() As IList
             Dim lsttype As Type = GetType(List(Of)).MakeGenericType(New Type() {SQLObject.GetType})
-            Dim lst As IList = Activator.CreateInstance(lsttype)
-            Return lst
+            Return Activator.CreateInstance(lsttype)
         End Function
         ''' <summary>
         ''' Initialise also creates builders for joins that lack one; Buildobject does the adding to

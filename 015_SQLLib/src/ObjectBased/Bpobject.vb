@@ -1082,8 +1082,7 @@ Public MustInherit Class Bpobject
         Public Function CreatenewList(obj As Bpobject) As IList
             Dim ltypes As Type
             ltypes = GetType(List(Of )).MakeGenericType(New Type() {obj.GetType})
-            Dim lst1 As IList = CType(Activator.CreateInstance(ltypes), IList)
-            Return lst1
+            Return CType(Activator.CreateInstance(ltypes), IList)
 
         End Function
         Public Function Createnewdict(obj As Bpobject) As IDictionary()
@@ -2085,8 +2084,7 @@ Public MustInherit Class Bpobject
             _datarowindex = dri.GetindexIncCount(joinindex)
         End Sub
         Public Overrides Function ToString() As String
-            Dim sstr As String = _prop
-            Return sstr
+            Return _prop
         End Function
         ''' <summary>
         ''' The suffix comes from the duplicate-column count, and 0 means the plain name. Example:

@@ -313,8 +313,7 @@ Public Class DBFGen(Of t As {Bpobject, New})
     End Function
     Public Overridable Function GetAllHT() As Hashtable
         Dim qu As Bpobject.SelectQuery = GetNewSelectquery()
-        Dim hsht As Hashtable = GetHashtableFromquery(Of t)(qu)
-        Return hsht
+        Return GetHashtableFromquery(Of t)(qu)
     End Function
     ''' <summary>
     ''' The query's holder comes from a t instance; c only decides which type the rows are

@@ -614,8 +614,7 @@ Namespace ObjectBased
 		End Sub
 
 		Public Overrides Function GetvalueFromProperty(ByVal prop As BuilderProp) As Object
-			Dim ov As Object = _dr.GetPropertyValue(prop, Nothing, Me)
-			Return ov
+			Return _dr.GetPropertyValue(prop, Nothing, Me)
 
 		End Function
 
