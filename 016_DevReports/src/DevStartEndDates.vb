@@ -339,8 +339,7 @@ Public Class DevStartEndDates
             Else
                 dayofdiff = Reportdw - crtdayofweek
             End If
-            Dim startdate As Date = dtnow.Date.AddDays(dayofdiff) + mtimeofday.TimeOfDay
-            Return startdate
+            Return dtnow.Date.AddDays(dayofdiff) + mtimeofday.TimeOfDay
 
         End Function
 
