@@ -45,8 +45,7 @@ Namespace ERLX
         Property MessageGrouping As AttendantResponseGrouping
             Get
                 Dim i = Me.TimeGrouping
-                Dim ios As AttendantResponseGrouping = CType(i, AttendantResponseGrouping)
-                Return ios
+                Return CType(i, AttendantResponseGrouping)
             End Get
             Set(value As AttendantResponseGrouping)
                 Dim i As Integer = value
