@@ -564,8 +564,7 @@ Namespace Archiving
                 Dim syear = _TableName.Substring(2, 4)
                 Dim smonth = _TableName.Substring(6, 2)
 
-                Dim dt = New Date(CInt(syear), CInt(smonth), 1)
-                Return dt
+                Return New Date(CInt(syear), CInt(smonth), 1)
             End Get
         End Property
 
@@ -575,8 +574,7 @@ Namespace Archiving
                 Dim syear = _TableName.Substring(8, 4)
                 Dim smonth = _TableName.Substring(12, 2)
 
-                Dim dt = New Date(CInt(syear), CInt(smonth), 1)
-                Return dt
+                Return New Date(CInt(syear), CInt(smonth), 1)
 
             End Get
         End Property
