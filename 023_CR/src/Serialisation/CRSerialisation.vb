@@ -57,8 +57,7 @@ Public Class BinarySerialiser
                     Dim bf As New BinaryFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
                     fstream.Position = 0 'pos after save should be zero anyway
                     Dim obj As Object = bf.Deserialize(fstream)
-                    Dim tp As t = TryCast(obj, t)
-                    Return tp
+                    Return TryCast(obj, t)
                 End Using
             Catch ex As Exception
                 serr = ex.Message
