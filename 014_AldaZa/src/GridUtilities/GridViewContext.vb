@@ -127,7 +127,7 @@ Public Class GridViewcontext(Of t)
       If obj IsNot Nothing Then
         Dim nad = TryCast(obj, IContextEnableObject)
         If nad IsNot Nothing Then
-          Return CBool(nad.ShouldEnableButton(button))
+          Return nad.ShouldEnableButton(button)
 
         Else
           Return True
