@@ -1281,7 +1281,7 @@ Public MustInherit Class SqlObject
                 End If
                 If pdw IsNot Nothing Then sout &= " " & pdw.PDName
 
-                CType(ADebug.DebugBase.Current, DebugSettings.IDebugBase)?.WriteEX("GetCommandValue  " & sout, Ex)
+                ADebug.DebugBase.Current?.WriteEX("GetCommandValue  " & sout, Ex)
             End Sub
             ''' <summary>
             ''' Getter errors are logged and swallowed, and the value then goes out as DBNull. Enums
