@@ -4,7 +4,7 @@ Public MustInherit Class SafeNewThread
     Inherits ADebug.FileWriterObject
     Protected _th As Thread
     ' flag to indicate if we've been asked to do a shutdown
-    Private _isStoppedorShuttingDown1 As Boolean = True
+    Private _isStoppedorShuttingDown As Boolean = True
     Protected _ar As System.Threading.AutoResetEvent
     Public UseSyncronousClose As Boolean = False
     Private _stopTask As Task
@@ -81,10 +81,10 @@ Public MustInherit Class SafeNewThread
 
     Protected Property IsStoppedorShuttingDown As Boolean
         Get
-            Return _isStoppedorShuttingDown1
+            Return _isStoppedorShuttingDown
         End Get
         Set(ByVal value As Boolean)
-            _isStoppedorShuttingDown1 = value
+            _isStoppedorShuttingDown = value
         End Set
     End Property
     Protected MustOverride Sub WorkerFunction()
