@@ -305,11 +305,11 @@ Namespace ObjectBased.Serv
 		''' <summary>
 		''' Both interface members forward here so the handler and service callers share one test.
 		''' </summary>
-		Private Function TestConnection1(ByRef serr As String) As Boolean Implements SQLLib.Serv.Errors.GarlaNoErrorHandler.IConnectionTester.TestConnection
+		Private Function IConnectionTester_TestConnection(ByRef serr As String) As Boolean Implements SQLLib.Serv.Errors.GarlaNoErrorHandler.IConnectionTester.TestConnection
 			Return TestConnection(serr)
 		End Function
 
-		Private Function TestConnection2(ByRef serr As String) As Boolean Implements IBPSQLService.TestConnection
+		Private Function IBPSQLService_TestConnection(ByRef serr As String) As Boolean Implements IBPSQLService.TestConnection
 			Return TestConnection(serr)
 		End Function
 
