@@ -7,7 +7,6 @@ Public Class EnumLookupBuilder
   ''' </summary>
   Private Shared Function CreateEnumWrapperLD(Of t)() As EditorBuilder.ListData
     Dim ld = New EditorBuilder.ListData()
-    Dim tp1 = GetType(t)
     ld.Lst = CR.KV.GetEnumListofKVP(Of t)()
     ld.DisplayMember = "Value"
     ld.ValueMember = "Key"
