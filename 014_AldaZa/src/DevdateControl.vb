@@ -98,7 +98,7 @@ Public Class DevdateControl
         Set(value As BarSubItem)
             _BarStartDay = value
             If value IsNot Nothing Then
-                LoadStartingDays2()
+                LoadStartingDays()
             End If
         End Set
         Get
@@ -225,7 +225,7 @@ Public Class DevdateControl
             AddHandler bbi.ItemClick, AddressOf bbiPeriod_ItemClick
         Next
     End Sub
-    Private Sub LoadStartingDays2()
+    Private Sub LoadStartingDays()
         If _BarStartDay Is Nothing Then Exit Sub
         ' The list is built only once, so its dates stay fixed at the first call and repeated
         ' calls add no duplicates.
@@ -276,7 +276,7 @@ Public Class DevdateControl
         Dim bbtn As BarButtonItem = e.Item
         _BarStartDay.Caption = bbtn.Caption
         Dim [SET] As DevStartEndDates = StartEndTimesBindingSource.DataSource
-        ' Tag holds the StartDatetime set in LoadStartingDays2. The end follows the start by the
+        ' Tag holds the StartDatetime set in LoadStartingDays. The end follows the start by the
         ' item's period.
         Dim sd As StartDatetime = bbtn.Tag
         [SET].ReportStart = sd.Datevalue
@@ -437,7 +437,7 @@ Public Class DevdateControl
     ''' </summary>
     Public Sub LoadMe()
         Deserialise()
-        LoadStartingDays2()
+        LoadStartingDays()
         SetNearestPeriod()
         SetDateFooter()
         AddPeriodButtonhandlers()
