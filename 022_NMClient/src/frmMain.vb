@@ -365,7 +365,7 @@ Public Class frmMain
     End Sub
 
 
-    Private Sub BarButtonItem3_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarMembersatMachines.ItemClick
+    Private Sub BarMembersatMachines_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarMembersatMachines.ItemClick
         Me.Openchild(Of DalnoRo.frmMembersAtMachines)(Nothing, False)
     End Sub
 
