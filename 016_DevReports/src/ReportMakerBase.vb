@@ -424,17 +424,17 @@ Public MustInherit Class ReportMakerBase
     ''' For example, reportperiod Day gives an end one day after the computed start.
     ''' </summary>
     Public Overridable Function SetCurrentScheduledDates(dtnow As Date, reportperiod As DateInterval, startdate As Date) As IStartEndTimes Implements IReportmakerBase.SetCurrentScheduledDates
-        Dim report As DevStartEndDates = New DevStartEndDates
-        report.GetCurrentScheduledDates(dtnow, reportperiod, startdate)
-        ReportPeriods = report
-        Return report
+        Dim periods As DevStartEndDates = New DevStartEndDates
+        periods.GetCurrentScheduledDates(dtnow, reportperiod, startdate)
+        ReportPeriods = periods
+        Return periods
     End Function
 
     Public Overridable Function SetCurrentWeeklyScheduledDates(dtnow As Date, dow As DayOfWeek, StartTime As TimeSpan) As IStartEndTimes Implements IReportmakerBase.SetCurrentWeeklyScheduledDates
-        Dim report As DevStartEndDates = New DevStartEndDates
-        report.GetCurrentScheduledDates(dtnow, dow, StartTime)
-        ReportPeriods = report
-        Return report
+        Dim periods As DevStartEndDates = New DevStartEndDates
+        periods.GetCurrentScheduledDates(dtnow, dow, StartTime)
+        ReportPeriods = periods
+        Return periods
     End Function
 
     ''' <summary>
