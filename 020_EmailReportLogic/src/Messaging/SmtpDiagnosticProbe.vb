@@ -48,7 +48,7 @@ Namespace Messaging
                             subject As String, body As String) As SmtpProbeResult
             Dim res As New SmtpProbeResult
             _sb = New StringBuilder
-            Dim step0 As String = "Connect"
+            Dim currentStep As String = "Connect"
             Dim tcp As TcpClient = Nothing
             Dim rd As StreamReader = Nothing
             Dim wr As StreamWriter = Nothing
@@ -85,7 +85,7 @@ Namespace Messaging
 
                 If implicitSsl Then
                     ' 465: wrap immediately, THEN greeting.
-                    step0 = "Implicit SSL handshake"
+                    currentStep = "Implicit SSL handshake"
                     baseStream = WrapTls(baseStream, host)
                     res.TlsUsed = True
                 End If
@@ -98,14 +98,14 @@ Namespace Messaging
                     .NewLine = vbCrLf, .AutoFlush = True}
 
                 ' 2. Greeting
-                step0 = "Greeting"
+                currentStep = "Greeting"
                 Dim r As Reply = ReadReply(rd)
-                If r.Code <> 220 Then Return Fail(res, step0, r)
+                If r.Code <> 220 Then Return Fail(res, currentStep, r)
 
                 ' 3. EHLO - also tells us what auth type(s) the server will accept
-                step0 = "EHLO"
+                currentStep = "EHLO"
                 r = SendCmd(wr, rd, "EHLO " & SafeMachineName())
-                If r.Code <> 250 Then Return Fail(res, step0, r)
+                If r.Code <> 250 Then Return Fail(res, currentStep, r)
                 res.AdvertisedAuth = ParseAuthMechanisms(r)
 
                 ' 4. Optional STARTTLS upgrade. Attempted when it was advertised or when the
@@ -116,9 +116,9 @@ Namespace Messaging
                         If Not hasTls Then
                             Note("STARTTLS not advertised, attempting anyway (site setting requests SSL)")
                         End If
-                        step0 = "STARTTLS"
+                        currentStep = "STARTTLS"
                         Dim r2 As Reply = SendCmd(wr, rd, "STARTTLS")
-                        If r2.Code <> 220 Then Return Fail(res, step0, r2)
+                        If r2.Code <> 220 Then Return Fail(res, currentStep, r2)
 
                         ' The TLS stream wraps the raw network stream, and the old reader and
                         ' writer are replaced because they work on plaintext.
@@ -129,11 +129,11 @@ Namespace Messaging
                         res.TlsUsed = True
 
                         ' EHLO again after upgrade (now reports the post-TLS AUTH list)...
-                        step0 = "EHLO (after STARTTLS)"
+                        currentStep = "EHLO (after STARTTLS)"
                         ' STARTTLS resets the session, so EHLO must be sent again and the AUTH
                         ' list read afresh.
                         r = SendCmd(wr, rd, "EHLO " & SafeMachineName())
-                        If r.Code <> 250 Then Return Fail(res, step0, r)
+                        If r.Code <> 250 Then Return Fail(res, currentStep, r)
                         res.AdvertisedAuth = ParseAuthMechanisms(r)
                     Else
                         Note("STARTTLS not advertised by server; continuing in plaintext")
@@ -142,7 +142,7 @@ Namespace Messaging
 
                 ' 5. AUTH (skipped when username is empty; LOGIN preferred, otherwise PLAIN)
                 If username <> "" Then
-                    step0 = "AUTH"
+                    currentStep = "AUTH"
                     ' Substring match: "LOGIN" or "PLAIN" anywhere in the advertised list counts.
                     Dim adv As String = res.AdvertisedAuth.ToUpperInvariant()
                     Dim advertisesLogin As Boolean = adv.Contains("LOGIN")
@@ -165,18 +165,18 @@ Namespace Messaging
                     If advertisesLogin Then
                         res.UsedMechanism = "LOGIN"
                         Dim r2 As Reply = SendCmd(wr, rd, "AUTH LOGIN")
-                        If r2.Code <> 334 Then Return Fail(res, step0 & " LOGIN", r2)
+                        If r2.Code <> 334 Then Return Fail(res, currentStep & " LOGIN", r2)
                         Dim r3 As Reply = SendCmd(wr, rd, ToB64(username))
-                        If r3.Code <> 334 Then Return Fail(res, step0 & " LOGIN (username)", r3)
+                        If r3.Code <> 334 Then Return Fail(res, currentStep & " LOGIN (username)", r3)
                         Dim r4 As Reply = SendCmd(wr, rd, ToB64(password), "******** (password, base64, masked)")
-                        If r4.Code <> 235 Then Return Fail(res, step0 & " LOGIN (password)", r4)
+                        If r4.Code <> 235 Then Return Fail(res, currentStep & " LOGIN (password)", r4)
                     Else
                         res.UsedMechanism = "PLAIN"
                         ' PLAIN sends an empty authorisation id, NUL, username, NUL, password.
                         ' User "a" with password "b" gives "AGEAYg==".
                         Dim blob As String = ToB64(vbNullChar & username & vbNullChar & password)
                         Dim r2 As Reply = SendCmd(wr, rd, "AUTH PLAIN " & blob, "AUTH PLAIN ******** (masked)")
-                        If r2.Code <> 235 Then Return Fail(res, step0 & " PLAIN", r2)
+                        If r2.Code <> 235 Then Return Fail(res, currentStep & " PLAIN", r2)
                     End If
                     Note("Authenticated OK (" & res.UsedMechanism & ")")
                 Else
@@ -192,36 +192,36 @@ Namespace Messaging
                     Note("AddressFrom is empty in settings - using '" & envFrom & "' for MAIL FROM (set 'Address From' in Email Settings!)")
                 End If
 
-                step0 = "MAIL FROM"
+                currentStep = "MAIL FROM"
                 Dim rm = SendCmd(wr, rd, "MAIL FROM:<" & envFrom & ">")
-                If rm.Code <> 250 Then Return Fail(res, step0, rm)
+                If rm.Code <> 250 Then Return Fail(res, currentStep, rm)
 
-                step0 = "RCPT TO"
+                currentStep = "RCPT TO"
                 Dim rr = SendCmd(wr, rd, "RCPT TO:<" & toAddress & ">")
                 ' 251 means the server accepts the recipient and will forward it, so it also
                 ' counts as success.
-                If rr.Code <> 250 AndAlso rr.Code <> 251 Then Return Fail(res, step0, rr)
+                If rr.Code <> 250 AndAlso rr.Code <> 251 Then Return Fail(res, currentStep, rr)
 
-                step0 = "DATA"
+                currentStep = "DATA"
                 Dim rd2 = SendCmd(wr, rd, "DATA")
-                If rd2.Code <> 354 Then Return Fail(res, step0, rd2)
+                If rd2.Code <> 354 Then Return Fail(res, currentStep, rd2)
 
-                step0 = "DATA (message body)"
+                currentStep = "DATA (message body)"
                 WriteMessage(wr, envFrom, toAddress, subject, body)
                 ' The end-of-data line is not a command sent through SendCmd, so its reply is read
                 ' here.
                 Dim r5 As Reply = ReadReply(rd)
-                If r5.Code <> 250 Then Return Fail(res, step0, r5)
+                If r5.Code <> 250 Then Return Fail(res, currentStep, r5)
 
-                step0 = "QUIT"
+                currentStep = "QUIT"
                 ' The QUIT reply is not checked, because the message was already accepted.
                 SendCmd(wr, rd, "QUIT")
                 res.Success = True
                 Note("Message accepted by server - probe SUCCESSFUL")
 
             Catch ex As Exception
-                res.FailedStep = step0
-                Note("EXCEPTION at [" & step0 & "]: " & ex.GetType().Name & " - " & ex.Message)
+                res.FailedStep = currentStep
+                Note("EXCEPTION at [" & currentStep & "]: " & ex.GetType().Name & " - " & ex.Message)
                 If ex.InnerException IsNot Nothing Then
                     Note("  inner: " & ex.InnerException.Message)
                 End If
