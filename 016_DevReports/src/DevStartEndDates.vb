@@ -36,8 +36,6 @@ Public Class DevStartEndDates
     ''' Sets the most recent scheduled start at or before dtcurrent, and an end one interval later.
     ''' </summary>
     Public Sub Initfrom(rdns As IReportDataNoStartDate, dtcurrent As Date) Implements IStartEndTimes.Initfrom
-        Dim dt3 = rdns
-
         With New RSECurrent(rdns, dtcurrent)
             ReportStart = .ReportStart
             ReportEnd = .ReportEnd
