@@ -177,13 +177,13 @@ Public Class KV
     ''' </summary>
     Public Shared Function GetaEnumListofKVPFromType(stype As Type, Optional lst As IList = Nothing) As IList
         If lst Is Nothing Then
-            Dim list2 = GetType(KV)
-            Dim minfo As MethodInfo = list2.GetMethod("GetEnumListofKVP")
+            Dim kvType = GetType(KV)
+            Dim minfo As MethodInfo = kvType.GetMethod("GetEnumListofKVP")
             Dim tr As MethodInfo = minfo.MakeGenericMethod(stype)
             Return tr.Invoke(Nothing, Nothing) 'new list
         Else
-            Dim list2 = GetType(KV)
-            Dim minfo As MethodInfo = list2.GetMethod("GetEnumListofKVPFromList")
+            Dim kvType = GetType(KV)
+            Dim minfo As MethodInfo = kvType.GetMethod("GetEnumListofKVPFromList")
             Dim tr As MethodInfo = minfo.MakeGenericMethod(stype)
             Return tr.Invoke(Nothing, New Object() {lst}) 'new list
         End If
