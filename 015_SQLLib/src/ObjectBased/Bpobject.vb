@@ -108,9 +108,9 @@ Public MustInherit Class Bpobject
     ''' </summary>
     Public Overridable Function DBcloneMe() As IDbCloneable Implements IDbCloneable.DBcloneMe
 
-        Dim me1 = Activator.CreateInstance(Me.GetType)
-        DBCopymeToTarget(CType(me1, IDbCloneable))
-        Return CType(me1, IDbCloneable)
+        Dim clone = Activator.CreateInstance(Me.GetType)
+        DBCopymeToTarget(CType(clone, IDbCloneable))
+        Return CType(clone, IDbCloneable)
 
     End Function
 
