@@ -410,7 +410,6 @@ Public MustInherit Class Bpobject
                 If _dict.ContainsKey(propName) Then
                     Return _dict.Item(propName)
                 Else
-                    Dim x = 1
                     Return Nothing
                 End If
             End Get
@@ -461,9 +460,6 @@ Public MustInherit Class Bpobject
                     If _dict.ContainsKey(strkey) Then
                         If dictx.ContainsKey(strkey) = False Then
                             dictx.Add(strkey, bp)
-                        Else
-                            Dim gh = 1
-
                         End If
                     End If
 
@@ -477,8 +473,6 @@ Public MustInherit Class Bpobject
                     strkey = PrimaryKey.pr
                     If dictx.ContainsKey(strkey) = False Then
                         dictx.Add(strkey, PrimaryKey)
-                    Else
-                        Dim dd = 1
                     End If
                 End If
             End If
@@ -634,7 +628,6 @@ Public MustInherit Class Bpobject
             If dx.ContainsKey(prop) Then
                 Return dx.Item(prop).GetDBvalue(dr)
             End If
-            Dim i = 1
             Return Nothing
         End Function
 
@@ -652,9 +645,6 @@ Public MustInherit Class Bpobject
             For Each bp In dictx.Values
 
                 str = bp.SourceColname
-                If str = "CMeFlowArea_ID" Then
-                    Dim er = 1
-                End If
 
                 AddUpdatedict(Sub(x, dr) x.SetSourceDataRowindex(dr, joinindex), bp, str, dictio, joinindex)
                 If TypeOf bp Is ParentProp Then
@@ -707,8 +697,6 @@ Public MustInherit Class Bpobject
             If lst Is Nothing Then
                 lst = CType(Activator.CreateInstance(PD.PropertyType), IList)
                 PD.SetValue(bpparent, lst)
-            Else
-                Dim dd = 1
             End If
             lst.Add(propObject)
         End Sub
@@ -720,7 +708,6 @@ Public MustInherit Class Bpobject
                 Return
             End If
 
-            Dim i = 1
         End Sub
         ''' <summary>
         ''' A list property type cannot be created as an IDictionary, so a plain dictionary is
@@ -816,8 +803,6 @@ Public MustInherit Class Bpobject
                     If po IsNot Nothing Then
                         stemp = po.PrimaryKeyName
                         SetSourceColName(stemp)
-                    Else
-                        Dim dddd = 1
                     End If
                 End If
                 Return stemp
@@ -829,8 +814,6 @@ Public MustInherit Class Bpobject
                     Dim po As Bpobject = ParentObject
                     If po IsNot Nothing Then
                         _targetColumName = po.PrimaryKeyName
-                    Else
-                        Dim dddd = 1
                     End If
                 End If
 
@@ -924,9 +907,6 @@ Public MustInherit Class Bpobject
         End Function
         Public ReadOnly Property Index As Integer
             Get
-                If _index = 1 Then
-                    Dim d = 5
-                End If
                 Return _index
             End Get
         End Property
@@ -940,10 +920,6 @@ Public MustInherit Class Bpobject
         ''' kept.
         ''' </summary>
         Public Function GetindexIncCount(CurentjoinIndex As Integer) As Integer
-            If Me.Columnname = "CMeFlowArea_ID" Then
-                Dim d = 1
-            End If
-
             If Me.Index = 0 Then
                 GetindexIncCount = Me.Index
                 Me.IncCount()
@@ -1713,8 +1689,6 @@ Public MustInherit Class Bpobject
                 If bph IsNot Nothing Then
                     bph.Getdict()
 
-                Else
-                    Dim d = 1
                 End If
             End Sub
             ''' <summary>
@@ -1936,9 +1910,6 @@ Public MustInherit Class Bpobject
         End Sub
         Sub New(prop As String)
             _prop = prop
-            If _prop = "PrimaryKey" Then
-                Dim d = 1
-            End If
 
         End Sub
         Public Overridable Function AddToValuesstring(ByRef i As Integer, ByRef cmdtext As String) As String
@@ -1983,7 +1954,6 @@ Public MustInherit Class Bpobject
                         Dim dstr = PD.Name
                         Dim dstr2 = tf.GetType.Name
                         tf = GetPropertyvalue(dr, Nothing, bpObject)
-                        Dim i = 1
                     End If
                 End If
             End If
@@ -2358,8 +2328,6 @@ Public MustInherit Class Bpobject
 
                 Dim sqlparamater As New SqlParameter(Me(whbb.index), Me.ConvertObjectDBVal(whbb.wherobj))
                 cmd.Parameters.Add(sqlparamater)
-            Else
-                Dim iji = 1
             End If
 
         End Sub
@@ -2527,8 +2495,6 @@ Public MustInherit Class Bpobject
         Public Overrides Sub AddParamater(dbvalue As Object, cmd As SqlCommand, bp As Bpobject)
             If SourceColname <> bp.PrimaryKeyName Then
                 MyBase.AddParamater(dbvalue, cmd, bp)
-            Else
-                Dim boo = 1
             End If
 
         End Sub
@@ -2651,8 +2617,6 @@ Public MustInherit Class Bpobject
                     If po IsNot Nothing Then
                         stemp = po.PrimaryKeyName
                         SetSourceColName(stemp)
-                    Else
-                        Dim dddd = 1
                     End If
 
                 End If
@@ -2668,8 +2632,6 @@ Public MustInherit Class Bpobject
                     Dim po As Bpobject = PropertyObject
                     If po IsNot Nothing Then
                         _targetColumName = po.PrimaryKeyName
-                    Else
-                        Dim dddd = 1
                     End If
 
                 End If
