@@ -447,7 +447,6 @@ Public Class DevdateControl
 #Region "Serministion"
 
     Public Sub Serialise()
-        Dim seiresult As String = ""
         Dim [SET] As DevStartEndDates = StartEndTimesBindingSource.DataSource
         ' Write errors are swallowed, so callers cannot tell whether the file was saved.
         Try
@@ -457,7 +456,6 @@ Public Class DevdateControl
     End Sub
 
     Public Function Deserialise() As DevStartEndDates
-        Dim xmlresult As String = ""
         Try
             Dim seri As SeriailDates = _ser.Deserialise(Of SeriailDates)()
             Dim SD As DevStartEndDates

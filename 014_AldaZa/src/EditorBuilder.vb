@@ -438,7 +438,6 @@ Public Class EditorBuilder
     End Enum
     Private Sub BuildSpinorLOOKUP(Of t)(ctl As Control, ph As CodeEx.STypes.TDWrapper)
         Dim boundfield As String = GetEditPropertyName(ctl)
-        Dim s As String = boundfield
         If boundfield = "" Then Exit Sub
 
 
@@ -476,7 +475,6 @@ Public Class EditorBuilder
             If ctl.[GetType]() Is GetType(DevExpress.XtraLayout.LayoutControlItem) Then
 
                 Dim item = CType(ctl, DevExpress.XtraLayout.LayoutControlItem)
-                Dim name = ctl.Name
                 BuildSpinorLOOKUP(Of t)(item.Control, _ph)
 
             ElseIf ctl.[GetType]() Is GetType(DevExpress.XtraLayout.LayoutControlGroup) Then

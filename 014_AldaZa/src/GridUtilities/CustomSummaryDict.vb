@@ -106,7 +106,6 @@ Namespace GridUtilities
 					Return
 				End If
 
-				Dim o As Object = e.Item
 				' The grid calls Start, then Calculate per row, then Finalize, which stores the
 				' ratio.
 				Select Case e.SummaryProcess
