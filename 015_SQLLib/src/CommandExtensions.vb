@@ -15,7 +15,6 @@ Module CommandExtensions
     <Extension()>
     Public Function GetsqlRaw(cmd As SqlCommand) As String
         Dim str As String = cmd.CommandText
-        Dim i As Integer = -1
         For Each param As SqlParameter In cmd.Parameters
 
             str = Regex.Replace(str, Regex.Escape(param.ParameterName) & "(?![\w@#$])", Function(m) GetValuestring(param))

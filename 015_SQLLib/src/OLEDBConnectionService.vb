@@ -49,7 +49,6 @@ Public MustInherit Class OLEDBConnectionService
     Public Function DoesTableExist(tableName As String) As Boolean
         Dim cmd As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand()
         Dim rdr As System.Data.OleDb.OleDbDataReader = Nothing
-        Dim dt As DataTable = Nothing
         Dim CON As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection
         Dim bReturn As Boolean = True
         Using CON

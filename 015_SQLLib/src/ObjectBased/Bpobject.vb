@@ -282,7 +282,6 @@ Public MustInherit Class Bpobject
         ''' after MyBase.New returns, so fields assigned there are not yet visible to this count.
         ''' </summary>
         Public Overridable Function Getdictcount() As Integer
-            Dim tx = Me.GetType
             Dim lstmbi = Me.GetType.GetMembers
             Dim bp As BuilderProp
             Dim dictcount As Integer
@@ -306,7 +305,6 @@ Public MustInherit Class Bpobject
         ''' one found stays.
         ''' </summary>
         Public Overridable Function GetNewdict(Optional po As Bpobject = Nothing) As Dictionary(Of String, BuilderProp)
-            Dim tx = Me.GetType
             Dim dictx As New Dictionary(Of String, BuilderProp)
 
             Dim lstmbi = Me.GetType.GetMembers
@@ -1799,7 +1797,6 @@ Public MustInherit Class Bpobject
         Private Sub AddUpdatestrings(ByRef str As String)
             ' Set targets use the bare column name; only the where and join text carry the alias.
             str = "Update " + Alais + " Set "
-            Dim lastprop As BuilderProp = Nothing
             Dim lk As Integer = 0
 
             For Each uph In _updatelst
@@ -1854,7 +1851,6 @@ Public MustInherit Class Bpobject
         End Function
 
         Protected Sub AddUpdateParameters(cmd As SqlCommand)
-            Dim lstr As String = ""
             For Each uph In _updatelst
                 If uph.bp IsNot Nothing Then
                     uph.bp.AddUpdateParameter(cmd, uph)
