@@ -310,10 +310,6 @@ Public Class MappingTVBuilder
             ' before hit-testing.
             MyPoint = MyTv.PointToClient(New Point(e.X, e.Y))
             DestinationNode = MyTv.GetNodeAt(MyPoint)
-            If DestinationNode IsNot Nothing Then
-                Dim lvldes = DestinationNode.Level
-                Dim zz = DestinationNode
-            End If
             SourceNode = CType(e.Data.GetData(GetType(MapNode).FullName), MapNode)
 
 
