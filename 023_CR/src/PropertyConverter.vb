@@ -117,8 +117,6 @@ Public Class PropertyConverter
                 Else
                     If dict IsNot Nothing Then
                         result.Add(i, dict(i))
-                    Else
-                        Dim y As Integer = 1
                     End If
                 End If
             End If
