@@ -75,11 +75,11 @@ Public Class TWMHolder
     Public Shared Function IsDbClass(assembly As Assembly, stype As Type) As Boolean
         ' Only SqlObject classes: the Bpobject classes keep their columns in their own BPHolder.
         If Not GetType(SqlObject).IsAssignableFrom(stype) Then Return False
-        Dim sttt As Type = TWMHolder.getSubType(assembly, stype, XPROP)
+        Dim subType As Type = TWMHolder.getSubType(assembly, stype, XPROP)
         ' Classes that describe their columns in a nested lProp are registered too.
-        If sttt Is Nothing Then sttt = TWMHolder.getSubType(assembly, stype, LPROP)
+        If subType Is Nothing Then subType = TWMHolder.getSubType(assembly, stype, LPROP)
 
-        Return sttt IsNot Nothing
+        Return subType IsNot Nothing
     End Function
     Public Sub SetTypeWrapper(stype As Type, Optional buildprop As Boolean = True)
         ' buildprop takes effect only on first registration. Later calls for the same type do not
