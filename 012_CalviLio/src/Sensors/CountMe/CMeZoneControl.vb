@@ -290,11 +290,11 @@ Public Class CMeZoneControl
         If g Is Nothing Then
             g = Graphics.FromHwnd(ParentForm.Handle)
         End If
-        Dim vv As Boolean
+        Dim showBorder As Boolean
         If forceBorderdraw Then
-            vv = vis
+            showBorder = vis
         Else
-            vv = _IsSelected
+            showBorder = _IsSelected
         End If
 
 
@@ -317,7 +317,7 @@ Public Class CMeZoneControl
             pn = Pens.Black
         End If
         ' The border is drawn only when selected, or when forced and vis is True.
-        If vv Then
+        If showBorder Then
             g.DrawRectangle(pn, New Rectangle(_rect.X - 8, _rect.Y, _rect.Width - offset, _rect.Height))
         Else
             ' When not selected, the same rectangle is drawn in the form's back colour, which
