@@ -173,7 +173,7 @@ Public Class ServiceControl
     ' Throws InvalidCastException unless li implements ILoggingInfo; Nothing clears it.
     _LogInfo = CType(li, DebugSettings.ILoggingInfo)
   End Sub
-  Private Sub BarOpenAny_ItemClick_1(sender As Object, e As ItemClickEventArgs) Handles BarOpenAny.ItemClick
+  Private Sub BarOpenAny_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarOpenAny.ItemClick
     If LogFormOpener IsNot Nothing Then
       If _loggingClass IsNot Nothing Then
         Dim ofd As New OpenFileDialog
