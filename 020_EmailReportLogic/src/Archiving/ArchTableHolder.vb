@@ -199,12 +199,12 @@ Namespace Archiving
                 Dim _armConnection As New System.Data.OleDb.OleDbConnection
                 _armConnection.ConnectionString = _as.GetOledbConStr(0)
                 Dim dt = _as.GetDataSchema("MessageDatas", 0)
-                Dim hh As ArchTableHolder.dFieldHolder
+                Dim dfh As ArchTableHolder.dFieldHolder
                 If dt IsNot Nothing Then
                     For Each dr As DataRow In dt.Rows
-                        hh = New ArchTableHolder.dFieldHolder(dr)
-                        If newcolumns.Contains(hh.ColumnName) Then
-                            newlist.Add(hh)
+                        dfh = New ArchTableHolder.dFieldHolder(dr)
+                        If newcolumns.Contains(dfh.ColumnName) Then
+                            newlist.Add(dfh)
                             cnt += 1
                         End If
                     Next
