@@ -34,8 +34,7 @@ Public Class UserStatController
    
 
     Protected Overrides Function GetLoginForm(alevel As AccessLevels) As UserStatControllerBase.ILoginForm
-        Dim frm As New frmLogin(alevel)
-        Return frm
+        Return New frmLogin(alevel)
     End Function
 End Class
 

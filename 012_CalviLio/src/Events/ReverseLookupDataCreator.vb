@@ -21,8 +21,7 @@ Public Class ReverseLookupDataCreator
     End Function
     Public Function BuildData() As EditorBuilder.ListData
         ' Lists notify events of the return-from-alarm-off kind, shown by NotName.
-        Dim ld As New EditorBuilder.ListData() With {.DisplayMember = NotifyEvent.Prop.NotName.ToString(), .Lst = NotifyEvent.DB.GetNotifyEvents(MessageParts.ServiceONOFF.ReturnFromAlarmOff), .ValueMember = ""}
-        Return ld
+        Return New EditorBuilder.ListData() With {.DisplayMember = NotifyEvent.Prop.NotName.ToString(), .Lst = NotifyEvent.DB.GetNotifyEvents(MessageParts.ServiceONOFF.ReturnFromAlarmOff), .ValueMember = ""}
     End Function
 End Class
 
