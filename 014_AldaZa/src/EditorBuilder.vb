@@ -621,9 +621,7 @@ Public Class EditorBuilder
         For Each bnd As Windows.Forms.Binding In ctl.DataBindings
 
             If bnd.PropertyName = "EditValue" Then
-                Dim s = bnd.BindingMemberInfo.BindingField
-
-                Return s
+                Return bnd.BindingMemberInfo.BindingField
 
             End If
         Next

@@ -42,8 +42,7 @@ Public Class RightAlignRibbonControl
         Protected Overrides Function CreateGroupViewInfo(ByVal pageGroup As RibbonPageGroup) As RibbonPageGroupViewInfo
             ' UpdatePanelLayout casts every group to MyRibbonPageGroupViewInfo, so this must stay
             ' the type created here.
-            Dim groupInfo As New MyRibbonPageGroupViewInfo(MyBase.ViewInfo, pageGroup)
-            Return groupInfo
+            Return New MyRibbonPageGroupViewInfo(MyBase.ViewInfo, pageGroup)
         End Function
 
         Protected Overrides Function CreatePanelLayoutCalculator() As RibbonPanelLayoutCalculator
