@@ -1403,8 +1403,7 @@ Public MustInherit Class SqlObject
             Protected Overridable Function GetCmdPmtr(index As Integer) As SqlClient.SqlParameter
 
                 If valueOBj Is Nothing Then valueOBj = DBNull.Value
-                Dim p As New SqlClient.SqlParameter(ParamaterName(index), valueOBj)
-                Return p
+                Return New SqlClient.SqlParameter(ParamaterName(index), valueOBj)
             End Function
             Public Overridable Function AddToCommand(ByVal cmd As SqlClient.SqlCommand) As SqlClient.SqlCommand
                 cmd.Parameters.Add(GetCmdPmtr(index))

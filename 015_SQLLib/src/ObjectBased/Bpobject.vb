@@ -59,12 +59,10 @@ Public MustInherit Class Bpobject
         End Get
     End Property
     Public Function GetNewUpdatequery() As Updatequery
-        Dim lk As New Updatequery(PropHolder)
-        Return lk
+        Return New Updatequery(PropHolder)
     End Function
     Public Function GetNewSelectquery() As SelectQuery
-        Dim lk As New SelectQuery(PropHolder)
-        Return lk
+        Return New SelectQuery(PropHolder)
     End Function
     ''' <summary>
     ''' Both Nothing and 0 mean the object has not been saved yet.
@@ -980,17 +978,14 @@ Public MustInherit Class Bpobject
         ''' </summary>
         Public Shared Function GetNewUpdatequery(Of t As {Bpobject, New})() As Updatequery
             Dim bpo As t = Activator.CreateInstance(Of t)
-            Dim lk As New Updatequery(bpo.GetNewBPholder)
-            Return lk
+            Return New Updatequery(bpo.GetNewBPholder)
         End Function
         Public Shared Function GetNewSelectquery(obj As Bpobject) As SelectQuery
-            Dim sl As New SelectQuery(obj.GetNewBPholder)
-            Return sl
+            Return New SelectQuery(obj.GetNewBPholder)
         End Function
         Public Shared Function GetNewSelectquery(Of t As {Bpobject, New})() As SelectQuery
             Dim bpo As t = Activator.CreateInstance(Of t)
-            Dim sl As New SelectQuery(bpo.GetNewBPholder)
-            Return sl
+            Return New SelectQuery(bpo.GetNewBPholder)
         End Function
 
         ''' <summary>

@@ -335,26 +335,22 @@ Public Class DBFGen(Of t As {Bpobject, New})
     End Function
     Public Function GetNewDeletequery() As Bpobject.DeleteQuery
         Dim sobj As t = Activator.CreateInstance(Of t)
-        Dim dq As New Bpobject.DeleteQuery(sobj.GetNewBPholder)
-        Return dq
+        Return New Bpobject.DeleteQuery(sobj.GetNewBPholder)
     End Function
     Public Function GetNewSelectquery(Of c As {t, New})() As Bpobject.SelectQuery
         Dim sobj As t = Activator.CreateInstance(Of t)
-        Dim sq As New Bpobject.SelectQuery(sobj.GetNewBPholder)
-        Return sq
+        Return New Bpobject.SelectQuery(sobj.GetNewBPholder)
     End Function
     Public Function GetNewSelectquery() As Bpobject.SelectQuery
         Dim sobj As t = Activator.CreateInstance(Of t)
-        Dim sq As New Bpobject.SelectQuery(sobj.GetNewBPholder)
-        Return sq
+        Return New Bpobject.SelectQuery(sobj.GetNewBPholder)
     End Function
     ''' <summary>
     ''' Shared, so it can be called without a service instance.
     ''' </summary>
     Public Shared Function GetNewUpdatequery() As Bpobject.Updatequery
         Dim sobj As t = Activator.CreateInstance(Of t)
-        Dim sq As New Bpobject.Updatequery(sobj.GetNewBPholder)
-        Return sq
+        Return New Bpobject.Updatequery(sobj.GetNewBPholder)
     End Function
 
     Public Overridable Function SaveObjectparamProps(obj As t, ParamArray props As Bpobject.BuilderProp()) As Boolean
