@@ -391,8 +391,7 @@ Public MustInherit Class ReportMaker(Of t As XtraReport)
             End If
             Dim newstream As IO.MemoryStream = _repmaker.GetMemoryStream
             ' The stream is already at position 0, so the attachment reads the whole PDF.
-            Dim newattach As New Net.Mail.Attachment(newstream, _repmaker.getFileNameNoExtension & ".pdf", "application/pdf")
-            Return newattach
+            Return New Net.Mail.Attachment(newstream, _repmaker.getFileNameNoExtension & ".pdf", "application/pdf")
 
         End Function
 
