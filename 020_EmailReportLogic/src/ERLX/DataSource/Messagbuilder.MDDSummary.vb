@@ -96,8 +96,7 @@ Partial Public Class Messagbuilder
           End If
 
         Next
-        Dim resultTs As New TimeSpan(CType(propSum.Ticks / Me._lst.Count, Int64))
-        Return resultTs
+        Return New TimeSpan(CType(propSum.Ticks / Me._lst.Count, Int64))
 
       End Get
 
