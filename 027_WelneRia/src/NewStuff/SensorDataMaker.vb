@@ -59,8 +59,7 @@ Public Class SensorDataMaker
     End Function
 
     Protected Overrides Function GetCSVBuilder(si As SensorReportInfo, Datalst As IList, lstTitles As List(Of String)) As Messaging.CSVAttachmentCreator.ICSVCreator
-        Dim _CsvBuilder = New SensorCSVBuilder(Datalst, lstTitles)
-        Return _CsvBuilder
+        Return New SensorCSVBuilder(Datalst, lstTitles)
     End Function
 
     Protected Overrides Function GetData(si As SensorReportInfo) As IList
@@ -70,8 +69,7 @@ Public Class SensorDataMaker
         ' next line.
         Dim lst As List(Of SensorDataDirect) = SensorTableHolder.Inst.GetSensorDataandArchived(iste.ReportStart, iste.ReportEnd, Nothing)
         ' Also drops readings whose sensor is not in the dictionary.
-        Dim flst = SensorReportDictionaries.Inst.UpdateSensorNamesFilter(lst, si.GetAnaInts())
-        Return flst
+        Return SensorReportDictionaries.Inst.UpdateSensorNamesFilter(lst, si.GetAnaInts())
 
     End Function
 

@@ -70,8 +70,7 @@ Public Class SensorReportInfo
     Public Property SE As DevReportSettings.IStartEndTimes Implements IReportInfo.SE
 
     Public Function GetAnaInts() As List(Of Integer)
-        Dim lst = CR.PropertyConverter.GetIntlistFromString(AnasensorPKs)
-        Return lst
+        Return CR.PropertyConverter.GetIntlistFromString(AnasensorPKs)
     End Function
 
     ''' <summary>

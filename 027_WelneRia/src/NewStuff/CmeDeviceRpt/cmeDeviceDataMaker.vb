@@ -131,13 +131,11 @@ Public Class cmeDeviceDataMaker
             End If
         Next
         If ri.IsDaily = CMDReportInfo.DailyOrNonDaily.Daily Then
-            Dim sumlst = CmeDeviceDailyBuilder.BuildSummary(lst)
-            Return sumlst
+            Return CmeDeviceDailyBuilder.BuildSummary(lst)
         Else
             ' TimeGrouping is passed as the interval length in minutes.
             Dim clb As New CmeDeviceSummaryListBuilder(se.ReportStart, ri.TimeGrouping, se.ReportEnd, _cmedevice)
-            Dim sumlst = clb.BuildSummary(lst)
-            Return sumlst
+            Return clb.BuildSummary(lst)
         End If
     End Function
 
