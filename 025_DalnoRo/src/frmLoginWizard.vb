@@ -848,8 +848,8 @@ Public Class frmLoginWizard
             With Me._parent
                 Dim iGroup As Object = .igvNotifyGroupSource.GetRow(Me._parent.igvNotifyGroupSource.FocusedRowHandle())
                 If iGroup IsNot Nothing Then
-                    DirectCast(Me.Targetlist(), List(Of NotifyGroup)).Add(DirectCast(iGroup, NotifyGroup))
-                    DirectCast(Me.Sourcelist(), List(Of NotifyGroup)).Remove(DirectCast(iGroup, NotifyGroup))
+                    Me.Targetlist().Add(DirectCast(iGroup, NotifyGroup))
+                    Me.Sourcelist().Remove(DirectCast(iGroup, NotifyGroup))
 
                     .igvNotifyGroupSource.RefreshData()
                     .igvNotifyGroupTarget.RefreshData()
@@ -864,8 +864,8 @@ Public Class frmLoginWizard
             With Me._parent
                 Dim iGroup As Object = .igvNotifyGroupTarget.GetRow(Me._parent.igvNotifyGroupTarget.FocusedRowHandle())
                 If iGroup IsNot Nothing Then
-                    DirectCast(Me.Targetlist(), List(Of NotifyGroup)).Remove(DirectCast(iGroup, NotifyGroup))
-                    DirectCast(Me.Sourcelist(), List(Of NotifyGroup)).Add(DirectCast(iGroup, NotifyGroup))
+                    Me.Targetlist().Remove(DirectCast(iGroup, NotifyGroup))
+                    Me.Sourcelist().Add(DirectCast(iGroup, NotifyGroup))
                     .igvNotifyGroupSource.RefreshData()
                     .igvNotifyGroupTarget.RefreshData()
                 End If

@@ -45,7 +45,7 @@ Public Class frmPrinterConnection
     Private Sub frmPrinterConnection_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' If a printer record already exists, the form edits its parent connection instead of the
         ' one passed in.
-        Dim prodprint = CType(DAL.OBJ.ProdPrinter.DB.GetOneAndConParent(CInt(_nmcon.PrimaryKey)), DAL.OBJ.ProdPrinter)
+        Dim prodprint = DAL.OBJ.ProdPrinter.DB.GetOneAndConParent(CInt(_nmcon.PrimaryKey))
         If prodprint IsNot Nothing Then
             NMConnectionBindingSource.DataSource = prodprint.NMConnection_Parent
         Else
