@@ -256,8 +256,8 @@ Public Class frmUserEdit2
       ' are added, and unchanged ones are not touched. An old key whose group no longer exists is
       ' skipped.
       If _nmuOld IsNot Nothing Then
-        Dim lolikt As List(Of Integer) = _nmuOld.UserGroupPKs.GetCSVIntList
-        For Each i In lolikt
+        Dim oldGroupPks As List(Of Integer) = _nmuOld.UserGroupPKs.GetCSVIntList
+        For Each i In oldGroupPks
           If Not ilist.Contains(i) Then
             Dim sdr = UserGroup.DB.GetOneByPk(i)
             If sdr IsNot Nothing Then
@@ -266,7 +266,7 @@ Public Class frmUserEdit2
           End If
         Next
         For Each k In ilist
-          If Not lolikt.Contains(k) Then
+          If Not oldGroupPks.Contains(k) Then
             Dim newsdr As New NMUserUGroup
             newsdr.NMUser_Parent = nmu
             newsdr.UserGroup_Parent = UserGroup.DB.GetOneByPk(k)
