@@ -45,8 +45,8 @@ Public Class frmManageUsers
         If nmu Is Nothing Then Return
         If nmu.IsLoggedIn Then Return
 
-        Dim uaua As UserStatControllerBase.RetAlevel = frmManageUsers.UserAuthorised(EventType.Log_In_User, nmu:=Nothing, parent:=frmparent)
-        If uaua.ret = False Then
+        Dim authorisation As UserStatControllerBase.RetAlevel = frmManageUsers.UserAuthorised(EventType.Log_In_User, nmu:=Nothing, parent:=frmparent)
+        If authorisation.ret = False Then
             Return
         End If
 
@@ -67,8 +67,8 @@ Public Class frmManageUsers
     Friend Shared Sub ChangeZones(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
 
         If nmu Is Nothing Then Return
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_Zones, Nothing, frmparent)
-        If uaua.ret = False Then
+        Dim authorisation As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_Zones, Nothing, frmparent)
+        If authorisation.ret = False Then
             Return
         End If
         If nmu.UserAvailUpdate_Child Is Nothing Then Return
@@ -89,8 +89,8 @@ Public Class frmManageUsers
             MsgBox("No Connection")
             Return
         End If
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_Notifications, nmu:=Nothing, parent:=parent)
-        If uaua.ret = False Then
+        Dim authorisation As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_Notifications, nmu:=Nothing, parent:=parent)
+        If authorisation.ret = False Then
             Return
         End If
         If nmu.UserAvailUpdate_Child Is Nothing Then Return
@@ -196,11 +196,11 @@ Public Class frmManageUsers
     End Function
     Friend Shared Sub AddUser(ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
 
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Add_User, Nothing, frmparent)
-        If uaua.ret = False Then
+        Dim authorisation As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Add_User, Nothing, frmparent)
+        If authorisation.ret = False Then
             Return
         End If
-        Dim frm As New frmUserEdit2(Nothing, uaua.alevel, True)
+        Dim frm As New frmUserEdit2(Nothing, authorisation.alevel, True)
         If frm.ShowDialog(frmparent) = DialogResult.OK Then
             bNeedsRefresh = True
 
@@ -209,11 +209,11 @@ Public Class frmManageUsers
     Friend Shared Sub EditUser(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
 
         If nmu Is Nothing Then Return
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Edit_User, nmu, frmparent)
-        If uaua.ret = False Then
+        Dim authorisation As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Edit_User, nmu, frmparent)
+        If authorisation.ret = False Then
             Return
         End If
-        Dim frm As New frmUserEdit2(nmu, uaua.alevel, True)
+        Dim frm As New frmUserEdit2(nmu, authorisation.alevel, True)
 
         If frm.ShowDialog(frmparent) = DialogResult.OK Then
             bNeedsRefresh = True
@@ -233,8 +233,8 @@ Public Class frmManageUsers
     End Sub
     Friend Shared Sub CancelBreak(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
         If nmu Is Nothing Then Return
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Cancel_Break, parent:=frmparent)
-        If uaua.ret = False Then
+        Dim authorisation As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Cancel_Break, parent:=frmparent)
+        If authorisation.ret = False Then
             Return
         End If
         Dim frmResult As String = ""
@@ -250,8 +250,8 @@ Public Class frmManageUsers
     End Sub
     Friend Shared Sub ChangeUserGroups(ByVal nmu As NMUser, ByRef bNeedsRefresh As Boolean, ByVal frmparent As Form)
         If nmu Is Nothing Then Return
-        Dim uaua As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_User_Groups, parent:=frmparent)
-        If uaua.ret = False Then
+        Dim authorisation As UserStatControllerBase.RetAlevel = UserAuthorised(EventType.Change_User_Groups, parent:=frmparent)
+        If authorisation.ret = False Then
             Return
         End If
         nmu.DevicesChanged = False
