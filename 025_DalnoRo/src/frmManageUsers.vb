@@ -655,18 +655,18 @@ Public Class frmManageUsers
                     barZoneChange.Enabled = False
                 End If
 
-                Dim noog As String = nmu.UserAvailUpdate_Child.Zones
+                Dim keyList As String = nmu.UserAvailUpdate_Child.Zones
                 ' The right panel is shown only when the user has zones. When NotifyEvents is
                 ' empty, the notification binding source is set to an empty list.
-                pnlRight.Visible = (noog <> "")
-                If noog <> "" Then
-                    ZoneBindingSource.DataSource = Zone.DB.GetZones(noog)
+                pnlRight.Visible = (keyList <> "")
+                If keyList <> "" Then
+                    ZoneBindingSource.DataSource = Zone.DB.GetZones(keyList)
 
 
                 End If
-                noog = nmu.UserAvailUpdate_Child.NotifyEvents
-                If noog <> "" Then
-                    NotifyEventBindingSource.DataSource = NotifyEvent.DB.GetNotifyEvents(noog)
+                keyList = nmu.UserAvailUpdate_Child.NotifyEvents
+                If keyList <> "" Then
+                    NotifyEventBindingSource.DataSource = NotifyEvent.DB.GetNotifyEvents(keyList)
                 Else
                     NotifyEventBindingSource.DataSource = New List(Of NotifyEvent)()
                 End If
