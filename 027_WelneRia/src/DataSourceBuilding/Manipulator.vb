@@ -53,7 +53,7 @@ Namespace DataSourceBuilding
         ' A non-empty event list takes precedence, and notification-group filtering is then
         ' skipped entirely.
         If ri.NotifyInts = "" Then
-          ri.lstMessage = FilterByNotifyGroups2(ri)
+          ri.lstMessage = FilterByNotifyGroups(ri)
         Else
           ri.lstMessage = FilterbyEvents(ri)
         End If
@@ -357,7 +357,7 @@ Namespace DataSourceBuilding
       End If
     End Function
 
-    Friend Function FilterByNotifyGroups2(ByVal ri As ReportInfoRI) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
+    Friend Function FilterByNotifyGroups(ByVal ri As ReportInfoRI) As List(Of DAL.ArchOld.Objects.SqlDirect.MessageDataDirect)
       If ri.NotGroupInts Is Nothing Then Return ri.lstMessage
       If ri.NotGroupInts.Length = 0 Then Return ri.lstMessage
 
