@@ -46,7 +46,7 @@ Namespace DevReportStuff.ReportMakers
         ''' used right after.
         ''' </summary>
         Public Overrides Sub Init()
-            Dim bla = DataBuilder.Inst
+            Dim builder = DataBuilder.Inst
         End Sub
         Public Overrides Function GetCSVAttachmentCreator() As GPI.Email.IAttachmentCreator
             Return Nothing
@@ -340,7 +340,7 @@ Namespace DevReportStuff.ReportMakers
             End If
         End Sub
         Public Overrides Sub Init()
-            Dim bla = DataBuilder.Inst
+            Dim builder = DataBuilder.Inst
         End Sub
         Public Overrides Function GetCSVAttachmentCreator() As GPI.Email.IAttachmentCreator
             Return Nothing
