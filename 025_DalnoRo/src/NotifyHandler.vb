@@ -92,11 +92,11 @@ Public Class NotifyHandler
     ''' </summary>
     Public Function GetTargetGroups(usa As OBJ.UserAvailUpdate) As Generic.List(Of OBJ.NotifyGroup)
         Dim tDict As Generic.Dictionary(Of Integer, OBJ.NotifyGroup) = New Generic.Dictionary(Of Integer, OBJ.NotifyGroup)
-        Dim keys As Integer
+        Dim key As Integer
         For Each ne In GetTargetEvents(usa)
-            keys = ne.NotifyGroup_Parent.PrimaryKey
-            If Not tDict.ContainsKey(keys) Then
-                tDict.Add(keys, ne.NotifyGroup_Parent)
+            key = ne.NotifyGroup_Parent.PrimaryKey
+            If Not tDict.ContainsKey(key) Then
+                tDict.Add(key, ne.NotifyGroup_Parent)
             End If
         Next
         Dim lst As Generic.List(Of OBJ.NotifyGroup) = New Generic.List(Of OBJ.NotifyGroup)
