@@ -493,11 +493,11 @@ Partial Public Class frmCurrentMessage
     End Sub
     Private Sub SetMessagesDataSourceandOther()
         ' The previous list is passed in, so the getter can report whether anything changed.
-        Dim giv As NMLogic.Client.CurrentMessageGetter3.MessagesDiff = NMLogic.Client.CurrentMessageGetter3.Inst.GetMessages(_cust.SharedDataUIInfo, _lastMessage)
-        _lastMessage = giv.CurrentList
+        Dim diff As NMLogic.Client.CurrentMessageGetter3.MessagesDiff = NMLogic.Client.CurrentMessageGetter3.Inst.GetMessages(_cust.SharedDataUIInfo, _lastMessage)
+        _lastMessage = diff.CurrentList
         ' Rebinding happens only on a change, which avoids resetting the grid on every reload.
-        If giv.AreDifferent Then
-            CurrentMessageBindingSource.DataSource = giv.CurrentList
+        If diff.AreDifferent Then
+            CurrentMessageBindingSource.DataSource = diff.CurrentList
             gvcurrentMessage.RefreshData()
         End If
         If _cust.ViewUsers Then
