@@ -300,13 +300,13 @@ Public Class ReportBuilder
 
 			Case ReportTypes.CancelledCalls
 				Dim rpt As New rptCancelledCalls()
-				CType(rpt, rptCancelledCalls).xrReportTitle.Text = ri.GetTitle(" , ")
-				CType(rpt, rptCancelledCalls).xrDateTitle.Text = NMApp.Formatting.DateFMT.ReportRange(ri.MDFilter.se.ReportStart, ri.MDFilter.se.ReportEnd)
-				CType(rpt, rptCancelledCalls).xrEvents.Text = ri.GeteventFilterString
-				CType(rpt, rptCancelledCalls).xrZones.Text = ri.GetZoneandDaysFilter(",")
+				rpt.xrReportTitle.Text = ri.GetTitle(" , ")
+				rpt.xrDateTitle.Text = NMApp.Formatting.DateFMT.ReportRange(ri.MDFilter.se.ReportStart, ri.MDFilter.se.ReportEnd)
+				rpt.xrEvents.Text = ri.GeteventFilterString
+				rpt.xrZones.Text = ri.GetZoneandDaysFilter(",")
 
-				CType(rpt, rptCancelledCalls).MessageDataDirectBindingSource.DataSource = ri.ResultList
-				CType(rpt, rptCancelledCalls).CancelledCallsBindingSource.DataSource = ri.ExtraList
+				rpt.MessageDataDirectBindingSource.DataSource = ri.ResultList
+				rpt.CancelledCallsBindingSource.DataSource = ri.ExtraList
 				prco.PrintObject = rpt
 				prco.CsvBuilder = GetCSVBuilder(ri)
 
@@ -337,31 +337,31 @@ Public Class ReportBuilder
 
 			Case ReportTypes.AttendantEvents
 				Dim rpt As New rptAppEvents
-				CType(rpt, rptAppEvents).xrDateTitle.Text = NMApp.Formatting.DateFMT.ReportRange(ri.MDFilter.se.ReportStart, ri.MDFilter.se.ReportEnd)
-				CType(rpt, rptAppEvents).xrEvents.Text = ri.AttendantEventNamesandDays
-				CType(rpt, rptAppEvents).ApplicationEventsBindingSource.DataSource = ri.ResultList
+				rpt.xrDateTitle.Text = NMApp.Formatting.DateFMT.ReportRange(ri.MDFilter.se.ReportStart, ri.MDFilter.se.ReportEnd)
+				rpt.xrEvents.Text = ri.AttendantEventNamesandDays
+				rpt.ApplicationEventsBindingSource.DataSource = ri.ResultList
 				prco.PrintObject = rpt
 				prco.CsvBuilder = GetCSVBuilder(ri)
 
 			Case ReportTypes.MyProductReport
 				Dim rpt As New rptProduct
-				CType(rpt, rptProduct).xrDates.Text = NMApp.Formatting.DateFMT.ReportRange(ri.MDFilter.se.ReportStart, ri.MDFilter.se.ReportEnd)
-				CType(rpt, rptProduct).xrdaysZonesFilter.Text = ri.GetZoneandDaysFilter(",")
-				CType(rpt, rptProduct).xrTierfilter.Text = ri.GetTierFilter(",")
+				rpt.xrDates.Text = NMApp.Formatting.DateFMT.ReportRange(ri.MDFilter.se.ReportStart, ri.MDFilter.se.ReportEnd)
+				rpt.xrdaysZonesFilter.Text = ri.GetZoneandDaysFilter(",")
+				rpt.xrTierfilter.Text = ri.GetTierFilter(",")
 				Dim lstcolname As List(Of String) = DataSourceObjects.CallProducts.ag.GetGroupNameLst
 				' With no group names the chart is hidden and the header shrunk. One name serves
 				' as both argument and series member. With two or more, the first is the argument,
 				' the second the series, and the rest are ignored.
 				If lstcolname.Count = 0 Then
-					CType(rpt, rptProduct).XrChart2.Visible = False
-					CType(rpt, rptProduct).XrChart2.HeightF = 10
-					CType(rpt, rptProduct).ReportHeader.HeightF = 50
+					rpt.XrChart2.Visible = False
+					rpt.XrChart2.HeightF = 10
+					rpt.ReportHeader.HeightF = 50
 				ElseIf lstcolname.Count = 1 Then
-					CType(rpt, rptProduct).XrChart2.SeriesTemplate.ArgumentDataMember = lstcolname(0)
-					CType(rpt, rptProduct).XrChart2.SeriesDataMember = lstcolname(0)
+					rpt.XrChart2.SeriesTemplate.ArgumentDataMember = lstcolname(0)
+					rpt.XrChart2.SeriesDataMember = lstcolname(0)
 				ElseIf lstcolname.Count >= 2 Then
-					CType(rpt, rptProduct).XrChart2.SeriesTemplate.ArgumentDataMember = lstcolname(0)
-					CType(rpt, rptProduct).XrChart2.SeriesDataMember = lstcolname(1)
+					rpt.XrChart2.SeriesTemplate.ArgumentDataMember = lstcolname(0)
+					rpt.XrChart2.SeriesDataMember = lstcolname(1)
 				End If
 				Dim rptclass As New ReportLayout.ProductReportCreator(rpt, ri)
 				' The groups and details are built before rptclass is handed out, because it also
