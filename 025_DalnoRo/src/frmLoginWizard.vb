@@ -714,7 +714,7 @@ Public Class frmLoginWizard
         ''' UserGroup_ID is read only when it is null. The first row that matches a group wins. Any
         ''' exception yields an empty list.
         ''' </summary>
-        Private Function GetNotifyGroupsByaReallyFancyMethod(nmu As NMUser) As List(Of NotifyGroup)
+        Private Function GetNotifyGroupsForUser(nmu As NMUser) As List(Of NotifyGroup)
 
             Try
                 Dim lstug As List(Of UserGroup) = UserGroup.DB.GetUgroupsFromNMUPk(nmu.PrimaryKey)
