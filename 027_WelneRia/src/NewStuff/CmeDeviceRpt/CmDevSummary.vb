@@ -63,20 +63,20 @@ Public Class CmDevSummary
     End Property
     Public ReadOnly Property Entries As Integer
         Get
-            Dim entis As Integer
+            Dim total As Integer
             For Each cmd In _lst
-                entis += cmd.innum
+                total += cmd.innum
             Next
-            Return entis
+            Return total
         End Get
     End Property
     Public ReadOnly Property Exits As Integer
         Get
-            Dim entis As Integer
+            Dim total As Integer
             For Each cmd In _lst
-                entis += cmd.outnum
+                total += cmd.outnum
             Next
-            Return entis
+            Return total
         End Get
     End Property
 
