@@ -59,8 +59,7 @@ Module DateExtensions
     ''''Convert a date to a long australian date string with milliseconds
     <System.Runtime.CompilerServices.Extension()>
     Public Function ExtraLongAusDate(ByVal sdate As Date) As String
-        Dim amendedadate = Format(sdate, "dd/MM/yyyy HH:mm:ss.fff")
-        Return amendedadate
+        Return Format(sdate, "dd/MM/yyyy HH:mm:ss.fff")
 
 
     End Function
@@ -78,8 +77,7 @@ Module DateExtensions
     Public Function FiledateHourTime(ByVal sdate As Date) As String
 
         ' Every time in the same hour maps to the same string.
-        Dim amendedadate = Format(sdate, "yyyy_MM_dd_HH")
-        Return amendedadate
+        Return Format(sdate, "yyyy_MM_dd_HH")
 
 
     End Function
@@ -87,8 +85,7 @@ Module DateExtensions
     <System.Runtime.CompilerServices.Extension()>
     Public Function FiledateTimeFull(ByVal sdate As Date) As String
 
-        Dim amendedadate = Format(sdate, "yyyy_MM_dd_HH_mm_ss")
-        Return amendedadate
+        Return Format(sdate, "yyyy_MM_dd_HH_mm_ss")
 
 
     End Function
@@ -96,8 +93,7 @@ Module DateExtensions
     <System.Runtime.CompilerServices.Extension()>
     Public Function FiledateTimeWithSeconds(ByVal sdate As Date) As String
 
-        Dim amendedadate = Format(sdate, "yyyy-MM-dd_HH_mm_ss")
-        Return amendedadate
+        Return Format(sdate, "yyyy-MM-dd_HH_mm_ss")
 
 
     End Function
@@ -113,8 +109,7 @@ Module DateExtensions
     ''''Convert a date to Short australian time ie 22:45:35
     <System.Runtime.CompilerServices.Extension()>
     Public Function AusShortTime(ByVal sdate As Date) As String
-        Dim amendedadate = Format(sdate, "HH:mm:ss")
-        Return amendedadate
+        Return Format(sdate, "HH:mm:ss")
 
 
     End Function
