@@ -1918,16 +1918,16 @@ Namespace OBJ
         ''' and 2 sort 1 first; equal levels with times 10:00 and 10:05 sort 10:00 first.
         ''' </summary>
         Public Function CompareTo(other As CurrentMessage) As Integer Implements IComparable(Of CurrentMessage).CompareTo
-            If PriorityLevel > other.PriorityLevel Then Return 1
-            If PriorityLevel < other.PriorityLevel Then Return -1
+            If PriorityLevel > other.PriorityLevel Then Return I_AM_AFTER
+            If PriorityLevel < other.PriorityLevel Then Return I_AM_BEFORE
             Return GetTimeRecsort(other)
         End Function
 
 
         Private Function GetTimeRecsort(other As CurrentMessage) As Integer
-            If Time_Received > other.Time_Received Then Return 1
-            If Time_Received = other.Time_Received Then Return 0
-            Return -1
+            If Time_Received > other.Time_Received Then Return I_AM_AFTER
+            If Time_Received = other.Time_Received Then Return I_AM_THE_SAME
+            Return I_AM_BEFORE
         End Function
 
 
