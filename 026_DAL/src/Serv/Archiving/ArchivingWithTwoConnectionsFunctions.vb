@@ -206,10 +206,10 @@ Public Class ArchivingWithTwoConnectionsFunctions
             ' once. It is not an identity column in the copy.
             sql &= "[" + obj.PrimaryKeyName + "] [bigint]  NOT NULL , "
             Dim con As New OleDb.OleDbConnection
-            con.ConnectionString = GetOledbConStr(0)
+            con.ConnectionString = GetOledbConStr(NMCON)
             obj.SetTodefault()
             ' When the schema cannot be read, no table is created.
-            Dim dt As DataTable = GetDataSchema(obj.GetTableName, 0)
+            Dim dt As DataTable = GetDataSchema(obj.GetTableName, NMCON)
             If dt Is Nothing Then Return False
             Dim f As FieldHolder
             Dim i As Integer
