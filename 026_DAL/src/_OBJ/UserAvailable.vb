@@ -85,7 +85,7 @@ Public Class UserAvailable : Inherits SqlObject : Implements NMApp.IDeviceHolder
 
         ' Type 3 skips the zone check, while other types also need the message's zone in this
         ' user's zones.
-        If esc.EscalationType = 3 Then
+        If esc.EscalationType = NMApp.EscalationType.Any_Zone Then
             If CheckNots(cm) Then bret = CheckUserGroup(cm, esc, logger)
         Else
             If CheckNots(cm) Then If CheckZones(cm) Then bret = CheckUserGroup(cm, esc, logger)
