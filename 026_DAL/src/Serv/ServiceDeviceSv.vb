@@ -104,7 +104,7 @@ Public Class ServiceDeviceSv
 
     Public Function GetPagersAvailable() As List(Of OBJ.ServiceDevice)
         Dim optx As New List(Of Integer)
-        optx.Add(1)
+        optx.Add(NMApp.DeviceTypes.Pager)
         Dim obj As New OBJ.ServiceDevice
         Dim lst As IList
         With obj.SqlData()
@@ -141,7 +141,7 @@ Public Class ServiceDeviceSv
     ''' </summary>
     Public Function GetPagersAvailableNew()
         Dim optx As New List(Of Integer)
-        optx.Add(1)
+        optx.Add(NMApp.DeviceTypes.Pager)
         Dim obj As New OBJ.ServiceDevice
 
         With obj.SqlData()
