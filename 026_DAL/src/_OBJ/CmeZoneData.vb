@@ -137,7 +137,7 @@ Public Class CmeZoneData
     End Property
     Public ReadOnly Property CurrentPeriod As String
         Get
-            Return CStr(Format(currentdate, GPI.Dates.Standard.AusLongDate))
+            Return Format(currentdate, GPI.Dates.Standard.AusLongDate)
         End Get
     End Property
 
