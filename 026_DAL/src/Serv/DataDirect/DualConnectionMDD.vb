@@ -29,9 +29,9 @@ Public Class DualConnectionMDD
         ''' archive database instead of the default connection.
         ''' </summary>
         Public Overrides Function GetDBInfo() As GPI.Connections.IDBConnect
-            Dim gg2 As New DAL.Serv.Archiving.ArchiveConnection
-            gg2.ReadAll()
-            Return gg2
+            Dim archiveSettings As New DAL.Serv.Archiving.ArchiveConnection
+            archiveSettings.ReadAll()
+            Return archiveSettings
         End Function
         ''' <summary>
         ''' Only the archive service sets InsertPK before saving. The live service saves with its

@@ -28,9 +28,9 @@ Public Class DualConnectionSDD
         ''' The archive connection settings are read again each time this is called.
         ''' </summary>
         Public Overrides Function GetDBInfo() As GPI.Connections.IDBConnect
-            Dim gg2 As New DAL.Serv.Archiving.ArchiveConnection
-            gg2.ReadAll()
-            Return gg2
+            Dim archiveSettings As New DAL.Serv.Archiving.ArchiveConnection
+            archiveSettings.ReadAll()
+            Return archiveSettings
         End Function
     End Class
 End Class
