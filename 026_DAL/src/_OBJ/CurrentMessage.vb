@@ -591,8 +591,8 @@ Namespace OBJ
                 ' A non-empty value from CustomInfo overrides the stored text, which is passed as
                 ' the default. The setter and SetCustom change only the stored text.
                 If _CustomPart IsNot Nothing Then
-                    Dim x4 As String = _CustomPart.GetStringValue(MessageParts.CustomNumbers.Custom1, _Custom1)
-                    If x4 <> "" Then Return x4
+                    Dim customValue As String = _CustomPart.GetStringValue(MessageParts.CustomNumbers.Custom1, _Custom1)
+                    If customValue <> "" Then Return customValue
                 End If
                 Return _Custom1
             End Get
@@ -606,8 +606,8 @@ Namespace OBJ
         Public Property Custom2 As String
             Get
                 If _CustomPart IsNot Nothing Then
-                    Dim x4 As String = _CustomPart.GetStringValue(MessageParts.CustomNumbers.Custom2, _Custom2)
-                    If x4 <> "" Then Return x4
+                    Dim customValue As String = _CustomPart.GetStringValue(MessageParts.CustomNumbers.Custom2, _Custom2)
+                    If customValue <> "" Then Return customValue
                 End If
                 Return _Custom2
             End Get
@@ -621,8 +621,8 @@ Namespace OBJ
         Public Property Custom3 As String
             Get
                 If _CustomPart IsNot Nothing Then
-                    Dim x4 As String = _CustomPart.GetStringValue(MessageParts.CustomNumbers.Custom3, _Custom3)
-                    If x4 <> "" Then Return x4
+                    Dim customValue As String = _CustomPart.GetStringValue(MessageParts.CustomNumbers.Custom3, _Custom3)
+                    If customValue <> "" Then Return customValue
                 End If
                 Return _Custom3
             End Get
