@@ -353,8 +353,7 @@ Public Class NotifyEventSv
         With ev.SqlData
             .WhereIn(prop.PrimaryKey, esc)
         End With
-        Dim r As IList = MyBase.GetListFromQuery(ev.SqlData())
-        Return r
+        Return MyBase.GetListFromQuery(ev.SqlData())
     End Function
     Public Function GetReversNotifyEvent(ByVal ne As NotifyEvent) As NotifyEvent
         Dim ev As New NotifyEvent
@@ -434,8 +433,7 @@ Public Class NotifyEventSv
             .InnerJoin(prop.NotifyGroup_Parent)
             .Where(prop.Dispath_Complete, onoff)
         End With
-        Dim r As IList = MyBase.GetListFromQuery(ev.SqlData())
-        Return r
+        Return MyBase.GetListFromQuery(ev.SqlData())
     End Function
     Public Function GetNotifyEvents(ByVal onoff As NMApp.MessageParts.ServiceONOFF) As List(Of NotifyEvent)
         Dim ev As New NotifyEvent
@@ -443,8 +441,7 @@ Public Class NotifyEventSv
         With sj
             .Where(prop.Dispath_Complete, onoff)
         End With
-        Dim r As IList = MyBase.GetListFromQuery(ev.SqlData())
-        Return r
+        Return MyBase.GetListFromQuery(ev.SqlData())
     End Function
     ''' <summary>
     ''' Only events flagged with CheckFirstCall for the given dispatch state.
@@ -456,8 +453,7 @@ Public Class NotifyEventSv
             .Where(prop.Dispath_Complete, onoff)
             .Where(prop.CheckFirstCall, True)
         End With
-        Dim r As IList = MyBase.GetListFromQuery(ev.SqlData())
-        Return r
+        Return MyBase.GetListFromQuery(ev.SqlData())
     End Function
     ''' <summary>
     ''' Outer joins keep events that have neither group. Rows are ordered by Dispath_Complete and
@@ -474,8 +470,7 @@ Public Class NotifyEventSv
             With .OuterJoin(prop.NotifyGroup_Parent)
             End With
         End With
-        Dim r As IList = MyBase.GetListFromQuery(ev.SqlData())
-        Return r
+        Return MyBase.GetListFromQuery(ev.SqlData())
     End Function
     Public Function GetNotificationDictionaryForService() As Dictionary(Of String, NotifyEvent)
         Dim ev As New NotifyEvent
@@ -685,8 +680,7 @@ Public Class NotifyEventSv
             .InnerJoin(prop.NotifyGroup_Parent)
             .Where(prop.Dispath_Complete, NMApp.MessageParts.ServiceONOFF.Dispatch)
         End With
-        Dim lst = MyBase.GetListFromQuery(ev.SqlData)
-        Return lst
+        Return MyBase.GetListFromQuery(ev.SqlData)
     End Function
     ''' <summary>
     ''' Dispatch events with a notify group, keyed by primary key.
@@ -698,8 +692,7 @@ Public Class NotifyEventSv
             .InnerJoin(prop.NotifyGroup_Parent)
             .Where(prop.Dispath_Complete, NMApp.MessageParts.ServiceONOFF.Dispatch)
         End With
-        Dim lst = MyBase.GetDictPK(sj.GetMe)
-        Return lst
+        Return MyBase.GetDictPK(sj.GetMe)
     End Function
     Public Function GetNotifyeventsForReportForm(ByVal lst As List(Of Integer)) As List(Of NotifyEvent)
         Dim ev As New NotifyEvent
@@ -709,8 +702,7 @@ Public Class NotifyEventSv
             End With
             .Where(prop.Dispath_Complete, NMApp.MessageParts.ServiceONOFF.Dispatch)
         End With
-        Dim listr = MyBase.GetListFromQuery(ev.SqlData)
-        Return listr
+        Return MyBase.GetListFromQuery(ev.SqlData)
     End Function
     ''' <summary>
     ''' Same query as GetNotifyeventsForReport, but materialised as the derived type t.
@@ -722,8 +714,7 @@ Public Class NotifyEventSv
             .InnerJoin(prop.NotifyGroup_Parent)
             .Where(prop.Dispath_Complete, NMApp.MessageParts.ServiceONOFF.Dispatch)
         End With
-        Dim listr = MyBase.GetDictPK(Of t)(sj.GetMe)
-        Return listr
+        Return MyBase.GetDictPK(Of t)(sj.GetMe)
     End Function
 
     ''' <summary>
@@ -737,8 +728,7 @@ Public Class NotifyEventSv
             End With
             .Where(prop.Dispath_Complete, NMApp.MessageParts.ServiceONOFF.Dispatch)
         End With
-        Dim listr = MyBase.GetListFromQuery(ev.SqlData)
-        Return listr
+        Return MyBase.GetListFromQuery(ev.SqlData)
     End Function
     ''' <summary>
     ''' Collects the groups' primary keys for the IN filter. CInt requires each key to fit in an
@@ -757,8 +747,7 @@ Public Class NotifyEventSv
             .Where(prop.Dispath_Complete, NMApp.MessageParts.ServiceONOFF.Dispatch)
 
         End With
-        Dim listr = MyBase.GetListFromQuery(sjo.GetMe)
-        Return listr
+        Return MyBase.GetListFromQuery(sjo.GetMe)
     End Function
 End Class
 End Namespace
