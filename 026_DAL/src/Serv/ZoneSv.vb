@@ -100,9 +100,7 @@ Public Class ZoneSv
             .Where(prop.PrimaryKey, ven.PrimaryKey)
         End With
         sqldata.OuterJoin(prop.ZoneSequence_List)
-        Dim lst = GetListFromQuery(zn.SqlData)
-
-        Return lst
+        Return GetListFromQuery(zn.SqlData)
     End Function
 
     Public Function GetZonesandSequencesforService() As List(Of Zone)
@@ -112,9 +110,7 @@ Public Class ZoneSv
         With sqldata.InnerJoin(prop.Venue_Parent)
         End With
         sqldata.OuterJoin(prop.ZoneSequence_List)
-        Dim lst = GetListFromQuery(zn.SqlData)
-
-        Return lst
+        Return GetListFromQuery(zn.SqlData)
     End Function
 
     Public Function GetZones(zones As String) As List(Of Zone)
@@ -133,9 +129,7 @@ Public Class ZoneSv
             .WhereIn(prop.PrimaryKey, pka)
         End With
 
-        Dim lst = GetListFromQuery(zn.SqlData)
-
-        Return lst
+        Return GetListFromQuery(zn.SqlData)
     End Function
 
     Public Function GetVenueParentOrderby() As List(Of Zone)
@@ -147,9 +141,7 @@ Public Class ZoneSv
         End With
 
         sqldata.OrderAscending(prop.ZoneName)
-        Dim lst = GetListFromQuery(zn.SqlData)
-
-        Return lst
+        Return GetListFromQuery(zn.SqlData)
     End Function
 
 
