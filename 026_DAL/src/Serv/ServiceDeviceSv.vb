@@ -212,8 +212,7 @@ Public Class ServiceDeviceSv
             .Where(prop.DeviceType, NMApp.DeviceTypes.Dect)
             .Where(prop.NMConnection_Parent, nmcon)
 
-            Dim lst = GetListFromQuery(obj.SqlData)
-            Return lst
+            Return GetListFromQuery(obj.SqlData)
         End With
     End Function
 
@@ -272,8 +271,7 @@ Public Class ServiceDeviceSv
             .Where(prop.DeviceType, dt)
             .OrderAscending(prop.DeviceName)
             .InnerJoin(prop.NMConnection_Parent)
-            Dim lst = GetListFromQuery(dev.SqlData)
-            Return lst
+            Return GetListFromQuery(dev.SqlData)
         End With
     End Function
     Public Function GetServiceDevicesByTypewithConParent(dt As NMApp.DeviceTypes) As List(Of OBJ.ServiceDevice)
@@ -285,8 +283,7 @@ Public Class ServiceDeviceSv
             End With
             With .OuterJoin(prop.NMConnection_Parent)
             End With
-            Dim lst = GetListFromQuery(dev.SqlData)
-            Return lst
+            Return GetListFromQuery(dev.SqlData)
         End With
     End Function
     Public Function GetServiceDevicesByType(dt As NMApp.DeviceTypes) As List(Of OBJ.ServiceDevice)
@@ -296,8 +293,7 @@ Public Class ServiceDeviceSv
             .OrderAscending(prop.DeviceName)
             With .OuterJoin(prop.NMUser_Parent)
             End With
-            Dim lst = GetListFromQuery(dev.SqlData)
-            Return lst
+            Return GetListFromQuery(dev.SqlData)
         End With
     End Function
 
