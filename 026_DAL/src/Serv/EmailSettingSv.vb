@@ -39,8 +39,7 @@ Public Class EmailSettingSv
             ' The inner join keeps only alert settings that have a connection.
             .InnerJoin(prop.NMConnection_Parent)
             .Where(prop.SettingType, NMApp.Misc.EmailSettingType.Alert)
-            Dim lst = GetListFromQuery(obj.SqlData)
-            Return lst
+            Return GetListFromQuery(obj.SqlData)
         End With
 
     End Function

@@ -54,9 +54,7 @@ Public Class EscalationGroupSv
       .OuterJoin(Escalation.Prop.UserGroup_Parent)
     End With
 
-    Dim lst = GetListFromQuery(esg.SqlData)
-
-    Return lst
+    Return GetListFromQuery(esg.SqlData)
   End Function
 
   Public Overrides Function AllowDelete(ByVal obj As EscalationGroup) As DORMERIX.Utilities.AllowDBDelete

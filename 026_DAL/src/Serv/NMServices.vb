@@ -253,8 +253,7 @@ Public Class ApplicationEventSv
         sqldata.WhereLessorEqual(prop.Date_Time, mdr.se.ReportEnd)
         sqldata.WhereIn(prop.EventType, ri.AppEventList)
 
-        Dim lst = GetListFromQuery(ape.SqlData())
-        Return lst
+        Return GetListFromQuery(ape.SqlData())
 
     End Function
 
