@@ -23,15 +23,13 @@ Public Class WebOutputConnection
         Select Case Me._ConSettings.AuthenticationType
             Case TComSettings.Web.Authentications.Bearer
                 ' The scheme is the enum member name, so Bearer gives the header "Bearer <token>".
-                Dim ahv = New Headers.AuthenticationHeaderValue(Me._ConSettings.AuthenticationType.ToString, Me._ConSettings.AccessToken)
-                Return ahv
+                Return New Headers.AuthenticationHeaderValue(Me._ConSettings.AuthenticationType.ToString, Me._ConSettings.AccessToken)
             Case TComSettings.Web.Authentications.Basic
                 ' For example, user "a" and password "b" give "a:b", which encodes to "YTpi".
                 ' Characters outside ASCII become '?'.
                 Dim usernamePassword = Me._ConSettings.Username & ":" & Me._ConSettings.DecryptedPassword
                 Dim data = System.Text.Encoding.ASCII.GetBytes(usernamePassword)
-                Dim ahv = New Headers.AuthenticationHeaderValue(Me._ConSettings.AuthenticationType.ToString, System.Convert.ToBase64String(data))
-                Return ahv
+                Return New Headers.AuthenticationHeaderValue(Me._ConSettings.AuthenticationType.ToString, System.Convert.ToBase64String(data))
             Case TComSettings.Web.Authentications.None
                 Return Nothing
         End Select
