@@ -442,11 +442,11 @@ Public Class SMSLData
                     ' For "ID: 61", IndexOf gives 0 and the offset is 0 + 2 + 1 = 3.
                     ' Substring(3) is " 61", and the leading space is removed next, giving
                     ' "61".
-                    Dim firstindexbought As Integer = sindexofstr1 + sp.ToString.Length + 1
+                    Dim valueStart As Integer = sindexofstr1 + sp.ToString.Length + 1
                     ' A bare label such as "Sender:" has a length equal to the offset, so the
                     ' field is set to "".
-                    If _lst(sp).Length > firstindexbought Then
-                        str1 = s.Substring(firstindexbought)
+                    If _lst(sp).Length > valueStart Then
+                        str1 = s.Substring(valueStart)
                         If str1(0) = " " Then
                             str1 = str1.Remove(0, 1)
                         End If
@@ -461,14 +461,14 @@ Public Class SMSLData
 
             ' Content is taken as raw bytes from its line and not as a string. For "Content:
             ' Hello" the offset is 0 + 7 + 2 = 9, which skips the label, colon and space.
-            Dim str As SMSParts = SMSParts.Content
-            If (_lst.Count > str) Then
-                Dim contentline As String = _lst(str).GetString()
-                Dim sindexofstr1 As Integer = contentline.IndexOf(str.ToString & ":")
+            Dim contentPart As SMSParts = SMSParts.Content
+            If (_lst.Count > contentPart) Then
+                Dim contentline As String = _lst(contentPart).GetString()
+                Dim sindexofstr1 As Integer = contentline.IndexOf(contentPart.ToString & ":")
 
-                sindexofstr1 = sindexofstr1 + (str.ToString).Length + 2
+                sindexofstr1 = sindexofstr1 + (contentPart.ToString).Length + 2
                 If sindexofstr1 > -1 Then
-                    Content = New ByteAppender(_lst(str).GetBuffendAt(sindexofstr1))
+                    Content = New ByteAppender(_lst(contentPart).GetBuffendAt(sindexofstr1))
                 End If
             End If
 
