@@ -276,9 +276,7 @@ Partial Public Class ServiceBase
 
                 ' Formatting.None, the default here, gives compact single-line JSON.
                 Dim indent = If(bshouldindent, Newtonsoft.Json.Formatting.Indented, Newtonsoft.Json.Formatting.None)
-                Dim json As String = JsonConvert.SerializeObject(Obj, indent)
-
-                Return json
+                Return JsonConvert.SerializeObject(Obj, indent)
 
             End Function
 

@@ -14,8 +14,7 @@ Namespace Overides
             ' Only NotifyMachineGroup_Parent is built as NMGLogic, which makes the group methods
             ' below available on it. Every other property uses the base factory.
             If spropname = Prop.NotifyMachineGroup_Parent.ToString Then
-                Dim t = New NMGLogic
-                Return t
+                Return New NMGLogic
             Else
                 Return MyBase.CreatePropertyObject(spropname, stype)
             End If

@@ -80,8 +80,7 @@ Public Class SystemData
         Dim dt As Long
         dt = CLng("&H" & timestamp)
         Dim origin As New DateTime(1970, 1, 1, 0, 0, 0, 0, DateTimeKind.Utc)
-        Dim _date As DateTime = origin.AddSeconds(dt)
-        Return _date
+        Return origin.AddSeconds(dt)
     End Function
 
     ''' <summary>
