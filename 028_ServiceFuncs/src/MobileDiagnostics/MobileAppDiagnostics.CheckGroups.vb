@@ -416,7 +416,7 @@ Partial Public Class MobileAppDiagnostics
                     "", "", Nothing)
 
         Dim swagger As PushProbeResult = PushApiProbe.Get(
-         PushApiProbe.SwaggerUrl(Me._nmcon.IPAddress, port), 10000)
+         PushApiProbe.SwaggerUrl(Me._nmcon.IPAddress, port), PushApiProbe.DefaultTimeoutMs)
 
         If swagger.Ok Then
             ' A case-insensitive substring search of the whole Swagger document for the route
@@ -454,7 +454,7 @@ Partial Public Class MobileAppDiagnostics
             Exit Sub
         End If
 
-        Dim res As PushProbeResult = PushApiProbe.Post(endpointUrl, body, 10000)
+        Dim res As PushProbeResult = PushApiProbe.Post(endpointUrl, body, PushApiProbe.DefaultTimeoutMs)
 
         ' Reached is false when no HTTP answer came back at all. That is the only endpoint result
         ' reported as a failure.

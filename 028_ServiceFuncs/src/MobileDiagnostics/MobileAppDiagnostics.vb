@@ -66,7 +66,7 @@ Partial Public Class MobileAppDiagnostics
              MobileCheckStatus.Pass,
              "Payload: " & Truncate(Body, 400), "", "", Nothing)
 
-        Dim Res As PushProbeResult = PushApiProbe.Post(StringBuilder.url, Body, 10000)
+        Dim Res As PushProbeResult = PushApiProbe.Post(StringBuilder.url, Body, PushApiProbe.DefaultTimeoutMs)
         ' A rejected POST ends the test here. There is no message to wait on, so the reply step
         ' never runs.
         If Not Res.Ok Then
