@@ -27,8 +27,8 @@ Partial Public Class MobileAppDiagnostics
 
         ' Holds the URL, the built body and the MobileAppMessages row (mam) used for the POST and
         ' for tracking the reply, so it stays in scope after the Try.
-        Dim StringBuilder As _Connections.Targets.Mobile.WebclientMobileConnection.OutputStringBuilder
-        StringBuilder = New _Connections.Targets.Mobile.WebclientMobileConnection.OutputStringBuilder
+        Dim builder As _Connections.Targets.Mobile.WebclientMobileConnection.OutputStringBuilder
+        builder = New _Connections.Targets.Mobile.WebclientMobileConnection.OutputStringBuilder
 
         Dim Body As String
 
@@ -42,15 +42,15 @@ Partial Public Class MobileAppDiagnostics
             ne.NotName = "SelbeNor Diagnostics"
             ne.MobileEventType = 0
 
-            StringBuilder.ServiceDevice = Me._sd
-            StringBuilder.Notifyevent = ne
-            StringBuilder.Machine_IDString = ""
+            builder.ServiceDevice = Me._sd
+            builder.Notifyevent = ne
+            builder.Machine_IDString = ""
             ' The time stamp gives each test push its own text, so repeated runs can be told apart
             ' on the handset.
-            StringBuilder.msg = "SelbeNor diagnostics test " & Now.ToString("HH:mm:ss")
+            builder.msg = "SelbeNor diagnostics test " & Now.ToString("HH:mm:ss")
 
-            StringBuilder.BuildUrl(Me._nmcon)
-            Body = StringBuilder.BuildRequest
+            builder.BuildUrl(Me._nmcon)
+            Body = builder.BuildRequest
         Catch ex As Exception
             Me._rep.Add("live.build", CAT_LIVE, "Build test notification",
                  MobileCheckStatus.Fail,
@@ -66,13 +66,13 @@ Partial Public Class MobileAppDiagnostics
              MobileCheckStatus.Pass,
              "Payload: " & Truncate(Body, 400), "", "", Nothing)
 
-        Dim Res As PushProbeResult = PushApiProbe.Post(StringBuilder.url, Body, PushApiProbe.DefaultTimeoutMs)
+        Dim Res As PushProbeResult = PushApiProbe.Post(builder.url, Body, PushApiProbe.DefaultTimeoutMs)
         ' A rejected POST ends the test here. There is no message to wait on, so the reply step
         ' never runs.
         If Not Res.Ok Then
             Me._rep.Add("live.send", CAT_LIVE, "Send to push API",
                  MobileCheckStatus.Fail,
-                 "POST " & StringBuilder.url & " -> " & Res.StatusLine &
+                 "POST " & builder.url & " -> " & Res.StatusLine &
                  If(Res.Body = "", "", ControlChars.CrLf & "           body: " & Truncate(Res.Body, 400)),
                  Res.Diagnosis, "", Nothing)
             Exit Sub
@@ -86,7 +86,7 @@ Partial Public Class MobileAppDiagnostics
 
         ' The reply is tracked through the MobileAppMessages row created for the
         ' test notification: its Status changes when the handset answers.
-        If StringBuilder.mam Is Nothing OrElse StringBuilder.mam.PrimaryKey = 0 Then
+        If builder.mam Is Nothing OrElse builder.mam.PrimaryKey = 0 Then
             Me._rep.Add("live.reply", CAT_LIVE, "Handset reply",
                  MobileCheckStatus.Skipped,
                  "No MobileAppMessages row was created, so the reply cannot be tracked.",
@@ -96,7 +96,7 @@ Partial Public Class MobileAppDiagnostics
 
         ' The reply is read back by the MobileAppMessages primary key, narrowed to Integer for the
         ' SQL text.
-        WaitForHandsetReply(CInt(StringBuilder.mam.PrimaryKey))
+        WaitForHandsetReply(CInt(builder.mam.PrimaryKey))
     End Sub
 
     ''' <summary>
