@@ -557,36 +557,36 @@ Partial Public Class ServiceBase
 				  ByRef shouldClose As Boolean)
 
 					For Each ClsCancel In _lst
-						Dim Crt As Boolean
+						Dim matched As Boolean
 						Dim bMobileAppDeviceMatch As Boolean
-						Dim NmGLogic As Overides.NMGLogic = Nothing
+						Dim grp As Overides.NMGLogic = Nothing
 						If ClsCancel.EventIsCorrectPlayerAlertType(cm.NotifyEvent_Parent) = True Then
 							' Game-status-change cancels match any device. Other rules need the
 							' rule group's NFC tag to equal the app's tag, compared
 							' case-insensitively.
 							If ClsCancel.CancelType = DAL.OBJ.CMCancel.CancelTypes.CMRemoveByGameStatusChange Then
-								Crt = True
+								matched = True
 							Else
-								NmGLogic = TryCast(ClsCancel.NotifyMachineGroup_Parent, Overides.NMGLogic)
+								grp = TryCast(ClsCancel.NotifyMachineGroup_Parent, Overides.NMGLogic)
 
-								If NmGLogic IsNot Nothing Then
-									If NmGLogic.NFCTagId.ToUpper = mam.NFCMachineId.ToUpper Then
-										Crt = True
+								If grp IsNot Nothing Then
+									If grp.NFCTagId.ToUpper = mam.NFCMachineId.ToUpper Then
+										matched = True
 										bMobileAppDeviceMatch = True
 									End If
 									' A credit cancel, or a rule locked to its own machines, also requires
 									' the call's machine to belong to the group; otherwise the tag match
 									' is discarded.
-									If Crt = True AndAlso (ClsCancel.CancelType = DAL.OBJ.CMCancel.CancelTypes.CreditCancel OrElse ClsCancel.CancelType = DAL.OBJ.CMCancel.CancelTypes.ScanMatchesFromMachine) Then
-										If NmGLogic.ContainsMachine(cm) = False Then
-											Crt = False
+									If matched = True AndAlso (ClsCancel.CancelType = DAL.OBJ.CMCancel.CancelTypes.CreditCancel OrElse ClsCancel.CancelType = DAL.OBJ.CMCancel.CancelTypes.ScanMatchesFromMachine) Then
+										If grp.ContainsMachine(cm) = False Then
+											matched = False
 											bMobileAppDeviceMatch = False
 										End If
 									End If
 								End If
 							End If
 
-							If Crt Then
+							If matched Then
 								cm.Cancelling_Mam = mam
 								cm.RemoveByType = DAL.OBJ.CurrentMessage.RemoveByTypes.Cancel
 								' A tag match is recorded as a bump; a game-status-change match is
@@ -594,7 +594,7 @@ Partial Public Class ServiceBase
 								cm.SetToBedeleted(If(bMobileAppDeviceMatch = True, NMApp.Misc.CancelSources.UserMobileBump, NMApp.Misc.CancelSources.UserMobile))
 								cm.CMCancel_ID = CInt(ClsCancel.PrimaryKey)
 								cm.CMCancel_Parent = ClsCancel
-								cm.NotifyMachineGroup_Parent = NmGLogic
+								cm.NotifyMachineGroup_Parent = grp
 								shouldClose = True
 								Return
 
