@@ -76,8 +76,8 @@ Namespace SubClasses.Misc
             Dim d2 As Date
             ' The date is read from characters 9 to 18 of the file name.
             Dim sdate As String = d.Name.Substring(9, 10)
-            Dim tryme As Boolean = Date.TryParseExact(sdate, "yyyy_MM_dd", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, d2)
-            If tryme = True Then
+            Dim parsed As Boolean = Date.TryParseExact(sdate, "yyyy_MM_dd", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, d2)
+            If parsed = True Then
                 If DateAdd(DateInterval.Day, 30, d2) < Now Then
                     Try
                         System.IO.File.Delete(sfile)
