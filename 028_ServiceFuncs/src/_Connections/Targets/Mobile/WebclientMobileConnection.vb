@@ -399,12 +399,12 @@ Public Class WebclientMobileConnection
             bj.Append(Chr(34) & "appEventType" & Chr(34))
             Dim nActionEventType = CInt(ActionEventType)
             bj.Append(": " & nActionEventType)
-            Dim nfrlrind = CInt(If(cm Is Nothing, 0, cm.FREvent_ID))
+            Dim frImageId = CInt(If(cm Is Nothing, 0, cm.FREvent_ID))
             ' FRImageID goes out as a quoted string because AppendProperty quotes String values.
             ' The two flags go out as unquoted lowercase true/false.
-            bj.AppendProperty("FRImageID", nfrlrind.ToString)
+            bj.AppendProperty("FRImageID", frImageId.ToString)
             bj.AppendProperty("ImageRequiredtoCloseCall", False)
-            bj.AppendProperty("ImageAvailable", nfrlrind <> 0)
+            bj.AppendProperty("ImageAvailable", frImageId <> 0)
             bj.Append("}")
             _MessageBuilt = bj.GetString
             Return _MessageBuilt
