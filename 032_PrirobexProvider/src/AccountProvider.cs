@@ -77,7 +77,7 @@ namespace Prirobex.Provider
             // Any other non-empty text is passed back to the caller as the status, trimmed.
             return new LoginMobileAppResponseModel
             {
-                serror = Convert.ToString(res.TrimEnd()),
+                serror = res.TrimEnd(),
             };
         }
 
@@ -113,7 +113,7 @@ namespace Prirobex.Provider
             }
             else
             {
-                responseModel.serror = Convert.ToString(res.TrimEnd());
+                responseModel.serror = res.TrimEnd();
             }
             return responseModel;
         }

@@ -101,13 +101,13 @@ namespace Prirobex.Provider
                          Direction = ParameterDirection.Output
                      },
                  };
-                // Unlike login, the @serror text is not checked here. Null becomes an empty string
-                // through Convert.ToString, and any message is returned as is for the caller to
-                // read.
+                // Unlike login, the @serror text is not checked here. The unit of work gives an
+                // empty string for a NULL output, and any message is returned as is for the caller
+                // to read.
                 var createCallResult = await _unitOfWork.ExecuteSPWithAdoParams<string>("sp_CreateCall", param.ToArray());
                 return new ResponseModel
                 {
-                    serror = Convert.ToString(createCallResult?.TrimEnd())
+                    serror = createCallResult?.TrimEnd()
                 };
             }
 
@@ -138,7 +138,7 @@ namespace Prirobex.Provider
                 var acknowledgementResult = await _unitOfWork.ExecuteSPWithAdoParamsAndReturnValue<string>("sp_AcknowledgeCall", param.ToArray());
                 return new CallAcknowledgeResponseModel
                 {
-                    serror = Convert.ToString(acknowledgementResult.OutputValue?.TrimEnd()),
+                    serror = acknowledgementResult.OutputValue?.TrimEnd(),
                     acknowledgeResponse = acknowledgementResult.ReturnValue
                 };
 
@@ -179,7 +179,7 @@ namespace Prirobex.Provider
                 var closeCallResult = await _unitOfWork.ExecuteSPWithAdoParamsAndReturnValue<string>(sprocName, param.ToArray());
                 return new NFCCloseRequestResponseModel
                 {
-                    serror = Convert.ToString(closeCallResult.OutputValue?.TrimEnd()),
+                    serror = closeCallResult.OutputValue?.TrimEnd(),
                     closeCallResponse = closeCallResult.ReturnValue
                 };
             }

@@ -117,7 +117,7 @@ namespace Prirobex.Provider
 
             return new ResponseModel
             {
-                serror = Convert.ToString("Success"),
+                serror = "Success",
             };
         }
 
@@ -149,7 +149,7 @@ namespace Prirobex.Provider
 
             return new ResponseModel
             {
-                serror = Convert.ToString(result.TrimEnd()),
+                serror = result.TrimEnd(),
             };
         }
 
@@ -174,7 +174,7 @@ namespace Prirobex.Provider
 
             return new ResponseModel
             {
-                serror = Convert.ToString(result.TrimEnd()),
+                serror = result.TrimEnd(),
             };
         }
     }

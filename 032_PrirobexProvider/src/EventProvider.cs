@@ -155,7 +155,7 @@ namespace Prirobex.Provider
         {
             return Task.FromResult(new ResponseModel
             {
-                serror = Convert.ToString("Success"),
+                serror = "Success",
             });
         }
     }

@@ -83,7 +83,7 @@ namespace Prirobex.Provider
                         }
                         // User_ID carries the availability row key, not the NM user id. Update
                         // looks the row up by this same key.
-                        result.User_ID = (long)user.UsersAvaillUpdateId;
+                        result.User_ID = user.UsersAvaillUpdateId;
                         result.Zones = user.Zones;
                         result.NotifyGroups = user.NotifyGroups;
                         result.LoginStatus = user.LoginStatus;
