@@ -56,7 +56,7 @@ namespace Prirobex.API.Controllers
         [ProducesResponseType(typeof(ResponseModel), StatusCodes.Status200OK)]
         [ProducesResponseType(typeof(HttpResponseErrorModel), StatusCodes.Status404NotFound)]
         [HttpPost("CreateCall")]
-        public async Task<IActionResult> Login(CreateCallViewModel createCallViewModel)
+        public async Task<IActionResult> CreateCall(CreateCallViewModel createCallViewModel)
         {
             try
             {
