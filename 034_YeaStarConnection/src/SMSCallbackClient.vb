@@ -323,15 +323,13 @@ Public Class SMSCallbackClient
                 DebugBase.Current?.DebugWrite("SMSReply barec was nothing ")
                 Return
             End If
-            Dim poss As ByteAppender = barec
-
             ' There are two stages. A blank line alone can end an intermediate response, so
             ' the buffer is kept until it ends with the SMS event terminator followed by a
             ' blank line.
-            If poss.Endswith(vbNewLine & vbNewLine) Then
-                If poss.Endswith("--END SMS EVENT--" & vbNewLine & vbNewLine) Then
+            If barec.Endswith(vbNewLine & vbNewLine) Then
+                If barec.Endswith("--END SMS EVENT--" & vbNewLine & vbNewLine) Then
 
-                    Dim dd As New SMSReplyData(poss)
+                    Dim dd As New SMSReplyData(barec)
                     ' Only status "1" is logged as success. Any other value is logged as a
                     ' failure with its ID.
                     If dd.Status <> "1" Then
