@@ -391,7 +391,7 @@ Public Class SinglPipeServerWithHeartbeat
     End Sub
     Private _running As Boolean
 
-    Private Sub testsendrepeat()
+    Private Sub SendHeartbeats()
         _running = True
         ' Ends when a send fails, since SendBytes then clears _clientConnected, or when Close sets
         ' _serverDisconnected.
@@ -411,7 +411,7 @@ Public Class SinglPipeServerWithHeartbeat
     Protected Overrides Sub OnConnectionAccept()
         ' note could set a timer instead of all this.
         If Not _running Then
-            Dim msend As New Threading.Thread(AddressOf testsendrepeat)
+            Dim msend As New Threading.Thread(AddressOf SendHeartbeats)
             msend.Start()
         End If
     End Sub
