@@ -636,7 +636,6 @@ Partial Public Class ServiceBase
                 End Sub
 
                 Friend Function WasInitialised() As Boolean
-                    Dim cmewith As CmewithStateChange = _CmeWithSC
                     Return False
                 End Function
 

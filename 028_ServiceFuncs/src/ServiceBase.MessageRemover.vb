@@ -485,7 +485,6 @@ Partial Public Class ServiceBase
 					For Each cmh In _parent._Parent._LstCmHolder
 						Dim lst = cmh.FindMessagesTobeReversed(cm)
 						If lst IsNot Nothing Then
-							Dim Cts = lst.Count
 							cmh.RemoveLocally(lst)
 							For Each cmDelete In lst
 								lstdelete.Add(cmDelete)
