@@ -121,8 +121,7 @@ Public Class frmProdCategorys
     End Sub
 
     Private Function GetProdCategoryFocusObject() As ProdCategory
-        Dim oCorLanguage As ProdCategory = CType(gvProdCategory.GetRow(gvProdCategory.FocusedRowHandle), ProdCategory)
-        Return oCorLanguage
+        Return CType(gvProdCategory.GetRow(gvProdCategory.FocusedRowHandle), ProdCategory)
     End Function
 
     Private Function GetNewProdCategoryt() As ProdCategory
@@ -137,9 +136,7 @@ Public Class frmProdCategorys
     End Function
 
     Private Function GetProductList() As List(Of Product)
-        Dim oCorLanguages As List(Of Product) = CType(ProductBindingSource.DataSource, List(Of Product))
-
-        Return oCorLanguages
+        Return CType(ProductBindingSource.DataSource, List(Of Product))
     End Function
     Private Function GetNewProduct() As Product
         Dim oCorLanguages As List(Of Product) = CType(ProductBindingSource.DataSource, List(Of Product))
@@ -152,8 +149,7 @@ Public Class frmProdCategorys
         Return oCorLanguage
     End Function
     Private Function GetProductFocusObject() As Product
-        Dim oCorLanguage As Product = CType(gvProduct.GetRow(gvProduct.FocusedRowHandle), Product)
-        Return oCorLanguage
+        Return CType(gvProduct.GetRow(gvProduct.FocusedRowHandle), Product)
     End Function
     Private Sub BarDeleteProduct_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarDeleteProduct.ItemClick
         If CalviLio.NMConfirm.Delete Then
