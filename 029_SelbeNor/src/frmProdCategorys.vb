@@ -70,11 +70,11 @@ Public Class frmProdCategorys
 
 
     Private Sub gvProdCategory_CellValueChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvProdCategory.CellValueChanged
-        Dim oCorLanguage As ProdCategory = CType(gvProdCategory.GetRow(e.RowHandle), ProdCategory)
+        Dim category As ProdCategory = CType(gvProdCategory.GetRow(e.RowHandle), ProdCategory)
         ' Each cell edit saves at once, but only once the row passes IsValid. Invalid rows stay
         ' unsaved in the list.
-        If oCorLanguage.IsValid Then
-            ProdCategory.DB.SaveObject(oCorLanguage)
+        If category.IsValid Then
+            ProdCategory.DB.SaveObject(category)
         End If
     End Sub
 
@@ -83,8 +83,8 @@ Public Class frmProdCategorys
             Dim oProdCategory As ProdCategory = CType(gvProdCategory.GetRow(gvProdCategory.FocusedRowHandle), ProdCategory)
             ' AllowDelete can refuse the delete; its Serror text is then shown and nothing is
             ' removed.
-            Dim numofcalls As AllowDBDelete = ProdCategory.DB.AllowDelete(oProdCategory)
-            If numofcalls.Allow Then
+            Dim deleteCheck As AllowDBDelete = ProdCategory.DB.AllowDelete(oProdCategory)
+            If deleteCheck.Allow Then
                 ProdCategory.DB.Delete(oProdCategory)
                 ' The row is deleted in the database first, then removed from the bound list.
                 ' RefreshData is needed because List(Of T) raises no change notifications to the
@@ -92,7 +92,7 @@ Public Class frmProdCategorys
                 ProdCategoryGetList().Remove(oProdCategory)
                 gvProdCategory.RefreshData()
             Else
-                MsgBox(numofcalls.Serror)
+                MsgBox(deleteCheck.Serror)
             End If
         End If
 
@@ -103,13 +103,13 @@ Public Class frmProdCategorys
     End Function
 
     Private Sub gvProdCategory_FocusedRowChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles gvProdCategory.FocusedRowChanged
-        Dim oCorLanguage As ProdCategory = CType(gvProdCategory.GetRow(e.FocusedRowHandle), ProdCategory)
+        Dim category As ProdCategory = CType(gvProdCategory.GetRow(e.FocusedRowHandle), ProdCategory)
         ' Delete is enabled only while a category row is focused.
-        BarDelete.Enabled = oCorLanguage IsNot Nothing
+        BarDelete.Enabled = category IsNot Nothing
 
-        If (oCorLanguage IsNot Nothing) Then
-            barName.Caption = oCorLanguage.CategoryName
-            Dim list = oCorLanguage.Product_List
+        If (category IsNot Nothing) Then
+            barName.Caption = category.CategoryName
+            Dim list = category.Product_List
 
             ' The grid is bound to the category's own Product_List instance, so adds and removes
             ' in the product grid change that category's list.
@@ -125,28 +125,28 @@ Public Class frmProdCategorys
     End Function
 
     Private Function GetNewProdCategoryt() As ProdCategory
-        Dim oCorLanguages As List(Of ProdCategory) = CType(ProdCategoryBindingSource.DataSource, List(Of ProdCategory))
-        Dim oCorLanguage As ProdCategory
-        If oCorLanguages.Count > 0 Then
-            oCorLanguage = oCorLanguages(oCorLanguages.Count - 1)
+        Dim categories As List(Of ProdCategory) = CType(ProdCategoryBindingSource.DataSource, List(Of ProdCategory))
+        Dim lastCategory As ProdCategory
+        If categories.Count > 0 Then
+            lastCategory = categories(categories.Count - 1)
         Else
-            oCorLanguage = Nothing
+            lastCategory = Nothing
         End If
-        Return oCorLanguage
+        Return lastCategory
     End Function
 
     Private Function GetProductList() As List(Of Product)
         Return CType(ProductBindingSource.DataSource, List(Of Product))
     End Function
     Private Function GetNewProduct() As Product
-        Dim oCorLanguages As List(Of Product) = CType(ProductBindingSource.DataSource, List(Of Product))
-        Dim oCorLanguage As Product
-        If oCorLanguages.Count > 0 Then
-            oCorLanguage = oCorLanguages(oCorLanguages.Count - 1)
+        Dim products As List(Of Product) = CType(ProductBindingSource.DataSource, List(Of Product))
+        Dim lastProduct As Product
+        If products.Count > 0 Then
+            lastProduct = products(products.Count - 1)
         Else
-            oCorLanguage = Nothing
+            lastProduct = Nothing
         End If
-        Return oCorLanguage
+        Return lastProduct
     End Function
     Private Function GetProductFocusObject() As Product
         Return CType(gvProduct.GetRow(gvProduct.FocusedRowHandle), Product)
@@ -154,13 +154,13 @@ Public Class frmProdCategorys
     Private Sub BarDeleteProduct_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarDeleteProduct.ItemClick
         If CalviLio.NMConfirm.Delete Then
             Dim oProduct As Product = GetProductFocusObject()
-            Dim numofcalls As AllowDBDelete = Product.DB.AllowDelete(oProduct)
-            If numofcalls.Allow Then
+            Dim deleteCheck As AllowDBDelete = Product.DB.AllowDelete(oProduct)
+            If deleteCheck.Allow Then
                 Product.DB.Delete(oProduct)
                 GetProductList().Remove(oProduct)
                 gvProduct.RefreshData()
             Else
-                MsgBox(numofcalls.Serror)
+                MsgBox(deleteCheck.Serror)
             End If
         End If
 
