@@ -101,7 +101,7 @@ Public Class frmCustomers
     End Sub
 
     Private Sub refind_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles refind.KeyDown
-        If e.KeyValue = 13 Then
+        If e.KeyValue = Keys.Enter Then
             ' Focus moves to the grid before filtering so the editor leaves edit mode first.
             Me.GridControl1.Select()
 
