@@ -377,7 +377,7 @@ Public Class frmWalkthroughs
                 End If
                 ' The event type must equal 64 exactly. A value that includes 64 among other flags
                 ' still counts as a problem.
-                If ne.MobileEventType <> 64 Then
+                If ne.MobileEventType <> NMApp.MobileApp.MessageTypes.NFCAcknowledge Then
                     problems.Add(label & ": notification '" & ne.NotName & "' has App Event Type " & ne.MobileEventType.ToString & ", not 64 (NFC) on its own. The handset will not prompt for a scan.")
                 End If
             End If
