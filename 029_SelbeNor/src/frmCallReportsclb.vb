@@ -184,8 +184,7 @@ Public Class frmCallReportsclb
         End Try
     End Sub
     Private Function GetSerialisedRi() As ReportInfo
-        Dim ri As ReportInfo = _ser.DeSerialise(Of ReportInfo)()
-        Return ri
+        Return _ser.DeSerialise(Of ReportInfo)()
     End Function
 
     Friend Class DateHandler
@@ -389,8 +388,7 @@ Public Class frmCallReportsclb
             Enableitem(PropertyGrouping.Hours, ts.TotalDays > 1)
         End Sub
         Private Function GetSET() As DevStartEndDates
-            Dim set1 As DevStartEndDates = frm.StartEndTimesBindingSource.DataSource
-            Return set1
+            Return frm.StartEndTimesBindingSource.DataSource
         End Function
         ''' <summary>
         ''' The period caption follows the range currently loaded.
@@ -704,8 +702,7 @@ Public Class frmCallReportsclb
                         lstGroups.Add(ne.NotifyGroup_Parent)
                     End If
                 Next
-                Dim sGroups As String = PropertyConverter.GetPkStringFromList(lstGroups)
-                Return sGroups
+                Return PropertyConverter.GetPkStringFromList(lstGroups)
             End Function
 
             ''' <summary>
@@ -721,8 +718,7 @@ Public Class frmCallReportsclb
                     Next
 
                 End If
-                Dim sNotifys As String = PropertyConverter.GetPkStringFromList(lstNotifys)
-                Return sNotifys
+                Return PropertyConverter.GetPkStringFromList(lstNotifys)
             End Function
 
 
