@@ -152,9 +152,9 @@ Public Class frmCallReportsclb
         Dim ri As ReportInfoRI = GetReportInfo(False)
         ' Load always sets this Tag through SetNearestPeriod, so it holds the DateInterval shown
         ' in the caption.
-        Dim bari As Object = BarPeriodTimes.Tag
-        If bari IsNot Nothing Then
-            Dim di As Microsoft.VisualBasic.DateInterval = bari
+        Dim periodTag As Object = BarPeriodTimes.Tag
+        If periodTag IsNot Nothing Then
+            Dim di As Microsoft.VisualBasic.DateInterval = periodTag
             ' A scheduled email never uses a one minute period; Minute is raised to Hour.
             If di = DateInterval.Minute Then
                 di = DateInterval.Hour
