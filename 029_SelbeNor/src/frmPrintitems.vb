@@ -66,8 +66,7 @@ Public Class frmPrintitems
 
     Private Function GetList() As List(Of PrintItem)
         ' This assumes the list set in Load is still the data source.
-        Dim lst = CType(PrintItemBindingSource.DataSource, List(Of PrintItem))
-        Return lst
+        Return CType(PrintItemBindingSource.DataSource, List(Of PrintItem))
     End Function
 
     Private Sub GridView1_FocusedRowChanged(ByVal sender As Object, ByVal e As FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
