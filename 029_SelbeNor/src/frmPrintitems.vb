@@ -105,7 +105,7 @@ Public Class frmPrintitems
         ' Only the last entry is renumbered, to one past the highest index including its own.
         ' Indexes 0, 1, 4 with a last entry at 0 give it 5. An empty list changes nothing.
         For Each itm In lst
-            mx = CShort(Math.Max(itm.ItemIndex, mx))
+            mx = Math.Max(itm.ItemIndex, mx)
 
             If idx = lst.Count - 1 Then
                 itm.ItemIndex = CShort(mx + 1)
