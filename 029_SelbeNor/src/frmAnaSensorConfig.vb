@@ -72,8 +72,7 @@ Public Class frmAnaSensorConfig
             End Get
         End Property
         Protected Overrides Function GetDataSource() As System.Collections.Generic.IList(Of AnaSensor)
-            Dim lsensor As List(Of NMConnection) = CType(NMConnection.DB.GetByTargetType(ConnectionTargets.Analog), List(Of NMConnection))
-            Return lsensor
+            Return CType(NMConnection.DB.GetByTargetType(ConnectionTargets.Analog), List(Of NMConnection))
         End Function
 
         Protected Overrides Sub OnAddnew(ByVal ansnew As AnaSensor)
