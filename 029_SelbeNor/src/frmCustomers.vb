@@ -8,8 +8,8 @@ Public Class frmCustomers
     Private Sub frmCustomers_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         refind.ValidateOnEnterKey = True
         AldaZa.GridEditDefaults.Inst.SetDefaults(Of DAL.OBJ.Customer)(Me.GridView1, False)
-        Dim e1 As New AldaZa.EditorBuilder
-        e1.BuildgridLookups(Of DAL.OBJ.Customer)(Me.GridView1, DAL.OBJ.Customer.DB)
+        Dim lookupBuilder As New AldaZa.EditorBuilder
+        lookupBuilder.BuildgridLookups(Of DAL.OBJ.Customer)(Me.GridView1, DAL.OBJ.Customer.DB)
         Dim list = DAL.OBJ.Customer.DB.Getall
         Dim settings = DAL.OBJ.MemberSetting.DB.GetSettings
         For Each cust In list
