@@ -12,9 +12,9 @@ Public Class frmCustomerEdit
         If cust IsNot Nothing Then
             ' The form binds to the result of Cloneme, not to the passed object; the title still
             ' reads MemberId from the passed one.
-            Dim cust1 As DAL.OBJ.Customer = cust.Cloneme()
-            cust1.SetMemsettings(DAL.OBJ.MemberSetting.DB.GetSettings())
-            CustomerBindingSource.DataSource = cust1
+            Dim customerCopy As DAL.OBJ.Customer = cust.Cloneme()
+            customerCopy.SetMemsettings(DAL.OBJ.MemberSetting.DB.GetSettings())
+            CustomerBindingSource.DataSource = customerCopy
             Me.Text = "Edit Member " & cust.MemberId
             BarSave.Enabled = True
         Else
