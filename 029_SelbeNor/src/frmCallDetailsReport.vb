@@ -67,13 +67,13 @@ Public Class frmCallDetailsReport
 
         ' These buttons are added in code on each Load, and their handlers are attached here
         ' rather than with Handles.
-        Dim barA As New DevExpress.XtraBars.BarButtonItem(Me.BarManager1, "Data Audit")
-        Me.Bar1.AddItem(barA)
-        AddHandler barA.ItemClick, AddressOf RunDataAudit
+        Dim barDataAudit As New DevExpress.XtraBars.BarButtonItem(Me.BarManager1, "Data Audit")
+        Me.Bar1.AddItem(barDataAudit)
+        AddHandler barDataAudit.ItemClick, AddressOf RunDataAudit
 
-        Dim barB As New DevExpress.XtraBars.BarButtonItem(Me.BarManager1, "Report Options")
-        Me.Bar1.AddItem(barB)
-        AddHandler barB.ItemClick, AddressOf OpenReportOptions
+        Dim barReportOptions As New DevExpress.XtraBars.BarButtonItem(Me.BarManager1, "Report Options")
+        Me.Bar1.AddItem(barReportOptions)
+        AddHandler barReportOptions.ItemClick, AddressOf OpenReportOptions
 
     End Sub
 
