@@ -124,9 +124,9 @@ Public Class frmMessageItems
         ''' Items failing IsValid are skipped and stay unsaved.
         ''' </summary>
         Private Sub Saveall()
-            For Each lp In GetList()
-                If lp.IsValid Then
-                    MessageItem.DB.SaveObject(lp)
+            For Each item In GetList()
+                If item.IsValid Then
+                    MessageItem.DB.SaveObject(item)
                 End If
             Next
         End Sub
@@ -142,12 +142,12 @@ Public Class frmMessageItems
             If Not ci Is Nothing Then
                 cindex = lst.IndexOf(ci)
             End If
-            Dim lp1 As New MessageItem
-            lst.Insert(cindex, lp1)
+            Dim newItem As New MessageItem
+            lst.Insert(cindex, newItem)
             If cindex > 0 Then
-                lp1.PartIndex = CShort(lst(cindex - 1).PartIndex + 1)
+                newItem.PartIndex = CShort(lst(cindex - 1).PartIndex + 1)
             Else
-                lp1.PartIndex = CShort(0)
+                newItem.PartIndex = CShort(0)
             End If
             ' Reindex overwrites the PartIndex set above, so the list position alone decides the
             ' final number.
