@@ -29,10 +29,10 @@ Public Class frmSelbeNorssageItems : Implements IListFormBase(Of MessageItem)
     Private Sub SetDefault(lst As List(Of MessageItem), mi As MessageItem)
       ' The lookup's data source must be a BindingSource over a List(Of NotifyEvent); an empty
       ' list leaves the event unset.
-      Dim lstch = CType(DirectCast(Me.parentForm, frmSelbeNorssageItems).reNotify.DataSource, BindingSource).DataSource
-      Dim lst2 As List(Of NotifyEvent) = CType(lstch, List(Of NotifyEvent))
-      If lst2.Count > 0 Then
-        mi.NotifyEvent_Parent = lst2(0)
+      Dim lookupData = CType(DirectCast(Me.parentForm, frmSelbeNorssageItems).reNotify.DataSource, BindingSource).DataSource
+      Dim events As List(Of NotifyEvent) = CType(lookupData, List(Of NotifyEvent))
+      If events.Count > 0 Then
+        mi.NotifyEvent_Parent = events(0)
       End If
     End Sub
     Private Sub reindex(bshouldsort As Boolean)
@@ -61,19 +61,19 @@ Public Class frmSelbeNorssageItems : Implements IListFormBase(Of MessageItem)
     End Sub
 
     Private Sub Saveall()
-      For Each mh1 In GetList
+      For Each item In GetList
         ' Rows that fail IsValid are not saved.
-        If mh1.IsValid Then
-          MessageItem.DB.SaveObject(mh1)
+        If item.IsValid Then
+          MessageItem.DB.SaveObject(item)
         End If
       Next
     End Sub
     Friend Sub InsertMessageItem()
       Dim idx As Integer
-      Dim mh2 As MessageItem = GetCurrent
+      Dim current As MessageItem = GetCurrent
       Dim lst = GetList
-      If mh2 IsNot Nothing Then
-        idx = lst.IndexOf(mh2)
+      If current IsNot Nothing Then
+        idx = lst.IndexOf(current)
       End If
       Dim mi As New MessageItem
       lst.Insert(idx, mi)
