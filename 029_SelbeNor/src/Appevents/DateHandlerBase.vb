@@ -25,7 +25,7 @@ Namespace Appevents
             ' finds a DevStartEndDates.
             GetSerialisedStartEndTimes(frm)
             LoadPeriods()
-            LoadStartingDays2()
+            LoadStartingDays()
 
             _SiteInfo = DAL.OBJ.SiteInfo.DB.GetSiteInfo
         End Sub
@@ -96,7 +96,7 @@ Namespace Appevents
             AddPeriod(DateInterval.Year)
         End Sub
 
-        Private Sub LoadStartingDays2()
+        Private Sub LoadStartingDays()
 
             'add dynamic dates all at one
             For Each sdt In getDateList()
@@ -142,7 +142,7 @@ Namespace Appevents
             Dim bli As DevExpress.XtraBars.BarItem
             bli = _fm.BarStartDay
             bli.Caption = bbi.Caption
-            ' Tag holds the StartDatetime set in LoadStartingDays2. Its Period also sets the
+            ' Tag holds the StartDatetime set in LoadStartingDays. Its Period also sets the
             ' period caption.
             Dim sdt As StartDatetime = bbi.Tag
             GETSET.SetFromAbsoluteDate(sdt.Datevalue, sdt.Period)
