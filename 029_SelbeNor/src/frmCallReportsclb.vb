@@ -199,7 +199,7 @@ Public Class frmCallReportsclb
             EndDateDateEdit = frm.EndDateDateEdit
             EndTimeTimeEdit = frm.EndTimeTimeEdit
             LoadPeriods()
-            LoadStartingDays2()
+            LoadStartingDays()
         End Sub
 
         WithEvents StartDateDateEdit As DevExpress.XtraEditors.DateEdit
@@ -245,7 +245,7 @@ Public Class frmCallReportsclb
             End Sub
         End Class
 
-        Private Sub LoadStartingDays2()
+        Private Sub LoadStartingDays()
             For Each sdt As StartDatetime In getDateList()
                 Dim bbi As New DevExpress.XtraBars.BarButtonItem
                 bbi.Caption = sdt.Datename
