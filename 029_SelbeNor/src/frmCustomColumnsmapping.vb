@@ -75,9 +75,7 @@ Public Class frmCustomColumnsmapping
     ''' </summary>
     Private Function CustomColNameGetList() As List(Of CustomColName)
 
-        Dim OBL As List(Of CustomColName)
-        OBL = CustomColNameBindingSource.DataSource
-        Return OBL
+        Return CustomColNameBindingSource.DataSource
     End Function
 
     Private Sub gvCustomColName_FocusedRowChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles gvCustomColName.FocusedRowChanged
@@ -110,9 +108,7 @@ Public Class frmCustomColumnsmapping
     End Function
     Private Function GetCustomMappingList() As List(Of CustomMapping)
 
-        Dim OBL As List(Of CustomMapping)
-        OBL = CustomMappingBindingSource.DataSource
-        Return OBL
+        Return CustomMappingBindingSource.DataSource
     End Function
 
     ''' <summary>
