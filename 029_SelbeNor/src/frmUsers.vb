@@ -101,11 +101,9 @@ Public Class frmUsers
     End Function
 
     Private Function GetUserList() As List(Of NMUser)
-        Dim v As List(Of NMUser)
         ' Assumes the binding source holds the List(Of NMUser) set in Load. Adding and deleting
         ' edit that list in place.
-        v = NMUserBindingSource.DataSource
-        Return v
+        Return NMUserBindingSource.DataSource
 
     End Function
 
