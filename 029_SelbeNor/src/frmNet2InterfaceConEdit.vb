@@ -57,8 +57,7 @@ Public Class frmNet2InterfaceConEdit
 
 
         Dim prodPrinter As DAL.OBJ.ProdPrinter
-        prodPrinter = CType(DAL.OBJ.ProdPrinter.DB.GetOneAndConParent(CType(_nmcon.PrimaryKey, Integer)),  _
-                        DAL.OBJ.ProdPrinter)
+        prodPrinter = DAL.OBJ.ProdPrinter.DB.GetOneAndConParent(CType(_nmcon.PrimaryKey, Integer))
 
         If prodPrinter IsNot Nothing Then
             NMConnectionBindingSource.DataSource = prodPrinter.NMConnection_Parent
