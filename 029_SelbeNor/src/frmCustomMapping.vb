@@ -3,7 +3,7 @@ Public Class frmCustomMapping
         AldaZa.GridEditDefaults.Inst.SetDefaults(Of DAL.OBJ.CustomMapping)(Me.GridView1, False)
         Dim part_builder As New AldaZa.EditorBuilder
         part_builder.BuildgridLookups(Of DAL.OBJ.CustomMapping)(GridView1, DAL.OBJ.CustomMapping.DB)
-        CustomMappingBindingSource.DataSource = CType(DAL.OBJ.CustomMapping.DB.Getall(), Object)
+        CustomMappingBindingSource.DataSource = DAL.OBJ.CustomMapping.DB.Getall()
         Me.ControlBox = False
     End Sub
 
