@@ -29,7 +29,7 @@ Public Class frmMappingActivity : Inherits ADebug.DelegateForm : Implements  ILo
         BarbreakDown.Enabled = False
         ' Only access levels above 90 (strictly greater) can open the mapping panel; everyone else
         ' starts and stays hidden.
-        If UserStatController.Inst.CurrentUserAccessLevel > 90 Then
+        If UserStatController.Inst.CurrentUserAccessLevel > NMApp.AccessLevels.Administrator Then
             BarShowHideMapping.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
         Else
             BarShowHideMapping.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
