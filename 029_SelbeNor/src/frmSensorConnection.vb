@@ -43,28 +43,28 @@ Public Class frmSensorConnection
             ItemForLocalPort.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
             barLink.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
 
-            Dim byhere As SensorBaseUnit
+            Dim baseUnit As SensorBaseUnit
             ' The base unit is fetched only once, so switching the type away and back keeps the
             ' same unit and its unsaved edits.
-            byhere = TryCast(SensorBaseUnitBindingSource.DataSource, SensorBaseUnit)
-            If byhere Is Nothing Then
-                byhere = SensorBaseUnit.DB.GetSensorBaseUnit(_Oldnmcon)
-                If byhere Is Nothing Then
-                    byhere = New SensorBaseUnit
+            baseUnit = TryCast(SensorBaseUnitBindingSource.DataSource, SensorBaseUnit)
+            If baseUnit Is Nothing Then
+                baseUnit = SensorBaseUnit.DB.GetSensorBaseUnit(_Oldnmcon)
+                If baseUnit Is Nothing Then
+                    baseUnit = New SensorBaseUnit
                     ' A new unit is parented to the bound connection, not to _Oldnmcon.
-                    byhere.NMConnection_Parent = nmcon
+                    baseUnit.NMConnection_Parent = nmcon
                 End If
-                SensorBaseUnitBindingSource.DataSource = byhere
+                SensorBaseUnitBindingSource.DataSource = baseUnit
             End If
             GridControl1.Visible = False
         Else
-            Dim bys As List(Of SensorBaseUnit)
-            bys = TryCast(SensorBaseUnitListBindingSource.DataSource, List(Of SensorBaseUnit))
+            Dim baseUnits As List(Of SensorBaseUnit)
+            baseUnits = TryCast(SensorBaseUnitListBindingSource.DataSource, List(Of SensorBaseUnit))
             ' The linked list is loaded only once here; later reloads go through refreshbaseunits.
-            If bys Is Nothing Then
+            If baseUnits Is Nothing Then
                 refreshbaseunits(nmcon)
-                bys = SensorBaseUnit.DB.GetAllFomNMcon(nmcon)
-                SensorBaseUnitListBindingSource.DataSource = bys
+                baseUnits = SensorBaseUnit.DB.GetAllFomNMcon(nmcon)
+                SensorBaseUnitListBindingSource.DataSource = baseUnits
             End If
             GridControl1.Visible = True
             DataLayoutControl2.Visible = False
@@ -75,9 +75,9 @@ Public Class frmSensorConnection
         End If
     End Sub
     Private Sub refreshbaseunits(nmcon As NMConnection)
-        Dim byhere As List(Of SensorBaseUnit)
-        byhere = SensorBaseUnit.DB.GetAllFomNMcon(nmcon)
-        SensorBaseUnitListBindingSource.DataSource = byhere
+        Dim baseUnits As List(Of SensorBaseUnit)
+        baseUnits = SensorBaseUnit.DB.GetAllFomNMcon(nmcon)
+        SensorBaseUnitListBindingSource.DataSource = baseUnits
         Me.GridView1.RefreshData()
     End Sub
 
