@@ -182,8 +182,8 @@ Public Class frmNotifyEvents
         ' If the user chooses Yes and the save fails, the form stays open. Choosing No closes it
         ' and discards the edits.
         If lfb.BWASEdited Then
-            Dim bwantodo = MsgBox("Do you wish to save your changes ?", MsgBoxStyle.YesNo)
-            If bwantodo = MsgBoxResult.Yes Then
+            Dim answer = MsgBox("Do you wish to save your changes ?", MsgBoxStyle.YesNo)
+            If answer = MsgBoxResult.Yes Then
                 If Me.Save() Then
                     Me.Close()
                 End If
@@ -340,10 +340,10 @@ Public Class frmNotifyEvents
     End Function
     Public Function DeleteOldItemsOk() As Boolean
         If Me.lfb.DeleteList IsNot Nothing AndAlso Me.lfb.DeleteList.Count > 0 Then
-            Dim lnr = DAL.OBJ.NotifyEvent.DB.HasHistory(lfb.DeleteList)
+            Dim historyCheck = DAL.OBJ.NotifyEvent.DB.HasHistory(lfb.DeleteList)
             ' Allow False means history exists. Cancel returns False and the save stops with
             ' nothing written.
-            If Not lnr.Allow Then
+            If Not historyCheck.Allow Then
                 If MsgBox("The previous " & NMApp.ObjectNames.GetNamePlural(Of DAL.OBJ.NotifyEvent) & " to be deleted have history items do you wish to delete them", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                     DAL.OBJ.NotifyEvent.DB.DeleteFromList(lfb.DeleteList)
                     Return True
