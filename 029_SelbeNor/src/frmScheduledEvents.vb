@@ -22,8 +22,8 @@ Public Class frmScheduledEvents
             gv.RefreshData()
         End Sub
         Protected Overrides Function ExtraAllowDelete(ByVal obj As DAL.OBJ.ScheduledEvent) As DORMERIX.Utilities.AllowDBDelete
-            Dim hih As DORMERIX.Utilities.ADBResult = DAL.OBJ.ScheduledEvent.DB.HasHistory(obj)
-            If Not (hih.Allow) Then
+            Dim historyCheck As DORMERIX.Utilities.ADBResult = DAL.OBJ.ScheduledEvent.DB.HasHistory(obj)
+            If Not (historyCheck.Allow) Then
                 ' OK returns the same result as an event without history, so the delete goes ahead
                 ' with its history items.
                 If (MsgBox("This Scheduled Event has history items do you wish to delete them", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok) Then Return New DORMERIX.Utilities.AllowDBDelete()
@@ -111,9 +111,9 @@ Public Class frmScheduledEvents
     Private Function CanSaveall() As String
         Dim sTemp As String = ""
         ' Returns the first invalid event's error, or "" when all are valid or the list is empty.
-        For Each css As DAL.OBJ.ScheduledEvent In lfb.GetList
-            If Not (css.IsValid) Then
-                sTemp = css.sError
+        For Each scheduled As DAL.OBJ.ScheduledEvent In lfb.GetList
+            If Not (scheduled.IsValid) Then
+                sTemp = scheduled.sError
                 Exit For
             End If
         Next
@@ -123,9 +123,9 @@ Public Class frmScheduledEvents
     Private Function TrySaveall() As String
         Dim sTemp As String = ""
 
-        For Each css As DAL.OBJ.ScheduledEvent In lfb.GetList
-            If Not (css.IsValid) Then
-                sTemp = css.sError
+        For Each scheduled As DAL.OBJ.ScheduledEvent In lfb.GetList
+            If Not (scheduled.IsValid) Then
+                sTemp = scheduled.sError
                 Exit For
             End If
         Next
@@ -133,8 +133,8 @@ Public Class frmScheduledEvents
         ' returns its error.
         If (sTemp <> "") Then Return sTemp
 
-        For Each css As DAL.OBJ.ScheduledEvent In lfb.GetList
-            ISERV.SaveObject(css)
+        For Each scheduled As DAL.OBJ.ScheduledEvent In lfb.GetList
+            ISERV.SaveObject(scheduled)
         Next
         Return ""
 
@@ -183,9 +183,9 @@ Public Class frmScheduledEvents
                 End Try
 
             Next
-            Dim sn1 As DevExpress.Utils.Images = ImageCollection1.Images
-            For Each item As Object In sn1.Keys
-                Dim newit As New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", item.ToString, sn1.Keys.IndexOf(item))
+            Dim images As DevExpress.Utils.Images = ImageCollection1.Images
+            For Each item As Object In images.Keys
+                Dim newit As New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", item.ToString, images.Keys.IndexOf(item))
                 RepositoryItemImageComboBox1.Items.Add(newit)
             Next
             ' Shows every image in the drop-down without scrolling.
@@ -209,12 +209,12 @@ Public Class frmScheduledEvents
     End Class
 
     Private Sub RepositoryItemImageComboBox1_EditValueChanged(sender As Object, e As EventArgs) Handles RepositoryItemImageComboBox1.EditValueChanged
-        Dim css As DAL.OBJ.ScheduledEvent = lfb.GetCurrent
-        If (css Is Nothing) Then Exit Sub
+        Dim current As DAL.OBJ.ScheduledEvent = lfb.GetCurrent
+        If (current Is Nothing) Then Exit Sub
         Dim sImage As String = CStr(TryCast(sender, DevExpress.XtraEditors.ComboBoxEdit).EditValue)
         ' ImageName changes even when the file is missing; then EventImage keeps its old bytes and
         ' nothing is saved.
-        css.ImageName = sImage
+        current.ImageName = sImage
         Dim sImageFolder As String = DAL.OBJ.SiteInfo.DB.GetSiteInfo.ImagePath
         Dim imageDirectoryInfo As IO.DirectoryInfo = New IO.DirectoryInfo(sImageFolder)
         Dim fi As New IO.FileInfo(IO.Path.Combine(sImageFolder, sImage))
@@ -226,10 +226,10 @@ Public Class frmScheduledEvents
                 ' VB array bounds give the upper index, so a 500-byte file gets indices 0 to 499.
                 Dim imageData(FS.Length - 1) As Byte
                 FS.Read(imageData, 0, FS.Length)
-                css.EventImage = imageData
+                current.EventImage = imageData
                 FS.Close()
                 ' Each pick is saved at once, without waiting for the edit form.
-                DAL.OBJ.ScheduledEvent.DB.SaveParentsandEvent(css)
+                DAL.OBJ.ScheduledEvent.DB.SaveParentsandEvent(current)
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
