@@ -14,10 +14,10 @@ Public Class frmProdPrinters2
         AldaZa.GridEditDefaults.Inst.SetDefaults(Of NMConnection)(GridView1, False)
         Me.NMConnectionBindingSource.DataSource = NMConnection.DB.GetNMConnectionsandPrinters
         Dim p As New NMLogic.Products.PrinterFinder
-        Dim Npl = p.FindInstalledPrinters
-        Me.NamePortBindingSource.DataSource = Npl
+        Dim installedPrinters = p.FindInstalledPrinters
+        Me.NamePortBindingSource.DataSource = installedPrinters
         ' One drop-down row per installed printer, so the whole list shows without scrolling.
-        Me.RepositoryItemLookUpEdit1.DropDownRows = Npl.Count
+        Me.RepositoryItemLookUpEdit1.DropDownRows = installedPrinters.Count
         Me.Timer1.Interval = 5000
         Me.Timer1.Enabled = True
         MessageServiceDebugger.This.DelegateForm = Me
@@ -102,14 +102,14 @@ Public Class frmProdPrinters2
         ' list, so edits in progress are kept. Rows are matched by IndexOf, which depends on
         ' NMConnection equality; rows not in the reloaded list, such as unsaved new ones, keep
         ' their old status.
-        Dim ocl = CType(Me.NMConnectionBindingSource.DataSource, List(Of NMConnection))
-        Dim Tnc = NMConnection.DB.GetNMConnectionsandPrinters
+        Dim boundConnections = CType(Me.NMConnectionBindingSource.DataSource, List(Of NMConnection))
+        Dim reloaded = NMConnection.DB.GetNMConnectionsandPrinters
         Dim i As Integer
-        For Each nc In ocl
-            i = Tnc.IndexOf(nc)
+        For Each nc In boundConnections
+            i = reloaded.IndexOf(nc)
             If i > -1 Then
-                nc.ConnectionStatus = Tnc(i).ConnectionStatus
-                nc.ProdPrinter_Child.PrinterStatus = Tnc(i).ProdPrinter_Child.PrinterStatus
+                nc.ConnectionStatus = reloaded(i).ConnectionStatus
+                nc.ProdPrinter_Child.PrinterStatus = reloaded(i).ProdPrinter_Child.PrinterStatus
             End If
         Next
         GridView1.RefreshData()
