@@ -48,8 +48,8 @@ Public Class frmAlertsNew
     Private Sub barDelete_ItemClick_1(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarDelete.ItemClick
         If CalviLio.NMConfirm.Delete Then
             Dim am As DAL.OBJ.Alert = GridView1.GetRow(GridView1.FocusedRowHandle)
-            Dim tu As DORMERIX.Utilities.AllowDBDelete = DAL.OBJ.Alert.DB.AllowDelete(am)
-            If tu.Allow Then
+            Dim deleteCheck As DORMERIX.Utilities.AllowDBDelete = DAL.OBJ.Alert.DB.AllowDelete(am)
+            If deleteCheck.Allow Then
                 DAL.OBJ.Alert.DB.Delete(am)
                 ' Removing from the bound list as well keeps the grid from still showing the
                 ' deleted alert.
@@ -57,7 +57,7 @@ Public Class frmAlertsNew
                 GridView1.RefreshData()
             Else
                 ' Serror carries the reason the delete was refused.
-                MsgBox(tu.Serror)
+                MsgBox(deleteCheck.Serror)
             End If
         End If
     End Sub
