@@ -131,19 +131,19 @@ Public Class frmEmailReports
         ''' AllowDelete. The message shown comes from whichever check refused.
         ''' </summary>
         Protected Overrides Sub DeleteObject(ByVal obj As ReportInfo)
-            Dim SPAC = ExtraAllowDelete(obj)
-            If SPAC.Allow Then
+            Dim deleteCheck = ExtraAllowDelete(obj)
+            If deleteCheck.Allow Then
                 Me.BWASEdited = True
-                SPAC = iserv.AllowDelete(obj)
-                If SPAC.Allow Then
+                deleteCheck = iserv.AllowDelete(obj)
+                If deleteCheck.Allow Then
                     iserv.Delete(GetCurrent)
                     RefreshDatasource()
                 Else
-                    MsgBox(SPAC.Serror)
+                    MsgBox(deleteCheck.Serror)
                 End If
 
             Else
-                MsgBox(SPAC.Serror)
+                MsgBox(deleteCheck.Serror)
             End If
 
         End Sub
