@@ -63,9 +63,8 @@ Public Class frmAlertsNew
     End Sub
 
     Private Function GetList() As List(Of DAL.OBJ.Alert)
-        Dim bs As System.Windows.Forms.BindingSource = AlertBindingSource
         ' Relies on Load having set DataSource to the List returned by Getall.
-        Return bs.DataSource
+        Return AlertBindingSource.DataSource
     End Function
 
     Private Sub GridView1_FocusedRowChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
