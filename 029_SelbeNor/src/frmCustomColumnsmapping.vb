@@ -42,30 +42,30 @@ Public Class frmCustomColumnsmapping
     End Sub
 
     Private Sub gvCustomColName_CellValueChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvCustomColName.CellValueChanged
-        Dim ItemA As CustomColName
-        ItemA = gvCustomColName.GetRow(e.RowHandle)
+        Dim colName As CustomColName
+        colName = gvCustomColName.GetRow(e.RowHandle)
         ' Every cell edit saves at once, but only when the row passes IsValid, so a partly filled
         ' new row is not written until it is complete.
-        If ItemA.IsValid Then
-            CustomColName.DB.SaveObject(ItemA)
+        If colName.IsValid Then
+            CustomColName.DB.SaveObject(colName)
         End If
     End Sub
 
 
     Private Sub barDelete_ItemClick_1(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarDelete.ItemClick
         If NMConfirm.Delete() Then
-            Dim itemA As CustomColName
-            itemA = gvCustomColName.GetRow(Me.gvCustomColName.FocusedRowHandle)
-            Dim AD As AllowDBDelete
-            AD = CustomColName.DB.AllowDelete(itemA)
-            If AD.Allow Then
-                CustomColName.DB.Delete(itemA)
+            Dim colName As CustomColName
+            colName = gvCustomColName.GetRow(Me.gvCustomColName.FocusedRowHandle)
+            Dim deleteCheck As AllowDBDelete
+            deleteCheck = CustomColName.DB.AllowDelete(colName)
+            If deleteCheck.Allow Then
+                CustomColName.DB.Delete(colName)
                 ' Removing the deleted item from the bound list keeps the grid in step with the
                 ' database without reloading it.
-                CustomColNameGetList.Remove(itemA)
+                CustomColNameGetList.Remove(colName)
                 Me.gvCustomColName.RefreshData()
             Else
-                MsgBox(AD.Serror)
+                MsgBox(deleteCheck.Serror)
             End If
         End If
 
@@ -135,17 +135,17 @@ Public Class frmCustomColumnsmapping
     Private Sub BarDeleteCustomMapping_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarDeleteCustomMapping.ItemClick
 
         If NMConfirm.Delete() Then
-            Dim itemA As CustomMapping
+            Dim mapping As CustomMapping
 
-            itemA = GetCustomMappingFocusObject()
-            Dim AD As AllowDBDelete
-            AD = CustomMapping.DB.AllowDelete(itemA)
-            If AD.Allow Then
-                CustomMapping.DB.Delete(itemA)
-                GetCustomMappingList().Remove(itemA)
+            mapping = GetCustomMappingFocusObject()
+            Dim deleteCheck As AllowDBDelete
+            deleteCheck = CustomMapping.DB.AllowDelete(mapping)
+            If deleteCheck.Allow Then
+                CustomMapping.DB.Delete(mapping)
+                GetCustomMappingList().Remove(mapping)
                 gvCustomMapping.RefreshData()
             Else
-                MsgBox(AD.Serror)
+                MsgBox(deleteCheck.Serror)
             End If
 
         End If
@@ -166,14 +166,14 @@ Public Class frmCustomColumnsmapping
     End Sub
 
     Private Sub gvCustomMapping_CellValueChanged(sender As Object, e As CellValueChangedEventArgs) Handles gvCustomMapping.CellValueChanged
-        Dim itemA As CustomMapping
+        Dim mapping As CustomMapping
 
-        itemA = gvCustomMapping.GetRow(e.RowHandle)
+        mapping = gvCustomMapping.GetRow(e.RowHandle)
 
 
-        If itemA IsNot Nothing Then
-            If itemA.IsValid Then
-                CustomMapping.DB.SaveObject(itemA)
+        If mapping IsNot Nothing Then
+            If mapping.IsValid Then
+                CustomMapping.DB.SaveObject(mapping)
             End If
         End If
 
