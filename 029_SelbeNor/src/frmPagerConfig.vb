@@ -34,7 +34,7 @@ Public Class frmPagerConfig
         If _cfgtype = ConfigType.Delete_Messages Then
             lbMessage.Text = "333333333333"
         Else
-            lbMessage.Text = CStr(ServiceFuncs._Connections.Targets.PagerTimeUpdater.DateUpdateString(Now()))
+            lbMessage.Text = ServiceFuncs._Connections.Targets.PagerTimeUpdater.DateUpdateString(Now())
         End If
 
     End Sub
