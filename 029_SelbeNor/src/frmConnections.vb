@@ -112,9 +112,9 @@ Public Class frmConnections
                         gv.RefreshData()
                     End If
                 ElseIf conn.ConnectionType = NMApp.ConnectionType.Net2Interface Then
-                    Dim dbconf As New frmNet2InterfaceConEdit(conn)
-                    dbconf.ShowDialog()
-                    If dbconf.DialogResult = Windows.Forms.DialogResult.OK Then
+                    Dim net2Edit As New frmNet2InterfaceConEdit(conn)
+                    net2Edit.ShowDialog()
+                    If net2Edit.DialogResult = Windows.Forms.DialogResult.OK Then
                         Me.ifrm.BS.DataSource = Me.ifrm.GetDatasource
                         gv.RefreshData()
                     End If
