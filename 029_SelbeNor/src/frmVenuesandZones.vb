@@ -48,7 +48,7 @@ Public Class frmVenuesandZones
       End Get
     End Property
     Public Function GetDatasource() As IList Implements IGetDataSource.GetDatasource
-      Return _f.GetDatasource1()
+      Return _f.GetZoneDatasource()
     End Function
     Public ReadOnly Property BS As BindingSource Implements IBindingSource(Of Zone).BS
       Get
@@ -61,7 +61,7 @@ Public Class frmVenuesandZones
       End Get
     End Property
     Public Sub UpdateButtons(editobject As Zone, benable As Boolean) Implements IGridUIEvents(Of Zone).UpdateButtons
-      _f.UpdateButtons1(editobject, benable)
+      _f.UpdateZoneButtons(editobject, benable)
     End Sub
     Public ReadOnly Property EditOnCellChange As Boolean Implements IListFormOptions(Of Zone).EditOnCellChange
       Get
@@ -235,7 +235,7 @@ Public Class frmVenuesandZones
     End Get
   End Property
 
-  Public Function GetDatasource1() As System.Collections.IList
+  Public Function GetZoneDatasource() As System.Collections.IList
     ' With no focused venue row GetRow gives Nothing, and an empty list is returned instead of
     ' querying.
     Dim v As Venue = GridView1.GetRow(GridView1.FocusedRowHandle)
@@ -258,7 +258,7 @@ Public Class frmVenuesandZones
     End Get
   End Property
 
-  Public Sub UpdateButtons1(editobject As Zone, benable As Boolean)
+  Public Sub UpdateZoneButtons(editobject As Zone, benable As Boolean)
     If editobject IsNot Nothing Then
       BarZoneName.Caption = editobject.ZoneName
       ' The caption is rebuilt from the sequence object name each time a zone is selected.
