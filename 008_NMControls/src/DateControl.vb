@@ -132,7 +132,7 @@ Public Class DateControl
     Public Sub Init()
         _ser.setInitPath()
         _isInitialised = True
-        LoadStartingDays2()
+        LoadStartingDays()
         LoadPeriods()
         SetNearestPeriod()
 
@@ -180,7 +180,7 @@ Public Class DateControl
 
     End Sub
 
-    Private Sub LoadStartingDays2()
+    Private Sub LoadStartingDays()
         For Each sd In getDateList()
             Dim BBThis As New DevExpress.XtraBars.BarButtonItem With {.Caption = sd.Datename}
             BarStartDay.AddItem(BBThis)
