@@ -8,7 +8,7 @@ Public Class ServiceStatus
     ''' </summary>
     Public Shared Function CheckMessageServiceRunning() As String
 
-        Dim ss As New ServiceController
+        Dim ss As New ServiceController(NMApp.Settings.SelbeNorServiceName)
         Try
             ss.Refresh()
             Select Case ss.Status
