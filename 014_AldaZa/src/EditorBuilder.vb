@@ -89,8 +89,10 @@ Public Class EditorBuilder
             rel.DataSource = Bs
             rel.DisplayMember = ld.DisplayMember
             ' One row more than the item count, capped at 20. For example, 5 items give 6 rows and
-            ' 30 items give 20.
-            rel.DropDownRows = Math.Min(ld.Lst.Count + 1, 20)
+            ' 30 items give 20. A Nothing Lst leaves DropDownRows unchanged.
+            If Not ld.Lst Is Nothing Then
+                rel.DropDownRows = Math.Min(ld.Lst.Count + 1, 20)
+            End If
             ' Comparing Nothing with "" is True in Visual Basic, so an unset ValueMember also
             ' falls back to "PrimaryKey".
             If ld.ValueMember = "" Then

@@ -162,4 +162,21 @@ Public Class GridAndEditFormBuilderTests
         Assert.Contains(EscalationGroup.DB.GetAll(), Function(x) x.DisplayName = name)
     End Sub
 
+    Private Class PlainLister
+        Implements CR.Serv.IGetAllerByName
+        Public Function GetAllByOrderFromObj(obj As GPI.IDisplayFieldObject) As IList Implements CR.Serv.IGetAllerByName.GetAllByOrderFromObj
+            Return New ArrayList
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub EditorBuilder_BuildGrid_ZoneCheckedComboWithAServiceWithoutParentLists()
+        ' Zones have a parent, so a service without parent lists leaves the combo's list unset.
+        Dim chk As New DevExpress.XtraEditors.Repository.RepositoryItemCheckedComboBoxEdit
+        Dim view As New DevExpress.XtraGrid.Views.Grid.GridView
+        view.Columns.Add(New DevExpress.XtraGrid.Columns.GridColumn With {.FieldName = "ZonePKs", .ColumnEdit = chk})
+        Call New AldaZa.EditorBuilder().BuildGrid(Of Alert)(view, New PlainLister)
+        Assert.Equal("PrimaryKey", chk.ValueMember)
+    End Sub
+
 End Class
