@@ -51,7 +51,7 @@ Public Class frmCloseCallData
     End Sub
 
     Private Sub barScheduleReport_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barScheduleReport.ItemClick
-        Dim f As New frmReportInfoEdit(NMApp.Reports.ReportTypes.eventlevelstyle, Sub(ri As DAL.OBJ.ReportInfo)
+        Dim f As New frmReportInfoEdit(NMApp.Reports.ReportTypes.CancelReport, Sub(ri As DAL.OBJ.ReportInfo)
                                                                                       ' Copies the current filter checkbox onto the
                                                                                       ' scheduled report's settings.
                                                                                       ri.ShowOnlyMachineGroupCancellations = Me.ceShowOnlyMG.Checked

@@ -147,6 +147,19 @@ Namespace DalnoRoTests
                 IO.Directory.Delete(dir, True)
             End Try
         End Sub
+
+        <Fact>
+        Public Sub CloseCallData_ScheduleReport_SchedulesTheCancellationReport()
+            Dim rt As Reports.ReportTypes
+            Using f As New DalnoRo.frmCloseCallData()
+                FrontOffice.Answer(Sub() FrontOffice.ClickBar(f, "barScheduleReport"),
+                                   Sub(d)
+                                       rt = CType(FrontOffice.Field(Of BindingSource)(d, "ReportInfoBindingSource").DataSource, ReportInfo).ReportType
+                                       d.Close()
+                                   End Sub)
+            End Using
+            Assert.Equal(Reports.ReportTypes.CancelReport, rt)
+        End Sub
     End Class
 
 End Namespace
