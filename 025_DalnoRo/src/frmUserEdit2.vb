@@ -225,15 +225,14 @@ Public Class frmUserEdit2
       ' Pushes any pending editor value into the bound user before validation.
       _parent.NMUserBindingSource.EndEdit()
       Dim nmu As NMUser = _parent.NMUserBindingSource.DataSource
-      Dim ilist = New List(Of Integer)
+      Dim ilist = nmu.UserGroupPKs.GetCSVIntList
       If Not nmu.IsValid Then
         serr = nmu.sError
         Return
       End If
-      ' ilist is filled only when HandlesNotifications is set. Otherwise the membership update
-      ' below works from an empty selection.
+      ' The chosen groups are stored whether or not HandlesNotifications is set; only a user who
+      ' handles notifications must have at least one.
       If nmu.HandlesNotifications Then
-        ilist = nmu.UserGroupPKs.GetCSVIntList
         If ilist.Count = 0 Then
           serr = "Please choose at least one user group"
           Return

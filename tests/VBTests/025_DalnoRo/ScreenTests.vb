@@ -160,6 +160,22 @@ Namespace DalnoRoTests
             End Using
             Assert.Equal(Reports.ReportTypes.CancelReport, rt)
         End Sub
+
+        <Fact>
+        Public Sub UserEdit_UserWithoutNotifications_SavesTheChosenGroup()
+            Dim tag = Guid.NewGuid.ToString("N").Substring(0, 6)
+            Dim ug As New UserGroup With {.DisplayName = "Bar" & tag}
+            Dim u As New NMUser With {.NMUserName = "g" & tag, .LastName = "G", .Password = "x", .AccessLevel = AccessLevels.operator1}
+            Assert.True(UserGroup.DB.SaveObject(ug) AndAlso NMUser.DB.SaveObject(u))
+            Using f As New DalnoRo.frmUserEdit2(u, AccessLevels.admin, False)
+                f.Show()
+                f.NMUser.HandlesNotifications = False
+                f.NMUser.UserGroupPKs = CStr(ug.PrimaryKey)
+                FrontOffice.Field(Of BindingSource)(f, "NMUserBindingSource").ResetBindings(False)
+                FrontOffice.Answer(Sub() FrontOffice.ClickBar(f, "barSave"))
+            End Using
+            Assert.Equal({CInt(ug.PrimaryKey)}, NMUserUGroup.DB.GetNMUserUGroups(u).Select(Function(x) CInt(x.UserGroup_Parent.PrimaryKey)))
+        End Sub
     End Class
 
 End Namespace
