@@ -3,19 +3,21 @@
 ''' </summary>
 Module FileInfoExtensions
     ''' <summary>
-    ''' The path must use backslashes. Only leading "..\" parts are removed, and the rest is
-    ''' appended to baseFile's folder.
+    ''' The path must use backslashes. Each leading "..\" part moves one folder up from baseFile's
+    ''' folder, and the rest is appended to the folder reached.
     ''' </summary>
     Public Function GetRelativePathFile(baseFile As IO.FileInfo, path As String) As IO.FileInfo
         ' Generates a new path to a file when given a base file, and a string representing a relative path. 
 
+        Dim dir = baseFile.Directory
         Do Until Not path.StartsWith("..\")
             ' While we're still going back through levels of the file heirrarchy...
 
             path = path.Remove(0, 3)
-            ' Remove one ..\ occurrence from the relative path.
+            ' Remove one ..\ occurrence from the relative path, going up one folder.
+            dir = dir.Parent
         Loop
-        path = baseFile.DirectoryName & "\" & path
+        path = dir.FullName & "\" & path
         ' Create the new absolute path based on the base file and the relative path. 
 
         Dim newFile As New IO.FileInfo(path)

@@ -33,6 +33,14 @@ Namespace DALTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub GetRelativePathFile_EachParentStepGoesUpAFolder()
+            Dim base As New IO.FileInfo(IO.Path.Combine(IO.Path.GetTempPath(), "a", "b", "base.txt"))
+            Dim m = GetType(CmeCountDirect).Assembly.GetType("DAL.FileInfoExtensions").GetMethod("GetRelativePathFile")
+            Dim fi = CType(m.Invoke(Nothing, {base, "..\c.txt"}), IO.FileInfo)
+            Assert.Equal(base.Directory.Parent.FullName, fi.DirectoryName)
+        End Sub
+
     End Class
 
 End Namespace
