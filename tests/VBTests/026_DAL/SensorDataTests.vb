@@ -24,6 +24,19 @@ Namespace DALTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub GetSensorDataDirect_OfAllSensors_ReturnsOnlyTheReadingsInThePeriod()
+            Dim bs = DAL.Serv.DataDirect.SensorDataDirectService.BS
+            bs.PerformsqlNonquery("INSERT INTO SensorDatas (Time_Received, CurrentLevel, AnaSensor_ID, BatteryLevel, KState) VALUES ('2024-04-01 09:00:00', 20, 7702, 3, '00')", DAL.Serv.DataDirect.Connections.NMCON)
+            bs.PerformsqlNonquery("INSERT INTO SensorDatas (Time_Received, CurrentLevel, AnaSensor_ID, BatteryLevel, KState) VALUES ('2024-04-05 09:00:00', 20, 7702, 3, '00')", DAL.Serv.DataDirect.Connections.NMCON)
+            Try
+                Dim lst = DAL.Serv.DataDirect.SensorDataDirectService.Inst.GetSensorDataDirect(New Date(2024, 4, 4), New Date(2024, 4, 6))
+                Assert.Equal({New Date(2024, 4, 5, 9, 0, 0)}, lst.Where(Function(s) s.AnaSensor_ID = 7702).Select(Function(s) s.Time_Received).ToArray())
+            Finally
+                bs.PerformsqlNonquery("DELETE FROM SensorDatas WHERE AnaSensor_ID = 7702", DAL.Serv.DataDirect.Connections.NMCON)
+            End Try
+        End Sub
+
     End Class
 
 End Namespace

@@ -69,8 +69,8 @@ Public MustInherit Class DualConnection(Of t As {SQLDirectObject, ITableNameObje
         Dim lmpct As t = New t
         If tableName <> "" Then lmpct.settablename(tableName)
         Dim qu = lmpct.SqlData
-        qu.Where(lmpct.Time_ReceivedName, startdate)
-        qu.Where(lmpct.Time_ReceivedName, enddate)
+        qu.WhereGreaterorEqual(lmpct.Time_ReceivedName, startdate)
+        qu.WhereLessorEqual(lmpct.Time_ReceivedName, enddate)
         Return lmpct.SqlData
     End Function
 
