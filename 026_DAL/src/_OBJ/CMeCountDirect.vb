@@ -95,7 +95,6 @@ Public Class CmeCountDirect
             Dim st = "Zone"
             st += ",DeviceName"
             st += ",Date Time"
-            st += ",People Count"
             st += ",Entries"
             st += ",Exits"
             Return st

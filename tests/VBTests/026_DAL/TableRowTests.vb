@@ -221,6 +221,11 @@ Namespace DALTests
             Assert.Null(NotifyEvent.DB.GetOneByPk(ne.PrimaryKey))
         End Sub
 
+        <Fact>
+        Public Sub CmeCountDirect_CsvRowHasOneValuePerHeading()
+            Assert.Equal(CmeCountDirect.CSVColumns.Split(","c).Length, New CmeCountDirect().CSVString.Split(","c).Length)
+        End Sub
+
     End Class
 
 End Namespace
