@@ -32,6 +32,8 @@ Namespace DALTests
             Try
                 Dim lst = DAL.Serv.DataDirect.SensorDataDirectService.Inst.GetSensorDataDirect(New Date(2024, 4, 4), New Date(2024, 4, 6))
                 Assert.Equal({New Date(2024, 4, 5, 9, 0, 0)}, lst.Where(Function(s) s.AnaSensor_ID = 7702).Select(Function(s) s.Time_Received).ToArray())
+                Dim old = DAL.ArchOld.Objects.SqlDirect.SensorDataDirect.DB.GetSensorDataDirect(New Date(2024, 4, 4), New Date(2024, 4, 6))
+                Assert.Equal({New Date(2024, 4, 5, 9, 0, 0)}, old.Where(Function(s) s.AnaSensor_ID = 7702).Select(Function(s) s.Time_Received).ToArray())
             Finally
                 bs.PerformsqlNonquery("DELETE FROM SensorDatas WHERE AnaSensor_ID = 7702", DAL.Serv.DataDirect.Connections.NMCON)
             End Try

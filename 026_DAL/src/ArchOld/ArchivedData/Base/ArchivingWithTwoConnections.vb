@@ -492,8 +492,8 @@ Namespace ArchOld.ArchivedData.Base
         End Function
 
         ''' <summary>
-        ''' Both dates are applied as conditions on the Time_Received column. How each bound
-        ''' compares is decided by JoinInfo.Where.
+        ''' Both dates are applied as conditions on the Time_Received column: from startdate to
+        ''' enddate, both included.
         ''' </summary>
         Public Overridable Function GetNewQuery(startdate As Date, enddate As Date, Optional tableName As String = "") As JoinInfo
             Dim mdd As New t
@@ -503,8 +503,8 @@ Namespace ArchOld.ArchivedData.Base
 
             Dim mja As JoinInfo = mdd.SqlData
             ' get all records requiring archiving.
-            mja.Where(mdd.Time_ReceivedName, startdate)
-            mja.Where(mdd.Time_ReceivedName, enddate)
+            mja.WhereGreaterorEqual(mdd.Time_ReceivedName, startdate)
+            mja.WhereLessorEqual(mdd.Time_ReceivedName, enddate)
             mja = Nothing
             Return mdd.SqlData
 
