@@ -44,9 +44,10 @@ Namespace OBJ
             End Get
             Set(value As String)
                 _NFCTagId = value
-                ' A numeric tag ID also becomes the cancel machine ID, which can rewrite
-                ' CancelLocation. A non-numeric tag leaves both unchanged.
-                If IsNumeric(value) Then CancelMachineID = Integer.Parse(value)
+                ' A whole-number tag ID also becomes the cancel machine ID, which can rewrite
+                ' CancelLocation. Any other tag, such as "1.5", leaves both unchanged.
+                Dim machineId As Integer
+                If Integer.TryParse(value, machineId) Then CancelMachineID = machineId
             End Set
         End Property
 

@@ -27,6 +27,18 @@ Namespace DALTests
             Assert.False(back.ShouldCreateCancel(New CurrentMessage With {.RemoveByType = CurrentMessage.RemoveByTypes.NotifyMachineGroup, .NotifyMachineGroup_Parent = other}))
         End Sub
 
+        ''' <summary>
+        ''' A tag such as "1.5" or "99999999999" is kept as the tag but is no cancel machine ID.
+        ''' </summary>
+        <Fact>
+        Public Sub NFCTagId_ThatIsNoWholeInteger_LeavesTheCancelMachineID()
+            Dim g As New NotifyMachineGroup With {.NFCTagId = "42"}
+            g.NFCTagId = "1.5"
+            g.NFCTagId = "99999999999"
+            Assert.Equal("99999999999", g.NFCTagId)
+            Assert.Equal(42L, g.CancelMachineID)
+        End Sub
+
     End Class
 
 End Namespace
