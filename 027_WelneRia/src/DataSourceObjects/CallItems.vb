@@ -454,7 +454,7 @@ Namespace DataSourceObjects
 
             End If
         End Function
-        Private Function GetCallPerctageNN() As Long
+        Private Function GetCallPerctageNN() As Single
             If Not Me.CallPerctage.HasValue Then
                 Return 0
             Else

@@ -70,6 +70,15 @@ Namespace WelneRiaTests
                             ",10" & vbCrLf & "Pre Dispatch Time,1" & vbCrLf & "Dispatch Time,4" & vbCrLf, csv)
         End Sub
 
+        ''' <summary>
+        ''' The second data value is the group's share of calls: 1 call of 4 gives 0.25.
+        ''' </summary>
+        <Fact>
+        Public Sub CallPercentages_CSVGivesTheShareOfCalls()
+            Dim cp As WelneRia.DataSourceObjects.ICSVString = New WelneRia.DataSourceObjects.CallPercentages With {.value = 1, .TotalCallCount = 4}
+            Assert.Equal("0.25", cp("", 1))
+        End Sub
+
         <Fact>
         Public Sub AttendantEventCSVBuilder_WritesEventsWithTheirUsers()
             Dim ev As New DAL.OBJ.ApplicationEvent With {.Date_Time = New Date(2024, 3, 1, 9, 0, 0), .EventType = NMApp.Reports.AppEvents.Login_Attendant,
