@@ -243,7 +243,7 @@ Namespace DataSourceBuilding
         Public Function GetNotifyGroupsnames(ByVal ri As ReportInfo) As String
 
 
-            Return Converter.GetChosenStringFromDict(Of NGlogic)(ri.ZoneInts, _dictNG, "All Notification Groups")
+            Return Converter.GetChosenStringFromDict(Of NGlogic)(ri.NotGroupInts, _dictNG, "All Notification Groups")
 
         End Function
 

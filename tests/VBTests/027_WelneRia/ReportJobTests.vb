@@ -425,6 +425,19 @@ Namespace WelneRiaTests
             Assert.Contains("Refused service", pdf)
         End Sub
 
+        ''' <summary>
+        ''' The group summary names the chosen notification groups, not the groups that share a
+        ''' chosen zone's id.
+        ''' </summary>
+        <Fact>
+        Public Sub NotifyGroupsNames_NamesTheChosenGroups()
+            Dim floor = Exec("INSERT INTO NotifyGroups (GroupName) VALUES ('Floor')")
+            Exec("INSERT INTO NotifyGroups (GroupName) VALUES ('Bar')")
+            Dim filler = WelneRia.DataSourceBuilding.MessageDataDirectFiller.Inst
+            filler.Load(False)
+            Assert.Equal("Floor", filler.GetNotifyGroupsnames(New DAL.OBJ.ReportInfo With {.ZoneInts = CStr(floor + 1), .NotGroupInts = CStr(floor)}))
+        End Sub
+
         Public Sub Dispose() Implements IDisposable.Dispose
             _peer.Dispose()
             ' Each table's key is its first column.
