@@ -33,14 +33,14 @@ Public Class FormBuilder
 
         _frm.AppeventsEnumHolderBindingSource.DataSource = appeventsh
 
-        ' Check states come from the settings passed to the constructor. With none given, Nothing
-        ' is passed, even when saved settings are read below.
-        _clbappevents = New NMControls.TestReportFilter.CheckandlistBox(Of NMControls.TestReportFilter.EHolder)(_frm.clbAppevents, _frm.chkAllAppevents, appeventsh, _ri?.AppEventInts)
-        _clbDays = New NMControls.TestReportFilter.CheckandlistBox(Of NMControls.TestReportFilter.EHolder)(_frm.clbDaysOfWeek, _frm.chkAllDays, dowh, _ri?.DayOfWeekEnumVals)
-
         If _ri Is Nothing Then
             _ri = GetSerialisedRi()
         End If
+        ' Check states come from the settings passed to the constructor, or else from the saved
+        ' settings read above. With neither, Nothing is passed.
+        _clbappevents = New NMControls.TestReportFilter.CheckandlistBox(Of NMControls.TestReportFilter.EHolder)(_frm.clbAppevents, _frm.chkAllAppevents, appeventsh, _ri?.AppEventInts)
+        _clbDays = New NMControls.TestReportFilter.CheckandlistBox(Of NMControls.TestReportFilter.EHolder)(_frm.clbDaysOfWeek, _frm.chkAllDays, dowh, _ri?.DayOfWeekEnumVals)
+
         ' With no saved settings for this type, fresh defaults are created with the current report
         ' type.
         If _ri Is Nothing Then
