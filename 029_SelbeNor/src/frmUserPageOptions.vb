@@ -45,7 +45,7 @@ Public Class frmUserPageOptions
             Me.Close()
 
         Else
-            MsgBox(thisUserOption)
+            MsgBox(thisUserOption.sError)
         End If
     End Sub
 End Class
