@@ -140,7 +140,8 @@ Public Class frmConnections
 
                     Select Case conn.Target
                         Case NMApp.ConnectionTargets.POP3Server
-
+                            ShowDefaultForm(conn)
+                            Exit Sub
                         Case NMApp.ConnectionTargets.IPOutput
                             Dim f As New frmIPOutputEdit(conn)
                             If f.ShowDialog = Windows.Forms.DialogResult.OK Then

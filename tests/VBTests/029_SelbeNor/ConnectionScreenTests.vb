@@ -63,6 +63,21 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub Connections_EditOfAPop3ServerConnectionOpensTheGenericEditor()
+            Dim c = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "pop3 " & SiteData.Tag, .Target = NMApp.ConnectionTargets.POP3Server})
+            Dim f = Open(Of SelbeNor.frmConnections)()
+            Focus(Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "GridView1"), c.PrimaryKey)
+            Dim shown As Type = Nothing
+            Answering(Sub() Click(f, "barEditButton"),
+                      AddressOf SignIn,
+                      Sub(d)
+                          shown = d.GetType
+                          d.Close()
+                      End Sub)
+            Assert.Equal(GetType(DalnoRo.frmNMConnectionEdit), shown)
+        End Sub
+
+        <Fact>
         Public Sub Connections_EnableTogglesTheSavedFlag_AndDeleteRemovesTheConnection()
             Dim c = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "toggle " & SiteData.Tag, .Enabled = True})
             Dim f = Open(Of SelbeNor.frmConnections)()
