@@ -42,22 +42,29 @@ Public Class ucNMGMachines
                 If ng IsNot Nothing Then
                     ' GetList only returns the rows if this data source is a List(Of NMGMachine).
                     Me.NMGMachineBindingSource.DataSource = NMGMachine.DB.Fromgroup(ng)
+                    _boundGroup = ng
                     Me.GridView1.RefreshData()
                 End If
 
             End If
         End If
     End Sub
+    ''' <summary>
+    ''' The group whose machines are bound. It stays when no group is focused.
+    ''' </summary>
+    Private _boundGroup As NotifyMachineGroup
     Private Function getngParent() As NotifyMachineGroup
         Dim x As ucNotifyMachinegroups3 = Getparent
         If x IsNot Nothing Then
-            getngParent = x.GetRow
+            getngParent = If(x.GetRow, _boundGroup)
         End If
     End Function
     Private Sub _parent_FocusChanged(ng As NotifyMachineGroup)
-        ' When no group is focused, the previous group's machines stay bound.
+        ' When no group is focused, the previous group's machines stay bound, and edits to them
+        ' still go to that group.
         If ng IsNot Nothing Then
             Me.NMGMachineBindingSource.DataSource = NMGMachine.DB.Fromgroup(ng)
+            _boundGroup = ng
             Me.GridView1.RefreshData()
 
         End If

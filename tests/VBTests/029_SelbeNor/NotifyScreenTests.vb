@@ -56,6 +56,23 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub Locations_AMachineEditedWhileNoGroupIsFocusedIsSavedInItsGroup()
+            Dim c = Saved(CMCancel.DB, New CMCancel With {.SName = "Till", .CancelType = CMCancel.CancelTypes.MachineGroup})
+            Dim g = Saved(NotifyMachineGroup.DB, New NotifyMachineGroup With {.GroupName = "Till" & SiteData.Tag, .CMCancel_Parent = c})
+            Dim m = Saved(NMGMachine.DB, New NMGMachine With {.MachineId = 4721, .NotifyMachineGroup_Parent = g})
+            Dim f = Open(Of SelbeNor.frmNotifyMachineGroups)()
+            Dim groups = Ctl(Of SelbeNor.ucNotifyMachinegroups3)(f, "ucNotifyMachinegroups1")
+            Dim machines = Ctl(Of SelbeNor.ucNMGMachines)(f, "UcNMGMachines1")
+            Grid(groups).FocusedRowHandle = Handle(Grid(groups), g.PrimaryKey)
+            Pump()
+            ' No group row focused, as when a filter hides every group: the group's machines stay listed.
+            Grid(groups).GridControl.Controls.OfType(Of DataGridView).Single().CurrentCell = Nothing
+            Pump()
+            EditCell(Grid(machines), m.PrimaryKey, "MachineId", 4722L)
+            Assert.Equal({4722L}, NMGMachine.DB.Fromgroup(g).Select(Function(x) x.MachineId))
+        End Sub
+
+        <Fact>
         Public Sub PassThroughFilters_AddSavesTheFilterWithItsZones()
             Dim c = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "Pass" & SiteData.Tag})
             Dim z = Saved(Zone.DB, New Zone With {.DisplayName = "Z" & SiteData.Tag})
