@@ -158,7 +158,7 @@ Public Class BteAndFileFunctions
 		Using br1 As New BinaryReader(fs)
 			Dim br2 As New BinaryReader(f2)
 
-			While br1.BaseStream.Position < br1.BaseStream.Length
+			While br1.BaseStream.Position < br1.BaseStream.Length AndAlso br2.BaseStream.Position < br2.BaseStream.Length
 				bt1 = br1.ReadByte()
 				bt2 = br2.ReadByte()
 				If bt1 <> bt2 Then

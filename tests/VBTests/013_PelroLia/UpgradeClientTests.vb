@@ -159,6 +159,17 @@ Namespace PelroLiaTests
             End Try
             Assert.Equal(0, prog.ShutdownCalls)
         End Sub
+
+        <Fact>
+        Public Sub Comparetwofiles_SecondFileShorter_ReportsBothSizes()
+            Dim f1 = Path.Combine(_fx.Folder, "cmp_long.bin"), f2 = Path.Combine(_fx.Folder, "cmp_short.bin")
+            File.WriteAllBytes(f1, New Byte() {1, 2, 3, 4})
+            File.WriteAllBytes(f2, New Byte() {1, 2})
+            Dim fd As New BteAndFileFunctions.Filediffs(f1, f2)
+            fd.GetResults()
+            Assert.Equal(4, fd.FileSizeone)
+            Assert.Equal(2, fd.FileSizeTwo)
+        End Sub
     End Class
 
     ''' <summary>
