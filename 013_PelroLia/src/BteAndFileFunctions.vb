@@ -156,22 +156,23 @@ Public Class BteAndFileFunctions
 		Dim index As Integer = 0
 		Dim errorcount As Integer
 		Using br1 As New BinaryReader(fs)
-			Dim br2 As New BinaryReader(f2)
+			Using br2 As New BinaryReader(f2)
 
-			While br1.BaseStream.Position < br1.BaseStream.Length AndAlso br2.BaseStream.Position < br2.BaseStream.Length
-				bt1 = br1.ReadByte()
-				bt2 = br2.ReadByte()
-				If bt1 <> bt2 Then
+				While br1.BaseStream.Position < br1.BaseStream.Length AndAlso br2.BaseStream.Position < br2.BaseStream.Length
+					bt1 = br1.ReadByte()
+					bt2 = br2.ReadByte()
+					If bt1 <> bt2 Then
 
-					errorcount += 1
-					fd.ErrorCompare += " error at " & index & " bt1 " & bt1 & " bt2 " & bt2 & vbCrLf
-					If errorcount > 20 Then
-						Exit While
+						errorcount += 1
+						fd.ErrorCompare += " error at " & index & " bt1 " & bt1 & " bt2 " & bt2 & vbCrLf
+						If errorcount > 20 Then
+							Exit While
+						End If
 					End If
-				End If
 
-				index += 1
-			End While
+					index += 1
+				End While
+			End Using
 
 		End Using
 

@@ -170,6 +170,18 @@ Namespace PelroLiaTests
             Assert.Equal(4, fd.FileSizeone)
             Assert.Equal(2, fd.FileSizeTwo)
         End Sub
+
+        <Fact>
+        Public Sub Comparetwofiles_LeavesTheSecondFileFree()
+            Dim f1 = Path.Combine(_fx.Folder, "cmp_a.bin"), f2 = Path.Combine(_fx.Folder, "cmp_b.bin")
+            File.WriteAllBytes(f1, New Byte() {1, 2})
+            File.WriteAllBytes(f2, New Byte() {1, 3})
+            Dim fd As New BteAndFileFunctions.Filediffs(f1, f2)
+            fd.GetResults()
+            Assert.Contains("error at 1", fd.ErrorCompare)
+            Using fs As New FileStream(f2, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            End Using
+        End Sub
     End Class
 
     ''' <summary>
