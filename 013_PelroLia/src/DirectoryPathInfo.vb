@@ -81,8 +81,8 @@ Public Class DirectoryPathInfo
         Return Nothing
     End Function
     ''' <summary>
-    ''' The result is the matching entry's own DisplayName, or "" when there is none. No return type
-    ''' is declared, so the function returns Object.
+    ''' The result is the matching entry's ApplicationToShutDown, or "" when there is none. No return
+    ''' type is declared, so the function returns Object.
     ''' </summary>
     Public Function GetApplicationToShutDown(ApplicationName As String, isupgraderFiles As Boolean)
 
@@ -93,7 +93,7 @@ Public Class DirectoryPathInfo
         For Each df As DirectoryFiles In Me.DirectoryList
             If df.DisplayName = ApplicationName Then
 
-                Return df.DisplayName
+                Return df.ApplicationToShutDown
             End If
         Next
         Return ""

@@ -182,6 +182,13 @@ Namespace PelroLiaTests
             Using fs As New FileStream(f2, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
             End Using
         End Sub
+
+        <Fact>
+        Public Sub GetApplicationToShutDown_GivesTheEntrysApplicationToShutDown()
+            Dim dpi As New DirectoryPathInfo
+            dpi.DirectoryList.Add(New DirectoryPathInfo.DirectoryFiles(_fx.Folder, "SelbeNor.exe") With {.ApplicationToShutDown = "SelbeNorMonitor"})
+            Assert.Equal("SelbeNorMonitor", dpi.GetApplicationToShutDown("SelbeNor", False))
+        End Sub
     End Class
 
     ''' <summary>
