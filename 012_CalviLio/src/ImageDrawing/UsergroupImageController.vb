@@ -21,7 +21,7 @@ Public Class UsergroupImageController
 
 
     Protected _cellDrawer As CellDrawer
-    Public ReadOnly Property ImageDrawer As UserAllImageCellDrawer
+    Public ReadOnly Property ImageDrawer As CellDrawer
         Get
             Return _cellDrawer
         End Get

@@ -42,6 +42,13 @@ Namespace CalviLioTests
             End Try
         End Sub
 
+        <Fact>
+        Public Sub UsergroupImageController_AfterInitRefresh_GivesItsDrawerAsImageDrawer()
+            Dim c = CalviLio.ImageDrawing.UsergroupImageController.Inst
+            c.InitRefresh()
+            Assert.Same(c.UserCellDrawer, c.ImageDrawer)
+        End Sub
+
     End Class
 
 End Namespace
