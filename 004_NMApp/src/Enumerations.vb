@@ -8,9 +8,9 @@ Public Enum Characters
     CR = 13
     LF = 10
     ''' <summary>
-    ''' CRLF shares value 10 with LF, so the two compare equal and convert to the same number.
+    ''' CRLF is the pair CR LF, so it has no single code; 1310 keeps it apart from LF.
     ''' </summary>
-    CRLF = 10
+    CRLF = 1310
     NA = NotSet
 End Enum
 

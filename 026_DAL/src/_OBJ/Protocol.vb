@@ -116,13 +116,15 @@ Public Class Protocol
         End Set
     End Property
     ''' <summary>
-    ''' Maps CR to vbCr, CRLF to vbCrLf, STX to Chr(2) and ETX to Chr(3). Any other value returns
-    ''' Nothing, which reads back as NA.
+    ''' Maps CR to vbCr, LF to vbLf, CRLF to vbCrLf, STX to Chr(2) and ETX to Chr(3). Any other
+    ''' value returns Nothing, which reads back as NA.
     ''' </summary>
     Private Function GetChar(value As Characters) As String
         Select Case value
             Case Characters.CR
                 Return vbCr
+            Case Characters.LF
+                Return vbLf
             Case Characters.CRLF
                 Return vbCrLf
             Case Characters.STX
@@ -142,10 +144,8 @@ Public Class Protocol
                     Return Characters.CRLF
                 Case vbCr
                     Return Characters.CR
-                ' A lone line feed is reported as CRLF, so setting that result back stores vbCrLf,
-                ' not vbLf.
                 Case vbLf
-                    Return Characters.CRLF
+                    Return Characters.LF
                 Case Else
                     ' Only a single character with code 2 or 3 maps to STX or ETX.
                     If str.Length = 1 Then

@@ -134,6 +134,20 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub Protocols_ALineFeedEndIsSavedAsALineFeed_AndCrLfAsCrLf()
+            Dim f = Open(Of SelbeNor.frmProtocols)()
+            Click(f, "barAdd")
+            Dim gv = Grid(f)
+            gv.FocusedRowHandle = gv.RowCount - 1
+            gv.SetRowCellValue(gv.FocusedRowHandle, gv.Columns("ProtocolName"), "LF end " & SiteData.Tag)
+            gv.SetRowCellValue(gv.FocusedRowHandle, gv.Columns("StartChar"), NMApp.Characters.CRLF)
+            gv.SetRowCellValue(gv.FocusedRowHandle, gv.Columns("EndChar"), NMApp.Characters.LF)
+            Dim saved = Protocol.DB.GetOneByPk(Rows(Of Protocol)(f, "ProtocolBindingSource").Last().PrimaryKey)
+            Assert.Equal({vbCrLf, vbLf}, {saved.StartCharacter, saved.EndCharacter})
+            Assert.Equal({NMApp.Characters.CRLF, NMApp.Characters.LF}, {saved.StartChar, saved.EndChar})
+        End Sub
+
+        <Fact>
         Public Sub Mapping_SavesTheMapToAFile_WhichLoadsBackIntoTheDatabase()
             Dim port As Integer
             Dim con = SavedSource(port)
