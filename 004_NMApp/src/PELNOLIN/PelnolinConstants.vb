@@ -1,7 +1,7 @@
 Imports System
 Namespace PELNOLIN
 ''' <summary>
-''' Single-character function and dispatch codes. Case matters: "N" and "C" are upper case, the rest
+''' Single-character function and dispatch codes. Case matters: "N" and "F" are upper case, the rest
 ''' lower case.
 ''' </summary>
 Public Class PelnolinConstants
@@ -13,7 +13,7 @@ Public Class PelnolinConstants
     Public Const Patron_arrival = "v"
     Public Const System_message = "m"
     Public Const Now_Dispatch = "N"
-    Public Const Clear_Dispatch = "C"
+    Public Const Clear_Dispatch = "F"
 
     ''' <summary>
     ''' An empty or Nothing string fails at str(0) and yields Ivalid_Code. A character code not
