@@ -189,9 +189,9 @@ Namespace DataSourceObjects
                         Return 7 + (Me.Timereceived.DayOfWeek - Me._startdate.DayOfWeek)
                     End If
                 Case MessageData.PropertyGrouping.Weekly
-                    ' The arguments give start minus received, so a call received after the start
-                    ' yields zero or a negative count.
-                    Return DateDiff(DateInterval.Day, Me.Timereceived, Me._startdate)
+                    ' Whole days from the start to the receipt, so later weeks sort after earlier
+                    ' ones.
+                    Return DateDiff(DateInterval.Day, Me._startdate, Me.Timereceived)
                 Case MessageData.PropertyGrouping.Monthly
                     If Me.Timereceived.Month >= Me._startdate.Month Then
                         Return Me.Timereceived.Month - Me._startdate.Month

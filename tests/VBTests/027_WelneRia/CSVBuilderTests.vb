@@ -79,6 +79,21 @@ Namespace WelneRiaTests
             Assert.Equal("0.25", cp("", 1))
         End Sub
 
+        ''' <summary>
+        ''' Weekly rows run from the report start: week 1 before week 2.
+        ''' </summary>
+        <Fact>
+        Public Sub CallPercentages_WeeklyRowsRunFromTheFirstWeek()
+            Dim ri = Report(NMApp.Reports.ReportTypes.CallPercent)
+            ri.Grouping = DAL.OBJ.MessageData.PropertyGrouping.Weekly
+            ri.lstMessage = New List(Of MessageDataDirect) From {CallAt(New Date(2024, 3, 9, 10, 0, 0), 3, ""), CallAt(New Date(2024, 3, 2, 10, 0, 0), 3, "")}
+            For Each c In ri.lstMessage
+                c.ReportStartDate = ri.SE.ReportStart
+            Next
+            Dim rows = WelneRia.DataSourceBuilding.Manipulator.Inst.BuildReportCallPercentages(ri)
+            Assert.Equal({"Week 1", "Week 2"}, rows.Select(Function(r) r.Argument))
+        End Sub
+
         <Fact>
         Public Sub AttendantEventCSVBuilder_WritesEventsWithTheirUsers()
             Dim ev As New DAL.OBJ.ApplicationEvent With {.Date_Time = New Date(2024, 3, 1, 9, 0, 0), .EventType = NMApp.Reports.AppEvents.Login_Attendant,
