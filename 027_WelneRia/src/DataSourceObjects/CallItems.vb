@@ -167,9 +167,9 @@ Namespace DataSourceObjects
                         Return 31 + (Me.Timereceived.Day - Me._startdate.Day)
                     End If
                 Case MessageData.PropertyGrouping.Date
-                    ' TotalDays is rounded into Integer, so a receipt 1.5 days after the start
-                    ' counts as 2.
-                    Return (Me.Timereceived - Me._startdate).TotalDays
+                    ' Whole days since the start, so a receipt 1.5 days after the start counts as
+                    ' 1.
+                    Return Fix((Me.Timereceived - Me._startdate).TotalDays)
 
 
                 Case MessageData.PropertyGrouping.HourofDay

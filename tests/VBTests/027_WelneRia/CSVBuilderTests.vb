@@ -94,6 +94,16 @@ Namespace WelneRiaTests
             Assert.Equal({"Week 1", "Week 2"}, rows.Select(Function(r) r.Argument))
         End Sub
 
+        ''' <summary>
+        ''' By date, a call in the afternoon of the start day is still in day 0.
+        ''' </summary>
+        <Fact>
+        Public Sub CallAverageItems_DateGroupingKeepsAnAfternoonCallInTheStartDay()
+            Dim c = CallAt(New Date(2024, 3, 1, 15, 0, 0), 3, "")
+            Dim item As New WelneRia.DataSourceObjects.CallAverageItems(c, New WelneRia.DataSourceObjects.TimeDiffVal(c, New Date(2024, 3, 1), DAL.OBJ.MessageData.PropertyGrouping.Date))
+            Assert.Equal(0, item.TimeDiffval)
+        End Sub
+
         <Fact>
         Public Sub AttendantEventCSVBuilder_WritesEventsWithTheirUsers()
             Dim ev As New DAL.OBJ.ApplicationEvent With {.Date_Time = New Date(2024, 3, 1, 9, 0, 0), .EventType = NMApp.Reports.AppEvents.Login_Attendant,
