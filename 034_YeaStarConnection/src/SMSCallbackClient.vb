@@ -291,6 +291,7 @@ Public Class SMSCallbackClient
             If barec.Endswith(vbNewLine & vbNewLine) Then
                 Dim adata As New AwaitSMSData(barec)
                 DebugBase.Current?.DebugWrite("received sms from" & adata.Sender & " content " & adata.Content)
+                If _smsreceiveHandler IsNot Nothing Then _smsreceiveHandler.RunCompletedSMS(New SMSLData(barec, _ph))
                 Me.ReceiveAt(New AsyncCallback(AddressOf AwaitSMS), Nothing, False, True)
             Else
                 ' After an external close no further receive is queued, and this ends the

@@ -2,8 +2,9 @@
 // here. A TCP peer on 127.0.0.1 that speaks the manager protocol the client uses: it greets with the
 // manager banner, checks "Action: login" against its user and secret, answers "gsm show spans" /
 // "gsm show span N" with its span status, and takes "gsm send sms <port> <number> "<text>" <id>",
-// recording the message and reporting it sent with an UpdateSMS event. Actions are blocks of
-// "Name: value" lines ended by a blank line. Drop() closes every connection, as a gateway restart would.
+// recording the message and reporting it sent with an UpdateSMS event; Push() writes an incoming SMS event.
+// Actions are blocks of "Name: value" lines ended by a blank line. Drop() closes every connection, as a
+// gateway restart would.
 using System;
 using System.Collections.Generic;
 using System.Net;
@@ -162,6 +163,13 @@ namespace SmsGateway
         {
             byte[] b = Encoding.ASCII.GetBytes(text);
             s.Write(b, 0, b.Length);
+        }
+
+        /// <summary>Writes a block to every open connection, as the gateway does when an SMS comes in.</summary>
+        public void Push(string text)
+        {
+            lock (_clients)
+                foreach (var c in _clients) Write(c.GetStream(), text);
         }
 
         /// <summary>Closes every open connection; the peer keeps listening.</summary>

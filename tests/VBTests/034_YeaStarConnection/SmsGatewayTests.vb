@@ -84,4 +84,33 @@ Public Class SmsGatewayTests
         _client.SendMessage("0400333444", New ByteAppender("after drop"))
         Assert.True(TestSockSettings.WaitFor(Function() _peer.Sent.Count = 1))
     End Sub
+
+    Private Class SmsSink
+        Implements ISMSHandler
+        Public ReadOnly Got As New List(Of SMSLData)
+        Public Function RunCompletedSMS(ByVal d As SMSLData) As ByteAppender Implements ISMSHandler.RunCompletedSMS
+            Got.Add(d)
+            Return Nothing
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub ReceivedSms_IsHandedToTheHandler()
+        Dim sink As New SmsSink
+        Dim client As New SMSCallbackClient(_settings, sink)
+        Try
+            Assert.True(client.Connect())
+            Assert.True(TestSockSettings.WaitFor(Function() _peer.SpanQueries = 1))
+            Threading.Thread.Sleep(300)
+            _peer.Push("Event: ReceivedSMS" & vbCrLf & "Privilege: smsdriver" & vbCrLf & "ID: 61" & vbCrLf & "GsmSpan: 2" & vbCrLf &
+                       "Sender: 0400555666" & vbCrLf & "Recvtime: 2024-05-06 10:11:12" & vbCrLf & "Index: 1" & vbCrLf & "Total: 1" & vbCrLf &
+                       "Smsc: +0" & vbCrLf & "Content: Call+me+back" & vbCrLf & "--END SMS EVENT--" & vbCrLf & vbCrLf)
+
+            Assert.True(TestSockSettings.WaitFor(Function() sink.Got.Count = 1))
+            Assert.Equal("0400555666", sink.Got(0).Sender)
+            Assert.Equal("Call me back", sink.Got(0).GetReadablecontent)
+        Finally
+            client.Close()
+        End Try
+    End Sub
 End Class
