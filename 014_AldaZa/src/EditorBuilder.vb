@@ -566,13 +566,13 @@ Public Class EditorBuilder
 
 
     ''' <summary>
-    ''' Activator.CreateInstance runs before the IDisplayFieldObject check, so every property routed
-    ''' here needs a parameterless constructor. A String property throws here. With no service set,
-    ''' a message box is shown and Nothing is returned.
+    ''' Only an IDisplayFieldObject property type is created, so it needs a parameterless
+    ''' constructor; any other type, such as String, gives Nothing. With no service set, a message
+    ''' box is shown and Nothing is returned.
     ''' </summary>
     Protected Overridable Function GetLookUpEditList(Of t)(sproperty As String, ph As CodeEx.STypes.TDWrapper) As ListData
         Dim pt As Type = ph.PD(sproperty).PropertyType
-        Dim obj = Activator.CreateInstance(pt)
+        Dim obj = If(GetType(IDisplayFieldObject).IsAssignableFrom(pt), Activator.CreateInstance(pt), Nothing)
         Dim displayobj = TryCast(obj, IDisplayFieldObject)
         If Not displayobj Is Nothing Then
             Dim ld As New ListData

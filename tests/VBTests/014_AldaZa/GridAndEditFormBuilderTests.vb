@@ -179,4 +179,13 @@ Public Class GridAndEditFormBuilderTests
         Assert.Equal("PrimaryKey", chk.ValueMember)
     End Sub
 
+    <Fact>
+    Public Sub EditorBuilder_BuildGrid_LookupOnAStringPropertyIsLeftWithoutAList()
+        Dim rle As New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+        Dim view As New DevExpress.XtraGrid.Views.Grid.GridView
+        view.Columns.Add(New DevExpress.XtraGrid.Columns.GridColumn With {.FieldName = "SMachineID", .ColumnEdit = rle})
+        Call New AldaZa.EditorBuilder().BuildGrid(Of Alert)(view, New PlainLister)
+        Assert.Null(rle.DataSource)
+    End Sub
+
 End Class
