@@ -1,11 +1,14 @@
 using System.Net;
+using System.Data;
 using System.Net.NetworkInformation;
 using Microsoft.Data.SqlClient;
+using Microsoft.Extensions.DependencyInjection;
+using Prirobex.Provider.UnitOfWork;
 using Xunit;
 
 namespace PrirobexTests
 {
-    /// <summary>Each request's unit of work gives its database connection back when the request ends.</summary>
+    /// <summary>The unit of work: each request's gives its database connection back when the request ends; procedure calls.</summary>
     [Collection("Api")]
     public class ConnectionTests
     {
@@ -29,6 +32,17 @@ namespace PrirobexTests
             var open = IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpConnections()
                 .Count(c => c.RemoteEndPoint.Port == port && c.State == TcpState.Established);
             Assert.InRange(open, 1, 5);
+        }
+
+        [Fact]
+        public async Task ReturnDictionary_AFailingProcedure_Throws()
+        {
+            using var scope = _api.Factory.Services.CreateScope();
+            var unitOfWork = scope.ServiceProvider.GetRequiredService<IUnitOfWork>();
+            var output = new SqlParameter("@serror", SqlDbType.VarChar, 255) { Direction = ParameterDirection.Output };
+
+            // sp_LogOutUser without its two required inputs
+            await Assert.ThrowsAsync<SqlException>(() => unitOfWork.ExecuteSPWithAdoParamsAndReturnDictionary<string>("sp_LogOutUser", new[] { output }));
         }
     }
 }

@@ -237,6 +237,7 @@ public class UnitOfWork : IUnitOfWork, IDisposable
         }
         catch (Exception)
         {
+            throw;
         }
 
         // Each output parameter is keyed by its own name, so several of them can be read back.
