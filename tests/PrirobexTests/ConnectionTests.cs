@@ -3,6 +3,7 @@ using System.Data;
 using System.Net.NetworkInformation;
 using Microsoft.Data.SqlClient;
 using Microsoft.Extensions.DependencyInjection;
+using Prirobex.Data.StoredProc;
 using Prirobex.Provider.UnitOfWork;
 using Xunit;
 
@@ -32,6 +33,17 @@ namespace PrirobexTests
             var open = IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpConnections()
                 .Count(c => c.RemoteEndPoint.Port == port && c.State == TcpState.Established);
             Assert.InRange(open, 1, 5);
+        }
+
+        [Fact]
+        public async Task WithParams_CalledWithoutParameters_RunsTheProcedure()
+        {
+            _api.Insert("INSERT INTO NotifyEvents (NotName) VALUES ('NoParams')");
+            using var scope = _api.Factory.Services.CreateScope();
+
+            var rows = await scope.ServiceProvider.GetRequiredService<IUnitOfWork>().ExecuteStoredProcedureWithParams<sp_GetNotifyEvents>("sp_GetNotifyEvents");
+
+            Assert.Contains(rows, x => x.NotName == "NoParams");
         }
 
         [Fact]

@@ -170,7 +170,7 @@ public class UnitOfWork : IUnitOfWork, IDisposable
     public async Task<List<TEntity>> ExecuteStoredProcedureWithParams<TEntity>(string SpName, SqlParameter[] param) where TEntity : class
     {
         // Parameters are bound by the names used inside the SpName text.
-        return await _appDbContext.Set<TEntity>().FromSqlRaw(SpName, param).ToListAsync();
+        return await _appDbContext.Set<TEntity>().FromSqlRaw(SpName, param ?? Array.Empty<SqlParameter>()).ToListAsync();
     }
 
     /// <summary>
