@@ -50,6 +50,8 @@ Public Class frmTestMobileApp
         Dim ss As String = ""
         If Not IsEnabled(ss) Then
             MsgBox(ss)
+            ' IsEnabled may disable the button; enabled again so the next try can be made.
+            barSendmessage.Enabled = True
             Exit Sub
         End If
 

@@ -121,6 +121,13 @@ Namespace SelbeNorTests
         End Sub
 
         <Fact>
+        Public Sub TestMobileApp_SendStaysEnabledAfterAskingForANotification()
+            Dim f = Show(New SelbeNor.frmTestMobileApp(MobileConnection(TestSockSettings.FreePort())))
+            Answering(Sub() Click(f, "barSendmessage"), Sub(m) CalviLioTests.DialogAnswer.Click(m, "OK"))
+            Assert.True(Ctl(Of DevExpress.XtraBars.BarItem)(f, "barSendmessage").Enabled)
+        End Sub
+
+        <Fact>
         Public Sub MobilePhones_AnAddedPhoneIsSavedAsAPhone()
             Dim f = Open(Of SelbeNor.frmMoblePhones)()
             Click(f, "BarAdd")
