@@ -221,4 +221,26 @@ Public Class SocketTests
             l.Stop()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub SimpleAsyncClient_ReconnectsOnceWhenReadAgainWhileClosed()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, _settings.RemotePort)
+        l.Start()
+        Dim c As New TComm.Sock.Client.SimpleAsyncClient()
+        Try
+            _settings.TimeoutMS = 300
+            c.Init(_settings, Nothing)
+            Assert.True(c.Connect())
+            l.AcceptSocket()
+            Assert.Null(c.TryReceive())
+            Assert.Null(c.TryReceive())
+            Assert.True(TestSockSettings.WaitFor(Function() l.Pending()))
+            l.AcceptSocket()
+            Threading.Thread.Sleep(1000)
+            Assert.False(l.Pending())
+        Finally
+            c.Close()
+            l.Stop()
+        End Try
+    End Sub
 End Class

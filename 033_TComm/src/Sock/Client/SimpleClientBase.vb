@@ -138,6 +138,9 @@ Namespace Sock.Client
         End Class
 
         Protected Sub CloseReconnect()
+            ' Only the call that closes an open connection starts a reconnect, so a failing call on a
+            ' closed client does not start a second one beside the one still pending.
+            If _isclosed Then Exit Sub
             InternalClose()
             If HasReconnection Then
                 ' Reconnect waits RetryConnectwaitSecs, so it runs on a task to keep the failing
