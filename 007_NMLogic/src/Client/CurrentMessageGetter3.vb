@@ -27,6 +27,7 @@ Namespace Client
         End Enum
 
         Private _currentMessages As New List(Of CurrentMessage)
+        Private ReadOnly _lock As New Object
         Private _MachineGroupHandler As New MachineGroupHandler(Me)
         Private _CMCancelhandler As CMCancelhandler
         ''' <summary>
@@ -108,7 +109,7 @@ Namespace Client
         End Class
 
         Private Function ActionMessages(actiontype As Actions, Optional filter As IFilter = Nothing, Optional lastList As List(Of CurrentMessage) = Nothing) As MessagesDiff
-            SyncLock _currentMessages
+            SyncLock _lock
 
                 Select Case actiontype
                     Case Actions.GetMessages
