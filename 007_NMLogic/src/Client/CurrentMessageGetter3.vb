@@ -164,16 +164,19 @@ Namespace Client
         End Function
 
         ''' <summary>
-        ''' Reads straight from the database, not the polled list, and takes no lock. Only product
-        ''' and target user are linked; machine group, cancel and CustomMapper info are not applied.
+        ''' Reads straight from the database, not the polled list, and takes the lock only while the
+        ''' shared product and user cache is used. Only product and target user are linked; machine
+        ''' group, cancel and CustomMapper info are not applied.
         ''' </summary>
         Public Function GetUnfilteredMessages() As List(Of CurrentMessage)
             Dim lst = CurrentMessage.DB.NewcurrentMessagesforClientScreen()
 
-            _ProductUsergetter.InitRefreshifTime()
-            For Each cm As CurrentMessage In lst
-                _ProductUsergetter.UpdateCurrentMessage(cm)
-            Next
+            SyncLock _lock
+                _ProductUsergetter.InitRefreshifTime()
+                For Each cm As CurrentMessage In lst
+                    _ProductUsergetter.UpdateCurrentMessage(cm)
+                Next
+            End SyncLock
             Return lst
         End Function
 
