@@ -465,8 +465,8 @@ Public Class SMSLData
                 Dim contentline As String = _lst(contentPart).GetString()
                 Dim sindexofstr1 As Integer = contentline.IndexOf(contentPart.ToString & ":")
 
-                sindexofstr1 = sindexofstr1 + (contentPart.ToString).Length + 2
                 If sindexofstr1 > -1 Then
+                    sindexofstr1 = sindexofstr1 + (contentPart.ToString).Length + 2
                     Content = New ByteAppender(_lst(contentPart).GetBuffendAt(sindexofstr1))
                 End If
             End If

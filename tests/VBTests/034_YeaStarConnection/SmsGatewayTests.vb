@@ -113,4 +113,27 @@ Public Class SmsGatewayTests
             client.Close()
         End Try
     End Sub
+
+    ''' <summary>The first SMS the handler gets after the peer pushes an event whose lines from Index on are given.</summary>
+    Private Function ReceiveSms(ByVal rest As String) As SMSLData
+        Dim sink As New SmsSink
+        Dim client As New SMSCallbackClient(_settings, sink)
+        Try
+            Assert.True(client.Connect())
+            Assert.True(TestSockSettings.WaitFor(Function() _peer.SpanQueries = 1))
+            Threading.Thread.Sleep(300)
+            _peer.Push("Event: ReceivedSMS" & vbCrLf & "Privilege: smsdriver" & vbCrLf & "ID: 61" & vbCrLf & "GsmSpan: 2" & vbCrLf &
+                       "Sender: 0400555666" & vbCrLf & "Recvtime: 2024-05-06 10:11:12" & vbCrLf & rest & "--END SMS EVENT--" & vbCrLf & vbCrLf)
+            Assert.True(TestSockSettings.WaitFor(Function() sink.Got.Count = 1))
+            Return sink.Got(0)
+        Finally
+            client.Close()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ReceivedSms_BodyBelowTheContentLabel_IsNotTakenFromTheWrongLine()
+        Dim d As SMSLData = ReceiveSms("Index: 1" & vbCrLf & "Total: 1" & vbCrLf & "Content:" & vbCrLf & "Call+me+back" & vbCrLf)
+        Assert.Null(d.Content)
+    End Sub
 End Class
