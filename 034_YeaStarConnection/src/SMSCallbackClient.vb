@@ -600,10 +600,10 @@ Public Class SMSLData
                 h = CInt(Index)
                 If IsNumeric(Total) Then
                     j = CInt(Total)
-                    ' Complete when Total <= Index + 1. With Index 1 and Total 2 this is true,
-                    ' with Index 0 and Total 2 it is false. A non-numeric Index or Total gives
-                    ' false.
-                    If (j <= (CDbl(Index) + 1)) Then
+                    ' Complete when Total <= Index, as Index counts from 1. With Index 2 and
+                    ' Total 2 this is true, with Index 1 and Total 2 it is false. A non-numeric
+                    ' Index or Total gives false.
+                    If (j <= CDbl(Index)) Then
                         Return True
                     Else
                         Return False

@@ -136,4 +136,10 @@ Public Class SmsGatewayTests
         Dim d As SMSLData = ReceiveSms("Index: 1" & vbCrLf & "Total: 1" & vbCrLf & "Content:" & vbCrLf & "Call+me+back" & vbCrLf)
         Assert.Null(d.Content)
     End Sub
+
+    <Fact>
+    Public Sub ReceivedSms_FirstOfTwoParts_IsNotComplete()
+        Dim d As SMSLData = ReceiveSms("Index: 1" & vbCrLf & "Total: 2" & vbCrLf & "Smsc: +0" & vbCrLf & "Content: Call+me" & vbCrLf)
+        Assert.False(d.IsComplete)
+    End Sub
 End Class
