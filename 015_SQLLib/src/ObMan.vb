@@ -277,7 +277,8 @@ Public Class TypewithMembers
             If pdw.ptyp = Ptypes.plain Then
                 sval = pdw.PD.GetValue(objSource)
                 sval2 = pdw.PD.GetValue(objtarget)
-                If sval <> sval2 Then
+                ' An array such as Byte() has no <> operator, so arrays are compared element by element.
+                If If(TypeOf sval Is Array OrElse TypeOf sval2 Is Array, Not StructuralComparisons.StructuralEqualityComparer.Equals(sval, sval2), sval <> sval2) Then
                     serror = pdw.PD.Name & " source " & If(sval Is Nothing, "", sval.ToString) & " target " & If(sval2 Is Nothing, "", sval2.ToString)
                     Return False
                 End If

@@ -367,7 +367,8 @@ Public MustInherit Class Bpobject
 
                     tvsource = bp.PD.GetValue(objSource)
                     tvTarget = bp.PD.GetValue(objtarget)
-                    If tvsource <> tvTarget Then serror = bp.PD.Name & " source " & Convert.ToString(tvsource) & " target " & Convert.ToString(tvTarget) : Return False
+                    ' An array such as Byte() has no <> operator, so arrays are compared element by element.
+                    If If(TypeOf tvsource Is Array OrElse TypeOf tvTarget Is Array, Not StructuralComparisons.StructuralEqualityComparer.Equals(tvsource, tvTarget), tvsource <> tvTarget) Then serror = bp.PD.Name & " source " & Convert.ToString(tvsource) & " target " & Convert.ToString(tvTarget) : Return False
                 End If
             Next
             Return True

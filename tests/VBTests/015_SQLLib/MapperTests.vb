@@ -78,6 +78,15 @@ Namespace SQLLibTests
             Assert.Equal("Ann", cmd.Parameters("@value1").Value)
         End Sub
 
+        <Fact>
+        Public Sub ByteArrayPropertiesCompareByTheirBytes()
+            Dim tw As New TypewithMembers(GetType(Zone), "XProp")
+            Dim serr = ""
+            Assert.True(tw.CompareDBPlainProperties(New Zone With {.ImageBytes = {1, 2}}, New Zone With {.ImageBytes = {1, 2}}, serr))
+            Assert.False(tw.CompareDBPlainProperties(New Zone With {.ImageBytes = {1, 2}}, New Zone With {.ImageBytes = {1, 3}}, serr))
+            Assert.StartsWith("ImageBytes", serr)
+        End Sub
+
     End Class
 
 End Namespace
