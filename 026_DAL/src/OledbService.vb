@@ -95,7 +95,7 @@ Public Class OledbService
             command += "[" + obj.PrimaryKeyName + "] [bigint]  NOT NULL , "
 
 
-            Dim dt As DataTable = Me.GetDataSchema(tableName)
+            Dim dt As DataTable = Me.GetDataSchema(obj.GetTableName)
             If Not dt Is Nothing Then
 
                 Dim eachfield As FieldHolder
