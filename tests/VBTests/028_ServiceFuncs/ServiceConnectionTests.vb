@@ -104,6 +104,25 @@ Namespace ServiceFuncsTests
         End Sub
 
         <Fact>
+        Public Sub TcpServerInputWithNoSplitterHandsWhatArrivesToTheServiceWhole()
+            Dim port = TestSockSettings.FreePort()
+            Dim nmcon = Saved(NMConnection.DB, New NMConnection With {.DeviceName = "tcp no splitter", .ConnectionType = ConnectionType.IP_Connection_Server, .IPAddress = "127.0.0.1", .ListeningPort = port})
+            Dim con As New ServiceFuncs._Connections.Sources.MultiTypeConnection(nmcon)
+            Dim rec As New ServiceRecorder
+            con.ServiceFuncs = rec
+            Assert.True(con.Open())
+            Try
+                Using c As New TcpClient("127.0.0.1", port)
+                    c.GetStream().Write(Encoding.ASCII.GetBytes("M12|Bar 4" & vbCr), 0, 10)
+                    WaitFor(Function() rec.Messages.Count >= 1)
+                End Using
+            Finally
+                con.Close()
+            End Try
+            Assert.Equal({"M12|Bar 4" & vbCr}, rec.Messages.ToArray())
+        End Sub
+
+        <Fact>
         Public Sub TcpClientInputConnectsToThePeerAndSplitsWhatItSends()
             Dim l As New TcpListener(IPAddress.Loopback, 0)
             l.Start()

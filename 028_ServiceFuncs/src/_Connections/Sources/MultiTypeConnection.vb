@@ -71,14 +71,17 @@ Namespace _Connections.Sources
         End Function
 
         ''' <summary>
-        ''' Empty text is skipped. Otherwise _Splitter must have been built by SetSplitter before
-        ''' this call.
+        ''' Empty text is skipped. Without a splitter (none set, or the lookup failed) the text goes
+        ''' on whole as one message.
         ''' </summary>
         Overridable Function HandleMessage(str As String) As String Implements NMLogic.LogicServiceFuncs.IOldMessageHandler.HandleMessage
             If str.Length > 0 Then
 
-                _Splitter.AddString(str)
-                Dim NewMsgs As List(Of String) = _Splitter.RemoveMessages()
+                Dim NewMsgs As New List(Of String) From {str}
+                If _Splitter IsNot Nothing Then
+                    _Splitter.AddString(str)
+                    NewMsgs = _Splitter.RemoveMessages()
+                End If
                 If NewMsgs.Count > 0 Then
 
                     'send messages to service funcs
@@ -242,13 +245,16 @@ Namespace _Connections.Sources
         ''' <summary>
         ''' Only BytesReceived &gt; 0 is checked. The text comes from the whole appender, not just
         ''' its first BytesReceived bytes. After that it follows the same steps as the string
-        ''' overload, including needing _Splitter to be set.
+        ''' overload, including passing the text on whole when there is no splitter.
         ''' </summary>
         Function HandleMessage1(ba As CR.Bytes.ByteAppender, BytesReceived As Integer) As CR.Bytes.ByteAppender Implements IMessageHandler.HandleMessage
             If BytesReceived > 0 Then
                 Dim tempstr As String = ba.GetString
-                _Splitter.AddString(tempstr)
-                Dim NewMsgs As List(Of String) = _Splitter.RemoveMessages()
+                Dim NewMsgs As New List(Of String) From {tempstr}
+                If _Splitter IsNot Nothing Then
+                    _Splitter.AddString(tempstr)
+                    NewMsgs = _Splitter.RemoveMessages()
+                End If
                 If NewMsgs.Count > 0 Then
 
                     'send messages to service funcs
