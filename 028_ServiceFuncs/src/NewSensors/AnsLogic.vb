@@ -17,7 +17,8 @@ Namespace NewSensors
         ''' </summary>
         Private _lastalarmTime As Date = EMPTYDATE
         ''' <summary>
-        ''' Pending area change. CheckAlarmStateChanged sets it and OnAlarmStateChanged reads it.
+        ''' Pending area change. CheckAlarmStateChanged sets it and OnAlarmStateChanged reads and
+        ''' clears it.
         ''' </summary>
         Private _StateChangeDuetime As Duetime
 
@@ -37,6 +38,7 @@ Namespace NewSensors
             ' The saved state comes from the area of the pending due time, so
             ' CheckAlarmStateChanged must have set it first.
             prev.SetAlarmstateFromarea(Me._StateChangeDuetime.statearea)
+            Me._StateChangeDuetime = Nothing
             Dim ainfo As DAL.OBJ.AnaSensor.AlertInfo = prev.GetAinfo(dtnow, Me)
             If ainfo IsNot Nothing Then
                 If ainfo.IsReset Then

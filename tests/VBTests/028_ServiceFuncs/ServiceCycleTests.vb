@@ -208,5 +208,24 @@ Namespace ServiceFuncsTests
             End Try
         End Sub
 
+        Private Class AlarmCount
+            Implements NewSensors.AnsLogic.IAlarmHandler
+            Public Count As Integer
+            Public Sub HandleAlarm(ainfo As AnaSensor.AlertInfo, dtnow As Date) Implements NewSensors.AnsLogic.IAlarmHandler.HandleAlarm
+                Count += 1
+            End Sub
+        End Class
+
+        <Fact>
+        Public Sub ASensorThatStaysHighAfterItsDelayAlertsOnce()
+            Dim rec As New AlarmCount
+            Dim ans As New NewSensors.AnsLogic With {.SensorName = "cycle tank", .HighAlarm = 80, .LowAlarm = 20, .DeadZone = 5, .CurrentLevel = 50, .BatteryLevel = 50, .AlarmHandler = rec}
+            Saved(Of AnaSensor)(AnaSensor.DB, ans)
+            For h = 1 To 2
+                ans.UpdateCurrentValues(New NewSensors.AnsLogic With {.HighAlarm = 80, .LowAlarm = 20, .DeadZone = 5, .CurrentLevel = 90, .BatteryLevel = 50}, Now.AddHours(h))
+            Next
+            Assert.Equal(1, rec.Count)
+        End Sub
+
     End Class
 End Namespace
