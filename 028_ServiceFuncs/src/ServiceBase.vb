@@ -670,7 +670,7 @@ Partial Public Class ServiceBase
         Try
 
             ' A RegistrationException from any of these opens propagates. Any other exception is
-            ' swallowed, and the opens after it in this list are skipped.
+            ' written out, and the opens after it in this list are skipped.
             _PassThroughInner.Connect()
 
             Me._NCTargetFinder.OpenAll()
@@ -681,7 +681,7 @@ Partial Public Class ServiceBase
         Catch ex As UpgraderApp.Registration.RegistrationException
             Throw ex
         Catch ex As Exception
-
+            DF.WriteEX("", ex)
         End Try
 
     End Function
